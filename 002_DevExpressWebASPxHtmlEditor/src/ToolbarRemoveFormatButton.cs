@@ -1,0 +1,33 @@
+using System.ComponentModel;
+using System.ComponentModel.Design;
+using System.Security.Permissions;
+using System.Web.UI;
+using System.Web.UI.HtmlControls;
+using System.Web.UI.WebControls;
+using System.Web.UI.WebControls.WebParts;
+using DevExpress.Web.ASPxHtmlEditor.Internal;
+using DevExpress.Web.ASPxEditors;
+using DevExpress.Web.ASPxClasses;
+using DevExpress.Web.ASPxClasses.Internal;
+namespace DevExpress.Web.ASPxHtmlEditor {
+	/// <summary>
+	/// Toolbar button that sends the "removeformat" command; it is not made checkable.
+	/// </summary>
+	public class ToolbarRemoveFormatButton : DefaultToolbarButton {
+		protected const string DefaultCommandName = "removeformat";
+		protected const string DefaultText = "RemoveFormat";
+		protected const string DefaultToolTip = "Remove Format";
+		public ToolbarRemoveFormatButton()
+			: base(DefaultText, DefaultCommandName, DefaultToolTip) {
+		}
+		/// <summary>
+		/// Getter-only and hidden, so the command is fixed.
+		/// </summary>
+		[DefaultValue(DefaultCommandName), EditorBrowsable(EditorBrowsableState.Never), Browsable(false)]
+		public override string CommandName { get { return base.CommandName; } }
+		[DefaultValue(DefaultText), Description("Gets or sets the button's display text.")]
+		public override string Text { get { return base.Text; } set { base.Text = value; } }
+		[DefaultValue(DefaultToolTip), Description("Gets or sets the button's tooltip text. ")]
+		public override string ToolTip { get { return base.ToolTip; } set { base.ToolTip = value; } }
+	}
+}

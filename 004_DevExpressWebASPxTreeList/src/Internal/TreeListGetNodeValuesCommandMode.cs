@@ -1,0 +1,11 @@
+namespace DevExpress.Web.ASPxTreeList.Internal {
+	/// <summary>
+	/// Which nodes a GetNodeValues command reads values from.
+	/// </summary>
+	public enum TreeListGetNodeValuesCommandMode {
+		ByKey,
+		Visible,
+		SelectedAll,
+		SelectedVisible
+	};
+}

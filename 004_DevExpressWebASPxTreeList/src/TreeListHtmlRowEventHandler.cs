@@ -1,0 +1,6 @@
+namespace DevExpress.Web.ASPxTreeList {
+	/// <summary>
+	/// Signature for customizing rendered rows.
+	/// </summary>
+	public delegate void TreeListHtmlRowEventHandler(object sender, TreeListHtmlRowEventArgs e);
+}

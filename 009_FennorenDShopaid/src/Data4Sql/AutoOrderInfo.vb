@@ -1,0 +1,61 @@
+Imports System.Data
+Imports System.Data.SqlClient
+Imports Fennoren.DShopaid.Data
+
+Namespace Data4Sql
+<Serializable()> Public Class AutoOrderInfo : Inherits Data.GenericAutoOrderInfo
+#Region " Constructors "
+  Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+    MyBase.New(Connection, Transaction)
+    ActionCommand = New SqlCommand
+  End Sub
+
+  Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+    MyBase.New(Condition, Connection, Transaction)
+    ActionCommand = New SqlCommand
+
+    Try
+      SetFieldValuesToFieldMembers(Nothing)
+    Catch OnfEx As AutoOrderInfoNotFoundException
+      Throw OnfEx
+    Catch OofEx As AutoOrderInfoOverflowException
+      Throw OofEx
+    Catch Ex As Exception
+      Throw Ex
+    End Try
+  End Sub
+#End Region
+
+  Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+    Try
+      Dim DQry As String
+      DQry = "SELECT * FROM " & Table & " WHERE " & Condition
+      Dim DCmdSel As New SqlCommand(DQry, Connection)
+      DCmdSel.Transaction = Transaction
+      Dim DrSel As SqlDataReader = DCmdSel.ExecuteReader
+      If DrSel.HasRows Then
+        DrSel.Read()
+        MyBase.SetFieldValuesToFieldMembers(DrSel)
+        If DrSel.Read Then
+          DrSel.Close()
+          DCmdSel.Dispose()
+          Throw New AutoOrderInfoOverflowException(Condition)
+        End If
+        DrSel.Close()
+        DCmdSel.Dispose()
+      Else
+        DrSel.Close()
+        DCmdSel.Dispose()
+        Throw New AutoOrderInfoNotFoundException(Condition)
+      End If
+    Catch OnfEx As AutoOrderInfoNotFoundException
+      Throw OnfEx
+    Catch OofEx As AutoOrderInfoOverflowException
+      Throw OofEx
+    Catch Ex As Exception
+      Throw Ex
+    End Try
+  End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,91 @@
+Imports System.Data.IDbTransaction
+Imports Fennoren.DShopaid.Data4Sql.SessionInfo
+Imports System.Data.SqlClient
+Imports System.Data
+Imports System.String
+Imports System.Object
+
+Namespace Data4Sql
+
+    <Serializable()> _
+    Public Class Currency
+        Inherits Fennoren.DShopaid.Data.GenericCurrency
+
+        '-----------------------------------------------------------------------------------------
+        '      Purpose   :   Constructor to limit Currency object creating empty (blank) object
+        '      Arguments :   Connection string, which will provide access to the database
+        '      Returns   :   None   
+        '      Date      :    30.JULY 2007    
+        '-----------------------------------------------------------------------------------------
+        Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+            MyBase.New(Connection, Transaction)
+            Me.ActionCommand = New SqlCommand()
+            MyBase.ConnectionType = [Enum].DBConnectionType.Sql
+
+        End Sub
+
+        '-----------------------------------------------------------------------------------------
+        '      Purpose   :   Constructor to limit upto depends on criteria
+        '      Arguments :   Condition, which will restrict data according to
+        '                    Connection string, which will provide access to the database.
+        '      Returns   :   None   
+        '      Date      :   30.JULY 2007   
+        '-----------------------------------------------------------------------------------------
+        Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+            MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+            Me.ActionCommand = New SqlCommand()
+            MyBase.ConnectionType = [Enum].DBConnectionType.Sql
+            Try
+                Me.SetFieldValuesToFieldMembers(Nothing)
+            Catch ex As CurrencyNotFoundException
+                Throw ex
+            Catch exxxx As CurrencyOverflowException
+                Throw exxxx
+            Catch ex2 As Exception
+                Throw ex2
+            End Try
+        End Sub
+
+        '-----------------------------------------------------------------------------------
+        '    Purpose   : Used to initialize the values to member function from reader.
+        '    Arguments : Reader. It should be of type of Sqldatareader.
+        '    Returns   : None   
+        '    Date      : 30.JULY.2007
+        '----------------------------------------------------------------------------------
+        Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+            Try
+                Dim SQLCmd As SqlCommand
+                Dim Sql As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+                SQLCmd = New SqlCommand(Sql, Me.Connection)
+                SQLCmd.Transaction = Me.Transaction
+                Dim sdtReader As SqlDataReader = SQLCmd.ExecuteReader()
+                If (sdtReader.HasRows) Then
+                    sdtReader.Read()
+                    MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+                    '  Given condition matches more than one row
+                    '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+                    If (sdtReader.Read()) Then
+                        sdtReader.Close()
+                        SQLCmd.Dispose()
+                        Throw New CurrencyOverflowException(Me.Condition)
+                    End If
+
+                    sdtReader.Close()
+                    SQLCmd.Dispose()
+                Else
+                    sdtReader.Close()
+                    SQLCmd.Dispose()
+                    Throw New CurrencyNotFoundException(Me.Condition)
+                End If
+            Catch ex As CurrencyNotFoundException
+                Throw ex
+            Catch exxxx As CurrencyOverflowException
+                Throw exxxx
+            Catch ex2 As Exception
+                Throw ex2
+            End Try
+        End Sub
+
+    End Class
+End Namespace

@@ -1,0 +1,66 @@
+Imports Fennoren.DShopaid.Data4Generic
+Imports System.Data.SqlClient
+
+Namespace Data4Sql
+    <System.Serializable()>
+    Public Class FAChequeDetail
+        Inherits GenericFAChequeDetail
+
+#Region "SubNew"
+        Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+            MyBase.New(Connection, Transaction)
+            ActionCommand = New SqlClient.SqlCommand
+            ConnectionType = DBConnectionType.SqlClientConnection
+        End Sub
+
+        Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+            MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+            ActionCommand = New SqlClient.SqlCommand
+            ConnectionType = DBConnectionType.SqlClientConnection
+            Try
+                Me.SetFieldValuesToFieldMembers(Nothing)
+            Catch e1 As FAChequeDetailNotFoundException
+                Throw e1
+            Catch e2 As FAChequeDetailOverflowException
+                Throw e2
+            Catch e As Exception
+                Throw e
+            End Try
+        End Sub
+#End Region
+
+#Region "Function for Assignning values"
+        Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+            Try
+                Dim commandText As String = "SELECT * FROM " & Me.Table & " WHERE " & Condition
+                Dim salComm As SqlCommand = New SqlCommand(commandText, Me.Connection)
+                salComm.Transaction = Me.Transaction
+                Dim dR As SqlDataReader = salComm.ExecuteReader()
+                If dR.HasRows Then
+                    dR.Read()
+                    MyBase.SetFieldValuesToFieldMembers(DirectCast(dR, IDataReader))
+                    If dR.Read() Then
+                        dR.Close()
+                        salComm.Dispose()
+                        Throw New FAChequeDetailOverflowException(Condition)
+                    Else
+                        dR.Close()
+                        salComm.Dispose()
+                    End If
+                Else
+                    dR.Close()
+                    salComm.Dispose()
+                    Throw New FAChequeDetailNotFoundException(Condition)
+                End If
+            Catch e1 As FAChequeDetailNotFoundException
+                Throw e1
+            Catch e2 As FAChequeDetailOverflowException
+                Throw e2
+            Catch e As Exception
+                Throw e
+            End Try
+        End Sub
+#End Region
+
+    End Class
+End Namespace

@@ -1,0 +1,104 @@
+Namespace Data4Sql
+
+<Serializable()> Public Class MBillPayments
+    Inherits Fennoren.DShopaid.Data4generic.GenericMBillPayments
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.new(Connection, Transaction)
+        Me.ActionCommand = New System.Data.SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDBConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        ' Note: Lock is not implemented for generic classes
+        MyBase.new(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New System.Data.SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+
+        ' Set the field values to field members
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch NotFoundException As Fennoren.DShopaid.Data4Sql.MBillPaymentsNotFoundException
+            Throw NotFoundException
+        Catch OverflowException As Fennoren.DShopaid.Data4Sql.MBillPaymentsOverflowException
+            Throw OverflowException
+        Catch e As Exception
+            Throw e
+        End Try
+    End Sub
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Try
+            Dim Comm As System.Data.SqlClient.SqlCommand
+            Dim ComStr As String
+            Dim Reader1 As System.Data.SqlClient.SqlDataReader
+
+            ' Construct the command string
+            ComStr = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+
+            ' Create command object
+            Comm = New System.Data.SqlClient.SqlCommand(ComStr, Me.Connection)
+            Comm.Transaction = Me.Transaction
+
+            ' Execute the query
+            Reader1 = Comm.ExecuteReader()
+
+            ' If the reader actually contains something
+            If (Reader1.HasRows) Then
+                ' Read from the reader object
+                Reader1.Read()
+
+                ' Check and set values to the field members
+                MyBase.SetFieldValuesToFieldMembers(Reader1)
+
+                ' Make sure there was exactly one value
+                If (Reader1.Read()) Then
+                    ' Close the reader
+                    Reader1.Close()
+
+                    ' Release the lock on this record
+                    Comm.Dispose()
+
+                    ' Throw MBillPaymentsOverflowException
+                    Throw New MBillPaymentsOverflowException(Me.Condition)
+                Else
+                ' Close the reader
+                Reader1.Close()
+
+                ' Release the lock on this record
+                Comm.Dispose()
+                End If
+            Else
+                ' Close the reader
+                Reader1.Close()
+
+                ' Release the lock on this record
+                Comm.Dispose()
+
+                ' Throw MBillPaymentsNotFoundException
+                Throw New MBillPaymentsNotFoundException(Me.Condition)
+            End If
+        Catch NotFoundException As Fennoren.DShopaid.Data4Sql.MBillPaymentsNotFoundException
+            Throw NotFoundException
+        Catch OverflowException As Fennoren.DShopaid.Data4Sql.MBillPaymentsOverflowException
+            Throw OverflowException
+        Catch e As Exception
+            Throw e
+        End Try
+    End Sub
+	Public Overloads Shared  Sub DeleteAll(ByVal Tempcon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal Criteria As String)
+		Dim Comm As System.Data.SqlClient.SqlCommand
+		Try
+			Comm = New System.Data.SqlClient.SqlCommand
+			With Comm
+				.Connection = Tempcon
+				.Transaction =TempTrans
+				.CommandText = "Delete From MBillPayments where " & Criteria
+				.CommandType = CommandType.Text
+				.CommandTimeout = 0
+			End With
+			Comm.ExecuteNonQuery()
+			Comm.Dispose()
+		Catch ex As Exception
+			Throw ex
+		End Try
+	End Sub
+End Class
+End Namespace

@@ -1,0 +1,78 @@
+Imports System.Data.SqlClient
+
+Namespace Data4Sql
+    <Serializable()> Public Class MPendingSupplierDCHeader
+        Inherits GenericMPendingSupplierDCHeader
+
+
+        '-----------------------------------------------------------------------------------------------------------------------
+        Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+            MyBase.New(Connection, Transaction)
+            ActionCommand = New SqlCommand
+            ConnectionType = DBConnectionType.SqlServer
+        End Sub
+        Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+            MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+            ActionCommand = New SqlCommand
+            ConnectionType = DBConnectionType.SqlServer
+            Try
+                SetFieldValuesToFieldMembers(Nothing)
+
+            Catch exNotFound As MPendingSupplierDCHeaderNotFoundException
+                Throw exNotFound
+            Catch exOverflow As MPendingSupplierDCHeaderOverflowException
+                Throw exOverflow
+            Catch ex As Exception
+                Throw ex
+            End Try
+        End Sub
+
+        '-----------------------------------------------------------------------------------------------------------------------
+        ' Function  : SetFieldValuesToFieldMembers
+        '
+        ' Purpose   : 1)Gets the values of record to be fetched from the database
+        '               into the object fields.
+        '               This function overrides the SetFieldValuesToFieldMembers() 
+        '               function of the parent class.
+        '
+        ' Parameters: Reader as IDataReader
+        ''-----------------------------------------------------------------------------------------------------------------------
+        Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+            Dim cmdSelect As SqlCommand
+            Dim drSelect As SqlDataReader
+            Dim sqlText As String
+            Try
+                sqlText = "SELECT * FROM " & Table & _
+                            " WHERE " & Condition
+                cmdSelect = New SqlCommand(sqlText, Connection)
+                cmdSelect.Transaction = Transaction
+                drSelect = cmdSelect.ExecuteReader
+                If drSelect.HasRows Then
+                    drSelect.Read()
+                    MyBase.SetFieldValuesToFieldMembers(drSelect)
+                    If drSelect.Read = True Then
+                        drSelect.Close()
+                        cmdSelect.Dispose()
+                        Throw New MPendingSupplierDCHeaderOverflowException(Condition)
+                    End If
+                    drSelect.Close()
+                    cmdSelect.Dispose()
+                Else
+                    drSelect.Close()
+                    cmdSelect.Dispose()
+                    Throw New MPendingSupplierDCHeaderNotFoundException(Condition)
+                End If
+
+            Catch exNotFound As MPendingSupplierDCHeaderNotFoundException
+                Throw exNotFound
+            Catch exOverflow As MPendingSupplierDCHeaderOverflowException
+                Throw exOverflow
+            Catch ex As Exception
+                Throw ex
+            End Try
+        End Sub
+
+
+    End Class
+
+End Namespace

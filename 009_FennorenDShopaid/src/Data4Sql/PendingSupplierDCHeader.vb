@@ -1,0 +1,67 @@
+Imports System
+Imports System.Data
+Imports System.Data.SqlClient
+
+Namespace Data4Sql
+    <Serializable()> _
+    Public Class PendingSupplierDCHeader
+        Inherits GenericPendingSupplierDCHeader
+
+        Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+            MyBase.New(Connection, Transaction)
+            ActionCommand = New SqlCommand
+            ConnectionType = DBConnectionType.SQLServerConnection
+        End Sub
+
+        Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+            MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+            ActionCommand = New SqlCommand
+            ConnectionType = DBConnectionType.SQLServerConnection
+            Try
+                SetFieldValuesToFieldMembers(Nothing)
+            Catch FNFEx As PendingSupplierDCHeaderNotFoundException
+                Throw FNFEx
+            Catch FOEx As PendingSupplierDCHeaderOverflowException
+                Throw (FOEx)
+            Catch sysEx As Exception
+                Throw (sysEx)
+            End Try
+        End Sub
+
+        Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+            Try
+                Dim SQLStatement As String = "SELECT * FROM " _
+                                & Table & " WHERE " & Condition
+                Dim SelectCommand As New SqlCommand(SQLStatement, CType(Connection, SqlConnection))
+                SelectCommand.Transaction = CType(Transaction, SqlTransaction)
+                Dim Reader1 As SqlDataReader
+                Reader1 = SelectCommand.ExecuteReader()
+
+                If Reader1.HasRows Then
+                    Reader1.Read()
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                    If Reader1.Read Then
+                        Reader1.Close()
+                        SelectCommand.Dispose()
+                        Throw (New PendingSupplierDCHeaderOverflowException(Condition))
+                    Else
+                        Reader1.Close()
+                        SelectCommand.Dispose()
+                        Exit Sub
+                    End If
+                Else
+                    Reader1.Close()
+                    SelectCommand.Dispose()
+                    Throw (New PendingSupplierDCHeaderNotFoundException(Condition))
+                End If
+            Catch FNFEx As PendingSupplierDCHeaderNotFoundException
+                Throw (FNFEx)
+            Catch FOEx As PendingSupplierDCHeaderOverflowException
+                Throw (FOEx)
+            Catch sysEx As Exception
+                Throw (sysEx)
+            End Try
+        End Sub
+
+    End Class
+End Namespace

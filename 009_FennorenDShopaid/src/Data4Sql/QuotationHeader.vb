@@ -1,0 +1,80 @@
+Imports System.Data.SqlClient
+Imports System.Data
+
+Namespace Data4Sql
+<Serializable()> _
+Public Class QuotationHeader
+    Inherits GenericQuotationHeader
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlClient
+
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, _
+        Optional ByVal IsLockRequired As Boolean = False)
+
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlClient
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch QuotationHeaderNotFoundException As QuotationHeaderNotFoundException
+            Throw QuotationHeaderNotFoundException
+        Catch QuotationHeaderOverflowException As QuotationHeaderOverflowException
+            Throw QuotationHeaderOverflowException
+        Catch Exception As Exception
+            Throw Exception
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+        Try
+
+            Dim sql As String = "SELECT * FROM " + Table + " WHERE " + Condition
+
+            Dim command As SqlCommand = New SqlCommand(sql, Connection)
+            command.Transaction = Transaction
+
+            Dim Reader1 As SqlDataReader = command.ExecuteReader
+            If Reader1.HasRows Then
+
+                Reader1.Read()
+                MyBase.SetFieldValuesToFieldMembers(Reader1)
+
+
+                If Reader1.Read() Then
+
+                    Reader1.Close()
+                    command.Dispose()
+                    Throw New QuotationHeaderOverflowException(Condition)
+
+                End If
+
+                Reader1.Close()
+                command.Dispose()
+
+            Else
+
+                Reader1.Close()
+                command.Dispose()
+                Throw New QuotationHeaderNotFoundException(Condition)
+
+
+            End If
+
+        Catch QuotationHeaderNotFoundException As QuotationHeaderNotFoundException
+
+            Throw QuotationHeaderNotFoundException
+        Catch QuotationHeaderOverflowException As QuotationHeaderOverflowException
+
+            Throw QuotationHeaderOverflowException
+        Catch Exception As Exception
+            Throw Exception
+        End Try
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,67 @@
+Imports Microsoft.VisualBasic
+Imports System
+Imports System.Data.SqlClient
+Imports System.Data
+
+Namespace Data4Sql
+
+<System.Serializable()> _
+Public Class SMSUpdatedStatus
+    Inherits GenericSmsUpdatedStatus
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As SMSUpdatedStatusNotFoundException
+            Throw ex
+        Catch ex As SMSUpdatedStatusOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Try
+            Dim CmdString As String
+            Dim Command As SqlCommand
+
+            CmdString = "SELECT * FROM " & Me.Table & " WHERE " & Condition
+            Command = New SqlCommand(CmdString, Connection)
+            Command.Transaction = Transaction
+            Dim Myreader As SqlDataReader = Command.ExecuteReader()
+            If Myreader.HasRows Then
+                Myreader.Read()
+                MyBase.SetFieldValuesToFieldMembers(Myreader)
+                If Myreader.Read() Then
+                    Myreader.Close()
+                    Command.Dispose()
+                    Throw New SMSUpdatedStatusOverflowException(Condition)
+                Else
+                    Myreader.Close()
+                    Command.Dispose()
+                End If
+                Return
+            Else
+                Myreader.Close()
+                Command.Dispose()
+                Throw New SMSUpdatedStatusNotFoundException(Condition)
+            End If
+
+        Catch ex As SMSUpdatedStatusNotFoundException
+            Throw ex
+        Catch ex As SMSUpdatedStatusOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+End Class
+
+End Namespace

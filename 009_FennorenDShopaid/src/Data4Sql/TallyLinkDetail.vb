@@ -1,0 +1,67 @@
+Imports System.Data.SqlClient
+Imports Fennoren
+Namespace Data4Sql
+''' <summary>
+''' Data class for accounting-link rows on SQL Server.
+''' </summary>
+<System.Serializable()> _
+Public Class TallyLinkDetail
+    Inherits GenericTallyLinkDetail
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New System.Data.SqlClient.SqlCommand
+        ConnectionType = DBConnectionType.SqlServer
+    End Sub
+    ''' <summary>
+    ''' Loads the single row matching Condition. No match raises TallyLinkDetailNotFoundException,
+    ''' and duplicates raise TallyLinkDetailOverflowException.
+    ''' </summary>
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New System.Data.SqlClient.SqlCommand
+        ConnectionType = DBConnectionType.SqlServer
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex1 As TallyLinkDetailNotFoundException
+            Throw ex1
+        Catch ex2 As TallyLinkDetailOverflowException
+            Throw ex2
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Uses its own command and ignores Reader. It closes the reader before every exit so
+    ''' Connection can run the next command.
+    ''' </summary>
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Try
+            Dim ActionStatement As String = "SELECT * FROM " & Table & " WHERE " & Condition
+            Dim ActionCommand As New System.Data.SqlClient.SqlCommand(ActionStatement, Connection)
+            ActionCommand.Transaction = Transaction
+            Dim Reader1 As System.Data.SqlClient.SqlDataReader = ActionCommand.ExecuteReader
+            If Reader1.HasRows Then
+                Reader1.Read()
+                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                If Reader1.Read Then
+                    Reader1.Close()
+                    ActionCommand.Dispose()
+                    Throw New TallyLinkDetailOverflowException(Condition)
+                End If
+                Reader1.Close()
+                ActionCommand.Dispose()
+            Else
+                Reader1.Close()
+                ActionCommand.Dispose()
+                Throw New TallyLinkDetailNotFoundException(Condition)
+            End If
+        Catch ex1 As TallyLinkDetailNotFoundException
+            Throw ex1
+        Catch ex2 As TallyLinkDetailOverflowException
+            Throw ex2
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,10 @@
+Imports Fennoren.DShopaid
+Namespace Global.Fennoren
+''' <summary>
+''' Declares no members.
+''' </summary>
+Public Class CalcUtil
+
+
+End Class
+End Namespace

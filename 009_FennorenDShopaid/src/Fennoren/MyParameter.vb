@@ -1,0 +1,36 @@
+Imports Fennoren.DShopaid
+Namespace Global.Fennoren
+''' <summary>
+''' Pairs a parameter name with a value of any type; the constructor sets both through the
+''' properties.
+''' </summary>
+Public Class MyParameter
+
+    Private m_ParameterName As String
+    Private m_ParameterValue As Object
+
+    Public Property ParameterName() As String
+        Get
+            Return m_ParameterName
+        End Get
+        Set(ByVal Value As String)
+            m_ParameterName = Value
+        End Set
+    End Property
+
+    Public Property parameterValue() As Object
+        Get
+            Return m_ParameterValue
+        End Get
+        Set(ByVal Value As Object)
+            m_ParameterValue = Value
+        End Set
+    End Property
+
+    Public Sub New(ByVal ParameterName As String, ByVal ParameterValue As Object)
+        Me.ParameterName = ParameterName
+        Me.parameterValue = ParameterValue
+    End Sub
+
+End Class
+End Namespace

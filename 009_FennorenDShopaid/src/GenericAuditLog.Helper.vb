@@ -1,0 +1,3 @@
+Imports System.Data.SqlClient
+Partial Public MustInherit Class GenericAuditLog
+End Class

@@ -1,0 +1,7 @@
+Imports DevExpress.XtraReports.UI
+''' <summary>
+''' Report layout, bands and cells are declared in the designer partial.
+''' </summary>
+Public Class RStockAndSalesStatementReport
+
+End Class

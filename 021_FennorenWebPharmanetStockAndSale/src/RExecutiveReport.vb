@@ -1,0 +1,6 @@
+''' <summary>
+''' Bands, table cells and their layout are declared in this class's designer partial.
+''' </summary>
+Public Class RExecutiveReport
+
+End Class

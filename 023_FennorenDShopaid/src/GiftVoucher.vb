@@ -1,0 +1,3 @@
+Imports System.Data.SqlClient
+
+Imports Fennoren

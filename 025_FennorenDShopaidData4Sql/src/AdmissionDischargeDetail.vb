@@ -1,0 +1,65 @@
+Imports System.Data
+Imports System.Data.SqlClient
+Imports Fennoren.DShopaid.Data
+Imports Fennoren.DShopaidExceptions
+
+<Serializable()> Public Class AdmissionDischargeDetail
+    Inherits GenericAdmissionDischargeDetail
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlClient.SqlCommand()
+        ConnectionType = DBConnectionType.SQL
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlClient.SqlCommand()
+        ConnectionType = DBConnectionType.SQL
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As AdmissionDischargeDetailNotFoundException
+            Throw ex
+        Catch ex As AdmissionDischargeDetailOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal DataReader As IDataReader)
+        Try
+            Dim phrase As String = "SELECT * FROM " & Table & " WHERE " & Condition
+            Dim cmd As SqlClient.SqlCommand = New SqlCommand(phrase, Connection)
+            cmd.Transaction = Transaction
+            Dim reader As SqlClient.SqlDataReader
+            reader = cmd.ExecuteReader()
+            If reader.HasRows Then
+                reader.Read()
+
+                MyBase.SetFieldValuesToFieldMembers(reader)
+
+                If reader.Read() Then
+                    reader.Close()
+                    cmd.Dispose()
+                    Throw New AdmissionDischargeDetailOverflowException(Condition)
+                End If
+
+                reader.Close()
+                cmd.Dispose()
+            Else
+                reader.Close()
+                cmd.Dispose()
+                Throw New AdmissionDischargeDetailNotFoundException(Condition)
+            End If
+        Catch ex As AdmissionDischargeDetailNotFoundException
+            Throw ex
+        Catch ex As AdmissionDischargeDetailOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+        End Try
+    End Sub
+
+End Class

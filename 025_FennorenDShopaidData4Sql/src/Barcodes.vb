@@ -1,0 +1,139 @@
+Option Strict On
+
+Imports System.Data
+Imports System.Data.SqlClient
+Imports Fennoren.DShopaid.Data
+
+<Serializable()> Public Class Barcode
+    Inherits Fennoren.DShopaid.Data.GenericBarcode
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlServer
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlServer
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As Fennoren.DShopaid.Data.BarcodeNotFoundException
+            Throw ex
+        Catch ex As Fennoren.DShopaid.Data.BarcodeOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim command As SqlCommand
+        Dim SQL As String
+        Dim r As SqlDataReader
+        Try
+            If IsLockRequired Then
+                SQL = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                SQL = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
+
+            command = New SqlCommand(SQL, CType(Connection, SqlConnection))
+            command.Transaction = CType(Transaction, SqlTransaction)
+            r = command.ExecuteReader
+            If r.HasRows Then
+                r.Read()
+                MyBase.SetFieldValuesToFieldMembers(r)
+                If r.Read() Then
+                    r.Close()
+                    command.Dispose()
+                    Throw New BarcodeOverflowException(Condition)
+                Else
+                    r.Close()
+                    command.Dispose()
+                End If
+            Else
+                r.Close()
+                command.Dispose()
+                Throw New BarcodeNotFoundException(Condition)
+            End If
+        Catch ex As Fennoren.DShopaid.Data.BarcodeNotFoundException
+            Throw ex
+        Catch ex As Fennoren.DShopaid.Data.BarcodeOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If r IsNot Nothing AndAlso Not r.IsClosed Then r.Close()
+            If command IsNot Nothing Then command.Dispose()
+        End Try
+    End Sub
+
+End Class
+
+<Serializable()> Public Class BarcodePrintSetting
+    Inherits Fennoren.DShopaid.Data.GenericBarcodePrintSetting
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlServer
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlServer
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingNotFoundException
+            Throw ex
+        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim command As SqlCommand
+        Dim SQL As String
+        Dim r As SqlDataReader
+        Try
+            If IsLockRequired Then
+                SQL = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                SQL = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
+
+            command = New SqlCommand(SQL, CType(Connection, SqlConnection))
+            command.Transaction = CType(Transaction, SqlTransaction)
+            r = command.ExecuteReader
+            If r.HasRows Then
+                r.Read()
+                MyBase.SetFieldValuesToFieldMembers(r)
+                If r.Read() Then
+                    r.Close()
+                    command.Dispose()
+                    Throw New BarcodePrintSettingOverflowException(Condition)
+                Else
+                    r.Close()
+                    command.Dispose()
+                End If
+            Else
+                r.Close()
+                command.Dispose()
+                Throw New BarcodePrintSettingNotFoundException(Condition)
+            End If
+        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingNotFoundException
+            Throw ex
+        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If r IsNot Nothing AndAlso Not r.IsClosed Then r.Close()
+            If command IsNot Nothing Then command.Dispose()
+        End Try
+    End Sub
+
+End Class

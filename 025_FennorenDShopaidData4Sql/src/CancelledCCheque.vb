@@ -1,0 +1,74 @@
+Imports System.Data.SqlClient
+Imports Fennoren
+Imports Fennoren.DShopaid.DataExceptions
+
+<Serializable()> _
+Public Class CancelledCCheque
+    Inherits GenericCancelledCCheque
+
+#Region " Constructors "
+
+    ' To create a new record
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand()
+        Me.ConnectionType = DBConnectionType.SqlServer
+    End Sub
+
+    ' To retrieve / update / delete an existing record
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand()
+        Me.ConnectionType = DBConnectionType.SqlServer
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch CCCNFE As CancelledCChequeNotFoundException
+            Throw CCCNFE
+        Catch CCCOE As CancelledCChequeOverflowException
+            Throw CCCOE
+        Catch Ex As Exception
+            Throw Ex
+        End Try
+    End Sub
+
+#End Region
+
+#Region " Data Access Methods "
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        ' Create Command Object
+        Try
+            Dim ActionCommand As SqlCommand
+            Dim SQLStatement As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim Reader1 As SqlDataReader
+
+            ActionCommand = New SqlCommand(SQLStatement, Connection)
+            ActionCommand.Transaction = Me.Transaction
+            Reader1 = ActionCommand.ExecuteReader()
+
+            If Reader1.HasRows Then
+                Reader1.Read()
+                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                If Reader1.Read() Then
+                    Reader1.Close()
+                    ActionCommand.Dispose()
+                    Throw New CancelledCChequeOverflowException(Me.Condition)
+                End If
+                Reader1.Close()
+                ActionCommand.Dispose()
+            Else
+                Reader1.Close()
+                ActionCommand.Dispose()
+                Throw New CancelledCChequeNotFoundException(Me.Condition)
+            End If
+        Catch CCCNFE As CancelledCChequeNotFoundException
+            Throw CCCNFE
+        Catch CCCOE As CancelledCChequeOverflowException
+            Throw CCCOE
+        Catch Ex As Exception
+            Throw Ex
+        End Try
+    End Sub
+
+#End Region
+End Class

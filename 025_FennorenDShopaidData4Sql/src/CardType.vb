@@ -1,0 +1,94 @@
+Imports Fennoren
+Imports Fennoren.Data
+Imports Fennoren.DataWrapper
+Imports Fennoren.ShopaidExceptions
+Imports System.Data.SqlClient
+
+<Serializable()> Public Class CardType : Inherits GenericCardType
+
+#Region "    Methods"
+#Region " 1. MSSQL Data Manipulation Methods "
+
+
+    ' Sets the value from DataReader to the field members
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+        '' Variable Declaration
+        Dim lngCmd As SqlCommand
+        Dim lngCmdTxt As String
+        Dim lngDbReader As SqlDataReader
+
+        Try
+            ' Check for update locking
+            If IsLockRequired Then
+                lngCmdTxt = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                lngCmdTxt = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
+
+            ' Select record from Database
+            lngCmd = New SqlCommand(lngCmdTxt, Connection)
+            lngCmd.Transaction = Transaction
+            lngDbReader = lngCmd.ExecuteReader()
+            If lngDbReader.HasRows() Then
+                lngDbReader.Read()
+
+                ' Copy values from DataReader
+                MyBase.SetFieldValuesToFieldMembers(lngDbReader)
+
+                ' Check for overflow
+                If lngDbReader.Read() Then
+                    lngDbReader.Close()
+                    lngCmd.Dispose()
+                    Throw New CardTypeOverflowException(Condition)
+                End If
+
+                lngDbReader.Close()
+                lngCmd.Dispose()
+            Else
+                lngDbReader.Close()
+                lngCmd.Dispose()
+                Throw New CardTypeNotFoundException(Condition)
+            End If
+
+        Catch ex As CardTypeNotFoundException
+            Throw ex
+        Catch ex As CardTypeOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If lngDbReader IsNot Nothing AndAlso Not lngDbReader.IsClosed Then
+                lngDbReader.Close()
+            End If
+            If lngCmd IsNot Nothing Then lngCmd.Dispose()
+        End Try
+    End Sub
+#End Region
+#Region " 2. MSSQL Constructors & Disposer "
+
+
+    ' Constructor for empty object
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.MSSQLConnection
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.MSSQLConnection
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As CardTypeNotFoundException
+            Throw ex
+        Catch ex As CardTypeOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region
+#End Region
+End Class

@@ -1,0 +1,76 @@
+Imports System.data.SqlClient
+
+<Serializable()> _
+Public Class CustomerAckHeader
+    Inherits GenericCustomerAckHeader
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlClientConnection
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.SqlClientConnection
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ce As CustomerAckHeaderNotFoundException
+            Throw ce
+        Catch co As CustomerAckHeaderOverflowException
+            Throw co
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim Command As SqlClient.SqlCommand
+        Dim SqlCmdText As String
+        Dim Reader0 As SqlClient.SqlDataReader
+
+        Try
+            If IsLockRequired Then
+                SqlCmdText = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                SqlCmdText = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
+
+            Command = New SqlClient.SqlCommand(SqlCmdText, Connection)
+            Command.Transaction = Transaction
+            Reader0 = Command.ExecuteReader()
+
+            If Reader0.HasRows Then
+                Reader0.Read()
+                MyBase.SetFieldValuesToFieldMembers(Reader0)
+
+                If Reader0.Read Then
+                    Reader0.Close()
+                    Command.Dispose()
+                    Throw New CustomerAckHeaderOverflowException(Condition)
+                End If
+
+                Reader0.Close()
+                Command.Dispose()
+            Else
+                Reader0.Close()
+                Command.Dispose()
+                Throw New CustomerAckHeaderNotFoundException(Condition)
+            End If
+        Catch cne As CustomerAckHeaderNotFoundException
+            Throw cne
+        Catch deo As CustomerAckHeaderOverflowException
+            Throw deo
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If Not Reader0.IsClosed Then
+                Reader0.Close()
+            End If
+            Command.Dispose()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,81 @@
+Imports System.data.sqlclient
+
+
+<Serializable()> Public Class CustomerPointRedemption
+    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerPointRedemption
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand
+        Me.ConnectionType = DBConnectionType.SQLServer
+    End Sub
+
+    Public Sub New(ByVal Condition As String, _
+        ByVal Connection As IDbConnection, _
+        Optional ByVal Transaction As IDbTransaction = Nothing, _
+        Optional ByVal IsLockRequired As Boolean = False)
+
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        MyBase.ActionCommand = New SqlCommand
+        Me.ConnectionType = DBConnectionType.SQLServer
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As CustomerPointRedemptionNotFoundException
+            Throw ex
+        Catch ex As CustomerPointRedemptionOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Try
+            If Reader Is Nothing Then
+                Dim StringCommandTemp As String
+                If MyBase.IsLockRequired Then
+                    StringCommandTemp = "SELECT * FROM " + MyBase.Table + " WITH (UPDLOCK) WHERE " + MyBase.Condition
+                Else
+                    StringCommandTemp = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+                End If
+
+                ' create command and add parameters
+                Dim cmdTemp As New System.Data.SqlClient.SqlCommand(StringCommandTemp, MyBase.Connection)
+                cmdTemp.Transaction = MyBase.Transaction
+                Dim readerTemp As System.Data.SqlClient.SqlDataReader = cmdTemp.ExecuteReader()
+
+                Try
+                    If readerTemp.HasRows Then
+                        readerTemp.Read()
+                        MyBase.SetFieldValuesToFieldMembers(readerTemp)
+
+                        If readerTemp.Read() Then
+                            readerTemp.Close()
+                            cmdTemp.Dispose()
+                            Throw New CustomerPointRedemptionOverflowException(MyBase.Condition)
+                        End If
+                        readerTemp.Close()
+                        cmdTemp.Dispose()
+                    Else
+                        readerTemp.Close()
+                        cmdTemp.Dispose()
+                        Throw New CustomerPointRedemptionNotFoundException(MyBase.Condition)
+                    End If
+                Finally
+                    If readerTemp.IsClosed = False Then readerTemp.Close()
+                    cmdTemp.Dispose()
+                End Try
+            Else
+                Throw New CustomerPointRedemptionNotFoundException(MyBase.Condition)
+            End If
+        Catch ex As CustomerPointRedemptionNotFoundException
+            Throw ex
+        Catch ex As CustomerPointRedemptionOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,67 @@
+Option Strict Off
+Imports fennoren.Win.ShopaidExceptions
+Imports System.Data.SqlClient
+
+<Serializable()> Public Class DailyStockHeader
+    Inherits GenericDailyStockHeader
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As DailyStockHeaderNotFoundException
+            Throw ex
+        Catch ex As DailyStockHeaderOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim TempCmd As SqlClient.SqlCommand
+        Dim sql As String
+        Dim TempReader As SqlClient.SqlDataReader
+        Try
+            sql = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            TempCmd = New SqlClient.SqlCommand(sql, CType(Connection, SqlClient.SqlConnection))
+            TempCmd.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
+            TempReader = TempCmd.ExecuteReader
+            If TempReader.HasRows Then
+                TempReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(TempReader)
+                If TempReader.Read Then
+                    TempReader.Close()
+                    TempCmd.Dispose()
+                    Throw New DailyStockHeaderOverflowException(Me.Condition)
+                Else
+                    TempReader.Close()
+                    TempCmd.Dispose()
+                    Exit Sub
+                End If
+            Else
+                TempReader.Close()
+                TempCmd.Dispose()
+                Throw New DailyStockHeaderNotFoundException(Me.Condition)
+            End If
+        Catch ex As DailyStockHeaderNotFoundException
+            Throw ex
+        Catch ex As DailyStockHeaderOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If TempReader IsNot Nothing AndAlso Not TempReader.IsClosed Then TempReader.Close()
+            If TempCmd IsNot Nothing Then TempCmd.Dispose()
+        End Try
+    End Sub
+
+End Class

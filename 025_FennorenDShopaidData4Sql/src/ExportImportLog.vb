@@ -1,0 +1,67 @@
+<Serializable()> Public Class ExportImportLog
+    Inherits GenericExportImportLog
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlClient.SqlCommand
+        ConnectionType = DBConnectionType.SqlClient
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlClient.SqlCommand
+        ConnectionType = DBConnectionType.SqlClient
+        Try
+            SetFieldValuesToFieldMembers(Nothing) ' Retieve values based on the search conditions parameter 
+        Catch ex1 As ExportImportLogNotFoundException
+            Throw ex1
+        Catch ex2 As ExportImportLogOverflowException
+            Throw ex2
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim Comm As SqlClient.SqlCommand
+        Dim SQL As String
+        Dim Reader2 As SqlClient.SqlDataReader
+        Try
+            If IsLockRequired Then
+                SQL = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                SQL = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
+            Comm = New SqlClient.SqlCommand(SQL, Connection)
+            Comm.Transaction = Transaction
+            Reader2 = Comm.ExecuteReader
+
+            If Reader2.HasRows Then
+                Reader2.Read()
+                MyBase.SetFieldValuesToFieldMembers(Reader2)
+                If Reader2.Read() Then
+                    Reader2.Close()
+                    Comm.Dispose()
+                    Throw New ExportImportLogOverflowException(Condition)
+                End If
+
+                Reader2.Close()
+                Comm.Dispose()
+            Else
+                Reader2.Close()
+                Comm.Dispose()
+                Throw New ExportImportLogNotFoundException(Condition)
+            End If
+
+        Catch ex1 As ExportImportLogNotFoundException
+            Throw ex1
+        Catch ex2 As ExportImportLogOverflowException
+            Throw ex2
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If Reader2 IsNot Nothing AndAlso Reader2.IsClosed = False Then Reader2.Close()
+            If Comm IsNot Nothing Then Comm.Dispose()
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,62 @@
+Imports System.Data.SqlClient
+<Serializable()> Public Class InsuranceCoverageGroup
+    Inherits GenericInsuranceCoverageGroup
+
+#Region "Constructors"
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = DBConnectionType.SQLClient
+
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = DBConnectionType.SQLClient
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As InsuranceCoverageGroupNotFoundException
+            Throw ex
+        Catch ex As InsuranceCoverageGroupOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+#End Region
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+        Try
+            Dim Command As SqlCommand
+            Dim Query As String = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            Command = New SqlCommand(Query, DirectCast(MyBase.Connection, SqlConnection))
+            Command.Transaction = DirectCast(MyBase.Transaction, SqlTransaction)
+            Dim Reader4FieldValues As SqlDataReader = Command.ExecuteReader()
+            If Reader4FieldValues.HasRows Then
+                Reader4FieldValues.Read()
+                MyBase.SetFieldValuesToFieldMembers(Reader4FieldValues)
+                If (Reader4FieldValues.Read()) Then
+                    Reader4FieldValues.Close()
+                    Command.Dispose()
+                    Throw New InsuranceCoverageGroupOverflowException(MyBase.Condition)
+                End If
+                Reader4FieldValues.Close()
+                Command.Dispose()
+            Else
+                Reader4FieldValues.Close()
+                Command.Dispose()
+                Throw New InsuranceCoverageGroupNotFoundException(MyBase.Condition)
+            End If
+
+        Catch ex As InsuranceCoverageGroupNotFoundException
+            Throw ex
+        Catch ex As InsuranceCoverageGroupOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,66 @@
+Imports System.Data.SqlClient
+
+
+<Serializable()> _
+Public Class L_Division
+Inherits GenericL_Division
+
+Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+    MyBase.New(Connection, Transaction)
+    ActionCommand = New SqlCommand()
+    ConnectionType = Fennoren.DBConnectionType.SQLConnection
+End Sub
+
+
+Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+    MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+    ActionCommand = New SqlCommand()
+    ConnectionType = Fennoren.DBConnectionType.SQLConnection
+
+    Try
+        SetFieldValuesToFieldMembers(Nothing)
+    Catch errNotFound As L_DivisionNotFoundException
+        Throw errNotFound
+    Catch errCode As L_DivisionOverflowException
+        Throw errCode
+    Catch ex As Exception
+        Throw ex
+    End Try
+
+End Sub
+
+Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+    Dim tempCom As SqlCommand, Sql As String, tempReader As SqlClient.SqlDataReader
+
+    Try
+        Sql = "SELECT * FROM " & Table & " WHERE " & Condition
+        tempCom = New SqlClient.SqlCommand(Sql, Connection)
+        tempCom.Transaction = Transaction
+        tempReader = tempCom.ExecuteReader
+        If tempReader.HasRows = True Then
+            tempReader.Read()
+            MyBase.SetFieldValuesToFieldMembers(tempReader)
+            If tempReader.Read = True Then
+                tempReader.Close()
+                tempCom.Dispose()
+                Throw New L_DivisionOverflowException(Condition)
+            Else
+                tempReader.Close()
+                tempCom.Dispose()
+            End If
+        Else
+            tempReader.Close()
+            tempCom.Dispose()
+            Throw New L_DivisionNotFoundException(Condition)
+        End If
+    Catch errNotFound As L_DivisionNotFoundException
+        Throw errNotFound
+    Catch OverFlow As L_DivisionOverflowException
+        Throw OverFlow
+    Catch ex As Exception
+        Throw ex
+    End Try
+
+End Sub
+
+End Class

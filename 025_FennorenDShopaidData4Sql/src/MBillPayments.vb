@@ -1,0 +1,107 @@
+Imports System.Data.IDbConnection
+Imports System.Data.IDbTransaction
+Imports System.Data.IDbCommand
+Imports System.Data.IDataReader
+
+<Serializable()> _
+Public Class MBillPayments
+    Inherits GenericMBillPayments
+
+#Region " Constructors  "
+
+    Public Sub New(ByVal Connection As IDbConnection, _
+     Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SQLServer
+    End Sub
+#End Region
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, _
+   Optional ByVal Transaction As IDbTransaction = Nothing, _
+   Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SQLServer
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As MBillPaymentsNotFoundException
+            Throw ex
+        Catch ex As MBillPaymentsOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal DataReader As System.Data.IDataReader)
+        Dim com As SqlClient.SqlCommand
+        Dim strSQL As String
+        Dim reader As SqlClient.SqlDataReader
+        Try
+            If IsLockRequired Then
+                strSQL = "SELECT * FROM " & Me.Table & _
+                " WITH (UPDLOCK)" & _
+                " WHERE " & Me.Condition
+            Else
+                strSQL = "SELECT * FROM " & Me.Table & _
+                " WHERE " & Me.Condition
+            End If
+            com = New SqlClient.SqlCommand(strSQL, CType(Connection, SqlClient.SqlConnection))
+            com.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
+
+            reader = com.ExecuteReader
+            If reader.HasRows() Then
+                reader.Read()
+                MyBase.SetFieldValuesToFieldMembers(reader)
+
+                If reader.Read Then
+                    reader.Close()
+                    com.Dispose()
+                    Throw New MBillPaymentsOverflowException(Me.Condition)
+                End If
+
+                reader.Close()
+                com.Dispose()
+
+            Else
+                reader.Close()
+                com.Dispose()
+                Throw New MBillPaymentsNotFoundException(Me.Condition)
+
+            End If
+        Catch ex As MBillPaymentsNotFoundException
+            Throw ex
+        Catch ex As MBillPaymentsOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then
+                reader.Close()
+            End If
+            If com IsNot Nothing Then com.Dispose()
+        End Try
+    End Sub
+
+    Public Overloads Shared Sub DeleteAll(ByVal Tempcon As IDbConnection, ByVal TempTrans As IDbTransaction, ByVal Criteria As String)
+        Dim com As SqlClient.SqlCommand
+        Try
+            com = New SqlClient.SqlCommand()
+            With com
+                .Connection = CType(Tempcon, Data.SqlClient.SqlConnection)
+                .Transaction = CType(TempTrans, Data.SqlClient.SqlTransaction)
+                .CommandText = "Delete From MBillPayments where " & Criteria
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            com.ExecuteNonQuery()
+            com.Dispose()
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,142 @@
+Imports System.Data.SqlClient
+Imports Fennoren
+Imports Fennoren.DShopAid.data
+Imports Fennoren.DShopAid.Exceptions
+Imports Fennoren.DShopaid.Exceptions4Sql
+
+<Serializable()> _
+Public Class MPurchaseTrans
+    Inherits GenericMPurchaseTrans
+
+#Region "Constructors"
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlDBConncetion
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlDBConncetion
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As MPurchaseTransNotFoundException
+            Throw ex
+        Catch ex As MPurchaseTransOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region
+#Region "Protected overrides Sub SetFieldValuesToFieldMembers"
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim GetFieldValuesCommand As SqlClient.SqlCommand = Nothing
+        Dim strSQLCommand As String
+        Dim DataReader As SqlClient.SqlDataReader = Nothing
+        Try
+            If Me.IsLockRequired = True Then
+                strSQLCommand = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                strSQLCommand = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
+            GetFieldValuesCommand = New SqlClient.SqlCommand(strSQLCommand, CType(Me.connection, SqlClient.SqlConnection))
+            GetFieldValuesCommand.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
+            DataReader = GetFieldValuesCommand.ExecuteReader()
+            If (DataReader.HasRows = True) Then
+                DataReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                If DataReader.Read() = True Then
+                    DataReader.Close()
+                    GetFieldValuesCommand.Dispose()
+                    Throw New Fennoren.DShopaid.Exceptions4Sql.MPurchaseTransOverflowException(Condition)
+                End If
+                DataReader.Close()
+                GetFieldValuesCommand.Dispose()
+                Return
+            Else
+                DataReader.Close()
+                GetFieldValuesCommand.Dispose()
+                Throw New Fennoren.DShopaid.Exceptions4Sql.MPurchaseTransNotFoundException(Condition)
+            End If
+        Catch ex As MPurchaseTransNotFoundException
+            Throw ex
+        Catch ex As MPurchaseTransOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If DataReader IsNot Nothing AndAlso DataReader.IsClosed = False Then DataReader.Close()
+            If GetFieldValuesCommand IsNot Nothing Then GetFieldValuesCommand.Dispose()
+        End Try
+    End Sub
+#End Region
+#Region "Delete"
+    Public Shared Sub DeleteSpecificGRN(ByVal Tempcon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal GrnNo As Int64, Optional ByVal Condition As String = Nothing)
+        Dim DesposalCommand As SqlClient.SqlCommand
+        Dim strQry As String
+        Try
+            DesposalCommand = New SqlClient.SqlCommand
+            With DesposalCommand
+                .Connection = CType(Tempcon, SqlClient.SqlConnection)
+                .Transaction = CType(TempTrans, SqlClient.SqlTransaction)
+                strQry = "Delete From MPurchaseTrans where GRNNumber=" & GrnNo & " and TempSaveTag=1"
+                If Condition Is Nothing = False Then
+                    strQry &= "  and " & Condition
+                End If
+                .CommandText = strQry
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            DesposalCommand.ExecuteNonQuery()
+            DesposalCommand.Dispose()
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region
+#Region "Update"
+    Public Shared Sub UpdateSpecificGRN(ByVal Tempcon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal GrnNo As Int64, ByVal OldTempSaveTag As Integer, ByVal NewTempSaveTag As Integer, Optional ByVal Condition As String = Nothing)
+        Dim DesposalCommand As SqlClient.SqlCommand
+        Dim strQry As String
+        Try
+            DesposalCommand = New SqlClient.SqlCommand
+            With DesposalCommand
+                .Connection = CType(Tempcon, SqlClient.SqlConnection)
+                .Transaction = CType(TempTrans, SqlClient.SqlTransaction)
+                strQry = "Update  MPurchaseTrans set TempSaveTag=" & NewTempSaveTag & "  where GRNNumber=" & GrnNo & " and TempSaveTag=" & OldTempSaveTag
+                If Condition Is Nothing = False Then
+                    strQry &= " and " & Condition
+                End If
+                .CommandText = strQry
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            DesposalCommand.ExecuteNonQuery()
+            DesposalCommand.Dispose()
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region
+#Region "Delete All"
+    Public Shared Sub DeleteAll(ByVal Tempcon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal Criteria As String)
+        Dim DesposalCommand As SqlClient.SqlCommand
+        Try
+            DesposalCommand = New SqlClient.SqlCommand
+            With DesposalCommand
+                .Connection = CType(Tempcon, SqlClient.SqlConnection)
+                .Transaction = CType(TempTrans, SqlClient.SqlTransaction)
+                .CommandText = "Delete From MPurchaseTrans where " & Criteria
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            DesposalCommand.ExecuteNonQuery()
+            DesposalCommand.Dispose()
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region
+
+End Class

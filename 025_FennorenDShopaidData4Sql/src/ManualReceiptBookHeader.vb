@@ -1,0 +1,68 @@
+Imports Fennoren.Win.ShopaidExceptions
+
+Imports Fennoren.DShopaid
+<Serializable()> Public Class ManualReceiptBookHeader
+    Inherits GenericManualReceiptBookHeader
+
+    Public Sub New(ByVal Connection As IDbConnection, _
+       Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, _
+       ByVal Connection As IDbConnection, _
+       Optional ByVal Transaction As IDbTransaction = Nothing, _
+       Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing) 'Data is fetched and uiniqueness is checked
+        Catch ex As ManualReceiptBookHeaderNotFoundException
+            'NO RECORD FOUND
+            Throw ex
+        Catch ex As ManualReceiptBookHeaderOverflowException
+            'MORE ROWS FOUND
+            Throw ex
+        Catch ex As Exception
+            'SOME INTERNAL EXCEPTION
+            Throw ex
+        End Try
+    End Sub
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Try
+            Dim sqlCom As SqlClient.SqlCommand
+            Dim strSelect As String = "SELECT * FROM " & Me.Table & _
+                            " WHERE " & Me.Condition
+            sqlCom = New SqlClient.SqlCommand(strSelect, Me.Connection)
+            sqlCom.Transaction = Me.Transaction
+            Dim dtrReader As SqlClient.SqlDataReader = sqlCom.ExecuteReader
+            If dtrReader.HasRows Then
+                dtrReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(dtrReader)
+                If dtrReader.Read Then
+                    dtrReader.Close()
+                    sqlCom.Dispose()
+                    Throw New ManualReceiptBookHeaderOverflowException(Me.Condition)
+                Else
+                    dtrReader.Close()
+                    sqlCom.Dispose()
+                End If
+            Else
+                dtrReader.Close()
+                sqlCom.Dispose()
+                Throw New ManualReceiptBookHeaderNotFoundException(Me.Condition)
+            End If
+        Catch ex As ManualReceiptBookHeaderNotFoundException
+            'NO RECORD FOUND
+            Throw ex
+        Catch ex As ManualReceiptBookHeaderOverflowException
+            'MORE ROWS FOUND
+            Throw ex
+        Catch ex As Exception
+            'SOME INTERNAL EXCEPTION
+            Throw ex
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,73 @@
+Imports System.Data.IDbConnection
+Imports System.Data.IDbTransaction
+Imports System.Data.IDbCommand
+Imports System.Data.IDataReader
+
+<Serializable()> _
+Public Class MasterImage
+    Inherits GenericMasterImage
+
+#Region "CONSTRUCTOR"
+    Public Sub New(ByVal Connection As IDbConnection, _
+     Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SQLServer
+    End Sub
+#End Region
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, _
+   Optional ByVal Transaction As IDbTransaction = Nothing, _
+   Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Me.ConnectionType = DBConnectionType.SQLServer
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex1 As MasterImageNotFoundException
+            Throw ex1
+        Catch ex2 As MasterImageOverflowException
+            Throw ex2
+        Catch ex3 As Exception
+            Throw ex3
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal DataReader As System.Data.IDataReader)
+        Try
+            Dim com As SqlClient.SqlCommand
+            Dim reader As SqlClient.SqlDataReader
+            Dim strSQL As String = "SELECT * FROM " & Me.Table & _
+                                   " WHERE " & Me.Condition
+
+            com = New SqlClient.SqlCommand(strSQL, _
+                  CType(Connection, SqlClient.SqlConnection))
+            com.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
+
+            reader = com.ExecuteReader
+            If reader.HasRows() Then
+                reader.Read()
+                MyBase.SetFieldValuesToFieldMembers(reader)
+                If reader.Read() Then
+                    reader.Close()
+                    com.Dispose()
+                    Throw New MasterImageOverflowException(Me.Condition)
+                End If
+                reader.Close()
+                com.Dispose()
+
+            Else
+                reader.Close()
+                com.Dispose()
+                Throw New MasterImageNotFoundException(Me.Condition)
+
+            End If
+        Catch ex As MasterImageNotFoundException
+            Throw ex
+        Catch ex As MasterImageOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+End Class

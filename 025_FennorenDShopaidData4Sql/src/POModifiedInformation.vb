@@ -1,0 +1,146 @@
+#Region "Imports"
+Imports System.Data.SqlClient
+Imports System.Data
+Imports Fennoren.DShopaid.Data
+Imports Fennoren.Data
+#End Region
+
+<Serializable()> _
+Public Class POModifiedInformation
+
+    Inherits GenericPOModifiedInformation
+
+#Region "Constructors"
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+
+        MyBase.New(Connection, Transaction)
+
+        Me.ActionCommand = New SqlCommand()
+        Me.ConnectionType = DBConnectionType.SQL
+
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        Me.ActionCommand = New SqlCommand()
+        Me.ConnectionType = DBConnectionType.SQL
+
+        Try
+
+            SetFieldValuesToFieldMembers(Nothing)
+
+        Catch crNF As POModifiedInformationNotFoundException
+
+            Throw crNF
+
+        Catch crO As POModifiedInformationOverflowException
+
+            Throw crO
+
+
+        Catch ex As Exception
+
+            Throw ex
+
+
+        End Try
+
+
+    End Sub
+
+#End Region
+
+#Region "Methods"
+
+#Region "RetrieveRecord"
+
+
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+
+        Dim ObjCommand As SqlCommand
+        Dim queryString As String
+
+
+        Dim ObjReader As SqlDataReader
+
+        Try
+
+
+            If Me.IsLockRequired Then
+
+                queryString = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+
+            Else
+
+                queryString = "SELECT * FROM " & Table & " WHERE " & Condition
+
+            End If
+
+            ObjCommand = New SqlCommand(queryString, Connection)
+            ObjCommand.Transaction = Transaction
+            ObjReader = ObjCommand.ExecuteReader()
+
+            If ObjReader.HasRows Then
+                ObjReader.Read()
+
+
+                MyBase.SetFieldValuesToFieldMembers(ObjReader)
+
+                If ObjReader.Read Then
+
+                    ObjReader.Close()
+                    ObjCommand.Dispose()
+                    Throw New POModifiedInformationOverflowException(Me.Condition)
+
+
+                End If
+
+                ObjReader.Close()
+                ObjCommand.Dispose()
+                Return
+
+            End If
+
+            ObjReader.Close()
+            ObjCommand.Dispose()
+
+            Throw New POModifiedInformationNotFoundException(Me.Condition)
+
+        Catch ex As POModifiedInformationNotFoundException
+
+            Throw ex
+
+
+        Catch ex As POModifiedInformationOverflowException
+
+            Throw ex
+
+        Catch ex As Exception
+
+            Throw ex
+
+        Finally
+
+            If ObjReader IsNot Nothing AndAlso Not ObjReader.IsClosed Then
+
+                ObjReader.Close()
+            End If
+
+            If ObjCommand IsNot Nothing Then
+                ObjCommand.Dispose()
+            End If
+
+        End Try
+
+
+    End Sub
+
+#End Region
+
+#End Region
+
+End Class

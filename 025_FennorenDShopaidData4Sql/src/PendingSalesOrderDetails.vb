@@ -1,0 +1,103 @@
+Option Strict On
+Option Explicit On
+Imports Fennoren.DShopaid.Data
+Imports Microsoft.VisualBasic
+Imports System
+Imports System.Data
+Imports System.Data.SqlClient
+<Serializable()> _
+Public Class PendingSalesOrderDetails
+    Inherits GenericPendingSalesOrderDetails
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlClient.SqlCommand
+        MyBase.ConnectionType = DBConnectionType.SqlClient
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        MyBase.ActionCommand = New SqlClient.SqlCommand
+        MyBase.ConnectionType = DBConnectionType.SqlClient
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As PendingSalesOrderDetailsNotFoundException
+            Throw ex
+        Catch ex As PendingSalesOrderDetailsOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim Command As SqlClient.SqlCommand
+        Dim SQLStatement As String
+        Dim Rdr As SqlClient.SqlDataReader
+        Try
+            If MyBase.IsLockRequired Then
+                SQLStatement = "SELECT * FROM " + MyBase.Table + " WITH (UPDLOCK) WHERE " + MyBase.Condition
+            Else
+                SQLStatement = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            End If
+            Command = New SqlClient.SqlCommand(SQLStatement, CType(MyBase.Connection, SqlClient.SqlConnection))
+            Command.Transaction = CType(MyBase.Transaction, SqlClient.SqlTransaction)
+            Rdr = Command.ExecuteReader
+            If Rdr.HasRows Then
+                Rdr.Read()
+                MyBase.SetFieldValuesToFieldMembers(CType(Rdr, IDataReader))
+
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Command.Dispose()
+                    Throw New PendingSalesOrderDetailsOverflowException(MyBase.Condition)
+                End If
+                Rdr.Close()
+                Command.Dispose()
+            Else
+                Rdr.Close()
+                Command.Dispose()
+                Throw New PendingSalesOrderDetailsNotFoundException(MyBase.Condition)
+            End If
+        Catch ex As PendingSalesOrderDetailsNotFoundException
+            Throw ex
+        Catch ex As PendingSalesOrderDetailsOverflowException
+            Throw ex
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If Not Rdr Is Nothing AndAlso Rdr.IsClosed = False Then
+                Rdr.Close()
+            End If
+            If Not Command Is Nothing Then
+                Command.Dispose()
+            End If
+        End Try
+    End Sub
+    Shared Function UpdatePSOTabel(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing) As Integer
+        Dim Command As SqlClient.SqlCommand
+        Dim Response As Integer
+        Try
+            Command = New SqlClient.SqlCommand
+            Command.Connection = CType(TempCon, SqlClient.SqlConnection)
+            Command.Transaction = CType(TempTrans, SqlClient.SqlTransaction)
+            Command.CommandTimeout = 0
+            Command.CommandType = CommandType.Text
+            Dim SqlCmd As String
+            SqlCmd = "insert into PendingSalesOrderDetails " _
+                    & "SELECT OrderNumber,OrderDate,ProductCode,SUM(Qty),SUM(Qty),0,OrgCode " _
+                    & "FROM SalesOrderDetail " _
+                    & "WHERE " & Criteria & " " _
+                    & "GROUP BY OrderNumber, OrderDate, ProductCode,Orgcode"
+            Command.CommandText = SqlCmd
+            Response = Command.ExecuteNonQuery
+        Catch ex As Exception
+            Throw ex
+        Finally
+            If Not Command Is Nothing Then
+                Command.Dispose()
+            End If
+        End Try
+        Return Response
+    End Function
+End Class

@@ -1,0 +1,152 @@
+#Region "Imports"
+
+Imports System.Data.SqlClient
+Imports System.Data
+Imports Fennoren.DShopaid.Data
+Imports Fennoren.Data
+
+#End Region
+
+<Serializable()> _
+Public Class PivotReportsettingCustomized
+
+
+    Inherits GenericPivotReportSettingCustomized
+
+#Region "Constructors"
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand()
+        Me.ConnectionType = DBConnectionType.SQL
+
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand()
+        Me.ConnectionType = DBConnectionType.SQL
+
+
+        Try
+
+            SetFieldValuesToFieldMembers(Nothing)
+
+        Catch crNF As PivotReportsettingCustomizedNotFoundException
+
+            Throw crNF
+
+        Catch crO As PivotReportsettingCustomizedOverflowException
+
+            Throw crO
+
+
+        Catch ex As Exception
+
+            Throw ex
+
+
+        End Try
+
+
+    End Sub
+
+
+#End Region
+
+
+#Region "Methods"
+
+
+#Region "RetrieveRecord"
+
+
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+
+        Dim ObjCommand As SqlCommand
+        Dim queryString As String
+
+
+        Dim ObjReader As SqlDataReader
+
+        Try
+
+
+            If (Me.IsLockRequired) Then
+
+                queryString = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+
+            Else
+
+                queryString = "SELECT * FROM " & Table & " WHERE " & Condition
+
+            End If
+
+            ObjCommand = New SqlCommand(queryString, Connection)
+            ObjCommand.Transaction = Transaction
+            ObjReader = ObjCommand.ExecuteReader()
+
+            If ObjReader.HasRows Then
+                ObjReader.Read()
+
+
+                MyBase.SetFieldValuesToFieldMembers(ObjReader)
+
+                If ObjReader.Read Then
+
+                    ObjReader.Close()
+                    ObjCommand.Dispose()
+                    Throw New PivotReportsettingCustomizedOverflowException(Me.Condition)
+
+
+                End If
+
+                ObjReader.Close()
+                ObjCommand.Dispose()
+                Return
+
+            End If
+
+            ObjReader.Close()
+            ObjCommand.Dispose()
+
+            Throw New PivotReportsettingCustomizedNotFoundException(Me.Condition)
+
+        Catch ex As PivotReportsettingCustomizedNotFoundException
+
+            Throw ex
+
+
+        Catch ex As PivotReportsettingCustomizedOverflowException
+
+            Throw ex
+
+        Catch ex As Exception
+
+            Throw ex
+
+        Finally
+
+            If ObjReader IsNot Nothing AndAlso Not ObjReader.IsClosed Then
+
+                ObjReader.Close()
+            End If
+
+            If ObjCommand IsNot Nothing Then
+                ObjCommand.Dispose()
+            End If
+
+        End Try
+
+
+    End Sub
+
+#End Region
+
+
+#End Region
+
+End Class

@@ -1,0 +1,635 @@
+Imports System.Data.SqlClient
+Imports Fennoren
+
+<Serializable()> Public Class WindowsPrintMaster
+    Inherits Fennoren.DShopaid.Data.GenericWindowsPrintMaster
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterNotFoundException
+            Throw WindowsPrint_NF_Exception
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterOverflowException
+            Throw WindowsPrint_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim CustomersCmd As SqlCommand
+        Dim WindowsPrintReader As SqlDataReader
+
+        Try
+            'Initialize Variables
+
+            SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            CustomersCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            CustomersCmd.Transaction = MyBase.Transaction
+            WindowsPrintReader = CustomersCmd.ExecuteReader()
+
+            If WindowsPrintReader.HasRows Then
+                WindowsPrintReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WindowsPrintReader)
+
+                If WindowsPrintReader.Read Then
+                    WindowsPrintReader.Close()
+                    CustomersCmd.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WindowsPrintMasterOverflowException(MyBase.Condition)
+                End If
+
+                WindowsPrintReader.Close()
+                CustomersCmd.Dispose()
+            Else
+                WindowsPrintReader.Close()
+                CustomersCmd.Dispose()
+                Throw New Fennoren.DShopaid.Data.WindowsPrintMasterNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterNotFoundException
+            Throw WindowsPrint_NF_Exception
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterOverflowException
+            Throw WindowsPrint_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If WindowsPrintReader IsNot Nothing AndAlso WindowsPrintReader.IsClosed = False Then WindowsPrintReader.Close()
+            If CustomersCmd IsNot Nothing Then CustomersCmd.Dispose()
+        End Try
+    End Sub
+
+
+End Class
+<Serializable()> Public Class WindowsPrintSetting
+    Inherits Fennoren.DShopaid.Data.GenericWindowsPrintSetting
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingNotFoundException
+            Throw WindowsPrint_NF_Exception
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingOverflowException
+            Throw WindowsPrint_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim CustomersCmd As SqlCommand
+        Dim WindowsPrintReader As SqlDataReader
+
+        Try
+            'Initialize Variables
+
+            SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            CustomersCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            CustomersCmd.Transaction = MyBase.Transaction
+            WindowsPrintReader = CustomersCmd.ExecuteReader()
+
+            If WindowsPrintReader.HasRows Then
+                WindowsPrintReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WindowsPrintReader)
+
+                If WindowsPrintReader.Read Then
+                    WindowsPrintReader.Close()
+                    CustomersCmd.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WindowsPrintSettingOverflowException(MyBase.Condition)
+                End If
+
+                WindowsPrintReader.Close()
+                CustomersCmd.Dispose()
+            Else
+                WindowsPrintReader.Close()
+                CustomersCmd.Dispose()
+                Throw New Fennoren.DShopaid.Data.WindowsPrintSettingNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingNotFoundException
+            Throw WindowsPrint_NF_Exception
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingOverflowException
+            Throw WindowsPrint_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If WindowsPrintReader IsNot Nothing AndAlso WindowsPrintReader.IsClosed = False Then WindowsPrintReader.Close()
+            If CustomersCmd IsNot Nothing Then CustomersCmd.Dispose()
+        End Try
+    End Sub
+
+    Public Shared Function GetLastSettingNo(ByVal TempCon As System.Data.IDbConnection, Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing) As Integer
+        Try
+            Dim cmd As New SqlClient.SqlCommand
+            With cmd
+                .Connection = TempCon
+                .Transaction = TempTrans
+                .CommandText = "Select Max(SettingNo) from WindowsPrintSettings"
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            Dim Reader As SqlClient.SqlDataReader = cmd.ExecuteReader()
+            Dim SettingNo As Integer
+            If Reader.Read AndAlso Not IsDBNull(Reader(0)) Then SettingNo = Reader(0)
+            Reader.Close()
+            Return SettingNo
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Function
+
+End Class
+<Serializable()> Public Class WPrintSetting
+    Inherits Fennoren.DShopaid.Data.GenericWPrintSetting
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch WPrintSetting_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingNotFoundException
+            Throw WPrintSetting_NF_Exception
+        Catch WPrintSetting_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingOverflowException
+            Throw WPrintSetting_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim WPrintSettingCmd As SqlCommand
+        Dim WPrintSettingReader As SqlDataReader
+
+        Try
+            'Initialize Variables
+
+            If MyBase.IsLockRequired Then
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
+
+            WPrintSettingCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WPrintSettingCmd.Transaction = MyBase.Transaction
+            WPrintSettingReader = WPrintSettingCmd.ExecuteReader()
+
+            If WPrintSettingReader.HasRows Then
+                WPrintSettingReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WPrintSettingReader)
+
+                If WPrintSettingReader.Read Then
+                    WPrintSettingReader.Close()
+                    WPrintSettingCmd.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WPrintSettingOverflowException(MyBase.Condition)
+                End If
+
+                WPrintSettingReader.Close()
+                WPrintSettingCmd.Dispose()
+            Else
+                WPrintSettingReader.Close()
+                WPrintSettingCmd.Dispose()
+                Throw New Fennoren.DShopaid.Data.WPrintSettingNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WPrintSetting_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingNotFoundException
+            Throw WPrintSetting_NF_Exception
+        Catch WPrintSetting_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingOverflowException
+            Throw WPrintSetting_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If WPrintSettingReader IsNot Nothing AndAlso WPrintSettingReader.IsClosed = False Then WPrintSettingReader.Close()
+            If WPrintSettingCmd IsNot Nothing Then WPrintSettingCmd.Dispose()
+        End Try
+    End Sub
+
+
+End Class
+<Serializable()> Public Class WPrintSettingMessage
+    Inherits Fennoren.DShopaid.Data.GenericWPrintSettingMessage
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch WPrintSettingMessage_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageNotFoundException
+            Throw WPrintSettingMessage_NF_Exception
+        Catch WPrintSettingMessage_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageOverflowException
+            Throw WPrintSettingMessage_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim WPrintSettingMessageCmd As SqlCommand
+        Dim WPrintSettingMessageReader As SqlDataReader
+
+        Try
+            'Initialize Variables
+
+            SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            WPrintSettingMessageCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WPrintSettingMessageCmd.Transaction = MyBase.Transaction
+            WPrintSettingMessageReader = WPrintSettingMessageCmd.ExecuteReader()
+
+            If WPrintSettingMessageReader.HasRows Then
+                WPrintSettingMessageReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WPrintSettingMessageReader)
+
+                If WPrintSettingMessageReader.Read Then
+                    WPrintSettingMessageReader.Close()
+                    WPrintSettingMessageCmd.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WPrintSettingMessageOverflowException(MyBase.Condition)
+                End If
+
+                WPrintSettingMessageReader.Close()
+                WPrintSettingMessageCmd.Dispose()
+            Else
+                WPrintSettingMessageReader.Close()
+                WPrintSettingMessageCmd.Dispose()
+                Throw New Fennoren.DShopaid.Data.WPrintSettingMessageNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WPrintSettingMessage_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageNotFoundException
+            Throw WPrintSettingMessage_NF_Exception
+        Catch WPrintSettingMessage_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageOverflowException
+            Throw WPrintSettingMessage_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If WPrintSettingMessageReader IsNot Nothing AndAlso WPrintSettingMessageReader.IsClosed = False Then WPrintSettingMessageReader.Close()
+            If WPrintSettingMessageCmd IsNot Nothing Then WPrintSettingMessageCmd.Dispose()
+        End Try
+    End Sub
+
+End Class
+
+<Serializable()> Public Class WsConversionAbstract
+    Inherits Fennoren.DShopaid.Data.GenericWsConversionAbstract
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractNotFoundException
+            Throw EmployeeStateMaster_NF_Exception
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractOverflowException
+            Throw EmployeeStateMaster_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim EmployeeStateMaster As SqlCommand
+        Dim EmployeeStateMasterReader As SqlDataReader
+
+        Try
+            If MyBase.IsLockRequired Then
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
+
+            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
+            EmployeeStateMaster.Transaction = MyBase.Transaction
+            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+
+            If EmployeeStateMasterReader.HasRows Then
+                EmployeeStateMasterReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+
+                If EmployeeStateMasterReader.Read Then
+                    EmployeeStateMasterReader.Close()
+                    EmployeeStateMaster.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WsConversionAbstractOverflowException(MyBase.Condition)
+                End If
+
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+            Else
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+                Throw New Fennoren.DShopaid.Data.WsConversionAbstractNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WsConversionAbstract_NF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractNotFoundException
+            Throw WsConversionAbstract_NF_Exception
+        Catch WsConversionAbstract_OF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractOverflowException
+            Throw WsConversionAbstract_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
+            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+        End Try
+    End Sub
+
+
+End Class
+<Serializable()> Public Class WsConversionDetail
+    Inherits Fennoren.DShopaid.Data.GenericWsConversionDetail
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionDetailNotFoundException
+            Throw EmployeeStateMaster_NF_Exception
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionDetailOverflowException
+            Throw EmployeeStateMaster_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim EmployeeStateMaster As SqlCommand
+        Dim EmployeeStateMasterReader As SqlDataReader
+
+        Try
+            If MyBase.IsLockRequired Then
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
+
+            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
+            EmployeeStateMaster.Transaction = MyBase.Transaction
+            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+
+            If EmployeeStateMasterReader.HasRows Then
+                EmployeeStateMasterReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+
+                If EmployeeStateMasterReader.Read Then
+                    EmployeeStateMasterReader.Close()
+                    EmployeeStateMaster.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WsConversionDetailOverflowException(MyBase.Condition)
+                End If
+
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+            Else
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+                Throw New Fennoren.DShopaid.Data.WsConversionDetailNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WsConversionDetail_NF_Exception As Fennoren.DShopaid.Data.WsConversionDetailNotFoundException
+            Throw WsConversionDetail_NF_Exception
+        Catch WsConversionDetail_OF_Exception As Fennoren.DShopaid.Data.WsConversionDetailOverflowException
+            Throw WsConversionDetail_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
+            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+        End Try
+    End Sub
+
+
+End Class
+<Serializable()> Public Class WsConversionStageDetail
+    Inherits Fennoren.DShopaid.Data.GenericWsConversionStageDetail
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailNotFoundException
+            Throw EmployeeStateMaster_NF_Exception
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailOverflowException
+            Throw EmployeeStateMaster_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim EmployeeStateMaster As SqlCommand
+        Dim EmployeeStateMasterReader As SqlDataReader
+
+        Try
+            If MyBase.IsLockRequired Then
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
+
+            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
+            EmployeeStateMaster.Transaction = MyBase.Transaction
+            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+
+            If EmployeeStateMasterReader.HasRows Then
+                EmployeeStateMasterReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+
+                If EmployeeStateMasterReader.Read Then
+                    EmployeeStateMasterReader.Close()
+                    EmployeeStateMaster.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WsConversionStageDetailOverflowException(MyBase.Condition)
+                End If
+
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+            Else
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+                Throw New Fennoren.DShopaid.Data.WsConversionStageDetailNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WsConversionStageDetail_NF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailNotFoundException
+            Throw WsConversionStageDetail_NF_Exception
+        Catch WsConversionStageDetail_OF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailOverflowException
+            Throw WsConversionStageDetail_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
+            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+        End Try
+    End Sub
+
+
+End Class
+<Serializable()> Public Class WsConversionStatus
+    Inherits Fennoren.DShopaid.Data.GenericWsConversionStatus
+
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+
+        'Initializing Action Command and Connection for this Retrieved object
+
+        MyBase.ActionCommand = New SqlCommand()
+        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionStatusNotFoundException
+            Throw EmployeeStateMaster_NF_Exception
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionStatusOverflowException
+            Throw EmployeeStateMaster_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        End Try
+    End Sub
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+
+
+        'Initialize Local Declarations
+        Dim SingleCriteria As String
+        Dim EmployeeStateMaster As SqlCommand
+        Dim EmployeeStateMasterReader As SqlDataReader
+
+        Try
+            If MyBase.IsLockRequired Then
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
+
+            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
+            EmployeeStateMaster.Transaction = MyBase.Transaction
+            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+
+            If EmployeeStateMasterReader.HasRows Then
+                EmployeeStateMasterReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+
+                If EmployeeStateMasterReader.Read Then
+                    EmployeeStateMasterReader.Close()
+                    EmployeeStateMaster.Dispose()
+                    Throw New Fennoren.DShopaid.Data.WsConversionStatusOverflowException(MyBase.Condition)
+                End If
+
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+            Else
+                EmployeeStateMasterReader.Close()
+                EmployeeStateMaster.Dispose()
+                Throw New Fennoren.DShopaid.Data.WsConversionStatusNotFoundException(MyBase.Condition)
+            End If
+
+        Catch WsConversionStatus_NF_Exception As Fennoren.DShopaid.Data.WsConversionStatusNotFoundException
+            Throw WsConversionStatus_NF_Exception
+        Catch WsConversionStatus_OF_Exception As Fennoren.DShopaid.Data.WsConversionStatusOverflowException
+            Throw WsConversionStatus_OF_Exception
+        Catch RetError As Exception
+            Throw RetError
+        Finally
+            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
+            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+        End Try
+    End Sub
+
+
+End Class

@@ -1,0 +1,77 @@
+Imports System
+Imports System.Data
+Imports System.Data.Sql
+Imports System.Data.SqlClient
+Imports System.Data.SqlTypes
+
+
+<Serializable()> Public Class ProductModifierDetail
+    Inherits GenericProductModifierDetail
+
+#Region "ProductModifierDetail Class Contructors"
+
+    Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.sqlconnection
+    End Sub
+
+    Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.sqlconnection
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch nf As ProductModifierDetailNotFoundException
+            Throw nf
+        Catch ovf As ProductModifierDetailOverflowException
+            Throw ovf
+        Catch ex As System.Exception
+            Throw ex
+        End Try
+
+    End Sub
+
+#End Region
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim cmdTemp As SqlCommand
+        Dim strCommandText As String
+        Dim dr As SqlDataReader
+        Try
+            strCommandText = "SELECT * FROM " & Table & " WHERE " & Condition
+            cmdTemp = New SqlCommand(strCommandText, Connection)
+            cmdTemp.Transaction = Me.Transaction
+            dr = cmdTemp.ExecuteReader
+            If (dr.HasRows) Then
+                dr.Read()
+                MyBase.SetFieldValuesToFieldMembers(dr)
+
+                If (dr.Read()) Then
+                    dr.Close()
+                    cmdTemp.Dispose()
+                    Throw New ProductModifierDetailOverflowException(Condition)
+                End If
+
+                dr.Close()
+                cmdTemp.Dispose()
+            Else
+                dr.Close()
+                cmdTemp.Dispose()
+                Throw New ProductModifierDetailNotFoundException(Condition)
+            End If
+        Catch nf As ProductModifierDetailNotFoundException
+            Throw nf
+        Catch ovf As ProductModifierDetailOverflowException
+            Throw ovf
+        Catch ex As System.Exception
+            Throw ex
+        Finally
+            If (dr.IsClosed = False) Then
+                dr.Close()
+            End If
+            cmdTemp.Dispose()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,79 @@
+Imports System
+Imports System.Data
+Imports System.Data.Sql
+Imports System.Data.SqlClient
+Imports System.Data.SqlTypes
+
+
+<Serializable()> Public Class ProductOrderAttributeLink
+    Inherits GenericProductOrderAttributeLink
+
+#Region "ProductOrderAttributeLink Class Contructors"
+
+    Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.sqlconnection
+    End Sub
+
+    Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.sqlconnection
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch nf As ProductOrderAttributeLinkNotFoundException
+            Throw nf
+        Catch ovf As ProductOrderAttributeLinkOverflowException
+            Throw ovf
+        Catch ex As System.Exception
+            Throw ex
+        End Try
+
+    End Sub
+
+#End Region
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim cmdTemp As SqlCommand
+        Dim strCommandText As String
+        Dim dr As SqlDataReader
+        Try
+            If Me.IsLockRequired Then
+                strCommandText = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                strCommandText = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
+            cmdTemp = New SqlCommand(strCommandText, Connection)
+            cmdTemp.Transaction = Me.Transaction
+            dr = cmdTemp.ExecuteReader
+            If (dr.HasRows) Then
+                dr.Read()
+                MyBase.SetFieldValuesToFieldMembers(dr)
+
+                If (dr.Read()) Then
+                    dr.Close()
+                    cmdTemp.Dispose()
+                    Throw New ProductOrderAttributeLinkOverflowException(Condition)
+                End If
+
+                dr.Close()
+                cmdTemp.Dispose()
+            Else
+                dr.Close()
+                cmdTemp.Dispose()
+                Throw New ProductOrderAttributeLinkNotFoundException(Condition)
+            End If
+        Catch nf As ProductOrderAttributeLinkNotFoundException
+            Throw nf
+        Catch ovf As ProductOrderAttributeLinkOverflowException
+            Throw ovf
+        Catch ex As System.Exception
+        Finally
+            If (dr.IsClosed = False) Then
+                dr.Close()
+            End If
+            cmdTemp.Dispose()
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,72 @@
+Imports Fennoren.DShopaid
+
+<Serializable()> Public Class RepackDetail
+    Inherits GenericRepackDetail
+
+    Public Sub New( _
+ByVal Connection As IDbConnection, _
+Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New System.Data.SqlClient.SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+    End Sub
+
+    Public Sub New(ByVal Condition As String, _
+                    ByVal Connection As IDbConnection, _
+                    Optional ByVal Transaction As IDbTransaction = Nothing, _
+                    Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New System.Data.SqlClient.SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch ExpRepackDetailNotFound As RepackDetailNotFoundException
+            Throw ExpRepackDetailNotFound
+        Catch RepackDetailOverflow As RepackDetailOverflowException
+            Throw RepackDetailOverflow
+        Catch Exp As Exception
+            Throw Exp
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+        Dim CondStr As String
+        Dim SelectCommand As System.Data.SqlClient.SqlCommand
+        Try
+            CondStr = "SELECT * FROM " + Me.Table + " WHERE " + Me.Condition
+            SelectCommand = New System.Data.SqlClient.SqlCommand( _
+            CondStr, _
+            CType(Me.Connection, System.Data.SqlClient.SqlConnection))
+            SelectCommand.Transaction = CType(Me.Transaction, System.Data.SqlClient.SqlTransaction)
+            Dim DReader As System.Data.SqlClient.SqlDataReader
+            DReader = SelectCommand.ExecuteReader()
+            If DReader.HasRows Then
+                DReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(DReader)
+                If DReader.Read() Then
+                    DReader.Close()
+                    SelectCommand.Dispose()
+                    Throw New RepackDetailOverflowException(Me.Condition)
+                Else
+                    DReader.Close()
+                    SelectCommand.Dispose()
+                End If
+            Else
+                DReader.Close()
+                SelectCommand.Dispose()
+                Throw New RepackDetailNotFoundException(Me.Condition)
+            End If
+
+        Catch ExpRepackDetailNotFound As RepackDetailNotFoundException
+            Throw ExpRepackDetailNotFound
+        Catch RepackDetailOverflow As RepackDetailOverflowException
+            Throw RepackDetailOverflow
+        Catch Exp As Exception
+            Throw Exp
+        End Try
+
+    End Sub
+
+
+End Class

@@ -1,0 +1,129 @@
+Imports Fennoren.DShopaid
+Imports System.Data.SqlClient
+
+<Serializable()> Public Class ReportInputParameter
+    Inherits GenericReportInputParameter
+
+    Public Sub New( _
+ByVal Connection As IDbConnection, _
+Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New System.Data.SqlClient.SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+    End Sub
+
+    Public Sub New(ByVal Condition As String, _
+                    ByVal Connection As IDbConnection, _
+                    Optional ByVal Transaction As IDbTransaction = Nothing, _
+                    Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New System.Data.SqlClient.SqlCommand
+        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch ExpReportInputParameterNotFound As ReportInputParameterNotFoundException
+            Throw ExpReportInputParameterNotFound
+        Catch ReportInputParameterOverflow As ReportInputParameterOverflowException
+            Throw ReportInputParameterOverflow
+        Catch Exp As Exception
+            Throw Exp
+        End Try
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+
+        Dim CondStr As String
+        Dim SelectCommand As System.Data.SqlClient.SqlCommand
+        Dim DReader As System.Data.SqlClient.SqlDataReader
+        Try
+            If Me.IsLockRequired Then
+                CondStr = "SELECT * FROM " + Me.Table + _
+                    " WITH (UPDLOCK) WHERE " + Me.Condition
+            Else
+                CondStr = "SELECT * FROM " + Me.Table + _
+                    " WHERE " + Me.Condition
+            End If
+
+            SelectCommand = New System.Data.SqlClient.SqlCommand( _
+            CondStr, _
+            CType(Me.Connection, System.Data.SqlClient.SqlConnection))
+            SelectCommand.Transaction = CType(Me.Transaction, System.Data.SqlClient.SqlTransaction)
+            DReader = SelectCommand.ExecuteReader()
+            If DReader.HasRows Then
+                DReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(DReader)
+                If DReader.Read() Then
+                    DReader.Close()
+                    SelectCommand.Dispose()
+                    Throw New ReportInputParameterOverflowException(Me.Condition)
+                Else
+                    DReader.Close()
+                    SelectCommand.Dispose()
+                End If
+            Else
+                DReader.Close()
+                SelectCommand.Dispose()
+                Throw New ReportInputParameterNotFoundException(Me.Condition)
+            End If
+
+        Catch ExpReportInputParameterNotFound As ReportInputParameterNotFoundException
+            Throw ExpReportInputParameterNotFound
+        Catch ReportInputParameterOverflow As ReportInputParameterOverflowException
+            Throw ReportInputParameterOverflow
+        Catch Exp As Exception
+            Throw Exp
+        Finally
+            If DReader IsNot Nothing AndAlso Not DReader.IsClosed Then
+                DReader.Close()
+            End If
+            If SelectCommand IsNot Nothing Then
+                SelectCommand.Dispose()
+            End If
+        End Try
+
+    End Sub
+
+    Public Shared Function GetAllReportInputParameters(ByVal TempCon As IDbConnection) As DataTable
+        Dim RetrieveData As SqlClient.SqlDataAdapter
+        Dim TempCommand As SqlCommand
+        Dim ReportInputParametersDT As DataTable
+        Try
+            TempCommand = New SqlCommand
+            With TempCommand
+                .Connection = TempCon
+                .CommandText = "SELECT * FROM ReportInputParameter"
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            ReportInputParametersDT = New DataTable
+            RetrieveData = New SqlDataAdapter(TempCommand)
+            RetrieveData.Fill(ReportInputParametersDT)
+            Return ReportInputParametersDT
+        Catch Exp As Exception
+            Throw Exp
+        Finally
+            TempCommand.Dispose()
+            RetrieveData.Dispose()
+        End Try
+    End Function
+
+    Public Shared Function GetLastParameterId(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
+        Dim HistoryIdCommand As SqlCommand
+        Dim bResult As Integer
+        Try
+            HistoryIdCommand = New SqlCommand
+            With HistoryIdCommand
+                .Connection = TempCon
+                .Transaction = TempTrans
+                .CommandText = "Select isnull(Max(ParameterId),0) from ReportInputParameter with (updlock)"
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            bResult = HistoryIdCommand.ExecuteScalar
+            Return bResult
+        Catch Exp As Exception
+            Throw Exp
+        End Try
+    End Function
+
+End Class

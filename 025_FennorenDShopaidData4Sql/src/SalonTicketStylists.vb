@@ -1,0 +1,56 @@
+Imports Fennoren.DShopaid.Data
+Imports Fennoren.DShopaid
+Imports System.Data.SqlClient
+
+<Serializable()> Public Class SalonTicketStylists
+    Inherits Data.GenericSalonTicketStylists
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.Ado
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        ActionCommand = New SqlCommand
+        ConnectionType = DBConnectionType.Ado
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch NotFoundEx As Data.SalonTicketStylistsNotFoundException
+            Throw NotFoundEx
+        Catch OverflowEx As Data.SalonTicketStylistsOverflowException
+            Throw OverflowEx
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Try
+            Dim Query As String
+            Query = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim SqlCmnd As New SqlCommand(Query, Connection)
+            SqlCmnd.Transaction = Transaction
+            Dim SQLReader As SqlDataReader = SqlCmnd.ExecuteReader
+            If SQLReader.HasRows Then
+                SQLReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(SQLReader)
+                If SQLReader.Read() Then
+                    SQLReader.Close()
+                    SqlCmnd.Dispose()
+                    Throw New SalonTicketStylistsOverflowException(Me.Condition)
+                End If
+                SQLReader.Close()
+                SqlCmnd.Dispose()
+            Else
+                SQLReader.Close()
+                SqlCmnd.Dispose()
+                Throw New SalonTicketStylistsNotFoundException(Me.Condition)
+            End If
+        Catch NotFoundEx As Data.SalonTicketStylistsNotFoundException
+            Throw NotFoundEx
+        Catch OverflowEx As Data.SalonTicketStylistsOverflowException
+            Throw OverflowEx
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,86 @@
+Option Strict On
+Imports System.Data.SqlClient
+<Serializable()>
+Public Class TableMaster
+    Inherits GenericTableMaster
+
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand
+
+        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+
+    End Sub
+
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand
+
+        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch excNF As TableMasterNotFoundException
+            Throw excNF
+
+        Catch excO As TableMasterOverflowException
+            Throw excO
+
+        Catch E As Exception
+            Throw E
+        End Try
+    End Sub
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim Command As SqlCommand
+        Dim strQuery As String
+        Dim DReader As SqlDataReader
+
+        Try
+            If Me.IsLockRequired Then
+                strQuery = "SELECT * FROM " + Me.Table + " WITH (UPDLOCK) WHERE " + Me.Condition
+            Else
+                strQuery = "SELECT * FROM " + Me.Table + " WHERE " + Me.Condition
+            End If
+
+            Command = New SqlCommand(strQuery, CType(Me.Connection, SqlConnection))
+
+            Command.Transaction = CType(Me.Transaction, SqlTransaction)
+            DReader = Command.ExecuteReader
+            If DReader.HasRows Then
+
+                DReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(DReader)
+                If DReader.Read() Then
+                    DReader.Close()
+                    Command.Dispose()
+                    Throw New TableMasterOverflowException(Me.Condition)
+                End If
+                DReader.Close()
+                Command.Dispose()
+            Else
+                DReader.Close()
+                Command.Dispose()
+                Throw New TableMasterNotFoundException(Me.Condition)
+            End If
+
+        Catch excNF As TableMasterNotFoundException
+            Throw excNF
+
+        Catch excO As TableMasterOverflowException
+            Throw excO
+
+        Catch E As Exception
+            Throw E
+        Finally
+            If DReader IsNot Nothing AndAlso Not DReader.IsClosed Then
+                DReader.Close()
+            End If
+            If Command IsNot Nothing Then
+                Command.Dispose()
+            End If
+
+        End Try
+    End Sub
+
+End Class

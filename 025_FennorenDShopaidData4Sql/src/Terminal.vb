@@ -1,0 +1,88 @@
+Imports System.Data.SqlClient
+Imports Fennoren
+Imports Fennoren.DShopaid
+<Serializable()>
+Public Class Terminal
+    Inherits GenericTerminal
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlClient.SqlCommand
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.new(Condition, Connection, Transaction)
+        Me.ActionCommand = New SqlClient.SqlCommand
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex As TerminalNotFoundException
+            Throw ex
+        Catch ex1 As TerminalOverflowException
+            Throw ex1
+        Catch ex2 As Exception
+            Throw ex2
+        End Try
+    End Sub
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim ActionCommand As SqlClient.SqlCommand
+        Dim SQLString As String
+        Dim reader1 As SqlDataReader
+        Try
+            If (Me.IsLockRequired) Then
+                SQLString = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                SQLString = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
+            ActionCommand = New SqlClient.SqlCommand(SQLString, Me.Connection)
+            ActionCommand.Transaction = Me.Transaction
+            reader1 = ActionCommand.ExecuteReader()
+
+            If (reader1.HasRows) Then
+                reader1.Read()
+                MyBase.SetFieldValuesToFieldMembers(reader1)
+                If (reader1.Read()) Then
+                    reader1.Close()
+                    ActionCommand.Dispose()
+                    Throw New TerminalOverflowException(Me.Condition)
+                Else
+                    reader1.Close()
+                    ActionCommand.Dispose()
+                End If
+            Else
+                reader1.Close()
+                ActionCommand.Dispose()
+                Throw New TerminalNotFoundException(Me.Condition)
+            End If
+        Catch ex As TerminalNotFoundException
+            Throw ex
+        Catch ex1 As TerminalOverflowException
+            Throw ex1
+        Catch ex2 As Exception
+            Throw ex2
+        Finally
+            If reader1 IsNot Nothing AndAlso reader1.IsClosed = False Then
+                reader1.Close()
+            End If
+            If ActionCommand IsNot Nothing Then
+                ActionCommand.Dispose()
+            End If
+        End Try
+    End Sub
+
+    Public Shared Function ResetTerminals(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
+        Dim ActionCommand As SqlClient.SqlCommand
+        Try
+            ActionCommand = New SqlClient.SqlCommand
+            With ActionCommand
+                .Connection = TempCon
+                If (TempTrans IsNot Nothing) Then
+                    .Transaction = TempTrans
+                End If
+                .CommandText = "Update NumberSeries4Terminal set LastBillNo=0"
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            ActionCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Function
+End Class

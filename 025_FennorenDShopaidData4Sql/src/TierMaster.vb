@@ -1,0 +1,78 @@
+Option Explicit On
+Option Strict On
+
+Imports System.Data.SqlClient
+Imports Fennoren.DShopaid.DataExceptions
+
+<Serializable()> _
+Public Class TierMaster
+    Inherits GenericTierMaster
+
+    Public Sub New( _
+    ByVal Connection As System.Data.IDbConnection, _
+    Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+
+        MyBase.New(Connection, Transaction)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+    End Sub
+
+    Public Sub New( _
+    ByVal Condition As String, _
+    ByVal Connection As System.Data.IDbConnection, _
+    Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, _
+    Optional ByVal IsLockRequired As Boolean = False)
+
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
+        Me.ActionCommand = New SqlCommand
+        Me.ConnectionType = DBConnectionType.SqlClient
+
+        Try
+            Me.SetFieldValuesToFieldMembers(Nothing)
+        Catch nfx As TierMasterNotFoundException
+            Throw nfx
+        Catch ofx As TierMasterOverflowException
+            Throw ofx
+        Catch ex As Exception
+            Throw ex
+        End Try
+
+    End Sub
+
+    Protected Overrides Sub SetFieldValuesToFieldMembers( _
+    ByVal Reader As System.Data.IDataReader)
+        Try
+            Dim sqlcmd As SqlCommand
+            Dim strSql As String = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            sqlcmd = New SqlCommand(strSql, CType(MyBase.Connection, SqlConnection))
+            sqlcmd.Transaction = CType(MyBase.Transaction, SqlTransaction)
+            Dim sqlreader As SqlDataReader = sqlcmd.ExecuteReader
+            If sqlreader.HasRows Then
+                sqlreader.Read()
+                MyBase.SetFieldValuesToFieldMembers(sqlreader)
+
+                If sqlreader.Read Then
+                    sqlreader.Close()
+                    sqlcmd.Dispose()
+                    Throw New TierMasterOverflowException(MyBase.Condition)
+                End If
+
+                sqlreader.Close()
+                sqlcmd.Dispose()
+
+            Else
+                sqlreader.Close()
+                sqlcmd.Dispose()
+                Throw New TierMasterNotFoundException(MyBase.Condition)
+            End If
+        Catch nfx As TierMasterNotFoundException
+            Throw nfx
+        Catch ofx As TierMasterOverflowException
+            Throw ofx
+        Catch ex As Exception
+            Throw ex
+        End Try
+
+    End Sub
+
+End Class

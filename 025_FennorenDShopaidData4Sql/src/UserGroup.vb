@@ -1,0 +1,105 @@
+Imports Fennoren.DShopaid.Data
+Imports Fennoren.DShopaid.Data.Interfaces
+Imports Fennoren.DShopaid.DataExceptions
+Imports System.Data.SqlClient
+
+<Serializable()> Public Class UserGroup
+    Inherits GenericUserGroup
+#Region " Constructors "
+    Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New SqlCommand
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
+        MyBase.New(Condition, Connection, Transaction)
+        ActionCommand = New SqlCommand
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch NotFoundEx As UserGroupNotFoundException
+            Throw NotFoundEx
+        Catch OverflowEx As UserGroupOverflowException
+            Throw OverflowEx
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region
+#Region " Overrided Public Methods "
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim sqlCom As SqlCommand
+        Dim dReader As SqlDataReader
+
+        Try
+            Dim StrSelect As String
+
+            If IsLockRequired Then
+                StrSelect = "SELECT * " & _
+                            "FROM " & Table & " WITH (UPDLOCK) "
+            Else
+                StrSelect = "SELECT * " & _
+                            "FROM " & Table & " "
+            End If
+            StrSelect &= "WHERE " & Condition
+
+            sqlCom = New SqlCommand(StrSelect, CType(Connection, SqlConnection))
+            sqlCom.Transaction = CType(Transaction, SqlTransaction)
+            dReader = sqlCom.ExecuteReader()
+            If dReader.HasRows Then
+                dReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(dReader)
+                If dReader.Read() Then
+                    dReader.Close()
+                    sqlCom.Dispose()
+                    Throw New UserGroupOverflowException(Condition)
+                Else
+                    dReader.Close()
+                    sqlCom.Dispose()
+                    Exit Sub
+                End If
+            Else
+                dReader.Close()
+                sqlCom.Dispose()
+                Throw New UserGroupNotFoundException(Condition)
+            End If
+        Catch NotFoundEx As UserGroupNotFoundException
+            Throw NotFoundEx
+        Catch OverflowEx As UserGroupOverflowException
+            Throw OverflowEx
+        Catch Ex As Exception
+            Throw Ex
+        Finally
+            If dReader IsNot Nothing AndAlso Not dReader.IsClosed Then
+                dReader.Close()
+            End If
+            If sqlCom IsNot Nothing Then
+                sqlCom.Dispose()
+            End If
+        End Try
+    End Sub
+#End Region
+#Region " Shared Methods "
+    Public Shared Function GetAllUserGroups(ByVal TempCon As IDbConnection) As DataTable
+        Dim SQLDA As SqlDataAdapter
+        Dim sqlCom As SqlCommand
+        Try
+            sqlCom = New SqlCommand
+            With sqlCom
+                .Connection = CType(TempCon, SqlConnection)
+                .CommandText = "SELECT GroupName as GroupName " & _
+                               "FROM Groups"
+                .CommandType = CommandType.Text
+                .CommandTimeout = 0
+            End With
+            Dim GroupsDT As New DataTable
+            SQLDA = New SqlDataAdapter(sqlCom)
+            SQLDA.Fill(GroupsDT)
+            GetAllUserGroups = GroupsDT
+        Catch ex As Exception
+            Throw ex
+        Finally
+            sqlCom.Dispose()
+            SQLDA.Dispose()
+        End Try
+    End Function
+#End Region
+End Class

@@ -1,0 +1,67 @@
+Imports Fennoren.DShopaid.Data
+Imports Fennoren.DShopaidExceptions.Data
+
+<Serializable()> Public Class WaiterTableLink
+    Inherits GenericWaiterTableLink
+#Region "Constructors"
+    Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
+        MyBase.New(Connection, Transaction)
+        ActionCommand = New System.Data.SqlClient.SqlCommand
+        ConnectionType = Fennoren.DBConnectionType.SqlClientType
+
+    End Sub
+    Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)    'this will initalize the local variables and proeprties
+        ActionCommand = New System.Data.SqlClient.SqlCommand
+        ConnectionType = Fennoren.DBConnectionType.SqlClientType
+        Try
+            SetFieldValuesToFieldMembers(Nothing)
+
+        Catch ex As WaiterTableLinkNotFoundException
+            Throw ex
+        Catch ex As WaiterTableLinkOverflowException
+            Throw ex
+        Catch ex As System.Exception
+            Throw ex
+        End Try
+    End Sub
+#End Region 'constructpors
+
+#Region "BaseClass overridables of Generic waiter table link class"
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim Cmd As System.Data.SqlClient.SqlCommand
+        Dim SqlString As String
+        Dim ORdr As System.Data.SqlClient.SqlDataReader
+        Try
+            SqlString = "SELECT * FROM " & Table & " WHERE " & Condition
+            Cmd = New System.Data.SqlClient.SqlCommand(SqlString, Connection)
+            Cmd.Transaction = Transaction
+            ORdr = Cmd.ExecuteReader
+            If ORdr.HasRows = True Then
+                ORdr.Read()
+                MyBase.SetFieldValuesToFieldMembers(ORdr)
+                If ORdr.Read = True Then
+                    ORdr.Close()
+                    Cmd.Dispose()
+                    Throw New WaiterTableLinkOverflowException(Condition)
+                End If
+                ORdr.Close()
+                Cmd.Dispose()
+            Else
+                ORdr.Close()
+                Cmd.Dispose()
+                Throw New WaiterTableLinkNotFoundException(Condition)
+            End If
+
+        Catch ex As WaiterTableLinkNotFoundException
+            Throw ex
+        Catch ex As WaiterTableLinkOverflowException
+            Throw ex
+        Catch ex As System.Exception
+            Throw ex
+        End Try
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,60 @@
+#!/usr/bin/env bash
+# Builds, starts and tests the pharmacy system (see README.md).
+#   ./run.sh build     build every part in Fennoren.sln
+#   ./run.sh test      build, start the databases, run all tests, stop what it started
+#   ./run.sh db        start the databases and leave them running (Ctrl-C stops them)
+set -euo pipefail
+cd "$(dirname "$0")"
+ROOT=$PWD
+RUN=$ROOT/.run
+mkdir -p "$RUN"
+export MONO_IOMAP=all
+export DSHOP_SA_PASSWORD=${DSHOP_SA_PASSWORD:-YOUR_PASSWORD}
+PIDS=()
+stop_started() { for p in "${PIDS[@]}"; do kill "$p" 2>/dev/null || true; done; wait 2>/dev/null || true; }
+trap stop_started EXIT
+
+build() { dotnet build "$ROOT/Fennoren.sln" -v q -nologo; }
+
+# MariaDB with a private data folder on 127.0.0.1:3306; $1 = data folder, made afresh when absent.
+start_mariadb() {
+  local data=$1 sock=$RUN/mariadb.sock
+  if mariadb-admin --socket="$sock" ping >/dev/null 2>&1; then return; fi
+  local fresh=0
+  if [ ! -d "$data/mysql" ]; then
+    mariadb-install-db --user=root --datadir="$data" >"$RUN/mariadb-install.log" 2>&1
+    fresh=1
+  fi
+  mariadbd --no-defaults --user=root --datadir="$data" --socket="$sock" --port=3306 \
+    --bind-address=127.0.0.1 --skip-log-bin --skip-name-resolve >"$RUN/mariadb.log" 2>&1 &
+  PIDS+=($!)
+  for _ in $(seq 100); do mariadb-admin --socket="$sock" ping >/dev/null 2>&1 && break; sleep 0.2; done
+  if [ $fresh = 1 ]; then
+    # The users the program's connection strings name (Util.8.vb: sa and YOUR_USER).
+    mariadb --socket="$sock" -e "
+      CREATE USER 'sa'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'sa'@'%' WITH GRANT OPTION;
+      CREATE USER 'YOUR_USER'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'YOUR_USER'@'%';"
+    for f in "$ROOT"/db/*.sql; do if [ -e "$f" ]; then mariadb --socket="$sock" <"$f"; fi; done
+  fi
+}
+
+run_tests() {
+  rm -rf "$RUN/TestResults"
+  local rc=0
+  dotnet test "$ROOT/Fennoren.sln" --no-build -v q --nologo \
+    --logger "trx" --results-directory "$RUN/TestResults" || rc=$?
+  return $rc
+}
+
+case "${1:-}" in
+  build) build ;;
+  test)
+    build
+    rm -rf "$RUN/testdb"
+    start_mariadb "$RUN/testdb"
+    run_tests ;;
+  db)
+    start_mariadb "$RUN/db"
+    echo "MariaDB on 127.0.0.1:3306; Ctrl-C stops"; wait ;;
+  *) echo "usage: $0 build|test|db" >&2; exit 2 ;;
+esac

@@ -1,7 +1,7 @@
 #Region "BeatMaster Exceptions"
 <Serializable()> _
 Public Class BeatMasterException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

@@ -1,7 +1,7 @@
 #Region "BillTracking Exceptions"
 <Serializable()> _
 Public Class BillTrackingException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

@@ -1,7 +1,7 @@
 #Region "BundleOffer Exceptions"
 <Serializable()> _
 Public Class BundleOfferException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

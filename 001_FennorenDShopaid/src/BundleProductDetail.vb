@@ -5,7 +5,7 @@
 ''' </summary>
 <Serializable()> _
 Public Class BundleProductDetailException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

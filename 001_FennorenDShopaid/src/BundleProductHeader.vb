@@ -1,7 +1,7 @@
 #Region "BundleProductHeader Exceptions"
 <Serializable()> _
 Public Class BundleProductHeaderException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

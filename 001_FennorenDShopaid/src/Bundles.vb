@@ -4,7 +4,7 @@
 ''' </summary>
 <Serializable()> _
 Public Class BundlesException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

@@ -1,7 +1,7 @@
 #Region "CallEntryDetail Exceptions"
 <Serializable()> _
 Public Class CallEntryDetailException
-    Inherits Fennoren.DShopaidException
+    Inherits Fennoren.DShopaid.DShopaidException
 
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)

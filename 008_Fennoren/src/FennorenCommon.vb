@@ -29,7 +29,7 @@ Public MustInherit Class GenericWrapper
     Protected Condition As String
     Protected ParamCharacter As String
     Protected UpdateMode As Integer
-    Protected IsAffected As Boolean
+    Protected Property IsAffected As Boolean
     Protected DirtyFields As NameValueCollection
     Protected AssignmentParams As Hashtable
     Protected ExpressionParams As Hashtable
@@ -40,7 +40,7 @@ Public MustInherit Class GenericWrapper
 #Region " Constructor Functions "
 
     'Constructor Functions
-    Protected Sub New(ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
+    Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 
         Try
             'Connection as DBNULL not allowed
@@ -86,8 +86,8 @@ Public MustInherit Class GenericWrapper
         End Try
     End Sub
 
-    Protected Sub New(ByVal Condition As String, ByVal Connection As DbConnection, _
-    ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean, ByVal LockType As DBRowLockType)
+    Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, _
+    Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False, Optional ByVal LockType As DBRowLockType = DBRowLockType.UpdateLock)
 
         Try
             'Connection as DBNULL not allowed
@@ -174,7 +174,7 @@ Public MustInherit Class GenericWrapper
                             'And will provide ForeignKey Check issue if a lock upon deletion is done 
                             'So we will keep quite with the XLock and provide a space for it
                             'Lock Row for Updation and Deletion
-                            Case DBRowLockType.XLock
+                            Case DBRowLockType.XLock, DBRowLockType.UpdateLock
                                 Query = "SELECT * FROM " & Table & " WHERE " & Condition & " FOR UPDATE"
                             Case DBRowLockType.NoLock
                                 'Lock no row
@@ -273,6 +273,13 @@ Public MustInherit Class GenericWrapper
         End Try
     End Function
 
+    'Key of a field in AssignmentParams/ExpressionParams: "p_<Field>" or, in the newer row classes, "@param_<Field>"
+    Private Function ParamKey(ByVal FieldName As String) As String
+        Dim Name As String = Replace(FieldName, " ", "")
+        If AssignmentParams.ContainsKey("@param_" & Name) OrElse ExpressionParams.ContainsKey("@param_" & Name) Then Return "@param_" & Name
+        Return "p_" & Name
+    End Function
+
 #End Region
 
 #Region " Public Functions "
@@ -300,8 +307,8 @@ Public MustInherit Class GenericWrapper
                     For Each FieldName In FieldNames
                         ParameterNumber += 1 'Increment the Parameter count
                         'Build the name for the parameter
-                        ParameterNames = "p_" & Replace(FieldName, " ", "")
-                        ParamBuffer = ParamCharacter & ParameterNames
+                        ParameterNames = ParamKey(FieldName)
+                        ParamBuffer = ParamCharacter & "p_" & Replace(FieldName, " ", "")
                         'If this is the last value to enumerated, do not add a comma in the query
                         If ParameterNumber = DirtyFields.Count Then
                             QueryBuilder.Append(DirtyFields(FieldName) & ") VALUES (")
@@ -370,12 +377,12 @@ Public MustInherit Class GenericWrapper
                         'If this is the last value to enumerated, do not add a comma in the query
                         If ParameterNumber = DirtyFields.Count Then
                             'Check if Fields are assigned or given by expressions...
-                            If AssignmentParams.ContainsKey("p_" & Replace(FieldName, " ", "")) = True Then
+                            If AssignmentParams.ContainsKey(ParamKey(FieldName)) = True Then
                                 QueryBuilder.Append(DirtyFields(FieldName) & " = " & ParameterName)
                             Else
                                 'if expressed, then retrieve the data for the field first
                                 'Retrieve the parameter data from hash-table
-                                ExprValue = Split(CStr(ExpressionParams("p_" & Replace(FieldName, " ", ""))), "|")
+                                ExprValue = Split(CStr(ExpressionParams(ParamKey(FieldName))), "|")
                                 Select Case ConnectionType
                                     Case DBConnectionType.MSSQL
                                         QueryBuilder.Append(DirtyFields(FieldName) & " = ISNULL(" & DirtyFields(FieldName) & ", 0) " & ExprValue(0) & ParameterName & "")
@@ -386,11 +393,11 @@ Public MustInherit Class GenericWrapper
                             'Else if not last, end the parameter with a comma.
                         Else
                             'Check if the specified value is assigend by a simple assignment or an expression
-                            If AssignmentParams.ContainsKey("p_" & Replace(FieldName, " ", "")) = True Then
+                            If AssignmentParams.ContainsKey(ParamKey(FieldName)) = True Then
                                 QueryBuilder.Append(DirtyFields(FieldName) & " = " & ParameterName & ", ")
                             Else
                                 'Retrieve the parameter data from Expressed Params
-                                ExprValue = Split(CStr(ExpressionParams("p_" & Replace(FieldName, " ", ""))), "|")
+                                ExprValue = Split(CStr(ExpressionParams(ParamKey(FieldName))), "|")
                                 Select Case ConnectionType
                                     Case DBConnectionType.MSSQL
                                         'Retrieve the parameter data from hash-table
@@ -403,10 +410,10 @@ Public MustInherit Class GenericWrapper
                         'Assign the Theoritical Value to the Parameter
                         Param = ActionCommand.CreateParameter
                         Param.ParameterName = ParameterName
-                        If AssignmentParams.ContainsKey("p_" & Replace(FieldName, " ", "")) = True Then
-                            Param.Value = AssignmentParams("p_" & Replace(FieldName, " ", ""))
+                        If AssignmentParams.ContainsKey(ParamKey(FieldName)) = True Then
+                            Param.Value = AssignmentParams(ParamKey(FieldName))
                         Else
-                            ExprValue = Split(CStr(ExpressionParams("p_" & Replace(FieldName, " ", ""))), "|")
+                            ExprValue = Split(CStr(ExpressionParams(ParamKey(FieldName))), "|")
                             Param.Value = ExprValue(1)
                         End If
                         ActionCommand.Parameters.Add(Param)

@@ -4,6 +4,49 @@
 Public Enum ErrorMsgFormat
     WebPageFormat = 1
     WindowFormat = 2
+    'Same values as the web helper's own enum (HTML = 1, ConsoleApp = 2)
+    Html = WebPageFormat
+    ConsoleApp = WindowFormat
+    BothHeaderAndMessage = 3
+    BRIEF = 4
+    Common = 5
+    CompleteInfo = 6
+    CompleteMessage = 7
+    DatabaseUpdationFormat = 8
+    DBError = 9
+    DDOnly = 10
+    Description = 11
+    Detailed = 12
+    DetailedMsgWithSource = 13
+    Details = 14
+    ErrorMessage = 15
+    ErrorMsgOnly = 16
+    ExceptionAndMessage = 17
+    ExceptionMessage = 18
+    ExtendedMessage = 19
+    Full = 20
+    GeneralErrorMsg = 21
+    JavaScript = 22
+    Length250 = 23
+    Message = 24
+    MessageOnly = 25
+    MoreDetail = 26
+    Multiline = 27
+    NewLine = 28
+    Normal = 29
+    Script = 30
+    Server = 31
+    Shopaid = 32
+    [Short] = 33
+    SingleLine = 34
+    Styled = 35
+    SysMsg = 36
+    Text = 37
+    TextOnly = 38
+    UserFormat = 39
+    WithSourceLineNumber = 40
+    Xml = 41
+    XtraMessageBox = 42
 End Enum
 
 Public Enum SortOrder
@@ -41,10 +84,44 @@ Public Enum DBConnectionType
     ODBC = 3
     OLEDB = 4
     ORACLE = 5
+    'Other names the row classes use for the SQL Server connection
+    SqlConnectionType = MSSQL
+    [Shared] = MSSQL
+    SQLServerConnection = MSSQL
+    Sql = MSSQL
+    ActiveX = MSSQL
+    SqlServer = MSSQL
+    SQLNewClient = MSSQL
+    Sql_Client = MSSQL
+    SqlConnection = MSSQL
+    SqlClient = MSSQL
+    SqlClientConnection = MSSQL
+    Transaction = MSSQL
+    ODBCConnection = MSSQL
+    ClientConnection = MSSQL
+    XpoSql = MSSQL
+    SqlServer9 = MSSQL
+    MS_SQLServer = MSSQL
+    SqlClientType = MSSQL
+    FennorenSQLClient = MSSQL
+    MSSQLConnection = MSSQL
+    SqlDBConncetion = MSSQL
+    SqlDatabaseConnection = MSSQL
+    MSSQLServer = MSSQL
+    MS_SQL_SERVER_DB_CONNECTION = MSSQL
+    MicrosoftSQL = MSSQL
+    SQL2000 = MSSQL
+    Ado = MSSQL
+    MSSQL2000 = MSSQL
 End Enum
 
 Public Enum DBRowLockType
     UpdateLock = 1
     NoLock = 2
     XLock = 3
+    'Other names for the plain read without lock
+    [Shared] = NoLock
+    None = NoLock
+    ReadCommitted = NoLock
+    RowLock = NoLock
 End Enum

@@ -25,7 +25,7 @@ Public MustInherit Class GenericCPaymentAdjustment
             ' IsAffected is true.
             If Not Me.IsAffected Then
                 Return m_Receipt_Adjustment_No
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -46,7 +46,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 ' AssignmentParams is keyed by parameter name, so only the latest value is
                 ' kept. After 5 and then 7, "@param_Receipt_Adjustment_No" holds 7.
                 Me.AssignmentParams("@param_Receipt_Adjustment_No") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -56,7 +56,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_ReceiptSno
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -67,7 +67,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_ReceiptSno = Value
                 Me.DirtyFields("ReceiptSno") = "ReceiptSno"
                 Me.AssignmentParams("@param_ReceiptSno") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -81,7 +81,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_SeriesTransId
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Byte)
@@ -92,7 +92,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_SeriesTransId = Value
                 Me.DirtyFields("SeriesTransId") = "SeriesTransId"
                 Me.AssignmentParams("@param_SeriesTransId") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -106,7 +106,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_SeriesName
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As String)
@@ -117,7 +117,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_SeriesName = Value
                 Me.DirtyFields("SeriesName") = "SeriesName"
                 Me.AssignmentParams("@param_SeriesName") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -131,7 +131,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_TransNo
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As String)
@@ -142,7 +142,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_TransNo = Value
                 Me.DirtyFields("TransNo") = "TransNo"
                 Me.AssignmentParams("@param_TransNo") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -156,7 +156,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_ReceiptDate
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Date)
@@ -167,7 +167,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_ReceiptDate = Value
                 Me.DirtyFields("ReceiptDate") = "ReceiptDate"
                 Me.AssignmentParams("@param_ReceiptDate") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -177,7 +177,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_AdjustmentTime
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Date)
@@ -188,7 +188,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_AdjustmentTime = Value
                 Me.DirtyFields("AdjustmentTime") = "AdjustmentTime"
                 Me.AssignmentParams("@param_AdjustmentTime") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -198,7 +198,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_RefNo
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -209,7 +209,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_RefNo = Value
                 Me.DirtyFields("RefNo") = "RefNo"
                 Me.AssignmentParams("@param_RefNo") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -222,7 +222,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_RefTransId
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Byte)
@@ -233,7 +233,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_RefTransId = Value
                 Me.DirtyFields("RefTransId") = "RefTransId"
                 Me.AssignmentParams("@param_RefTransId") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -243,7 +243,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_RefSeriesName
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As String)
@@ -254,7 +254,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_RefSeriesName = Value
                 Me.DirtyFields("RefSeriesName") = "RefSeriesName"
                 Me.AssignmentParams("@param_RefSeriesName") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -264,7 +264,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_Bill_Receipt_No
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As String)
@@ -275,7 +275,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_Bill_Receipt_No = Value
                 Me.DirtyFields("Bill_Receipt_No") = "Bill_Receipt_No"
                 Me.AssignmentParams("@param_Bill_Receipt_No") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -285,7 +285,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_Bill_Receipt_Date
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Date)
@@ -296,7 +296,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_Bill_Receipt_Date = Value
                 Me.DirtyFields("Bill_Receipt_Date") = "Bill_Receipt_Date"
                 Me.AssignmentParams("@param_Bill_Receipt_Date") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -310,7 +310,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_Bill_Actual_Amount
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Double)
@@ -321,7 +321,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_Bill_Actual_Amount = Value
                 Me.DirtyFields("Bill_Actual_Amount") = "Bill_Actual_Amount"
                 Me.AssignmentParams("@param_Bill_Actual_Amount") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -331,7 +331,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_AdjustedAmount
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Double)
@@ -342,7 +342,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_AdjustedAmount = Value
                 Me.DirtyFields("AdjustedAmount") = "AdjustedAmount"
                 Me.AssignmentParams("@param_AdjustedAmount") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -356,7 +356,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_DiscountPercent
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Double)
@@ -367,7 +367,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_DiscountPercent = Value
                 Me.DirtyFields("DiscountPercent") = "DiscountPercent"
                 Me.AssignmentParams("@param_DiscountPercent") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -377,7 +377,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_DiscountAmount
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Double)
@@ -388,7 +388,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_DiscountAmount = Value
                 Me.DirtyFields("DiscountAmount") = "DiscountAmount"
                 Me.AssignmentParams("@param_DiscountAmount") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -398,7 +398,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_Excess_Shortage_Amount
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Double)
@@ -409,7 +409,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_Excess_Shortage_Amount = Value
                 Me.DirtyFields("Excess_Shortage_Amount") = "Excess_Shortage_Amount"
                 Me.AssignmentParams("@param_Excess_Shortage_Amount") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -419,7 +419,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_OtherCredits
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Double)
@@ -430,7 +430,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_OtherCredits = Value
                 Me.DirtyFields("OtherCredits") = "OtherCredits"
                 Me.AssignmentParams("@param_OtherCredits") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -440,7 +440,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_BillDate
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Date)
@@ -451,7 +451,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_BillDate = Value
                 Me.DirtyFields("BillDate") = "BillDate"
                 Me.AssignmentParams("@param_BillDate") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -461,7 +461,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_CustomerCode
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -472,7 +472,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_CustomerCode = Value
                 Me.DirtyFields("CustomerCode") = "CustomerCode"
                 Me.AssignmentParams("@param_CustomerCode") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -482,7 +482,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_AreaCode
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -493,7 +493,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_AreaCode = Value
                 Me.DirtyFields("AreaCode") = "AreaCode"
                 Me.AssignmentParams("@param_AreaCode") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -503,7 +503,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_SalesManCode
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -514,7 +514,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_SalesManCode = Value
                 Me.DirtyFields("SalesManCode") = "SalesManCode"
                 Me.AssignmentParams("@param_SalesManCode") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -524,7 +524,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_CollectionSalesManCode
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -535,7 +535,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_CollectionSalesManCode = Value
                 Me.DirtyFields("CollectionSalesManCode") = "CollectionSalesManCode"
                 Me.AssignmentParams("@param_CollectionSalesManCode") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -548,7 +548,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_TransportBill
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Byte)
@@ -559,7 +559,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_TransportBill = Value
                 Me.DirtyFields("TransportBill") = "TransportBill"
                 Me.AssignmentParams("@param_TransportBill") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -569,7 +569,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_DivisionCode
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As String)
@@ -580,7 +580,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_DivisionCode = Value
                 Me.DirtyFields("DivisionCode") = "DivisionCode"
                 Me.AssignmentParams("@param_DivisionCode") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property
@@ -590,7 +590,7 @@ Public MustInherit Class GenericCPaymentAdjustment
         Get
             If Not Me.IsAffected Then
                 Return m_BilledCustomerCode
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -601,7 +601,7 @@ Public MustInherit Class GenericCPaymentAdjustment
                 m_BilledCustomerCode = Value
                 Me.DirtyFields("BilledCustomerCode") = "BilledCustomerCode"
                 Me.AssignmentParams("@param_BilledCustomerCode") = Value
-            Else : Throw New Fennoren.ShopaidExceptions.NoCurrentCPaymentAdjustmentException
+            Else : Throw New Fennoren.DShopaid.NoCurrentCPaymentAdjustmentException
             End If
         End Set
     End Property

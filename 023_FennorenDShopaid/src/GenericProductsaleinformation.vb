@@ -182,7 +182,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_SeriesTransID
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -210,7 +210,7 @@ Public MustInherit Class GenericProductsaleinformation
                 ' either path lands under the same key, and the later assignment wins.
                 Me.AssignmentParams("@param_SeriesTransID") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -220,7 +220,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Terminalnumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -233,7 +233,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Terminalnumber") = "Terminalnumber"
                 Me.AssignmentParams("@param_Terminalnumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -243,7 +243,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Productcode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -256,7 +256,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Productcode") = "Productcode"
                 Me.AssignmentParams("@param_Productcode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -266,7 +266,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Producttype
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -279,7 +279,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Producttype") = "Producttype"
                 Me.AssignmentParams("@param_Producttype") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -289,7 +289,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Schedulecode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -302,7 +302,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Schedulecode") = "Schedulecode"
                 Me.AssignmentParams("@param_Schedulecode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -316,7 +316,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Productalternatecodes
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -329,7 +329,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Productalternatecodes") = "Productalternatecodes"
                 Me.AssignmentParams("@param_Productalternatecodes") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -343,7 +343,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BillNumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -356,7 +356,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BillNumber") = "BillNumber"
                 Me.AssignmentParams("@param_BillNumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -366,7 +366,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BNumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -379,7 +379,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BNumber") = "BNumber"
                 Me.AssignmentParams("@param_BNumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -389,7 +389,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_SeriesName
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -402,7 +402,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("SeriesName") = "SeriesName"
                 Me.AssignmentParams("@param_SeriesName") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -416,7 +416,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ID
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -429,7 +429,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ID") = "ID"
                 Me.AssignmentParams("@param_ID") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -443,7 +443,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Transactiondate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -456,7 +456,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Transactiondate") = "Transactiondate"
                 Me.AssignmentParams("@param_Transactiondate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -470,7 +470,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Quantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -483,7 +483,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Quantity") = "Quantity"
                 Me.AssignmentParams("@param_Quantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -493,7 +493,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Batchcode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -506,7 +506,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Batchcode") = "Batchcode"
                 Me.AssignmentParams("@param_Batchcode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -516,7 +516,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Batchdescription
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -529,7 +529,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Batchdescription") = "Batchdescription"
                 Me.AssignmentParams("@param_Batchdescription") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -539,7 +539,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Expirydate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -552,7 +552,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Expirydate") = "Expirydate"
                 Me.AssignmentParams("@param_Expirydate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -562,7 +562,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Schemecode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -575,7 +575,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Schemecode") = "Schemecode"
                 Me.AssignmentParams("@param_Schemecode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -589,7 +589,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Freequantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -602,7 +602,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Freequantity") = "Freequantity"
                 Me.AssignmentParams("@param_Freequantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -612,7 +612,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeProductCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -625,7 +625,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeProductCode") = "FreeProductCode"
                 Me.AssignmentParams("@param_FreeProductCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -635,7 +635,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeBatchCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -648,7 +648,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeBatchCode") = "FreeBatchCode"
                 Me.AssignmentParams("@param_FreeBatchCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -658,7 +658,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Taxid
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -671,7 +671,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Taxid") = "Taxid"
                 Me.AssignmentParams("@param_Taxid") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -685,7 +685,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Discountamount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -698,7 +698,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Discountamount") = "Discountamount"
                 Me.AssignmentParams("@param_Discountamount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -708,7 +708,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Taxamount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -721,7 +721,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Taxamount") = "Taxamount"
                 Me.AssignmentParams("@param_Taxamount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -735,7 +735,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Transactionamount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -748,7 +748,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Transactionamount") = "Transactionamount"
                 Me.AssignmentParams("@param_Transactionamount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -758,7 +758,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Itemcost
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -771,7 +771,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Itemcost") = "Itemcost"
                 Me.AssignmentParams("@param_Itemcost") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -781,7 +781,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Transactionvalidity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -794,7 +794,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Transactionvalidity") = "Transactionvalidity"
                 Me.AssignmentParams("@param_Transactionvalidity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -804,7 +804,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Transactiontime
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -817,7 +817,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Transactiontime") = "Transactiontime"
                 Me.AssignmentParams("@param_Transactiontime") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -827,7 +827,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Adjustmenttype
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -840,7 +840,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Adjustmenttype") = "Adjustmenttype"
                 Me.AssignmentParams("@param_Adjustmenttype") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -850,7 +850,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Remarks
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -863,7 +863,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Remarks") = "Remarks"
                 Me.AssignmentParams("@param_Remarks") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -873,7 +873,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_MRP
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -886,7 +886,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("MRP") = "MRP"
                 Me.AssignmentParams("@param_MRP") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -901,7 +901,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_MRPTotal
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -914,7 +914,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("MRPTotal") = "MRPTotal"
                 Me.AssignmentParams("@param_MRPTotal") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -924,7 +924,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Discounteligible
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -937,7 +937,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Discounteligible") = "Discounteligible"
                 Me.AssignmentParams("@param_Discounteligible") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -947,7 +947,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Rate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -960,7 +960,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Rate") = "Rate"
                 Me.AssignmentParams("@param_Rate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -970,7 +970,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Locationid
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -983,7 +983,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Locationid") = "Locationid"
                 Me.AssignmentParams("@param_Locationid") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -993,7 +993,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Purchaseunit
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1006,7 +1006,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Purchaseunit") = "Purchaseunit"
                 Me.AssignmentParams("@param_Purchaseunit") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1016,7 +1016,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Saleunit
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1029,7 +1029,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Saleunit") = "Saleunit"
                 Me.AssignmentParams("@param_Saleunit") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1039,7 +1039,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Dosageinfo
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1052,7 +1052,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Dosageinfo") = "Dosageinfo"
                 Me.AssignmentParams("@param_Dosageinfo") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1062,7 +1062,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Wastage
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1075,7 +1075,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Wastage") = "Wastage"
                 Me.AssignmentParams("@param_Wastage") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1085,7 +1085,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Repackqty
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1098,7 +1098,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Repackqty") = "Repackqty"
                 Me.AssignmentParams("@param_Repackqty") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1112,7 +1112,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Cashdiscount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1125,7 +1125,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Cashdiscount") = "Cashdiscount"
                 Me.AssignmentParams("@param_Cashdiscount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1135,7 +1135,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Salestaxcode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1148,7 +1148,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Salestaxcode") = "Salestaxcode"
                 Me.AssignmentParams("@param_Salestaxcode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1158,7 +1158,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_PurchaseTaxCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1171,7 +1171,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("PurchaseTaxCode") = "PurchaseTaxCode"
                 Me.AssignmentParams("@param_PurchaseTaxCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1185,7 +1185,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_CST
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1198,7 +1198,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("CST") = "CST"
                 Me.AssignmentParams("@param_CST") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1208,7 +1208,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Username
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1221,7 +1221,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Username") = "Username"
                 Me.AssignmentParams("@param_Username") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1231,7 +1231,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Surchargebeforetax
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1244,7 +1244,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Surchargebeforetax") = "Surchargebeforetax"
                 Me.AssignmentParams("@param_Surchargebeforetax") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1254,7 +1254,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Surchargeaftertax
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1267,7 +1267,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Surchargeaftertax") = "Surchargeaftertax"
                 Me.AssignmentParams("@param_Surchargeaftertax") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1277,7 +1277,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Rstamt
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1290,7 +1290,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Rstamt") = "Rstamt"
                 Me.AssignmentParams("@param_Rstamt") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1300,7 +1300,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_TaxonMRP
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1313,7 +1313,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("TaxonMRP") = "TaxonMRP"
                 Me.AssignmentParams("@param_TaxonMRP") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1323,7 +1323,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Tngstamount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1336,7 +1336,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Tngstamount") = "Tngstamount"
                 Me.AssignmentParams("@param_Tngstamount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1346,7 +1346,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_SconST
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1359,7 +1359,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("SconST") = "SconST"
                 Me.AssignmentParams("@param_SconST") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1369,7 +1369,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_PriceLevel
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1382,7 +1382,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("PriceLevel") = "PriceLevel"
                 Me.AssignmentParams("@param_PriceLevel") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1392,7 +1392,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Billpromotioncode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1405,7 +1405,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Billpromotioncode") = "Billpromotioncode"
                 Me.AssignmentParams("@param_Billpromotioncode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1415,7 +1415,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Otherdiscount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1428,7 +1428,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Otherdiscount") = "Otherdiscount"
                 Me.AssignmentParams("@param_Otherdiscount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1438,7 +1438,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Lastadjustmentdate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1451,7 +1451,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Lastadjustmentdate") = "Lastadjustmentdate"
                 Me.AssignmentParams("@param_Lastadjustmentdate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1465,7 +1465,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_IsTaxInclusive
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1478,7 +1478,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("IsTaxInclusive") = "IsTaxInclusive"
                 Me.AssignmentParams("@param_IsTaxInclusive") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1488,7 +1488,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_IsTaxBeforeDiscount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1501,7 +1501,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("IsTaxBeforeDiscount") = "IsTaxBeforeDiscount"
                 Me.AssignmentParams("@param_IsTaxBeforeDiscount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1515,7 +1515,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ConversionFactor
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1528,7 +1528,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ConversionFactor") = "ConversionFactor"
                 Me.AssignmentParams("@param_ConversionFactor") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1542,7 +1542,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_StockNotAffected
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1555,7 +1555,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("StockNotAffected") = "StockNotAffected"
                 Me.AssignmentParams("@param_StockNotAffected") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1565,7 +1565,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_AdjustmentMode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1578,7 +1578,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("AdjustmentMode") = "AdjustmentMode"
                 Me.AssignmentParams("@param_AdjustmentMode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1588,7 +1588,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReferenceNumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1601,7 +1601,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReferenceNumber") = "ReferenceNumber"
                 Me.AssignmentParams("@param_ReferenceNumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1611,7 +1611,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReferenceDate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1624,7 +1624,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReferenceDate") = "ReferenceDate"
                 Me.AssignmentParams("@param_ReferenceDate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1634,7 +1634,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_IsStatisticsUpdated
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1647,7 +1647,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("IsStatisticsUpdated") = "IsStatisticsUpdated"
                 Me.AssignmentParams("@param_IsStatisticsUpdated") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1661,7 +1661,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BulkRate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1674,7 +1674,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BulkRate") = "BulkRate"
                 Me.AssignmentParams("@param_BulkRate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1684,7 +1684,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BulkQuantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1697,7 +1697,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BulkQuantity") = "BulkQuantity"
                 Me.AssignmentParams("@param_BulkQuantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1707,7 +1707,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_PurchasePrice
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1720,7 +1720,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("PurchasePrice") = "PurchasePrice"
                 Me.AssignmentParams("@param_PurchasePrice") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1730,7 +1730,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_RetailerPrice
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1743,7 +1743,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("RetailerPrice") = "RetailerPrice"
                 Me.AssignmentParams("@param_RetailerPrice") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1753,7 +1753,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_UnitRate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1766,7 +1766,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("UnitRate") = "UnitRate"
                 Me.AssignmentParams("@param_UnitRate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1776,7 +1776,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ManufacturingDate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1789,7 +1789,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ManufacturingDate") = "ManufacturingDate"
                 Me.AssignmentParams("@param_ManufacturingDate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1799,7 +1799,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeProductGroupID
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1812,7 +1812,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeProductGroupID") = "FreeProductGroupID"
                 Me.AssignmentParams("@param_FreeProductGroupID") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1822,7 +1822,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeTag
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1835,7 +1835,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeTag") = "FreeTag"
                 Me.AssignmentParams("@param_FreeTag") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1845,7 +1845,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeVatAmount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1858,7 +1858,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeVatAmount") = "FreeVatAmount"
                 Me.AssignmentParams("@param_FreeVatAmount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1868,7 +1868,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_SalePrice
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1881,7 +1881,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("SalePrice") = "SalePrice"
                 Me.AssignmentParams("@param_SalePrice") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1891,7 +1891,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_DiscountPercentage
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1904,7 +1904,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("DiscountPercentage") = "DiscountPercentage"
                 Me.AssignmentParams("@param_DiscountPercentage") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1914,7 +1914,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_MarginPercentage
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1927,7 +1927,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("MarginPercentage") = "MarginPercentage"
                 Me.AssignmentParams("@param_MarginPercentage") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1937,7 +1937,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ExciseDuty
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1950,7 +1950,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ExciseDuty") = "ExciseDuty"
                 Me.AssignmentParams("@param_ExciseDuty") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1960,7 +1960,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ManufacturerCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1973,7 +1973,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ManufacturerCode") = "ManufacturerCode"
                 Me.AssignmentParams("@param_ManufacturerCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -1983,7 +1983,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_DivisionCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -1996,7 +1996,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("DivisionCode") = "DivisionCode"
                 Me.AssignmentParams("@param_DivisionCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2006,7 +2006,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_LooseQuantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2019,7 +2019,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("LooseQuantity") = "LooseQuantity"
                 Me.AssignmentParams("@param_LooseQuantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2029,7 +2029,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_DiscountStock
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2042,7 +2042,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("DiscountStock") = "DiscountStock"
                 Me.AssignmentParams("@param_DiscountStock") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2057,7 +2057,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_AdjustmentId
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2070,7 +2070,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("AdjustmentId") = "AdjustmentId"
                 Me.AssignmentParams("@param_AdjustmentId") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2084,7 +2084,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReworkedSalePrice
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2097,7 +2097,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReworkedSalePrice") = "ReworkedSalePrice"
                 Me.AssignmentParams("@param_ReworkedSalePrice") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2107,7 +2107,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_IsDiscountAmount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2120,7 +2120,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("IsDiscountAmount") = "IsDiscountAmount"
                 Me.AssignmentParams("@param_IsDiscountAmount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2130,7 +2130,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_PickListNumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2143,7 +2143,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("PickListNumber") = "PickListNumber"
                 Me.AssignmentParams("@param_PickListNumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2153,7 +2153,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_RackCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2166,7 +2166,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("RackCode") = "RackCode"
                 Me.AssignmentParams("@param_RackCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2176,7 +2176,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_PickListDate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2189,7 +2189,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("PickListDate") = "PickListDate"
                 Me.AssignmentParams("@param_PickListDate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2199,7 +2199,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeStockCheck
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2212,7 +2212,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeStockCheck") = "FreeStockCheck"
                 Me.AssignmentParams("@param_FreeStockCheck") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2222,7 +2222,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_DiscountStockCheck
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2235,7 +2235,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("DiscountStockCheck") = "DiscountStockCheck"
                 Me.AssignmentParams("@param_DiscountStockCheck") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2245,7 +2245,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_CostOfSales
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2258,7 +2258,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("CostOfSales") = "CostOfSales"
                 Me.AssignmentParams("@param_CostOfSales") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2268,7 +2268,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_CSTCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2281,7 +2281,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("CSTCode") = "CSTCode"
                 Me.AssignmentParams("@param_CSTCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2291,7 +2291,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_GroupPLNumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2304,7 +2304,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("GroupPLNumber") = "GroupPLNumber"
                 Me.AssignmentParams("@param_GroupPLNumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2314,7 +2314,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_TempID
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2327,7 +2327,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("TempID") = "TempID"
                 Me.AssignmentParams("@param_TempID") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2341,7 +2341,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_IsBatchLocked
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2354,7 +2354,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("IsBatchLocked") = "IsBatchLocked"
                 Me.AssignmentParams("@param_IsBatchLocked") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2364,7 +2364,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BatchLockReleasedDate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2377,7 +2377,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BatchLockReleasedDate") = "BatchLockReleasedDate"
                 Me.AssignmentParams("@param_BatchLockReleasedDate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2387,7 +2387,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BatchLockReleasedUser
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2400,7 +2400,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BatchLockReleasedUser") = "BatchLockReleasedUser"
                 Me.AssignmentParams("@param_BatchLockReleasedUser") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2414,7 +2414,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeGroupID4Printing
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2427,7 +2427,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeGroupID4Printing") = "FreeGroupID4Printing"
                 Me.AssignmentParams("@param_FreeGroupID4Printing") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2437,7 +2437,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_FreeRow
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2450,7 +2450,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("FreeRow") = "FreeRow"
                 Me.AssignmentParams("@param_FreeRow") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2465,7 +2465,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReturnQuantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2478,7 +2478,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReturnQuantity") = "ReturnQuantity"
                 Me.AssignmentParams("@param_ReturnQuantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2488,7 +2488,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReturnFreeQuantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2501,7 +2501,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReturnFreeQuantity") = "ReturnFreeQuantity"
                 Me.AssignmentParams("@param_ReturnFreeQuantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2511,7 +2511,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_RefBillNumber
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2524,7 +2524,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("RefBillNumber") = "RefBillNumber"
                 Me.AssignmentParams("@param_RefBillNumber") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2534,7 +2534,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_RefBillDate
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2547,7 +2547,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("RefBillDate") = "RefBillDate"
                 Me.AssignmentParams("@param_RefBillDate") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2557,7 +2557,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_SalesManCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2570,7 +2570,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("SalesManCode") = "SalesManCode"
                 Me.AssignmentParams("@param_SalesManCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2580,7 +2580,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Customertype
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2593,7 +2593,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Customertype") = "Customertype"
                 Me.AssignmentParams("@param_Customertype") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2603,7 +2603,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReworkedMRP
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2616,7 +2616,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReworkedMRP") = "ReworkedMRP"
                 Me.AssignmentParams("@param_ReworkedMRP") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2626,7 +2626,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_OrderQty
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2639,7 +2639,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("OrderQty") = "OrderQty"
                 Me.AssignmentParams("@param_OrderQty") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2649,7 +2649,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_CESSAmount
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2662,7 +2662,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("CESSAmount") = "CESSAmount"
                 Me.AssignmentParams("@param_CESSAmount") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2672,7 +2672,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ReasonId
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2685,7 +2685,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ReasonId") = "ReasonId"
                 Me.AssignmentParams("@param_ReasonId") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2695,7 +2695,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Lockbatch
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2708,7 +2708,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Lockbatch") = "Lockbatch"
                 Me.AssignmentParams("@param_Lockbatch") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2718,7 +2718,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_DontConsiderInOrder
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2731,7 +2731,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("DontConsiderInOrder") = "DontConsiderInOrder"
                 Me.AssignmentParams("@param_DontConsiderInOrder") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2741,7 +2741,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Classification
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2754,7 +2754,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Classification") = "Classification"
                 Me.AssignmentParams("@param_Classification") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2764,7 +2764,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_IsBilledItem
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2777,7 +2777,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("IsBilledItem") = "IsBilledItem"
                 Me.AssignmentParams("@param_IsBilledItem") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2787,7 +2787,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BundledTo
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2800,7 +2800,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BundledTo") = "BundledTo"
                 Me.AssignmentParams("@param_BundledTo") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2810,7 +2810,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_LinkedBillItem
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2823,7 +2823,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("LinkedBillItem") = "LinkedBillItem"
                 Me.AssignmentParams("@param_LinkedBillItem") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2833,7 +2833,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_StylistCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2846,7 +2846,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("StylistCode") = "StylistCode"
                 Me.AssignmentParams("@param_StylistCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2856,7 +2856,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_DeliveryQuantity
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2869,7 +2869,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("DeliveryQuantity") = "DeliveryQuantity"
                 Me.AssignmentParams("@param_DeliveryQuantity") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2879,7 +2879,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_BatchExciseDuty
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2892,7 +2892,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("BatchExciseDuty") = "BatchExciseDuty"
                 Me.AssignmentParams("@param_BatchExciseDuty") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2902,7 +2902,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ModifierID
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2915,7 +2915,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ModifierID") = "ModifierID"
                 Me.AssignmentParams("@param_ModifierID") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2925,7 +2925,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ActionCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2938,7 +2938,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ActionCode") = "ActionCode"
                 Me.AssignmentParams("@param_ActionCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2948,7 +2948,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ModifierName
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2961,7 +2961,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ModifierName") = "ModifierName"
                 Me.AssignmentParams("@param_ModifierName") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2975,7 +2975,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_CenVat
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -2988,7 +2988,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("CenVat") = "CenVat"
                 Me.AssignmentParams("@param_CenVat") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -2998,7 +2998,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_EduCess
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3011,7 +3011,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("EduCess") = "EduCess"
                 Me.AssignmentParams("@param_EduCess") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3021,7 +3021,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_SheduCess
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3034,7 +3034,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("SheduCess") = "SheduCess"
                 Me.AssignmentParams("@param_SheduCess") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3044,7 +3044,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_ExciseDutyCode
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3057,7 +3057,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("ExciseDutyCode") = "ExciseDutyCode"
                 Me.AssignmentParams("@param_ExciseDutyCode") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3067,7 +3067,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Abatement
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3080,7 +3080,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Abatement") = "Abatement"
                 Me.AssignmentParams("@param_Abatement") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3094,7 +3094,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Multi_SalesRep
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3107,7 +3107,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Multi_SalesRep") = "Multi_SalesRep"
                 Me.AssignmentParams("@param_Multi_SalesRep") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3121,7 +3121,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Length
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3134,7 +3134,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Length") = "Length"
                 Me.AssignmentParams("@param_Length") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3144,7 +3144,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_Breadth
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3157,7 +3157,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("Breadth") = "Breadth"
                 Me.AssignmentParams("@param_Breadth") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property
@@ -3167,7 +3167,7 @@ Public MustInherit Class GenericProductsaleinformation
             If Me.IsAffected = False Then
                 Return m_NoOfPieces
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Get
 
@@ -3180,7 +3180,7 @@ Public MustInherit Class GenericProductsaleinformation
                 Me.DirtyFields("NoOfPieces") = "NoOfPieces"
                 Me.AssignmentParams("@param_NoOfPieces") = Value
             Else
-                Throw New Fennoren.NoCurrentProductSaleInformationException
+                Throw New Fennoren.DShopaid.NoCurrentProductSaleInformationException
             End If
         End Set
     End Property

@@ -93,7 +93,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             Else
                 ' The setter throws the same exception type, so callers can catch one type for
                 ' both directions.
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -122,7 +122,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 ' an assigned value and an expression for one field share a single name.
                 Me.AssignmentParams.Item("@param_Ponumber") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -136,7 +136,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Podate
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -150,7 +150,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Podate") = "Podate"
                 Me.AssignmentParams.Item("@param_Podate") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -160,7 +160,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Grnnumber
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -174,7 +174,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Grnnumber") = "Grnnumber"
                 Me.AssignmentParams.Item("@param_Grnnumber") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -188,7 +188,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Grndate
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -202,7 +202,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Grndate") = "Grndate"
                 Me.AssignmentParams.Item("@param_Grndate") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -216,7 +216,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Suppliercode
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -230,7 +230,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Suppliercode") = "Suppliercode"
                 Me.AssignmentParams.Item("@param_Suppliercode") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -244,7 +244,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Discountpercentage
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -258,7 +258,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Discountpercentage") = "Discountpercentage"
                 Me.AssignmentParams.Item("@param_Discountpercentage") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -272,7 +272,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Discountamount
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -286,7 +286,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Discountamount") = "Discountamount"
                 Me.AssignmentParams.Item("@param_Discountamount") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -296,7 +296,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_ProductDiscount
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -310,7 +310,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("ProductDiscount") = "ProductDiscount"
                 Me.AssignmentParams.Item("@param_ProductDiscount") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -323,7 +323,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Invoicenumber
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -337,7 +337,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Invoicenumber") = "Invoicenumber"
                 Me.AssignmentParams.Item("@param_Invoicenumber") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -347,7 +347,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Invoiceamount
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -361,7 +361,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Invoiceamount") = "Invoiceamount"
                 Me.AssignmentParams.Item("@param_Invoiceamount") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -371,7 +371,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Invoicedate
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -385,7 +385,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Invoicedate") = "Invoicedate"
                 Me.AssignmentParams.Item("@param_Invoicedate") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -399,7 +399,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Duedate
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -413,7 +413,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Duedate") = "Duedate"
                 Me.AssignmentParams.Item("@param_Duedate") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -427,7 +427,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Grossamount
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -441,7 +441,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Grossamount") = "Grossamount"
                 Me.AssignmentParams.Item("@param_Grossamount") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -451,7 +451,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Netamount
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -465,7 +465,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Netamount") = "Netamount"
                 Me.AssignmentParams.Item("@param_Netamount") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -479,7 +479,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Nettax
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -493,7 +493,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Nettax") = "Nettax"
                 Me.AssignmentParams.Item("@param_Nettax") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -507,7 +507,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Otherdebits
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -521,7 +521,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Otherdebits") = "Otherdebits"
                 Me.AssignmentParams.Item("@param_Otherdebits") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -531,7 +531,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Othercredits
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -545,7 +545,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Othercredits") = "Othercredits"
                 Me.AssignmentParams.Item("@param_Othercredits") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -558,7 +558,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Invoicestatus
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -572,7 +572,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Invoicestatus") = "Invoicestatus"
                 Me.AssignmentParams.Item("@param_Invoicestatus") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -586,7 +586,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Cancelleddate
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -600,7 +600,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Cancelleddate") = "Cancelleddate"
                 Me.AssignmentParams.Item("@param_Cancelleddate") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -610,7 +610,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Remarks
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -624,7 +624,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Remarks") = "Remarks"
                 Me.AssignmentParams.Item("@param_Remarks") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -638,7 +638,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Transactiontime
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -652,7 +652,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Transactiontime") = "Transactiontime"
                 Me.AssignmentParams.Item("@param_Transactiontime") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -662,7 +662,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_UserName
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -676,7 +676,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("UserName") = "UserName"
                 Me.AssignmentParams.Item("@param_UserName") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -686,7 +686,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Usercancelled
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -700,7 +700,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Usercancelled") = "Usercancelled"
                 Me.AssignmentParams.Item("@param_Usercancelled") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -710,7 +710,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Cancelledtime
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Date)
@@ -724,7 +724,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Cancelledtime") = "Cancelledtime"
                 Me.AssignmentParams.Item("@param_Cancelledtime") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -734,7 +734,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_InvoiceSeries
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -748,7 +748,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("InvoiceSeries") = "InvoiceSeries"
                 Me.AssignmentParams.Item("@param_InvoiceSeries") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -762,7 +762,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Totalitems
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -776,7 +776,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Totalitems") = "Totalitems"
                 Me.AssignmentParams.Item("@param_Totalitems") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -790,7 +790,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Totalquantity
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -804,7 +804,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Totalquantity") = "Totalquantity"
                 Me.AssignmentParams.Item("@param_Totalquantity") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -818,7 +818,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Locationid
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -832,7 +832,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Locationid") = "Locationid"
                 Me.AssignmentParams.Item("@param_Locationid") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -842,7 +842,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Rod
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -856,7 +856,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Rod") = "Rod"
                 Me.AssignmentParams.Item("@param_Rod") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -866,7 +866,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_Mode
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -880,7 +880,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("Mode") = "Mode"
                 Me.AssignmentParams.Item("@param_Mode") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -894,7 +894,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_ModifyNumber
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -908,7 +908,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("ModifyNumber") = "ModifyNumber"
                 Me.AssignmentParams.Item("@param_ModifyNumber") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -922,7 +922,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_ReturnType
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Byte)
@@ -936,7 +936,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("ReturnType") = "ReturnType"
                 Me.AssignmentParams.Item("@param_ReturnType") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -949,7 +949,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_SeriesTransID
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Byte)
@@ -963,7 +963,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("SeriesTransID") = "SeriesTransID"
                 Me.AssignmentParams.Item("@param_SeriesTransID") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -976,7 +976,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_PaymentMode
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Boolean)
@@ -990,7 +990,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("PaymentMode") = "PaymentMode"
                 Me.AssignmentParams.Item("@param_PaymentMode") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1004,7 +1004,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TempSaveTag
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Byte)
@@ -1018,7 +1018,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TempSaveTag") = "TempSaveTag"
                 Me.AssignmentParams.Item("@param_TempSaveTag") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1028,7 +1028,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_DcSaveTag
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Boolean)
@@ -1042,7 +1042,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("DcSaveTag") = "DcSaveTag"
                 Me.AssignmentParams.Item("@param_DcSaveTag") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1052,7 +1052,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_DivisionCode
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -1066,7 +1066,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("DivisionCode") = "DivisionCode"
                 Me.AssignmentParams.Item("@param_DivisionCode") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1076,7 +1076,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TransItSaveTag
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Boolean)
@@ -1090,7 +1090,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TransItSaveTag") = "TransItSaveTag"
                 Me.AssignmentParams.Item("@param_TransItSaveTag") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1100,7 +1100,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TransNo
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -1114,7 +1114,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TransNo") = "TransNo"
                 Me.AssignmentParams.Item("@param_TransNo") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1128,7 +1128,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TotalFreeQty
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -1142,7 +1142,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TotalFreeQty") = "TotalFreeQty"
                 Me.AssignmentParams.Item("@param_TotalFreeQty") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1152,7 +1152,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_OverAllMargin
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -1166,7 +1166,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("OverAllMargin") = "OverAllMargin"
                 Me.AssignmentParams.Item("@param_OverAllMargin") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1180,7 +1180,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_PoBased
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Boolean)
@@ -1194,7 +1194,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("PoBased") = "PoBased"
                 Me.AssignmentParams.Item("@param_PoBased") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1207,7 +1207,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TransactionValidity
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Boolean)
@@ -1221,7 +1221,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TransactionValidity") = "TransactionValidity"
                 Me.AssignmentParams.Item("@param_TransactionValidity") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1231,7 +1231,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_POTransNo
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -1245,7 +1245,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("POTransNo") = "POTransNo"
                 Me.AssignmentParams.Item("@param_POTransNo") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1255,7 +1255,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_CancelRemark
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As String)
@@ -1269,7 +1269,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("CancelRemark") = "CancelRemark"
                 Me.AssignmentParams.Item("@param_CancelRemark") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1283,7 +1283,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TotMarginPercentage
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -1297,7 +1297,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TotMarginPercentage") = "TotMarginPercentage"
                 Me.AssignmentParams.Item("@param_TotMarginPercentage") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1307,7 +1307,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_TotMarginValue
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -1321,7 +1321,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("TotMarginValue") = "TotMarginValue"
                 Me.AssignmentParams.Item("@param_TotMarginValue") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1334,7 +1334,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_ProductionCentreCode
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Integer)
@@ -1348,7 +1348,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("ProductionCentreCode") = "ProductionCentreCode"
                 Me.AssignmentParams.Item("@param_ProductionCentreCode") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property
@@ -1361,7 +1361,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
             If Not IsAffected Then
                 Return m_OtherAdditionalCost
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Get
         Set(ByVal Value As Double)
@@ -1375,7 +1375,7 @@ Public MustInherit Class GenericTempSaveHeaderForPurchase
                 Me.DirtyFields("OtherAdditionalCost") = "OtherAdditionalCost"
                 Me.AssignmentParams.Item("@param_OtherAdditionalCost") = Value
             Else
-                Throw (New Fennoren.ShopaidExceptions.DShopaidExceptions.NoCurrentTempSaveHeaderForPurchaseException)
+                Throw (New Fennoren.DShopaid.NoCurrentTempSaveHeaderForPurchaseException)
             End If
         End Set
     End Property

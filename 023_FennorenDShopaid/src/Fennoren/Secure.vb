@@ -13,7 +13,7 @@ Public Class Secure
     ''' </summary>
     Overloads Shared Function GetHardDiskNumber() As String
         Try
-            Dim tempCrypt As New wsLicCrypt.Crypt
+            Dim tempCrypt As New Fennoren.Crypt
             Dim tempCrypt1 As New Crypt
             Try
                 If tempCrypt.GetHardDiskNumber = "" Then

@@ -22,11 +22,11 @@ start_mariadb() {
   if mariadb-admin --socket="$sock" ping >/dev/null 2>&1; then return; fi
   local fresh=0
   if [ ! -d "$data/mysql" ]; then
-    mariadb-install-db --user=root --datadir="$data" >"$RUN/mariadb-install.log" 2>&1
+    mariadb-install-db --user=root --datadir="$data" --lower-case-table-names=1 >"$RUN/mariadb-install.log" 2>&1
     fresh=1
   fi
   mariadbd --no-defaults --user=root --datadir="$data" --socket="$sock" --port=3306 \
-    --bind-address=127.0.0.1 --skip-log-bin --skip-name-resolve >"$RUN/mariadb.log" 2>&1 &
+    --bind-address=127.0.0.1 --skip-log-bin --skip-name-resolve --lower-case-table-names=1 >"$RUN/mariadb.log" 2>&1 &
   PIDS+=($!)
   for _ in $(seq 100); do mariadb-admin --socket="$sock" ping >/dev/null 2>&1 && break; sleep 0.2; done
   if [ $fresh = 1 ]; then
@@ -36,6 +36,15 @@ start_mariadb() {
       CREATE USER 'YOUR_USER'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'YOUR_USER'@'%';"
     for f in "$ROOT"/db/*.sql; do if [ -e "$f" ]; then mariadb --socket="$sock" <"$f"; fi; done
   fi
+}
+
+# The SQL Server stand-in (stubs/SqlServer) on 127.0.0.1:1433, handing statements on to MariaDB.
+start_sqlserver() {
+  if (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then return; fi
+  [ -f "$ROOT/stubs/SqlServer/bin/Debug/SqlServer.exe" ] || return 0
+  mono "$ROOT/stubs/SqlServer/bin/Debug/SqlServer.exe" --port 1433 --mariadb 127.0.0.1:3306 >"$RUN/sqlserver.log" 2>&1 &
+  PIDS+=($!)
+  for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
 }
 
 run_tests() {
@@ -52,9 +61,11 @@ case "${1:-}" in
     build
     rm -rf "$RUN/testdb"
     start_mariadb "$RUN/testdb"
+    start_sqlserver
     run_tests ;;
   db)
     start_mariadb "$RUN/db"
-    echo "MariaDB on 127.0.0.1:3306; Ctrl-C stops"; wait ;;
+    start_sqlserver
+    echo "MariaDB on 127.0.0.1:3306, SQL Server stand-in on 127.0.0.1:1433; Ctrl-C stops"; wait ;;
   *) echo "usage: $0 build|test|db" >&2; exit 2 ;;
 esac

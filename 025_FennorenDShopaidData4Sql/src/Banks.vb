@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.Data
 
 <Serializable()> Public Class Bank
-    Inherits Fennoren.DShopaid.Data.GenericBank
+    Inherits Fennoren.DShopaid.GenericBank
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -18,9 +18,9 @@ Imports Fennoren.DShopaid.Data
         ConnectionType = DBConnectionType.SqlServer
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch ex As Fennoren.DShopaid.Data.BankNotFoundException
+        Catch ex As Fennoren.DShopaid.BankNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BankOverflowException
+        Catch ex As Fennoren.DShopaid.BankOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -57,9 +57,9 @@ Imports Fennoren.DShopaid.Data
                 command.Dispose()
                 Throw New BankNotFoundException(Condition)
             End If
-        Catch ex As Fennoren.DShopaid.Data.BankNotFoundException
+        Catch ex As Fennoren.DShopaid.BankNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BankOverflowException
+        Catch ex As Fennoren.DShopaid.BankOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -71,7 +71,7 @@ Imports Fennoren.DShopaid.Data
 End Class
 
 <Serializable()> Public Class BankChallanPrintInfo
-    Inherits Fennoren.DShopaid.Data.GenericBankChallanPrintInfo
+    Inherits Fennoren.DShopaid.GenericBankChallanPrintInfo
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -84,9 +84,9 @@ End Class
         ConnectionType = DBConnectionType.SqlServer
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch ex As Fennoren.DShopaid.Data.BankChallanPrintInfoNotFoundException
+        Catch ex As Fennoren.DShopaid.BankChallanPrintInfoNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BankChallanPrintInfoOverflowException
+        Catch ex As Fennoren.DShopaid.BankChallanPrintInfoOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -123,9 +123,9 @@ End Class
                 command.Dispose()
                 Throw New BankChallanPrintInfoNotFoundException(Condition)
             End If
-        Catch ex As Fennoren.DShopaid.Data.BankChallanPrintInfoNotFoundException
+        Catch ex As Fennoren.DShopaid.BankChallanPrintInfoNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BankChallanPrintInfoOverflowException
+        Catch ex As Fennoren.DShopaid.BankChallanPrintInfoOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex

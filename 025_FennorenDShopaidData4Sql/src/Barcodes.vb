@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.Data
 
 <Serializable()> Public Class Barcode
-    Inherits Fennoren.DShopaid.Data.GenericBarcode
+    Inherits Fennoren.DShopaid.GenericBarcode
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -18,9 +18,9 @@ Imports Fennoren.DShopaid.Data
         ConnectionType = DBConnectionType.SqlServer
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch ex As Fennoren.DShopaid.Data.BarcodeNotFoundException
+        Catch ex As Fennoren.DShopaid.BarcodeNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BarcodeOverflowException
+        Catch ex As Fennoren.DShopaid.BarcodeOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -57,9 +57,9 @@ Imports Fennoren.DShopaid.Data
                 command.Dispose()
                 Throw New BarcodeNotFoundException(Condition)
             End If
-        Catch ex As Fennoren.DShopaid.Data.BarcodeNotFoundException
+        Catch ex As Fennoren.DShopaid.BarcodeNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BarcodeOverflowException
+        Catch ex As Fennoren.DShopaid.BarcodeOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -72,7 +72,7 @@ Imports Fennoren.DShopaid.Data
 End Class
 
 <Serializable()> Public Class BarcodePrintSetting
-    Inherits Fennoren.DShopaid.Data.GenericBarcodePrintSetting
+    Inherits Fennoren.DShopaid.GenericBarcodePrintSetting
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -85,9 +85,9 @@ End Class
         ConnectionType = DBConnectionType.SqlServer
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingNotFoundException
+        Catch ex As Fennoren.DShopaid.BarcodePrintSettingNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingOverflowException
+        Catch ex As Fennoren.DShopaid.BarcodePrintSettingOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -124,9 +124,9 @@ End Class
                 command.Dispose()
                 Throw New BarcodePrintSettingNotFoundException(Condition)
             End If
-        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingNotFoundException
+        Catch ex As Fennoren.DShopaid.BarcodePrintSettingNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Data.BarcodePrintSettingOverflowException
+        Catch ex As Fennoren.DShopaid.BarcodePrintSettingOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Data.IDbconnection
 <Serializable()> _
 Public Class BillBasedOrderDetail
     Inherits Fennoren.DShopaid.GenericBillBasedOrderDetail

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Data.IDbconnection
 <Serializable()> _
 Public Class BillbasedOrderProduct
     Inherits Fennoren.DShopaid.GenericBillbasedOrderProduct

@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerInsurancePlanlink
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerInsurancePlanlink
+    Inherits Fennoren.DShopaid.GenericCustomerInsurancePlanlink
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

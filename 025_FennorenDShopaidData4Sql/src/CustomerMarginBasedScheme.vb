@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerMarginBasedScheme
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerMarginBasedScheme
+    Inherits Fennoren.DShopaid.GenericCustomerMarginBasedScheme
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerOrder
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerOrder
+    Inherits Fennoren.DShopaid.GenericCustomerOrder
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerPendingProduct
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerPendingProduct
+    Inherits Fennoren.DShopaid.GenericCustomerPendingProduct
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

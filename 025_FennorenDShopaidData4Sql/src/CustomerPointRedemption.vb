@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerPointRedemption
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerPointRedemption
+    Inherits Fennoren.DShopaid.GenericCustomerPointRedemption
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

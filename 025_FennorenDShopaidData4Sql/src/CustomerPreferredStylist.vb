@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerPreferredStylist
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerPreferredStylist
+    Inherits Fennoren.DShopaid.GenericCustomerPreferredStylist
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

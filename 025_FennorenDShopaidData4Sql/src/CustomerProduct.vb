@@ -2,7 +2,7 @@ Imports System.data.sqlclient
 
 
 <Serializable()> Public Class CustomerProduct
-    Inherits Fennoren.DShopaid.Data4Sql.GenericCustomerProduct
+    Inherits Fennoren.DShopaid.GenericCustomerProduct
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -7,7 +7,7 @@ Imports Fennoren.DShopaid.Data
 Imports Fennoren.DShopaid.Exceptions
 <Serializable()> _
 Public Class Extend_CCLimit
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericExtend_CCLimit
+    Inherits Fennoren.DShopaid.GenericExtend_CCLimit
 
     ''' <summary>
     ''' Initializing the object.

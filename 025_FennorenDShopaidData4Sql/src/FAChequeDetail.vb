@@ -8,7 +8,7 @@ Imports Fennoren.DShopaid.Exceptions
 
 <Serializable()> _
 Public Class FAChequeDetail
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericFAChequeDetail
+    Inherits Fennoren.DShopaid.GenericFAChequeDetail
 
     ''' <summary>
     ''' Initializing the object.

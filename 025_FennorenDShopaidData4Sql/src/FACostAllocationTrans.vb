@@ -9,7 +9,7 @@ Imports Fennoren.DShopaid.Data4Sql.SqlConversions
 
 <Serializable()> _
 Public Class FACostAllocationTrans
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericFACostAllocationTrans
+    Inherits Fennoren.DShopaid.GenericFACostAllocationTrans
 
     ''' <summary>
     ''' Initializing the object.

@@ -9,7 +9,7 @@ Imports Fennoren.DShopaid.Data4Sql.SqlConversions
 
 <Serializable()> _
 Public Class FACostCategory
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericFACostCategory
+    Inherits Fennoren.DShopaid.GenericFACostCategory
 
     ''' <summary>
     ''' Initializing the object.

@@ -8,7 +8,7 @@ Imports Fennoren.DShopaid.Exceptions
 
 <Serializable()> _
 Public Class FACostCategoryTrans
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericFACostCategoryTrans
+    Inherits Fennoren.DShopaid.GenericFACostCategoryTrans
 
     ''' <summary>
     ''' Initializing the object.

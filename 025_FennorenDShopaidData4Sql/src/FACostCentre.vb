@@ -9,7 +9,7 @@ Imports Fennoren.DShopaid.Data4Sql.SqlConversions
 
 <Serializable()> _
 Public Class FACostCentre
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericFACostCentre
+    Inherits Fennoren.DShopaid.GenericFACostCentre
 
     ''' <summary>
     ''' Initializing the object.

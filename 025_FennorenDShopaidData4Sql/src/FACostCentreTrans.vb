@@ -9,7 +9,7 @@ Imports Fennoren.DShopaid.Data4Sql.SqlConversions
 
 <Serializable()> _
 Public Class FACostCentreTrans
-    Inherits Fennoren.DShopaid.Data.GenericData.GenericFACostCentreTrans
+    Inherits Fennoren.DShopaid.GenericFACostCentreTrans
 
     ''' <summary>
     ''' Initializing the object.

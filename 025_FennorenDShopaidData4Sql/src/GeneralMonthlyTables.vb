@@ -252,7 +252,7 @@ Partial Public Class CustomerRateCategory
             With Command
                 .Connection = Tempcon
                 .Transaction = TempTrans
-                .CommandText = "Delete From " & CustomerRateCategory.Table & " where " & Condition
+                .CommandText = "Delete From CustomerRateCategory where " & Condition
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class L_SchemeCategoryDetail
-    Inherits Fennoren.DShopaid.Data.GenericL_SchemeCategoryDetail
+    Inherits Fennoren.DShopaid.GenericL_SchemeCategoryDetail
 
 
     ' This constructor is requried to create a new Item
@@ -23,9 +23,9 @@ Public Class L_SchemeCategoryDetail
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.L_SchemeCategoryDetailNotFoundException
+        Catch e As Fennoren.DShopaid.L_SchemeCategoryDetailNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.L_SchemeCategoryDetailOverflowException
+        Catch e As Fennoren.DShopaid.L_SchemeCategoryDetailOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -49,18 +49,18 @@ Public Class L_SchemeCategoryDetail
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.L_SchemeCategoryDetailOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.L_SchemeCategoryDetailOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.L_SchemeCategoryDetailNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.L_SchemeCategoryDetailNotFoundException(Me.Condition)
             End If
-        Catch e As Fennoren.DShopaid.Data.L_SchemeCategoryDetailNotFoundException
+        Catch e As Fennoren.DShopaid.L_SchemeCategoryDetailNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.L_SchemeCategoryDetailOverflowException
+        Catch e As Fennoren.DShopaid.L_SchemeCategoryDetailOverflowException
             Throw e
         Catch e As Exception
             Throw e

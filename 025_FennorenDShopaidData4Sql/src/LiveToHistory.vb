@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class LiveToHistory
-    Inherits Fennoren.DShopaid.Data.GenericLiveToHistory
+    Inherits Fennoren.DShopaid.GenericLiveToHistory
 
     ' This constructor is requried to create a new Item
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
@@ -20,9 +20,9 @@ Public Class LiveToHistory
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.LiveToHistoryNotFoundException
+        Catch e As Fennoren.DShopaid.LiveToHistoryNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LiveToHistoryOverflowException
+        Catch e As Fennoren.DShopaid.LiveToHistoryOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -56,19 +56,19 @@ Public Class LiveToHistory
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.LiveToHistoryOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.LiveToHistoryOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.LiveToHistoryNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.LiveToHistoryNotFoundException(Me.Condition)
             End If
 
-        Catch e As Fennoren.DShopaid.Data.LiveToHistoryNotFoundException
+        Catch e As Fennoren.DShopaid.LiveToHistoryNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LiveToHistoryOverflowException
+        Catch e As Fennoren.DShopaid.LiveToHistoryOverflowException
             Throw e
         Catch e As Exception
             Throw e

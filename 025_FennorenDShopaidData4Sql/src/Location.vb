@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class Location
-    Inherits Fennoren.DShopaid.Data.GenericLocation
+    Inherits Fennoren.DShopaid.GenericLocation
 
     ' This constructor is requried to create a new Item
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
@@ -22,9 +22,9 @@ Public Class Location
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.LocationNotFoundException
+        Catch e As Fennoren.DShopaid.LocationNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LocationOverflowException
+        Catch e As Fennoren.DShopaid.LocationOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -58,19 +58,19 @@ Public Class Location
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.LocationOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.LocationOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.LocationNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.LocationNotFoundException(Me.Condition)
             End If
 
-        Catch e As Fennoren.DShopaid.Data.LocationNotFoundException
+        Catch e As Fennoren.DShopaid.LocationNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LocationOverflowException
+        Catch e As Fennoren.DShopaid.LocationOverflowException
             Throw e
         Catch e As Exception
             Throw e

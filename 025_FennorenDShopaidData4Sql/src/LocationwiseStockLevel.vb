@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class LocationwiseStockLevel
-    Inherits Fennoren.DShopaid.Data.GenericLocationwiseStockLevel
+    Inherits Fennoren.DShopaid.GenericLocationwiseStockLevel
 
     ' This constructor is requried to create a new Item
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
@@ -21,9 +21,9 @@ Public Class LocationwiseStockLevel
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.LocationwiseStockLevelNotFoundException
+        Catch e As Fennoren.DShopaid.LocationwiseStockLevelNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LocationwiseStockLevelOverflowException
+        Catch e As Fennoren.DShopaid.LocationwiseStockLevelOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -52,19 +52,19 @@ Public Class LocationwiseStockLevel
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.LocationwiseStockLevelOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.LocationwiseStockLevelOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.LocationwiseStockLevelNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.LocationwiseStockLevelNotFoundException(Me.Condition)
             End If
 
-        Catch e As Fennoren.DShopaid.Data.LocationwiseStockLevelNotFoundException
+        Catch e As Fennoren.DShopaid.LocationwiseStockLevelNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LocationwiseStockLevelOverflowException
+        Catch e As Fennoren.DShopaid.LocationwiseStockLevelOverflowException
             Throw e
         Catch e As Exception
             Throw e

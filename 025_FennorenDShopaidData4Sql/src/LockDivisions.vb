@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class LockDivisions
-    Inherits Fennoren.DShopaid.Data.GenericLockDivisions
+    Inherits Fennoren.DShopaid.GenericLockDivisions
 
 
     ' This constructor is requried to create a new Item
@@ -23,9 +23,9 @@ Public Class LockDivisions
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.LockDivisionsNotFoundException
+        Catch e As Fennoren.DShopaid.LockDivisionsNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LockDivisionsOverflowException
+        Catch e As Fennoren.DShopaid.LockDivisionsOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -50,18 +50,18 @@ Public Class LockDivisions
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.LockDivisionsOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.LockDivisionsOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.LockDivisionsNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.LockDivisionsNotFoundException(Me.Condition)
             End If
-        Catch e As Fennoren.DShopaid.Data.LockDivisionsNotFoundException
+        Catch e As Fennoren.DShopaid.LockDivisionsNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LockDivisionsOverflowException
+        Catch e As Fennoren.DShopaid.LockDivisionsOverflowException
             Throw e
         Catch e As Exception
             Throw e

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class LoginProcess
-    Inherits Fennoren.DShopaid.Data.GenericLoginProcess
+    Inherits Fennoren.DShopaid.GenericLoginProcess
 
     ' This constructor is requried to create a new Item
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
@@ -22,9 +22,9 @@ Public Class LoginProcess
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.LoginProcessNotFoundException
+        Catch e As Fennoren.DShopaid.LoginProcessNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LoginProcessOverflowException
+        Catch e As Fennoren.DShopaid.LoginProcessOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -58,19 +58,19 @@ Public Class LoginProcess
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.LoginProcessOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.LoginProcessOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.LoginProcessNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.LoginProcessNotFoundException(Me.Condition)
             End If
 
-        Catch e As Fennoren.DShopaid.Data.LoginProcessNotFoundException
+        Catch e As Fennoren.DShopaid.LoginProcessNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.LoginProcessOverflowException
+        Catch e As Fennoren.DShopaid.LoginProcessOverflowException
             Throw e
         Catch e As Exception
             Throw e

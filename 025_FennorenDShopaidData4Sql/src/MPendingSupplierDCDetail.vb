@@ -22,9 +22,9 @@ Inherits GenericMPendingSupplierDCDetail
 
 			Me.SetFieldValuesToFieldMembers(Nothing)
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCDetailNotFoundException
+		Catch x As Fennoren.DShopaid.MPendingSupplierDCDetailNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCDetailOverflowException
+		Catch ow As Fennoren.DShopaid.MPendingSupplierDCDetailOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex
@@ -54,19 +54,19 @@ Inherits GenericMPendingSupplierDCDetail
 				If sqlR.Read() Then
 					sqlR.Close()
 					sqlCom.Dispose()
-					Throw New Fennoren.DShopaid.Data4Sql.MPendingSupplierDCDetailOverflowException(Me.Condition)
+					Throw New Fennoren.DShopaid.MPendingSupplierDCDetailOverflowException(Me.Condition)
 				End If
 				sqlR.Close()
 				sqlCom.Dispose()
 			Else
 				sqlR.Close()
 				sqlCom.Dispose()
-				Throw New Fennoren.DShopaid.Data4Sql.MPendingSupplierDCDetailNotFoundException(Me.Condition)
+				Throw New Fennoren.DShopaid.MPendingSupplierDCDetailNotFoundException(Me.Condition)
 			End If
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCDetailNotFoundException
+		Catch x As Fennoren.DShopaid.MPendingSupplierDCDetailNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCDetailOverflowException
+		Catch ow As Fennoren.DShopaid.MPendingSupplierDCDetailOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex

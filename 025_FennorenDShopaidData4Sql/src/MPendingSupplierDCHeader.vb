@@ -22,9 +22,9 @@ Inherits GenericMPendingSupplierDCHeader
 
 			Me.SetFieldValuesToFieldMembers(Nothing)
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCHeaderNotFoundException
+		Catch x As Fennoren.DShopaid.MPendingSupplierDCHeaderNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCHeaderOverflowException
+		Catch ow As Fennoren.DShopaid.MPendingSupplierDCHeaderOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex
@@ -54,19 +54,19 @@ Inherits GenericMPendingSupplierDCHeader
 				If sqlR.Read() Then
 					sqlR.Close()
 					sqlCom.Dispose()
-					Throw New Fennoren.DShopaid.Data4Sql.MPendingSupplierDCHeaderOverflowException(Me.Condition)
+					Throw New Fennoren.DShopaid.MPendingSupplierDCHeaderOverflowException(Me.Condition)
 				End If
 				sqlR.Close()
 				sqlCom.Dispose()
 			Else
 				sqlR.Close()
 				sqlCom.Dispose()
-				Throw New Fennoren.DShopaid.Data4Sql.MPendingSupplierDCHeaderNotFoundException(Me.Condition)
+				Throw New Fennoren.DShopaid.MPendingSupplierDCHeaderNotFoundException(Me.Condition)
 			End If
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCHeaderNotFoundException
+		Catch x As Fennoren.DShopaid.MPendingSupplierDCHeaderNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPendingSupplierDCHeaderOverflowException
+		Catch ow As Fennoren.DShopaid.MPendingSupplierDCHeaderOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex

@@ -22,9 +22,9 @@ Inherits GenericMPoDetail
 
 			Me.SetFieldValuesToFieldMembers(Nothing)
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPoDetailNotFoundException
+		Catch x As Fennoren.DShopaid.MPoDetailNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPoDetailOverflowException
+		Catch ow As Fennoren.DShopaid.MPoDetailOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex
@@ -54,19 +54,19 @@ Inherits GenericMPoDetail
 				If sqlR.Read() Then
 					sqlR.Close()
 					sqlCom.Dispose()
-					Throw New Fennoren.DShopaid.Data4Sql.MPoDetailOverflowException(Me.Condition)
+					Throw New Fennoren.DShopaid.MPoDetailOverflowException(Me.Condition)
 				End If
 				sqlR.Close()
 				sqlCom.Dispose()
 			Else
 				sqlR.Close()
 				sqlCom.Dispose()
-				Throw New Fennoren.DShopaid.Data4Sql.MPoDetailNotFoundException(Me.Condition)
+				Throw New Fennoren.DShopaid.MPoDetailNotFoundException(Me.Condition)
 			End If
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPoDetailNotFoundException
+		Catch x As Fennoren.DShopaid.MPoDetailNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPoDetailOverflowException
+		Catch ow As Fennoren.DShopaid.MPoDetailOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex

@@ -22,9 +22,9 @@ Inherits GenericMPoHeader
 
 			Me.SetFieldValuesToFieldMembers(Nothing)
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPoHeaderNotFoundException
+		Catch x As Fennoren.DShopaid.MPoHeaderNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPoHeaderOverflowException
+		Catch ow As Fennoren.DShopaid.MPoHeaderOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex
@@ -54,19 +54,19 @@ Inherits GenericMPoHeader
 				If sqlR.Read() Then
 					sqlR.Close()
 					sqlCom.Dispose()
-					Throw New Fennoren.DShopaid.Data4Sql.MPoHeaderOverflowException(Me.Condition)
+					Throw New Fennoren.DShopaid.MPoHeaderOverflowException(Me.Condition)
 				End If
 				sqlR.Close()
 				sqlCom.Dispose()
 			Else
 				sqlR.Close()
 				sqlCom.Dispose()
-				Throw New Fennoren.DShopaid.Data4Sql.MPoHeaderNotFoundException(Me.Condition)
+				Throw New Fennoren.DShopaid.MPoHeaderNotFoundException(Me.Condition)
 			End If
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPoHeaderNotFoundException
+		Catch x As Fennoren.DShopaid.MPoHeaderNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPoHeaderOverflowException
+		Catch ow As Fennoren.DShopaid.MPoHeaderOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex

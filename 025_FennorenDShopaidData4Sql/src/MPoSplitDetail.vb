@@ -22,9 +22,9 @@ Inherits GenericMPoSplitDetail
 
 			Me.SetFieldValuesToFieldMembers(Nothing)
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPoSplitDetailNotFoundException
+		Catch x As Fennoren.DShopaid.MPoSplitDetailNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPoSplitDetailOverflowException
+		Catch ow As Fennoren.DShopaid.MPoSplitDetailOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex
@@ -54,19 +54,19 @@ Inherits GenericMPoSplitDetail
 				If sqlR.Read() Then
 					sqlR.Close()
 					sqlCom.Dispose()
-					Throw New Fennoren.DShopaid.Data4Sql.MPoSplitDetailOverflowException(Me.Condition)
+					Throw New Fennoren.DShopaid.MPoSplitDetailOverflowException(Me.Condition)
 				End If
 				sqlR.Close()
 				sqlCom.Dispose()
 			Else
 				sqlR.Close()
 				sqlCom.Dispose()
-				Throw New Fennoren.DShopaid.Data4Sql.MPoSplitDetailNotFoundException(Me.Condition)
+				Throw New Fennoren.DShopaid.MPoSplitDetailNotFoundException(Me.Condition)
 			End If
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MPoSplitDetailNotFoundException
+		Catch x As Fennoren.DShopaid.MPoSplitDetailNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MPoSplitDetailOverflowException
+		Catch ow As Fennoren.DShopaid.MPoSplitDetailOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex

@@ -50,7 +50,7 @@ Public Class MPoSplitHeader
                 If DataReader.Read() = True Then
                     DataReader.Close()
                     GetFieldValuesCommand.Dispose()
-                    Throw New Fennoren.DShopaid.Exceptions4Sql.MPoSplitHeaderOverflowException(Condition)
+                    Throw New Fennoren.DShopaid.MPoSplitHeaderOverflowException(Condition)
                 End If
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
@@ -58,7 +58,7 @@ Public Class MPoSplitHeader
             Else
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
-                Throw New Fennoren.DShopaid.Exceptions4Sql.MPoSplitHeaderNotFoundException(Condition)
+                Throw New Fennoren.DShopaid.MPoSplitHeaderNotFoundException(Condition)
             End If
         Catch ex As MPoSplitHeaderNotFoundException
             Throw ex

@@ -50,7 +50,7 @@ Public Class MProductSaleInformation
                 If DataReader.Read() = True Then
                     DataReader.Close()
                     GetFieldValuesCommand.Dispose()
-                    Throw New Fennoren.DShopaid.Exceptions4Sql.MProductSaleInformationOverflowException(Condition)
+                    Throw New Fennoren.DShopaid.MProductSaleInformationOverflowException(Condition)
                 End If
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
@@ -58,7 +58,7 @@ Public Class MProductSaleInformation
             Else
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
-                Throw New Fennoren.DShopaid.Exceptions4Sql.MProductSaleInformationNotFoundException(Condition)
+                Throw New Fennoren.DShopaid.MProductSaleInformationNotFoundException(Condition)
             End If
         Catch ex As MProductSaleInformationNotFoundException
             Throw ex

@@ -49,7 +49,7 @@ Public Class MPurchaseCreditDebitInfo
                 If DataReader.Read() = True Then
                     DataReader.Close()
                     GetFieldValuesCommand.Dispose()
-                    Throw New Fennoren.DShopaid.Exceptions4Sql.MPurchaseCreditDebitInfoOverflowException(Condition)
+                    Throw New Fennoren.DShopaid.MPurchaseCreditDebitInfoOverflowException(Condition)
                 End If
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
@@ -57,7 +57,7 @@ Public Class MPurchaseCreditDebitInfo
             Else
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
-                Throw New Fennoren.DShopaid.Exceptions4Sql.MPurchaseCreditDebitInfoNotFoundException(Condition)
+                Throw New Fennoren.DShopaid.MPurchaseCreditDebitInfoNotFoundException(Condition)
             End If
         Catch ex As MPurchaseCreditDebitInfoNotFoundException
             Throw ex

@@ -49,7 +49,7 @@ Public Class MPurchaseTrans
                 If DataReader.Read() = True Then
                     DataReader.Close()
                     GetFieldValuesCommand.Dispose()
-                    Throw New Fennoren.DShopaid.Exceptions4Sql.MPurchaseTransOverflowException(Condition)
+                    Throw New Fennoren.DShopaid.MPurchaseTransOverflowException(Condition)
                 End If
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
@@ -57,7 +57,7 @@ Public Class MPurchaseTrans
             Else
                 DataReader.Close()
                 GetFieldValuesCommand.Dispose()
-                Throw New Fennoren.DShopaid.Exceptions4Sql.MPurchaseTransNotFoundException(Condition)
+                Throw New Fennoren.DShopaid.MPurchaseTransNotFoundException(Condition)
             End If
         Catch ex As MPurchaseTransNotFoundException
             Throw ex

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class MSaleInformation
-    Inherits Fennoren.DShopaid.Data.GenericMsaleinformation
+    Inherits Fennoren.DShopaid.GenericMsaleinformation
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class MSalesCreditDebitInfo
-    Inherits Fennoren.DShopaid.Data.GenericMSalesCreditDebitInfo
+    Inherits Fennoren.DShopaid.GenericMSalesCreditDebitInfo
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class MTransitCreditDebitInfo
-    Inherits Fennoren.DShopaid.Data.GenericMTransitCreditDebitInfo
+    Inherits Fennoren.DShopaid.GenericMTransitCreditDebitInfo
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

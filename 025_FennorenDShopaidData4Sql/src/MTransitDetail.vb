@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class MTransitDetail
-    Inherits Fennoren.DShopaid.Data.GenericMTransitDetail
+    Inherits Fennoren.DShopaid.GenericMTransitDetail
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class MTransitHeader
-    Inherits Fennoren.DShopaid.Data.GenericMTransitHeader
+    Inherits Fennoren.DShopaid.GenericMTransitHeader
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 <Serializable()> _
 Public Class MailDetail
-    Inherits Fennoren.DShopaid.Data.GenericMailDetail
+    Inherits Fennoren.DShopaid.GenericMailDetail
 
     ' This constructor is requried to create a new Item
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
@@ -21,9 +21,9 @@ Public Class MailDetail
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
-        Catch e As Fennoren.DShopaid.Data.MailDetailNotFoundException
+        Catch e As Fennoren.DShopaid.MailDetailNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.MailDetailOverflowException
+        Catch e As Fennoren.DShopaid.MailDetailOverflowException
             Throw e
         Catch e As Exception
             Throw e
@@ -57,19 +57,19 @@ Public Class MailDetail
                 If dataReader.Read Then
                     dataReader.Close()
                     cmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.MailDetailOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.MailDetailOverflowException(Me.Condition)
                 End If
                 dataReader.Close()
                 cmd.Dispose()
             Else
                 dataReader.Close()
                 cmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.MailDetailNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.MailDetailNotFoundException(Me.Condition)
             End If
 
-        Catch e As Fennoren.DShopaid.Data.MailDetailNotFoundException
+        Catch e As Fennoren.DShopaid.MailDetailNotFoundException
             Throw e
-        Catch e As Fennoren.DShopaid.Data.MailDetailOverflowException
+        Catch e As Fennoren.DShopaid.MailDetailOverflowException
             Throw e
         Catch e As Exception
             Throw e

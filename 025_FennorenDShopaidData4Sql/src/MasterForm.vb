@@ -20,9 +20,9 @@ Public Class MasterForm
         Me.ActionCommand = New SqlCommand()
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch ex As Fennoren.DShopaid.Exceptions.MasterFormNotFoundException
+        Catch ex As Fennoren.DShopaid.MasterFormNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Exceptions.MasterFormOverflowException
+        Catch ex As Fennoren.DShopaid.MasterFormOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -52,7 +52,7 @@ Public Class MasterForm
                 If Reader1.Read() Then
                     Reader1.Close()
                     SelectCommand.Dispose()
-                    Throw New Fennoren.DShopaid.Exceptions.MasterFormOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.MasterFormOverflowException(Me.Condition)
                 Else
                     Reader1.Close()
                     SelectCommand.Dispose()
@@ -60,12 +60,12 @@ Public Class MasterForm
             Else
                 Reader1.Close()
                 SelectCommand.Dispose()
-                Throw New Fennoren.DShopaid.Exceptions.MasterFormNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.MasterFormNotFoundException(Me.Condition)
             End If
 
-        Catch ex As Fennoren.DShopaid.Exceptions.MasterFormNotFoundException
+        Catch ex As Fennoren.DShopaid.MasterFormNotFoundException
             Throw ex
-        Catch ex As Fennoren.DShopaid.Exceptions.MasterFormOverflowException
+        Catch ex As Fennoren.DShopaid.MasterFormOverflowException
             Throw ex
         Catch ex As Exception
             Throw ex
@@ -154,13 +154,13 @@ Public Class MasterForm
             GetAllMasterFormsDataadapter.Dispose()
         End Try
     End Function
-    Public Function GetMasterSettingCollection() As Fennoren.DSHopaid.Data.MasterSettingCollection
+    Public Function GetMasterSettingCollection() As Fennoren.DSHopaid.Data4Sql.MasterSettingCollection
         Dim GetFieldIDCommand As SqlCommand
         Dim GetFieldIDDatatable As DataTable
         Dim GetFieldIDDataadapter As SqlDataAdapter
         Dim CollectionDatarow As DataRow
-        Dim MasterSettingInstance As DSHopaid.Data.MasterSetting
-        Dim MasterSettingCollectionInstance As DSHopaid.Data.MasterSettingCollection
+        Dim MasterSettingInstance As DSHopaid.Data4Sql.MasterSetting
+        Dim MasterSettingCollectionInstance As DSHopaid.Data4Sql.MasterSettingCollection
 
         Try
             GetFieldIDCommand = New SqlCommand()
@@ -175,9 +175,9 @@ Public Class MasterForm
             GetFieldIDDataadapter.Fill(GetFieldIDDatatable)
             GetFieldIDCommand.Dispose()
             GetFieldIDDataadapter.Dispose()
-            MasterSettingCollectionInstance = New DSHopaid.Data.MasterSettingCollection()
+            MasterSettingCollectionInstance = New DSHopaid.Data4Sql.MasterSettingCollection()
             For Each CollectionDatarow In GetFieldIDDatatable.Rows
-                MasterSettingInstance = New DSHopaid.Data.MasterSetting(CStr("FormID=" + CStr(Me.FormID) + " AND FieldID=" & CollectionDatarow.Item("FieldID")), Me.Connection, Me.Transaction, False)
+                MasterSettingInstance = New DSHopaid.Data4Sql.MasterSetting(CStr("FormID=" + CStr(Me.FormID) + " AND FieldID=" & CollectionDatarow.Item("FieldID")), Me.Connection, Me.Transaction, False)
                 MasterSettingCollectionInstance.Add(MasterSettingInstance)
             Next 'CollectionDatarow
             Return MasterSettingCollectionInstance

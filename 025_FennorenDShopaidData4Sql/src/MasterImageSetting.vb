@@ -1,7 +1,3 @@
-Imports System.Data.IDbConnection
-Imports System.Data.IDbTransaction
-Imports System.Data.IDbCommand
-Imports System.Data.IDataReader
 
 <Serializable()> _
 Public Class MasterImageSetting

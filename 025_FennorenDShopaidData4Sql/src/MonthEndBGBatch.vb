@@ -1,7 +1,6 @@
 #Region " Imports "
 
 Imports System.Data
-Imports System.Data.SqlDbType
 Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic
 Imports Fennoren

@@ -1,6 +1,5 @@
 Imports System.Data
 Imports System.Data.SqlClient
-Imports Fennoren.DBConnectionType
 
 ''' <summary>
 ''' Month-end record of one batch for one month in MonthEndBatches. Its stock, free stock and
@@ -10,6 +9,7 @@ Imports Fennoren.DBConnectionType
 <Serializable> _
 Public Class MonthEndBatch
     Inherits GenericMonthEndBatch
+    Protected GetFieldMemberValuesFromDatabase As Boolean = True
 
     ''' <summary>
     ''' Tax row matched for PurchaseTaxCode, overwritten by each valuation.
@@ -30,7 +30,7 @@ Public Class MonthEndBatch
         ' Loads the single row matching Condition. Zero or several matches throw.
         If GetFieldMemberValuesFromDatabase Then
             Try
-                SetFieldValuesToFieldMembers()
+                SetFieldValuesToFieldMembers(Nothing)
             Catch ex As MonthEndBatchNotFoundException
                 Throw ex
             Catch ex As MonthEndBatchOverflowException
@@ -41,7 +41,7 @@ Public Class MonthEndBatch
         End If
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Cmd As SqlClient.SqlCommand, CmdStr As String
         Dim DRead As SqlClient.SqlDataReader
 

@@ -22,9 +22,9 @@ Inherits GenericMonthEndExpiryBatch
 
 			Me.SetFieldValuesToFieldMembers(Nothing)
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MonthEndExpiryBatchNotFoundException
+		Catch x As Fennoren.DShopaid.MonthEndExpiryBatchNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MonthEndExpiryBatchOverflowException
+		Catch ow As Fennoren.DShopaid.MonthEndExpiryBatchOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex
@@ -54,19 +54,19 @@ Inherits GenericMonthEndExpiryBatch
 				If sqlR.Read() Then
 					sqlR.Close()
 					sqlCom.Dispose()
-					Throw New Fennoren.DShopaid.Data4Sql.MonthEndExpiryBatchOverflowException(Me.Condition)
+					Throw New Fennoren.DShopaid.MonthEndExpiryBatchOverflowException(Me.Condition)
 				End If
 				sqlR.Close()
 				sqlCom.Dispose()
 			Else
 				sqlR.Close()
 				sqlCom.Dispose()
-				Throw New Fennoren.DShopaid.Data4Sql.MonthEndExpiryBatchNotFoundException(Me.Condition)
+				Throw New Fennoren.DShopaid.MonthEndExpiryBatchNotFoundException(Me.Condition)
 			End If
 
-		Catch x As Fennoren.DShopaid.Data4Sql.MonthEndExpiryBatchNotFoundException
+		Catch x As Fennoren.DShopaid.MonthEndExpiryBatchNotFoundException
 			Throw x
-		Catch ow As Fennoren.DShopaid.Data4Sql.MonthEndExpiryBatchOverflowException
+		Catch ow As Fennoren.DShopaid.MonthEndExpiryBatchOverflowException
 			Throw ow
 		Catch ex As Exception
 			Throw ex

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class NamePrefix
-    Inherits Fennoren.DShopaid.Data.GenericNamePrefix
+    Inherits Fennoren.DShopaid.GenericNamePrefix
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class NumberSeries
-    Inherits Fennoren.DShopaid.Data.GenericNumberSeries
+    Inherits Fennoren.DShopaid.GenericNumberSeries
 
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

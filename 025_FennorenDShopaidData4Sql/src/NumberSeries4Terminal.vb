@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.Data.NumberSeries4TerminalFields
 <Serializable()> Public Class NumberSeries4Terminal
-    Inherits Fennoren.DShopaid.Data.GenericNumberSeries4Terminal
+    Inherits Fennoren.DShopaid.GenericNumberSeries4Terminal
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

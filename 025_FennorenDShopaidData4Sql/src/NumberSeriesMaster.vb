@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.Data.NumberSeriesMasterFields
 
 <Serializable()> Public Class NumberSeriesMaster
-    Inherits Fennoren.DShopaid.Data.GenericNumberSeriesMaster
+    Inherits Fennoren.DShopaid.GenericNumberSeriesMaster
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

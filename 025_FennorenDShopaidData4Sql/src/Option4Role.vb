@@ -1,5 +1,5 @@
 <Serializable()> Public Class Option4Role
-    Inherits Fennoren.DShopaid.Data.GenericOption4Role
+    Inherits Fennoren.DShopaid.GenericOption4Role
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

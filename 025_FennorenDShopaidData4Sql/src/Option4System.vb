@@ -1,5 +1,5 @@
 <Serializable()> Public Class Option4System
-    Inherits Fennoren.DShopaid.Data.GenericOption4System
+    Inherits Fennoren.DShopaid.GenericOption4System
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -21,10 +21,10 @@ Public Class FAGroup
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupNotFoundException
+        Catch Ex As Fennoren.DShopaid.FAGroupNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupOverflowException
+        Catch Ex As Fennoren.DShopaid.FAGroupOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -56,21 +56,21 @@ Public Class FAGroup
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FAGroupOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FAGroupOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FAGroupNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FAGroupNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupNotFoundException
+        Catch Ex As Fennoren.DShopaid.FAGroupNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupOverflowException
+        Catch Ex As Fennoren.DShopaid.FAGroupOverflowException
             Throw Ex
 
 
@@ -109,10 +109,10 @@ Public Class FAGroupMaster
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupMasterNotFoundException
+        Catch Ex As Fennoren.DShopaid.FAGroupMasterNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupMasterOverflowException
+        Catch Ex As Fennoren.DShopaid.FAGroupMasterOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -139,21 +139,21 @@ Public Class FAGroupMaster
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FAGroupMasterOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FAGroupMasterOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FAGroupMasterNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FAGroupMasterNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupMasterNotFoundException
+        Catch Ex As Fennoren.DShopaid.FAGroupMasterNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FAGroupMasterOverflowException
+        Catch Ex As Fennoren.DShopaid.FAGroupMasterOverflowException
             Throw Ex
 
 
@@ -223,10 +223,10 @@ Public Class FaLedger
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FaLedgerNotFoundException
+        Catch Ex As Fennoren.DShopaid.FaLedgerNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FaLedgerOverflowException
+        Catch Ex As Fennoren.DShopaid.FaLedgerOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -258,21 +258,21 @@ Public Class FaLedger
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FaLedgerOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FaLedgerOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FaLedgerNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FaLedgerNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FaLedgerNotFoundException
+        Catch Ex As Fennoren.DShopaid.FaLedgerNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FaLedgerOverflowException
+        Catch Ex As Fennoren.DShopaid.FaLedgerOverflowException
             Throw Ex
 
 
@@ -311,10 +311,10 @@ Public Class FALedgerMaster
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALedgerMasterNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALedgerMasterNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALedgerMasterOverflowException
+        Catch Ex As Fennoren.DShopaid.FALedgerMasterOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -340,21 +340,21 @@ Public Class FALedgerMaster
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FALedgerMasterOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FALedgerMasterOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FALedgerMasterNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FALedgerMasterNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALedgerMasterNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALedgerMasterNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALedgerMasterOverflowException
+        Catch Ex As Fennoren.DShopaid.FALedgerMasterOverflowException
             Throw Ex
 
 
@@ -424,10 +424,10 @@ Public Class FALinkedCostCategory
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -453,21 +453,21 @@ Public Class FALinkedCostCategory
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FALinkedCostCategoryOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FALinkedCostCategoryOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FALinkedCostCategoryNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FALinkedCostCategoryNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryOverflowException
             Throw Ex
 
 
@@ -499,10 +499,10 @@ Public Class FALinkedCostCategoryTrans
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryTransNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryTransNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryTransOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryTransOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -528,21 +528,21 @@ Public Class FALinkedCostCategoryTrans
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FALinkedCostCategoryTransOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FALinkedCostCategoryTransOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FALinkedCostCategoryTransNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FALinkedCostCategoryTransNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryTransNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryTransNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCategoryTransOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCategoryTransOverflowException
             Throw Ex
 
 
@@ -574,10 +574,10 @@ Public Class FALinkedCostCentre
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -603,21 +603,21 @@ Public Class FALinkedCostCentre
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FALinkedCostCentreOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FALinkedCostCentreOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FALinkedCostCentreNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FALinkedCostCentreNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreOverflowException
             Throw Ex
 
 
@@ -649,10 +649,10 @@ Public Class FALinkedCostCentreTrans
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreTransNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreTransNotFoundException
             Throw Ex
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreTransOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreTransOverflowException
             Throw Ex
 
         Catch Ex As Exception
@@ -678,21 +678,21 @@ Public Class FALinkedCostCentreTrans
                 If Reader1.Read() Then
                     Reader1.Close()
                     CMD.Dispose()
-                    Throw New Fennoren.DShopaidExceptions.FALinkedCostCentreTransOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.FALinkedCostCentreTransOverflowException(Me.Condition)
                 End If
                 Reader1.Close()
                 CMD.Dispose()
             Else
                 Reader1.Close()
                 CMD.Dispose()
-                Throw New Fennoren.DShopaidExceptions.FALinkedCostCentreTransNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.FALinkedCostCentreTransNotFoundException(Me.Condition)
             End If
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreTransNotFoundException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreTransNotFoundException
             Throw Ex
 
 
-        Catch Ex As Fennoren.DShopaidExceptions.FALinkedCostCentreTransOverflowException
+        Catch Ex As Fennoren.DShopaid.FALinkedCostCentreTransOverflowException
             Throw Ex
 
 

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Fennoren
 
 <Serializable()> Public Class WindowsPrintMaster
-    Inherits Fennoren.DShopaid.Data.GenericWindowsPrintMaster
+    Inherits Fennoren.DShopaid.GenericWindowsPrintMaster
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -19,9 +19,9 @@ Imports Fennoren
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterNotFoundException
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.WindowsPrintMasterNotFoundException
             Throw WindowsPrint_NF_Exception
-        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterOverflowException
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.WindowsPrintMasterOverflowException
             Throw WindowsPrint_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -51,7 +51,7 @@ Imports Fennoren
                 If WindowsPrintReader.Read Then
                     WindowsPrintReader.Close()
                     CustomersCmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WindowsPrintMasterOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WindowsPrintMasterOverflowException(MyBase.Condition)
                 End If
 
                 WindowsPrintReader.Close()
@@ -59,12 +59,12 @@ Imports Fennoren
             Else
                 WindowsPrintReader.Close()
                 CustomersCmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.WindowsPrintMasterNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WindowsPrintMasterNotFoundException(MyBase.Condition)
             End If
 
-        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterNotFoundException
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.WindowsPrintMasterNotFoundException
             Throw WindowsPrint_NF_Exception
-        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintMasterOverflowException
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.WindowsPrintMasterOverflowException
             Throw WindowsPrint_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -77,7 +77,7 @@ Imports Fennoren
 
 End Class
 <Serializable()> Public Class WindowsPrintSetting
-    Inherits Fennoren.DShopaid.Data.GenericWindowsPrintSetting
+    Inherits Fennoren.DShopaid.GenericWindowsPrintSetting
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -94,9 +94,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingNotFoundException
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.WindowsPrintSettingNotFoundException
             Throw WindowsPrint_NF_Exception
-        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingOverflowException
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.WindowsPrintSettingOverflowException
             Throw WindowsPrint_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -126,7 +126,7 @@ End Class
                 If WindowsPrintReader.Read Then
                     WindowsPrintReader.Close()
                     CustomersCmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WindowsPrintSettingOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WindowsPrintSettingOverflowException(MyBase.Condition)
                 End If
 
                 WindowsPrintReader.Close()
@@ -134,12 +134,12 @@ End Class
             Else
                 WindowsPrintReader.Close()
                 CustomersCmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.WindowsPrintSettingNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WindowsPrintSettingNotFoundException(MyBase.Condition)
             End If
 
-        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingNotFoundException
+        Catch WindowsPrint_NF_Exception As Fennoren.DShopaid.WindowsPrintSettingNotFoundException
             Throw WindowsPrint_NF_Exception
-        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.Data.WindowsPrintSettingOverflowException
+        Catch WindowsPrint_OF_Exception As Fennoren.DShopaid.WindowsPrintSettingOverflowException
             Throw WindowsPrint_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -171,7 +171,7 @@ End Class
 
 End Class
 <Serializable()> Public Class WPrintSetting
-    Inherits Fennoren.DShopaid.Data.GenericWPrintSetting
+    Inherits Fennoren.DShopaid.GenericWPrintSetting
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -188,9 +188,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch WPrintSetting_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingNotFoundException
+        Catch WPrintSetting_NF_Exception As Fennoren.DShopaid.WPrintSettingNotFoundException
             Throw WPrintSetting_NF_Exception
-        Catch WPrintSetting_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingOverflowException
+        Catch WPrintSetting_OF_Exception As Fennoren.DShopaid.WPrintSettingOverflowException
             Throw WPrintSetting_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -225,7 +225,7 @@ End Class
                 If WPrintSettingReader.Read Then
                     WPrintSettingReader.Close()
                     WPrintSettingCmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WPrintSettingOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WPrintSettingOverflowException(MyBase.Condition)
                 End If
 
                 WPrintSettingReader.Close()
@@ -233,12 +233,12 @@ End Class
             Else
                 WPrintSettingReader.Close()
                 WPrintSettingCmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.WPrintSettingNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WPrintSettingNotFoundException(MyBase.Condition)
             End If
 
-        Catch WPrintSetting_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingNotFoundException
+        Catch WPrintSetting_NF_Exception As Fennoren.DShopaid.WPrintSettingNotFoundException
             Throw WPrintSetting_NF_Exception
-        Catch WPrintSetting_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingOverflowException
+        Catch WPrintSetting_OF_Exception As Fennoren.DShopaid.WPrintSettingOverflowException
             Throw WPrintSetting_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -251,7 +251,7 @@ End Class
 
 End Class
 <Serializable()> Public Class WPrintSettingMessage
-    Inherits Fennoren.DShopaid.Data.GenericWPrintSettingMessage
+    Inherits Fennoren.DShopaid.GenericWPrintSettingMessage
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -268,9 +268,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch WPrintSettingMessage_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageNotFoundException
+        Catch WPrintSettingMessage_NF_Exception As Fennoren.DShopaid.WPrintSettingMessageNotFoundException
             Throw WPrintSettingMessage_NF_Exception
-        Catch WPrintSettingMessage_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageOverflowException
+        Catch WPrintSettingMessage_OF_Exception As Fennoren.DShopaid.WPrintSettingMessageOverflowException
             Throw WPrintSettingMessage_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -300,7 +300,7 @@ End Class
                 If WPrintSettingMessageReader.Read Then
                     WPrintSettingMessageReader.Close()
                     WPrintSettingMessageCmd.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WPrintSettingMessageOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WPrintSettingMessageOverflowException(MyBase.Condition)
                 End If
 
                 WPrintSettingMessageReader.Close()
@@ -308,12 +308,12 @@ End Class
             Else
                 WPrintSettingMessageReader.Close()
                 WPrintSettingMessageCmd.Dispose()
-                Throw New Fennoren.DShopaid.Data.WPrintSettingMessageNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WPrintSettingMessageNotFoundException(MyBase.Condition)
             End If
 
-        Catch WPrintSettingMessage_NF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageNotFoundException
+        Catch WPrintSettingMessage_NF_Exception As Fennoren.DShopaid.WPrintSettingMessageNotFoundException
             Throw WPrintSettingMessage_NF_Exception
-        Catch WPrintSettingMessage_OF_Exception As Fennoren.DShopaid.Data.WPrintSettingMessageOverflowException
+        Catch WPrintSettingMessage_OF_Exception As Fennoren.DShopaid.WPrintSettingMessageOverflowException
             Throw WPrintSettingMessage_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -326,7 +326,7 @@ End Class
 End Class
 
 <Serializable()> Public Class WsConversionAbstract
-    Inherits Fennoren.DShopaid.Data.GenericWsConversionAbstract
+    Inherits Fennoren.DShopaid.GenericWsConversionAbstract
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -343,9 +343,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractNotFoundException
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionAbstractNotFoundException
             Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractOverflowException
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionAbstractOverflowException
             Throw EmployeeStateMaster_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -377,7 +377,7 @@ End Class
                 If EmployeeStateMasterReader.Read Then
                     EmployeeStateMasterReader.Close()
                     EmployeeStateMaster.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WsConversionAbstractOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WsConversionAbstractOverflowException(MyBase.Condition)
                 End If
 
                 EmployeeStateMasterReader.Close()
@@ -385,12 +385,12 @@ End Class
             Else
                 EmployeeStateMasterReader.Close()
                 EmployeeStateMaster.Dispose()
-                Throw New Fennoren.DShopaid.Data.WsConversionAbstractNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WsConversionAbstractNotFoundException(MyBase.Condition)
             End If
 
-        Catch WsConversionAbstract_NF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractNotFoundException
+        Catch WsConversionAbstract_NF_Exception As Fennoren.DShopaid.WsConversionAbstractNotFoundException
             Throw WsConversionAbstract_NF_Exception
-        Catch WsConversionAbstract_OF_Exception As Fennoren.DShopaid.Data.WsConversionAbstractOverflowException
+        Catch WsConversionAbstract_OF_Exception As Fennoren.DShopaid.WsConversionAbstractOverflowException
             Throw WsConversionAbstract_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -403,7 +403,7 @@ End Class
 
 End Class
 <Serializable()> Public Class WsConversionDetail
-    Inherits Fennoren.DShopaid.Data.GenericWsConversionDetail
+    Inherits Fennoren.DShopaid.GenericWsConversionDetail
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -420,9 +420,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionDetailNotFoundException
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionDetailNotFoundException
             Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionDetailOverflowException
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionDetailOverflowException
             Throw EmployeeStateMaster_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -454,7 +454,7 @@ End Class
                 If EmployeeStateMasterReader.Read Then
                     EmployeeStateMasterReader.Close()
                     EmployeeStateMaster.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WsConversionDetailOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WsConversionDetailOverflowException(MyBase.Condition)
                 End If
 
                 EmployeeStateMasterReader.Close()
@@ -462,12 +462,12 @@ End Class
             Else
                 EmployeeStateMasterReader.Close()
                 EmployeeStateMaster.Dispose()
-                Throw New Fennoren.DShopaid.Data.WsConversionDetailNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WsConversionDetailNotFoundException(MyBase.Condition)
             End If
 
-        Catch WsConversionDetail_NF_Exception As Fennoren.DShopaid.Data.WsConversionDetailNotFoundException
+        Catch WsConversionDetail_NF_Exception As Fennoren.DShopaid.WsConversionDetailNotFoundException
             Throw WsConversionDetail_NF_Exception
-        Catch WsConversionDetail_OF_Exception As Fennoren.DShopaid.Data.WsConversionDetailOverflowException
+        Catch WsConversionDetail_OF_Exception As Fennoren.DShopaid.WsConversionDetailOverflowException
             Throw WsConversionDetail_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -480,7 +480,7 @@ End Class
 
 End Class
 <Serializable()> Public Class WsConversionStageDetail
-    Inherits Fennoren.DShopaid.Data.GenericWsConversionStageDetail
+    Inherits Fennoren.DShopaid.GenericWsConversionStageDetail
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -497,9 +497,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailNotFoundException
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionStageDetailNotFoundException
             Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailOverflowException
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionStageDetailOverflowException
             Throw EmployeeStateMaster_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -531,7 +531,7 @@ End Class
                 If EmployeeStateMasterReader.Read Then
                     EmployeeStateMasterReader.Close()
                     EmployeeStateMaster.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WsConversionStageDetailOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WsConversionStageDetailOverflowException(MyBase.Condition)
                 End If
 
                 EmployeeStateMasterReader.Close()
@@ -539,12 +539,12 @@ End Class
             Else
                 EmployeeStateMasterReader.Close()
                 EmployeeStateMaster.Dispose()
-                Throw New Fennoren.DShopaid.Data.WsConversionStageDetailNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WsConversionStageDetailNotFoundException(MyBase.Condition)
             End If
 
-        Catch WsConversionStageDetail_NF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailNotFoundException
+        Catch WsConversionStageDetail_NF_Exception As Fennoren.DShopaid.WsConversionStageDetailNotFoundException
             Throw WsConversionStageDetail_NF_Exception
-        Catch WsConversionStageDetail_OF_Exception As Fennoren.DShopaid.Data.WsConversionStageDetailOverflowException
+        Catch WsConversionStageDetail_OF_Exception As Fennoren.DShopaid.WsConversionStageDetailOverflowException
             Throw WsConversionStageDetail_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -557,7 +557,7 @@ End Class
 
 End Class
 <Serializable()> Public Class WsConversionStatus
-    Inherits Fennoren.DShopaid.Data.GenericWsConversionStatus
+    Inherits Fennoren.DShopaid.GenericWsConversionStatus
 
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
@@ -574,9 +574,9 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.Data.WsConversionStatusNotFoundException
+        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionStatusNotFoundException
             Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.Data.WsConversionStatusOverflowException
+        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionStatusOverflowException
             Throw EmployeeStateMaster_OF_Exception
         Catch RetError As Exception
             Throw RetError
@@ -608,7 +608,7 @@ End Class
                 If EmployeeStateMasterReader.Read Then
                     EmployeeStateMasterReader.Close()
                     EmployeeStateMaster.Dispose()
-                    Throw New Fennoren.DShopaid.Data.WsConversionStatusOverflowException(MyBase.Condition)
+                    Throw New Fennoren.DShopaid.WsConversionStatusOverflowException(MyBase.Condition)
                 End If
 
                 EmployeeStateMasterReader.Close()
@@ -616,12 +616,12 @@ End Class
             Else
                 EmployeeStateMasterReader.Close()
                 EmployeeStateMaster.Dispose()
-                Throw New Fennoren.DShopaid.Data.WsConversionStatusNotFoundException(MyBase.Condition)
+                Throw New Fennoren.DShopaid.WsConversionStatusNotFoundException(MyBase.Condition)
             End If
 
-        Catch WsConversionStatus_NF_Exception As Fennoren.DShopaid.Data.WsConversionStatusNotFoundException
+        Catch WsConversionStatus_NF_Exception As Fennoren.DShopaid.WsConversionStatusNotFoundException
             Throw WsConversionStatus_NF_Exception
-        Catch WsConversionStatus_OF_Exception As Fennoren.DShopaid.Data.WsConversionStatusOverflowException
+        Catch WsConversionStatus_OF_Exception As Fennoren.DShopaid.WsConversionStatusOverflowException
             Throw WsConversionStatus_OF_Exception
         Catch RetError As Exception
             Throw RetError

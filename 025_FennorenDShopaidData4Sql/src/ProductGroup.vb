@@ -151,7 +151,7 @@ Imports System.Data.SqlTypes
                     drParentPlink = New DataReader(cmdParentPlink)
                     If drParentPlink.HasRows Then
                         While drParentPlink.Read
-                            strParentPlink = "productGroupCode=" & Me.Code _
+                            strParentPlink = "productGroupCode=" & Me.ProductGroupCode _
                                               & ", locationcode=" & IIf(IsDBNull(drParentPlink.Value("locationcode")), 0, drParentPlink.Value("locationcode")) _
                                               & ", SalesTaxRate=" & IIf(IsDBNull(drParentPlink.Value("SalesTaxRate")), 0, drParentPlink.Value("SalesTaxRate")) _
                                               & ", PurchaseTaxRate=" & IIf(IsDBNull(drParentPlink.Value("PurchaseTaxRate")), 0, drParentPlink.Value("PurchaseTaxRate")) _
@@ -204,8 +204,8 @@ Imports System.Data.SqlTypes
                             If drParentPOALink.HasRows Then
                                 While drParentPOALink.Read
                                     strParentPOALink = "EnterprisesCode=" & Me.EnterprisesCode _
-                                                       & ", OrderAttributeId=" & ObjProductOrderAttributemaster.GetlastProductOrderAttribMasterCode(Me.EnterprisesCode, Me.Connection, Me.Transaction) _
-                                                       & ", productGroupCode=" & Me.Code _
+                                                       & ", OrderAttributeId=" & ObjProductOrderAttributemaster.GetlastProductOrderAttribMasterCode(Me.Connection, Me.Transaction) _
+                                                       & ", productGroupCode=" & Me.ProductGroupCode _
                                                        & ", ProductCode=0" _
                                                        & ", ProductOrderAttribute=" & IIf(IsDBNull(drParentPOALink.Value("ProductOrderAttribute")), 0, drParentPOALink.Value("ProductOrderAttribute")) _
                                                        & ", Defaultval=" & IIf(IsDBNull(drParentPOALink.Value("Defaultval")), 0, drParentPOALink.Value("Defaultval"))
@@ -237,7 +237,7 @@ Imports System.Data.SqlTypes
                         If drParentPlink.HasRows Then
                             While drParentPlink.Read
 
-                                strParentPlink = "productGroupCode=" & Me.Code _
+                                strParentPlink = "productGroupCode=" & Me.ProductGroupCode _
                                                     & ", locationcode=" & IIf(IsDBNull(drParentPlink.Value("locationcode")), 0, drParentPlink.Value("locationcode")) _
                                                     & ", SalesTaxRate=" & IIf(IsDBNull(drParentPlink.Value("SalesTaxRate")), 0, drParentPlink.Value("SalesTaxRate")) _
                                                     & ", PurchaseTaxRate=" & IIf(IsDBNull(drParentPlink.Value("PurchaseTaxRate")), 0, drParentPlink.Value("PurchaseTaxRate")) _

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.WinExceptions
 <Serializable()> _
 Public Class ProductOrderAttributeValue
-  Inherits Fennoren.DShopaid.Data.GenericProductOrderAttributeValue
+  Inherits Fennoren.DShopaid.GenericProductOrderAttributeValue
   
   Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
     MyBase.New(Connection, Transaction)

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.WinExceptions
 <Serializable()> _
 Public Class ProductRateGroup
-  Inherits Fennoren.DShopaid.Data.GenericProductRateGroup
+  Inherits Fennoren.DShopaid.GenericProductRateGroup
   
   Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
     MyBase.New(Connection, Transaction)

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.WinExceptions
 <Serializable()> _
 Public Class ProductSaleInformation
-  Inherits Fennoren.DShopaid.Data.GenericProductSaleinformation
+  Inherits Fennoren.DShopaid.GenericProductSaleinformation
   
   Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
     MyBase.New(Connection, Transaction)

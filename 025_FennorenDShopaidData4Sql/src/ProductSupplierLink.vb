@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.WinExceptions
 <Serializable()> _
 Public Class ProductSupplierLink
-  Inherits Fennoren.DShopaid.Data.GenericProductSupplierLink
+  Inherits Fennoren.DShopaid.GenericProductSupplierLink
   
   Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
     MyBase.New(Connection, Transaction)

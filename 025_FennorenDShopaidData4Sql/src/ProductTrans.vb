@@ -1,5 +1,3 @@
-Imports System.Data.IDbConnection
-Imports System.Data.IDbTransaction
 Imports System.Data.SqlClient
 Imports Fennoren.DShopaid.Exceptions
 ''' <summary>
@@ -68,14 +66,14 @@ Imports Fennoren.DShopaid.Exceptions
                 If ResultReader.Read = True Then
                     ResultReader.Close()
                     ActionCommand.Dispose()
-                    Throw New Fennoren.DShopaid.Exceptions.ProductTransOverflowException(Me.Condition)
+                    Throw New Fennoren.DShopaid.ProductTransOverflowException(Me.Condition)
                 End If
                 ResultReader.Close()
                 ActionCommand.Dispose()
             Else
                 ResultReader.Close()
                 ActionCommand.Dispose()
-                Throw New Fennoren.DShopaid.Exceptions.ProductTransNotFoundException(Me.Condition)
+                Throw New Fennoren.DShopaid.ProductTransNotFoundException(Me.Condition)
             End If
 
         Catch ex As ProductTransNotFoundException

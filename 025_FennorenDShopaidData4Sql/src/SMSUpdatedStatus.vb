@@ -14,16 +14,16 @@ Imports Fennoren.Fennoren
         ConnectionType = DBConnectionType.SQL
 
         Try
-            SetFieldValuesToFieldMembers()
-        Catch ex1 As Fennoren.SMSUpdatedStatusNotFoundException
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex1 As Fennoren.DShopaid.SMSUpdatedStatusNotFoundException
             Throw ex1
-        Catch ex2 As Fennoren.SMSUpdatedStatusOverflowException
+        Catch ex2 As Fennoren.DShopaid.SMSUpdatedStatusOverflowException
             Throw ex2
         Catch ex3 As Exception
             Throw ex3
         End Try
     End Sub
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim TempCommand As SqlCommand
         Dim SQLString As String
         Dim TempReader As SqlClient.SqlDataReader

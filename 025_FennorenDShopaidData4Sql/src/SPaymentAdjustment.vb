@@ -13,16 +13,16 @@ Imports Fennoren.Fennoren
         Me.ActionCommand = New SqlClient.SqlCommand
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
-        Catch ex1 As Fennoren.SPaymentAdjustmentNotFoundException
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex1 As Fennoren.DShopaid.SPaymentAdjustmentNotFoundException
             Throw ex1
-        Catch ex2 As Fennoren.SPaymentAdjustmentOverflowException
+        Catch ex2 As Fennoren.DShopaid.SPaymentAdjustmentOverflowException
             Throw ex2
         Catch ex3 As Exception
             Throw ex3
         End Try
     End Sub
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim TempCommand As SqlCommand
         Dim SQLString As String
         Dim TempReader As SqlClient.SqlDataReader
@@ -72,7 +72,6 @@ Imports Fennoren.Fennoren
     Public Overloads Shared Sub DeleteAll(ByVal Tempcon As IDbConnection, ByVal TempTrans As IDbTransaction, Optional ByVal Criteria As String = Nothing)
         Dim CommandString As String
         Dim mySQLCmd As SqlClient.SqlCommand
-        Dim ex3 As Exception
         Try
 
             CommandString = "Delete From SPaymentAdjustment "

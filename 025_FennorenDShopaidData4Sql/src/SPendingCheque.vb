@@ -13,16 +13,16 @@ Imports Fennoren.Fennoren
         Me.ActionCommand = New SqlClient.SqlCommand
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
-        Catch ex1 As Fennoren.SPendingChequeNotFoundException
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex1 As Fennoren.DShopaid.SPendingChequeNotFoundException
             Throw ex1
-        Catch ex2 As Fennoren.SPendingChequeOverflowException
+        Catch ex2 As Fennoren.DShopaid.SPendingChequeOverflowException
             Throw ex2
         Catch ex3 As Exception
             Throw ex3
         End Try
     End Sub
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim TempCommand As SqlCommand
         Dim SQLString As String
         Dim TempReader As SqlClient.SqlDataReader

@@ -13,17 +13,17 @@ Imports Fennoren.Fennoren
         Me.ActionCommand = New SqlClient.SqlCommand
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
-        Catch ex1 As Fennoren.SPendingPaymentNotFoundException
+            SetFieldValuesToFieldMembers(Nothing)
+        Catch ex1 As Fennoren.DShopaid.SPendingPaymentNotFoundException
             Throw ex1
-        Catch ex2 As Fennoren.SPendingPaymentOverflowException
+        Catch ex2 As Fennoren.DShopaid.SPendingPaymentOverflowException
             Throw ex2
         Catch ex3 As Exception
             Throw ex3
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim TempCommand As SqlCommand
         Dim SQLString As String
         Dim TempReader As SqlClient.SqlDataReader

@@ -20,12 +20,12 @@ Public Class SaleInformation
         Me.ActionCommand = New SqlClient.SqlCommand()
         Me.ConnectionType = DBConnectionType.SqlClient
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SaleInformationNotFoundException
             Try
                 If SearchHistory Then
                     Me.Table = "h_" & Me.Table
-                    SetFieldValuesToFieldMembers()
+                    SetFieldValuesToFieldMembers(Nothing)
                 Else
                     Throw ex
                 End If
@@ -40,7 +40,7 @@ Public Class SaleInformation
     End Sub
     'End ..Constructor.....
 
-    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim command As SqlClient.SqlCommand
         Dim CommText As String
         Dim dr As SqlClient.SqlDataReader

@@ -17,7 +17,7 @@ Public Class SaleModifiedInformation
         Me.ActionCommand = New SqlClient.SqlCommand()
         Me.ConnectionType = DBConnectionType.SqlClient
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SaleModifiedInformationNotFoundException
             Throw ex
         Catch ex As SaleModifiedInformationOverflowException
@@ -28,7 +28,7 @@ Public Class SaleModifiedInformation
     End Sub
     'End ..Constructor.....
 
-    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim command As SqlClient.SqlCommand
         Dim CommText As String
         Dim dr As SqlClient.SqlDataReader

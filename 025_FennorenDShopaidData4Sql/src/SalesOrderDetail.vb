@@ -19,7 +19,7 @@ Public Class SalesOrderDetail
         Me.ActionCommand = New SqlCommand
         MyBase.ConnectionType = DBConnectionType.SQL
         Try
-            Me.SetFieldValuesToFieldMembers()
+            Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SalesOrderDetailNotFoundException
             Throw ex
         Catch ex1 As SalesOrderDetailOverflowException
@@ -31,7 +31,7 @@ Public Class SalesOrderDetail
 
 #End Region
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As System.Data.IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
         Dim lcmdReadStaff As SqlCommand
         Dim lstrQuery As String
         Dim drdStaff As SqlDataReader

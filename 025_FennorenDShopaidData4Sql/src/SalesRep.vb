@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports System.Data.SqlClient
 
 <Serializable()> Public Class SalesRep
-    Inherits Data.GenericSalesRep
+    Inherits GenericSalesRep
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
@@ -15,9 +15,9 @@ Imports System.Data.SqlClient
         ConnectionType = DBConnectionType.Ado
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch NotFoundEx As Data.SalesRepNotFoundException
+        Catch NotFoundEx As SalesRepNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SalesRepOverflowException
+        Catch OverflowEx As SalesRepOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex
@@ -51,9 +51,9 @@ Imports System.Data.SqlClient
                 SqlCmnd.Dispose()
                 Throw New SalesRepNotFoundException(Me.Condition)
             End If
-        Catch NotFoundEx As Data.SalesRepNotFoundException
+        Catch NotFoundEx As SalesRepNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SalesRepOverflowException
+        Catch OverflowEx As SalesRepOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex

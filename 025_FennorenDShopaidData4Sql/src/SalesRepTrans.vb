@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports System.Data.SqlClient
 
 <Serializable()> Public Class SalesRepTrans
-    Inherits Data.GenericSalesRepTrans
+    Inherits GenericSalesRepTrans
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
@@ -15,9 +15,9 @@ Imports System.Data.SqlClient
         ConnectionType = DBConnectionType.Ado
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch NotFoundEx As Data.SalesRepTransNotFoundException
+        Catch NotFoundEx As SalesRepTransNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SalesRepTransOverflowException
+        Catch OverflowEx As SalesRepTransOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex
@@ -51,9 +51,9 @@ Imports System.Data.SqlClient
                 SqlCmnd.Dispose()
                 Throw New SalesRepTransNotFoundException(Me.Condition)
             End If
-        Catch NotFoundEx As Data.SalesRepTransNotFoundException
+        Catch NotFoundEx As SalesRepTransNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SalesRepTransOverflowException
+        Catch OverflowEx As SalesRepTransOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex

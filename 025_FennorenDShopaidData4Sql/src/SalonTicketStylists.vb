@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports System.Data.SqlClient
 
 <Serializable()> Public Class SalonTicketStylists
-    Inherits Data.GenericSalonTicketStylists
+    Inherits GenericSalonTicketStylists
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
@@ -15,9 +15,9 @@ Imports System.Data.SqlClient
         ConnectionType = DBConnectionType.Ado
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch NotFoundEx As Data.SalonTicketStylistsNotFoundException
+        Catch NotFoundEx As SalonTicketStylistsNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SalonTicketStylistsOverflowException
+        Catch OverflowEx As SalonTicketStylistsOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex
@@ -45,9 +45,9 @@ Imports System.Data.SqlClient
                 SqlCmnd.Dispose()
                 Throw New SalonTicketStylistsNotFoundException(Me.Condition)
             End If
-        Catch NotFoundEx As Data.SalonTicketStylistsNotFoundException
+        Catch NotFoundEx As SalonTicketStylistsNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SalonTicketStylistsOverflowException
+        Catch OverflowEx As SalonTicketStylistsOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex

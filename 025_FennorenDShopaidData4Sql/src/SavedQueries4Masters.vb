@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports System.Data.SqlClient
 
 <Serializable()> Public Class SavedQueries4Masters
-    Inherits Data.GenericSavedQueries4Masters
+    Inherits GenericSavedQueries4Masters
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
@@ -15,9 +15,9 @@ Imports System.Data.SqlClient
         ConnectionType = DBConnectionType.Ado
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch NotFoundEx As Data.SavedQueries4MastersNotFoundException
+        Catch NotFoundEx As SavedQueries4MastersNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SavedQueries4MastersOverflowException
+        Catch OverflowEx As SavedQueries4MastersOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex
@@ -51,9 +51,9 @@ Imports System.Data.SqlClient
                 SqlCmnd.Dispose()
                 Throw New SavedQueries4MastersNotFoundException(Me.Condition)
             End If
-        Catch NotFoundEx As Data.SavedQueries4MastersNotFoundException
+        Catch NotFoundEx As SavedQueries4MastersNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SavedQueries4MastersOverflowException
+        Catch OverflowEx As SavedQueries4MastersOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex

@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports System.Data.SqlClient
 
 <Serializable()> Public Class ScheduleType
-    Inherits Data.GenericScheduleType
+    Inherits GenericScheduleType
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
@@ -15,9 +15,9 @@ Imports System.Data.SqlClient
         ConnectionType = DBConnectionType.Ado
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch NotFoundEx As Data.ScheduleTypeNotFoundException
+        Catch NotFoundEx As ScheduleTypeNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.ScheduleTypeOverflowException
+        Catch OverflowEx As ScheduleTypeOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex
@@ -51,9 +51,9 @@ Imports System.Data.SqlClient
                 SqlCmnd.Dispose()
                 Throw New ScheduleTypeNotFoundException(Me.Condition)
             End If
-        Catch NotFoundEx As Data.ScheduleTypeNotFoundException
+        Catch NotFoundEx As ScheduleTypeNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.ScheduleTypeOverflowException
+        Catch OverflowEx As ScheduleTypeOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex

@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports System.Data.SqlClient
 
 <Serializable()> Public Class SchemeCategory
-    Inherits Data.GenericSchemeCategory
+    Inherits GenericSchemeCategory
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
@@ -15,9 +15,9 @@ Imports System.Data.SqlClient
         ConnectionType = DBConnectionType.Ado
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch NotFoundEx As Data.SchemeCategoryNotFoundException
+        Catch NotFoundEx As SchemeCategoryNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SchemeCategoryOverflowException
+        Catch OverflowEx As SchemeCategoryOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex
@@ -45,9 +45,9 @@ Imports System.Data.SqlClient
                 SqlCmnd.Dispose()
                 Throw New SchemeCategoryNotFoundException(Me.Condition)
             End If
-        Catch NotFoundEx As Data.SchemeCategoryNotFoundException
+        Catch NotFoundEx As SchemeCategoryNotFoundException
             Throw NotFoundEx
-        Catch OverflowEx As Data.SchemeCategoryOverflowException
+        Catch OverflowEx As SchemeCategoryOverflowException
             Throw OverflowEx
         Catch ex As Exception
             Throw ex

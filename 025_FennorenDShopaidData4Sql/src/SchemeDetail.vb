@@ -22,7 +22,7 @@ Imports Fennoren.DShopaid.Data
         ActionCommand = New SqlClient.SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SchemeCategoryDetailNotFoundException
             Throw ex
         Catch ex As SchemeCategoryDetailOverflowException
@@ -32,7 +32,7 @@ Imports Fennoren.DShopaid.Data
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -90,7 +90,7 @@ Public Class SchemeDetail
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SchemeDetailNotFoundException
             Throw ex
         Catch ex As SchemeDetailOverflowException
@@ -101,7 +101,7 @@ Public Class SchemeDetail
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -163,7 +163,7 @@ Public Class SchemeHeader
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SchemeHeaderNotFoundException
             Throw ex
         Catch ex As SchemeHeaderOverflowException
@@ -173,7 +173,7 @@ Public Class SchemeHeader
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -237,7 +237,7 @@ Public Class SCheque
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SChequeNotFoundException
             Throw ex
         Catch ex As SChequeOverflowException
@@ -247,7 +247,7 @@ Public Class SCheque
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -335,7 +335,7 @@ Public Class SCreditDebitNote
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SCreditDebitNoteNotFoundException
             Throw ex
         Catch ex As SCreditDebitNoteOverflowException
@@ -345,7 +345,7 @@ Public Class SCreditDebitNote
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -434,7 +434,7 @@ Public Class Season
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SeasonNotFoundException
             Throw ex
         Catch ex As SeasonOverflowException
@@ -445,7 +445,7 @@ Public Class Season
     End Sub
 
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -508,7 +508,7 @@ Public Class SeriesSetting
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SeriesSettingNotFoundException
             Throw ex
         Catch ex As SeriesSettingOverflowException
@@ -518,7 +518,7 @@ Public Class SeriesSetting
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
@@ -587,7 +587,7 @@ Public Class SeriesSetting4Division
         ActionCommand = New SqlCommand()
         ConnectionType = DBConnectionType.SQL
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SeriesSetting4DivisionNotFoundException
             Throw ex
         Catch ex As SeriesSetting4DivisionOverflowException
@@ -597,7 +597,7 @@ Public Class SeriesSetting4Division
         End Try
     End Sub
 
-    Protected Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim Query As String
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader

@@ -3,7 +3,7 @@
 ''' </summary>
 <Serializable()>
 Public Class SupplierPendingProduct
-    Inherits Data.GenericSupplierPendingProduct
+    Inherits GenericSupplierPendingProduct
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -3,7 +3,7 @@
 ''' </summary>
 <Serializable()>
 Public Class SupplierProductMatch
-    Inherits Data.GenericSupplierProductMatch
+    Inherits GenericSupplierProductMatch
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -4,7 +4,7 @@
 ''' </summary>
 <Serializable()>
 Public Class SupplierTrans
-    Inherits Data.GenericSupplierTrans
+    Inherits GenericSupplierTrans
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

@@ -3,7 +3,7 @@
 ''' </summary>
 <Serializable()>
 Public Class SyncErrorLog
-    Inherits Data.GenericSyncErrorLog
+    Inherits GenericSyncErrorLog
 
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)

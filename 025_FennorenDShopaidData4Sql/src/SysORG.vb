@@ -13,7 +13,7 @@ Imports Fennoren.Win.Shopaid.Data
 ''' </summary>
 <Serializable()>
 Public Class sysOrg
-    Inherits Data.GenericSysOrg
+    Inherits GenericSysOrg
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 
         MyBase.New(Connection, Transaction)

@@ -9,7 +9,7 @@ Imports Fennoren.Win.Shopaid.Data
 ''' </summary>
 <Serializable()>
 Public Class sysOrgData
-    Inherits Data.GenericSysOrgData
+    Inherits GenericSysOrgData
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand

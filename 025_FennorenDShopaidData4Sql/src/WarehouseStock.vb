@@ -17,7 +17,7 @@ Public Class WarehouseStock
         Me.ActionCommand = New SqlClient.SqlCommand()
         Me.ConnectionType = DBConnectionType.SqlClient
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As WarehouseStockNotFoundException
             Throw ex
         Catch ex As Exception
@@ -26,7 +26,7 @@ Public Class WarehouseStock
     End Sub
     'End ..Constructor.....
 
-    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim command As SqlClient.SqlCommand
         Dim CommText As String
         Dim dr As SqlClient.SqlDataReader
@@ -50,7 +50,7 @@ Public Class WarehouseStock
                 command.Dispose()
 
                 If BalanceQuantity = Integer.MinValue Then
-                    Throw New Exceptions.WarehouseStockNotFoundException(Condition)
+                    Throw New WarehouseStockNotFoundException(Condition)
                 End If
             End If
         Catch ex As WarehouseStockNotFoundException

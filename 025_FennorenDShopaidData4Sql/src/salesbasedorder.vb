@@ -16,7 +16,7 @@ Public Class salesbasedorder
         Me.ActionCommand = New SqlClient.SqlCommand()
         Me.ConnectionType = DBConnectionType.SqlClient
         Try
-            SetFieldValuesToFieldMembers()
+            SetFieldValuesToFieldMembers(Nothing)
         Catch ex As salesbasedorderNotFoundException
             Throw ex
         Catch ex As salesbasedorderOverflowException
@@ -27,7 +27,7 @@ Public Class salesbasedorder
     End Sub
     'End ..Constructor.....
 
-    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(Optional ByVal Reader As IDataReader = Nothing)
+    Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Dim command As SqlClient.SqlCommand
         Dim CommText As String
         Dim dr As SqlClient.SqlDataReader

@@ -1,6 +1,6 @@
 Imports System.Xml
 
-Namespace Data4Sql
+Namespace Global.Fennoren.DShopaid.Data4Sql
 <System.Serializable()> _
 Partial Public Class BillSetting
     Inherits GenericBillSetting

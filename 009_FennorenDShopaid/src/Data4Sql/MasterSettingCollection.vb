@@ -1,4 +1,4 @@
-Namespace Data4Sql
+Namespace Global.Fennoren.DShopaid.Data4Sql
 <System.Serializable()> Public Class MasterSettingCollection
     Inherits CollectionBase
 

@@ -4,7 +4,7 @@ Option Strict On
 Imports System.Data, System.Data.SqlClient
 Imports Fennoren.DShopaid.Data4Sql
 
-Namespace Data4Sql
+Namespace Global.Fennoren.DShopaid.Data4Sql
 
 <Serializable()> Public Class PickListMaster
     Inherits GenericPickListMaster

@@ -1,0 +1,31 @@
+' Members 025's ProductGroup calls on GenericProductOrderAttributeMaster and that no part has, joined to the class
+' of the same name in this part.
+
+Partial Public Class GenericProductOrderAttributeMaster
+
+    ''' <summary>
+    ''' Starts a new row: the next Update inserts it. Values already set are kept; after an
+    ''' Update the object is made ready again to take values.
+    ''' </summary>
+    Public Sub Add()
+        If DirtyFields Is Nothing Then DirtyFields = New System.Collections.Specialized.NameValueCollection
+        If AssignmentParams Is Nothing Then AssignmentParams = New Hashtable
+        If ExpressionParams Is Nothing Then ExpressionParams = New Hashtable
+        If ActionCommand Is Nothing Then ActionCommand = CreateCommand()
+        IsAffected = False
+        UpdateMode = 1
+    End Sub
+
+    ''' <summary>
+    ''' Sets the columns of a "Column=Value, Column=Value" list (values as SQL literals) and
+    ''' writes the row as Update() does.
+    ''' </summary>
+    Public Overloads Function Update(ByVal Assignments As String) As Integer
+        For Each Pair As KeyValuePair(Of String, Object) In RowAssignments.Parse(Assignments)
+            DirtyFields(Pair.Key) = Pair.Key
+            AssignmentParams("@param_" & Pair.Key) = Pair.Value
+        Next
+        Return Update()
+    End Function
+
+End Class

@@ -1,0 +1,65 @@
+Imports Fennoren.PNet
+Imports Fennoren.PNet.Data4Sql
+Imports Xunit
+
+' L1: a PNet row class writes, finds, changes and removes its row.
+Public Class RowTests
+
+    <Fact>
+    Public Sub MemberIsInsertedReadUpdatedAndDeleted()
+        Dim code = PNetDb.NewCode("W")
+        Using con = PNetDb.Open()
+            Try
+                Dim created As New DateTime(2024, 5, 6, 7, 8, 9)
+                Dim m As New PNetMember(con)
+                m.UserCode = code
+                m.UserName = "Test Wholesale"
+                m.CityCode = 11
+                m.CustomerType = "2"
+                m.CreationDate = created
+                m.LastOrderNumber = 4
+                Assert.Equal(1, m.Update())
+
+                Dim cond = "UserCode='" & code & "'"
+                Dim read As New PNetMember(cond, con)
+                Assert.Equal("Test Wholesale", read.UserName)
+                Assert.Equal(11, read.CityCode)
+                Assert.Equal(created, read.CreationDate)
+                Assert.Equal(4, read.LastOrderNumber)
+
+                read.LastOrderNumber = 5
+                read.Email = "orders@example.test"
+                Assert.Equal(1, read.Update())
+                Dim again As New PNetMember(cond, con)
+                Assert.Equal(5, again.LastOrderNumber)
+                Assert.Equal("orders@example.test", again.Email)
+                Assert.Equal("Test Wholesale", again.UserName)
+
+                Assert.Equal(1, again.Delete())
+                Assert.Throws(Of PNetMemberNotFoundException)(Function() New PNetMember(cond, con))
+            Finally
+                PNetDb.Remove(con, "PNetMembers", "UserCode", code)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConditionMatchingTwoRowsIsAnOverflow()
+        Dim customer = PNetDb.NewCode("R")
+        Using con = PNetDb.Open()
+            Try
+                For Each supplier In {"W1", "W2"}
+                    Dim p As New PNetPreferedSupplier(con)
+                    p.CustomerCode = customer
+                    p.SupplierCode = supplier
+                    p.Update()
+                Next
+                Assert.Throws(Of PNetPreferedSupplierOverflowException)(
+                    Function() New PNetPreferedSupplier("CustomerCode='" & customer & "'", con))
+            Finally
+                PNetDb.Remove(con, "PNetPreferedSuppliers", "CustomerCode", customer)
+            End Try
+        End Using
+    End Sub
+
+End Class

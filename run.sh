@@ -3,6 +3,7 @@
 #   ./run.sh build     build every part in Fennoren.sln
 #   ./run.sh test      build, start the databases, run all tests, stop what it started
 #   ./run.sh db        start the databases and leave them running (Ctrl-C stops them)
+#   ./run.sh web       build, start the databases and the PharmaNet site on 127.0.0.1:$WEB_PORT (8080)
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
@@ -47,6 +48,28 @@ start_sqlserver() {
   for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
 }
 
+# Debian's xsp4, patched to start on Mono 6.8 (stubs/Xsp), with the vbnc stand-in on PATH.
+xsp_host() {
+  mkdir -p "$RUN/xsp"
+  mono "$ROOT/stubs/Xsp/Patch/bin/Debug/XspPatch.exe" /usr/lib/mono/4.5/xsp4.exe "$RUN/xsp"
+  cp "$ROOT/stubs/Xsp/TlsShim/bin/Debug/XspTlsShim.dll" "$RUN/xsp/"
+}
+xsp_start() {  # $1 = port, $2 = application path, $3 = folder; $4 = log name
+  PATH="$ROOT/stubs/Xsp:$PATH" MONO_PATH="$RUN/xsp" MONO_ASPNET_WEBCONFIG_CACHESIZE=2000 \
+    mono "$RUN/xsp/xsp4.exe" --nonstop --address 127.0.0.1 --port "$1" --applications "$2:$3" >"$RUN/$4.log" 2>&1 &
+  PIDS+=($!)
+  for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/"$1") 2>/dev/null && break; sleep 0.2; done
+}
+
+# The PharmaNet site on http://127.0.0.1:$WEB_PORT/StockAndSales/Start.aspx (laid out before xsp starts:
+# xsp4 stops when bin/ or web.config changes under it).
+WEB_PORT=${WEB_PORT:-8080}
+start_web() {
+  xsp_host
+  rm -rf "$RUN/site"; "$ROOT/stubs/Xsp/layout-site.sh" "$RUN/site" >/dev/null
+  xsp_start "$WEB_PORT" /StockAndSales "$RUN/site" web
+}
+
 run_tests() {
   rm -rf "$RUN/TestResults"
   local rc=0
@@ -67,5 +90,11 @@ case "${1:-}" in
     start_mariadb "$RUN/db"
     start_sqlserver
     echo "MariaDB on 127.0.0.1:3306, SQL Server stand-in on 127.0.0.1:1433; Ctrl-C stops"; wait ;;
-  *) echo "usage: $0 build|test|db" >&2; exit 2 ;;
+  web)
+    build
+    start_mariadb "$RUN/db"
+    start_sqlserver
+    start_web
+    echo "PharmaNet on http://127.0.0.1:$WEB_PORT/StockAndSales/Start.aspx; Ctrl-C stops"; wait ;;
+  *) echo "usage: $0 build|test|db|web" >&2; exit 2 ;;
 esac

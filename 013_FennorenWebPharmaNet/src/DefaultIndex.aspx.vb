@@ -13,9 +13,9 @@ Public Class DefaultIndex
         Dim ConnectionKey As String = connectionKeys(0)
         Dim dbConnection As System.Data.Common.DbConnection = Nothing
         Try
-            dbConnection = Fennoren.Helper.GetWSalConnection(Session("ConnectionKey"))
+            dbConnection = Helper.GetWSalConnection(Session("ConnectionKey"))
             dbConnection.Open()
-            orderType = Fennoren.Helper.GetOptionParamValue("WebOrderType", dbConnection, Nothing)
+            orderType = Helper.GetOptionParamValue("WebOrderType", dbConnection, Nothing)
             SourcePath = Server.MapPath("../IndexPages/" & connectionKeys(0) & "/Index.htm")
             myWebRequest = System.Net.WebRequest.Create(SourcePath)
             myWebResponse = myWebRequest.GetResponse()

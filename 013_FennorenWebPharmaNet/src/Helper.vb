@@ -487,13 +487,8 @@ Public Class Helper
         Return sBuff
     End Function
 
-    Enum ErrorMsgFormat
-        HTML = 1
-        ConsoleApp = 2
-    End Enum
-
     Public Shared Function FormatErrorMessage(ByVal Ex As Exception, _
-                                              ByVal FormatType As ErrorMsgFormat) As String
+                                              Optional ByVal FormatType As ErrorMsgFormat = ErrorMsgFormat.Text) As String
         Dim sBuff As String
         Dim sStack As String
         Dim sText() As String
@@ -504,6 +499,14 @@ Public Class Helper
         Dim oMatch As Match
 
         sLNo = Ex.ToString.Substring(0, Ex.ToString.IndexOf(":"))
+
+        'The formats read as plain text take the line layout, the others the HTML one
+        Select Case FormatType
+            Case ErrorMsgFormat.ConsoleApp, ErrorMsgFormat.JavaScript, ErrorMsgFormat.Script, ErrorMsgFormat.Text, ErrorMsgFormat.SingleLine, ErrorMsgFormat.Xml
+                FormatType = ErrorMsgFormat.ConsoleApp
+            Case Else
+                FormatType = ErrorMsgFormat.HTML
+        End Select
 
         'Fill StackTrace
         sStack = Ex.StackTrace
@@ -614,6 +617,10 @@ Public Class Helper
 
     Public Shared Function IsCachingSetInReports() As Boolean
         Return Val(ConfigurationManager.AppSettings("UseCachingInReports")) <> 0
+    End Function
+
+    Public Shared Function GetConnectionFromSession() As Data.Common.DbConnection
+        Return New UtilPage().GetConnectionFromSession()
     End Function
 
     Public Shared Sub ValidateSession()

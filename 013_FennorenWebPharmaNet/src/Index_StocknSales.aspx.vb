@@ -18,22 +18,22 @@ Public Class Index_StockNSales
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Try
-            Dim dbConnection As System.Data.Common.DbConnection = Fennoren.Helper.GetWSalConnection(Session("ConnectionKey"))
+            Dim dbConnection As System.Data.Common.DbConnection = Helper.GetWSalConnection(Session("ConnectionKey"))
             dbConnection.Open()
             ' distcode and distabbr changes
-            Session("DistAbbr") = Fennoren.Helper.GetOptionParamValue("PnetDistAbbr", dbConnection)
-            Session("DistCode") = Fennoren.Helper.GetOptionParamValue("PnetDistCode", dbConnection)
+            Session("DistAbbr") = Helper.GetOptionParamValue("PnetDistAbbr", dbConnection)
+            Session("DistCode") = Helper.GetOptionParamValue("PnetDistCode", dbConnection)
             hdnPopUpMessage.Value = ""
             Session("PopUpMessage") = ""
             If Session("Type") = 1 Then ' If the Executive Logon
                 DS = New DataSet
-                Cmd = Helper.CreateCommand(dbConnection)
-                Param = Helper.CreateParameter(dbConnection, "Excutiveid", Session("Executiveid"))
+                Cmd = Factory.CreateCommand(dbConnection)
+                Param = Factory.CreateParameter(dbConnection, "Excutiveid", Session("Executiveid"))
                 Cmd.Connection = dbConnection
                 Cmd.CommandText = "Pnsp_GetMessage"
                 Cmd.CommandType = CommandType.StoredProcedure
                 Cmd.Parameters.Add(Param)
-                Adp = Helper.CreateAdapter(Cmd)
+                Adp = Factory.CreateAdapter(Cmd)
                 Adp.SelectCommand = Cmd
                 Adp.Fill(DS)
                 If DS.Tables(0).Rows.Count = 1 Then
@@ -44,7 +44,7 @@ Public Class Index_StockNSales
                     Next
                 End If
 
-                hdnpasswordvisible.Value = Fennoren.Helper.GetOptionParamValue("ShowChangePassword", dbConnection)
+                hdnpasswordvisible.Value = Helper.GetOptionParamValue("ShowChangePassword", dbConnection)
 
 
             End If

@@ -137,7 +137,7 @@ Public Class GetOrderList
                 CreateTextFileAndSendMail(lastordernumber, SupplierCode, ShopName, Email, adress)
             End If
 
-        Catch ex As Fennoren.PNet.UpdationFailedException
+        Catch ex As Fennoren.UpdationFailedException
 
 
             Result = Helper.FormatErrorMessage(ex, ErrorMsgFormat.Xml)

@@ -18,7 +18,7 @@ Public Class PreferedSuppliers
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
 
-            Dim cnn As IDbConnection
+            Dim cnn As System.Data.Common.DbConnection
             cnn = Helper.GetConnectionFromSession
             Dim pm As New PNetMember(cnn, Nothing)
             grdSuppliers.DataSource = pm.GetMembers("PrefSuppliers")
@@ -31,7 +31,7 @@ Public Class PreferedSuppliers
 
     Protected Sub btnUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
 
-        Dim cnn As IDbConnection
+        Dim cnn As System.Data.Common.DbConnection
         Try
             ' Single quotes are doubled so the customer code stays inside the SQL string literal,
             ' for example ab'c becomes 'ab''c'.

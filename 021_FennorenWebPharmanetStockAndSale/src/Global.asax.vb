@@ -13,6 +13,9 @@ Public Class Global_asax
 
     Sub Session_Start(ByVal sender As Object, ByVal e As EventArgs)
         Session("ConnectionKey") = Request.ServerVariables("SERVER_NAME")
+        Dim Con As IDbConnection = Helper.GetConnection()
+        Con.Open()
+        Session("Connection") = Con
         Try
             Session("TimeDiff") = Helper.GetTimeDiff()
         Catch ex As Exception

@@ -1,0 +1,14 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmaNet.ExecutiveLogDetails" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.Web.ASPxGridView" TagPrefix="dxwgv" %>
+<!DOCTYPE html>
+<html>
+<head runat="server">
+<title>Executive Log Details</title>
+<link id="style" runat="server" rel="stylesheet" type="text/css" />
+</head>
+<body>
+<form id="form1" runat="server">
+<dxwgv:ASPxGridView ID="ASPxGridView1" runat="server" />
+</form>
+</body>
+</html>

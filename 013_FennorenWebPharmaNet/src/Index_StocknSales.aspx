@@ -1,0 +1,19 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmaNet.Index_StockNSales" %>
+<!DOCTYPE html>
+<html>
+<head id="Head1" runat="server">
+<title>Index_Stockn Sales</title>
+</head>
+<body>
+<form id="form1" runat="server">
+<input type="hidden" id="hdnValues" runat="server" />
+<input type="hidden" id="hdnContact" runat="server" />
+<input type="hidden" id="hdnNewExecutuive" runat="server" />
+<asp:Label ID="lblResult" runat="server" />
+<input type="hidden" id="hdnDistAbbr" runat="server" />
+<input type="hidden" id="hdnPopUpMessage" runat="server" />
+<input type="hidden" id="hdnDistCode" runat="server" />
+<input type="hidden" id="hdnpasswordvisible" runat="server" />
+</form>
+</body>
+</html>

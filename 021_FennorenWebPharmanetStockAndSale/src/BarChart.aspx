@@ -1,0 +1,13 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmanetStockAndSale.BarChart" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraCharts.Web" TagPrefix="dxchartsui" %>
+<!DOCTYPE html>
+<html>
+<head runat="server">
+<title>Bar Chart</title>
+</head>
+<body>
+<form id="form1" runat="server">
+<dxchartsui:WebChartControl ID="WebChartControl1" runat="server" />
+</form>
+</body>
+</html>

@@ -1,0 +1,14 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmanetStockAndSale.Chart" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraCharts.Web" TagPrefix="dxchartsui" %>
+<!DOCTYPE html>
+<html>
+<head runat="server">
+<title>Chart</title>
+</head>
+<body>
+<form id="form1" runat="server">
+<asp:Label ID="lblName" runat="server" />
+<dxchartsui:WebChartControl ID="WebChartControl1" runat="server" />
+</form>
+</body>
+</html>

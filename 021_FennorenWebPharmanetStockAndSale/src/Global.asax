@@ -1,0 +1,1 @@
+<%@ Application Inherits="Fennoren.Web.PharmanetStockAndSale.Global_asax" Language="VB" %>

@@ -1,0 +1,27 @@
+<%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmanetStockAndSale.ShowYearly" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.Web.ASPxEditors" TagPrefix="dxe" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraPivotGrid.Web" TagPrefix="dxpgwx" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.Web.ASPxRoundPanel" TagPrefix="dxrp" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.Web.ASPxPivotGrid" TagPrefix="dxwpg" %>
+<!DOCTYPE html>
+<html>
+<head runat="server">
+<title>Show Yearly</title>
+</head>
+<body>
+<form id="form1" runat="server">
+<dxpgwx:ASPxPivotGridExporter ID="ASPxPivotGridExporter1" runat="server" />
+<div id="divNo" runat="server"></div>
+<input type="hidden" id="hdnMessage" runat="server" />
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel1" runat="server"><PanelCollection><dxrp:PanelContent ID="PanelContent1" runat="server">
+<dxe:ASPxComboBox ID="listExportFormat" runat="server"><asp:ListItem Text="PDF" Value="pdf" /><asp:ListItem Text="XLS" Value="xls" /><asp:ListItem Text="MHT" Value="mht" /><asp:ListItem Text="RTF" Value="rtf" /><asp:ListItem Text="TXT" Value="txt" /><asp:ListItem Text="HTML" Value="html" /></dxe:ASPxComboBox>
+<dxe:ASPxButton ID="buttonSave" runat="server" OnClick="buttonSave_Click" Text="Save" />
+<dxe:ASPxButton ID="buttonOpen" runat="server" OnClick="buttonOpen_Click" Text="Open" />
+<dxe:ASPxButton ID="btnSaveSettings" runat="server" Text="Save Settings" />
+<dxe:ASPxButton ID="btnClear" runat="server" Text="Clear" />
+<asp:Label ID="lblTitle" runat="server" />
+</dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
+<dxwpg:ASPxPivotGrid ID="PivotGrid" runat="server"><Fields><dxwpg:PivotGridField ID="field7" /><dxwpg:PivotGridField ID="field3" /><dxwpg:PivotGridField ID="field4" /><dxwpg:PivotGridField ID="FldProduct" /></Fields></dxwpg:ASPxPivotGrid>
+</form>
+</body>
+</html>

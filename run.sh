@@ -1,13 +1,15 @@
 #!/usr/bin/env bash
 # Builds, starts and tests the pharmacy system (see README.md).
 #   ./run.sh build     build every part in Fennoren.sln
-#   ./run.sh test      build, start the databases, run all tests, stop what it started
+#   ./run.sh test      build, start the databases and the site, run all tests, stop what it started
 #   ./run.sh db        start the databases and leave them running (Ctrl-C stops them)
 #   ./run.sh web       build, start the databases and the PharmaNet site on 127.0.0.1:$WEB_PORT (8080)
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
-RUN=$ROOT/.run
+RUN=${RUN_DIR:-$ROOT/.run}
+# Ports: a second copy (a developer's own) may set others.
+export DB_PORT=${DB_PORT:-3306} SQL_PORT=${SQL_PORT:-1433} WEB_PORT=${WEB_PORT:-8080}
 mkdir -p "$RUN"
 export MONO_IOMAP=all
 export DSHOP_SA_PASSWORD=${DSHOP_SA_PASSWORD:-YOUR_PASSWORD}
@@ -17,7 +19,7 @@ trap stop_started EXIT
 
 build() { dotnet build "$ROOT/Fennoren.sln" -v q -nologo; }
 
-# MariaDB with a private data folder on 127.0.0.1:3306; $1 = data folder, made afresh when absent.
+# MariaDB with a private data folder on 127.0.0.1:$DB_PORT; $1 = data folder, made afresh when absent.
 start_mariadb() {
   local data=$1 sock=$RUN/mariadb.sock
   if mariadb-admin --socket="$sock" ping >/dev/null 2>&1; then return; fi
@@ -26,7 +28,7 @@ start_mariadb() {
     mariadb-install-db --user=root --datadir="$data" --lower-case-table-names=1 >"$RUN/mariadb-install.log" 2>&1
     fresh=1
   fi
-  mariadbd --no-defaults --user=root --datadir="$data" --socket="$sock" --port=3306 \
+  mariadbd --no-defaults --user=root --datadir="$data" --socket="$sock" --port="$DB_PORT" \
     --bind-address=127.0.0.1 --skip-log-bin --skip-name-resolve --lower-case-table-names=1 >"$RUN/mariadb.log" 2>&1 &
   PIDS+=($!)
   for _ in $(seq 100); do mariadb-admin --socket="$sock" ping >/dev/null 2>&1 && break; sleep 0.2; done
@@ -35,17 +37,19 @@ start_mariadb() {
     mariadb --socket="$sock" -e "
       CREATE USER 'sa'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'sa'@'%' WITH GRANT OPTION;
       CREATE USER 'YOUR_USER'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'YOUR_USER'@'%';"
-    for f in "$ROOT"/db/*.sql; do if [ -e "$f" ]; then mariadb --socket="$sock" <"$f"; fi; done
+    # db/X.sql first, then the db/X-*.sql files that add to it
+    for f in "$ROOT"/db/*.sql; do case "$(basename "$f")" in *-*) ;; *) mariadb --socket="$sock" <"$f" ;; esac; done
+    for f in "$ROOT"/db/*-*.sql; do if [ -e "$f" ]; then mariadb --socket="$sock" <"$f"; fi; done
   fi
 }
 
-# The SQL Server stand-in (stubs/SqlServer) on 127.0.0.1:1433, handing statements on to MariaDB.
+# The SQL Server stand-in (stubs/SqlServer) on 127.0.0.1:$SQL_PORT, handing statements on to MariaDB.
 start_sqlserver() {
-  if (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then return; fi
+  if (exec 3<>/dev/tcp/127.0.0.1/$SQL_PORT) 2>/dev/null; then return; fi
   [ -f "$ROOT/stubs/SqlServer/bin/Debug/SqlServer.exe" ] || return 0
-  mono "$ROOT/stubs/SqlServer/bin/Debug/SqlServer.exe" --port 1433 --mariadb 127.0.0.1:3306 >"$RUN/sqlserver.log" 2>&1 &
+  mono "$ROOT/stubs/SqlServer/bin/Debug/SqlServer.exe" --port "$SQL_PORT" --mariadb 127.0.0.1:"$DB_PORT" >"$RUN/sqlserver.log" 2>&1 &
   PIDS+=($!)
-  for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
+  for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/$SQL_PORT) 2>/dev/null && break; sleep 0.2; done
 }
 
 # Debian's xsp4, patched to start on Mono 6.8 (stubs/Xsp), with the vbnc stand-in on PATH.
@@ -63,7 +67,6 @@ xsp_start() {  # $1 = port, $2 = application path, $3 = folder; $4 = log name
 
 # The PharmaNet site on http://127.0.0.1:$WEB_PORT/StockAndSales/Start.aspx (laid out before xsp starts:
 # xsp4 stops when bin/ or web.config changes under it).
-WEB_PORT=${WEB_PORT:-8080}
 start_web() {
   xsp_host
   rm -rf "$RUN/site"; "$ROOT/stubs/Xsp/layout-site.sh" "$RUN/site" >/dev/null
@@ -85,11 +88,12 @@ case "${1:-}" in
     rm -rf "$RUN/testdb"
     start_mariadb "$RUN/testdb"
     start_sqlserver
+    start_web
     run_tests ;;
   db)
     start_mariadb "$RUN/db"
     start_sqlserver
-    echo "MariaDB on 127.0.0.1:3306, SQL Server stand-in on 127.0.0.1:1433; Ctrl-C stops"; wait ;;
+    echo "MariaDB on 127.0.0.1:$DB_PORT, SQL Server stand-in on 127.0.0.1:$SQL_PORT; Ctrl-C stops"; wait ;;
   web)
     build
     start_mariadb "$RUN/db"

@@ -232,7 +232,7 @@ Friend Class Executor
     Private Shared Function LiteralTok(v As Object) As Tok
         If v Is Nothing OrElse IsDBNull(v) Then Return New Tok(TK.Word, "NULL")
         If TypeOf v Is String OrElse TypeOf v Is Date OrElse TypeOf v Is Guid OrElse TypeOf v Is Byte() OrElse TypeOf v Is TimeSpan Then
-            Return New Tok(TK.Str, ColType.Literal(v))
+            Return New Tok(TK.Str, ColType.Literal(v), True)
         End If
         Return New Tok(TK.Num, ColType.Literal(v))
     End Function
@@ -290,10 +290,12 @@ Friend Class Executor
             Next
             Return r
         End If
+        Dim same As Func(Of T, String, Boolean) = Function(a, n) getName(a).TrimStart("@"c).Equals(n.TrimStart("@"c), StringComparison.OrdinalIgnoreCase)
+        Dim byName = supplied.Any(Function(a) declared.Any(Function(d) same(a, d(0))))
         For i = 0 To declared.Count - 1
             Dim pname = declared(i)(0)
-            Dim match = supplied.FirstOrDefault(Function(a) getName(a) <> "" AndAlso getName(a).TrimStart("@"c).Equals(pname.TrimStart("@"c), StringComparison.OrdinalIgnoreCase))
-            If match Is Nothing AndAlso i < supplied.Count AndAlso getName(supplied(i)) = "" Then match = supplied(i)
+            Dim match = If(byName, supplied.FirstOrDefault(Function(a) same(a, pname)), Nothing)
+            If match Is Nothing AndAlso i < supplied.Count AndAlso (Not byName OrElse getName(supplied(i)) = "") Then match = supplied(i)
             r.Add(Tuple.Create(match, declared(i)(1)))
         Next
         Return r
@@ -460,18 +462,15 @@ Friend Class Executor
         ' procedure name: name parts joined by dots
         Dim k = 0
         Dim parts As New List(Of String)()
-        While k < rest.Count
-            Dim t = rest(k)
-            If t.Kind = TK.Space AndAlso parts.Count > 0 Then Exit While
-            If t.Kind = TK.Word OrElse t.Kind = TK.Name Then
-                parts.Add(t.Text.Trim("["c, "]"c))
-            ElseIf Not (t.Kind = TK.Space OrElse t.IsOp(".")) Then
-                Exit While
-            End If
+        Do
+            While k < rest.Count AndAlso rest(k).Kind = TK.Space
+                k += 1
+            End While
+            If k >= rest.Count OrElse Not (rest(k).Kind = TK.Word OrElse rest(k).Kind = TK.Name) Then Exit Do
+            parts.Add(rest(k).Text.Trim("["c, "]"c))
             k += 1
-            If k < rest.Count AndAlso rest(k).IsOp(".") Then k += 1 : Continue While
-            If parts.Count > 0 AndAlso Not (k < rest.Count AndAlso rest(k).IsOp(".")) Then Exit While
-        End While
+            If k < rest.Count AndAlso rest(k).IsOp(".") Then k += 1 Else Exit Do
+        Loop
         Dim proc = parts.Last()
         ' arguments: [@name =] value [OUTPUT]
         Dim args As New List(Of Tuple(Of String, List(Of Tok)))()
@@ -520,7 +519,7 @@ Friend Class Executor
 
     Private Shared Function IsDml(first As String) As Boolean
         Select Case first
-            Case "INSERT", "UPDATE", "DELETE", "MERGE", "SELECTINTO", "CALL", "REPLACE", "TRUNCATE"
+            Case "INSERT", "UPDATE", "DELETE", "MERGE", "SELECTINTO", "CALL", "REPLACE"
                 Return True
         End Select
         Return False

@@ -15,9 +15,10 @@ End Enum
 Friend Class Tok
     Friend ReadOnly Kind As TK
     Friend ReadOnly Text As String
+    Friend ReadOnly FromParam As Boolean ' a parameter's value: its type, not its quotes, decides what + means
 
-    Friend Sub New(k As TK, t As String)
-        Kind = k : Text = t
+    Friend Sub New(k As TK, t As String, Optional fromParam As Boolean = False)
+        Kind = k : Text = t : Me.FromParam = fromParam
     End Sub
 
     Friend ReadOnly Property U As String
@@ -67,7 +68,7 @@ Friend Class Rewritten
 End Class
 
 Friend Module TSql
-    Private Const PhOpen As Char = ChrW(1), PhClose As Char = ChrW(2)
+    Private Const PhOpen As Char = ChrW(1), PhClose As Char = ChrW(2), ParamOpen As Char = ChrW(3), ParamClose As Char = ChrW(4)
 
     Private ReadOnly StartWords As New HashSet(Of String) From {
         "SELECT", "INSERT", "UPDATE", "DELETE", "IF", "ELSE", "BEGIN", "END", "EXEC", "EXECUTE", "DECLARE",
@@ -129,6 +130,9 @@ Friend Module TSql
             ElseIf c = PhOpen Then
                 i = s.IndexOf(PhClose, i) + 1
                 r.Add(New Tok(TK.Str, s.Substring(start, i - start)))
+            ElseIf c = ParamOpen Then
+                i = s.IndexOf(ParamClose, i) + 1
+                r.Add(New Tok(TK.Num, s.Substring(start, i - start)))
             ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso Char.IsDigit(nx)) Then
                 If c = "0"c AndAlso (nx = "x"c OrElse nx = "X"c) Then
                     i += 2
@@ -449,7 +453,7 @@ Friend Module TSql
         Dim sb As New StringBuilder()
         For Each tt In t
             If tt.Kind = TK.Str Then
-                sb.Append(PhOpen).Append(lits.Count).Append(PhClose)
+                sb.Append(If(tt.FromParam, ParamOpen, PhOpen)).Append(lits.Count).Append(If(tt.FromParam, ParamClose, PhClose))
                 lits.Add(tt.Text)
             Else
                 sb.Append(tt.Text)
@@ -477,7 +481,7 @@ Friend Module TSql
             End Function, RegexOptions.IgnoreCase)
         s = Regex.Replace(s, "^\s*CREATE\s+TABLE\s+(?=\[#)", "CREATE TEMPORARY TABLE ", RegexOptions.IgnoreCase)
         If forUpdate AndAlso allowForUpdate AndAlso res.First = "SELECT" Then s = s.TrimEnd() & " FOR UPDATE"
-        res.Sql = Regex.Replace(s, PhOpen & "(\d+)" & PhClose, Function(m) lits(CInt(m.Groups(1).Value)))
+        res.Sql = Regex.Replace(s, "[" & PhOpen & ParamOpen & "](\d+)[" & PhClose & ParamClose & "]", Function(m) lits(CInt(m.Groups(1).Value)))
         Return res
     End Function
 
@@ -526,7 +530,16 @@ Friend Module TSql
                 End If
             Next
             Dim limit = If(m.Groups(3).Success, "", " LIMIT " & n & " ")
-            s = s.Substring(0, m.Index) & rest.Substring(0, scopeEnd).TrimEnd() & limit & rest.Substring(scopeEnd)
+            Dim head = s.Substring(0, m.Index)
+            Dim body = rest.Substring(0, scopeEnd).TrimEnd() & limit
+            ' MariaDB takes no LIMIT in an IN/ANY/ALL subquery: the limited rows go through a derived table
+            Dim sel = Regex.Match(head, "\bSELECT\s+(?:DISTINCT\s+|ALL\s+)?$", RegexOptions.IgnoreCase)
+            If limit <> "" AndAlso scopeEnd < rest.Length AndAlso sel.Success AndAlso
+                Regex.IsMatch(head.Substring(0, sel.Index), "\b(?:IN|ANY|ALL|SOME)\s*\(\s*$", RegexOptions.IgnoreCase) Then
+                body = "SELECT * FROM (" & head.Substring(sel.Index) & body & ") AS top_rows"
+                head = head.Substring(0, sel.Index)
+            End If
+            s = head & body & rest.Substring(scopeEnd)
         Loop
     End Function
 
@@ -605,7 +618,7 @@ Friend Module TSql
     End Function
 
     Private Function LiteralText(arg As String, lits As List(Of String)) As String
-        Dim m = Regex.Match(arg, "^" & PhOpen & "(\d+)" & PhClose & "$")
+        Dim m = Regex.Match(arg, "^[" & PhOpen & ParamOpen & "](\d+)[" & PhClose & ParamClose & "]$")
         If Not m.Success Then Return Nothing
         Dim lit = lits(CInt(m.Groups(1).Value))
         If lit.StartsWith("N") OrElse lit.StartsWith("n") Then lit = lit.Substring(1)

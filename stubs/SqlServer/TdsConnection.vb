@@ -103,6 +103,7 @@ Friend Class TdsConnection
             If Not ReadExact(one, 1) Then Return Nothing
             _pushback = one(0)
             _mars = one(0) = &H53
+            If Trace Then Console.Error.WriteLine("SMP framing: " & _mars)
         End If
         If Not _mars Then Return ReadTdsMessage()
         Dim hdr(15) As Byte
@@ -119,10 +120,7 @@ Friend Class TdsConnection
                 Case 1 ' SYN
                     _sessions(sid) = New SmpSession()
                 Case 4 ' FIN
-                    If _sessions.TryGetValue(sid, s) Then
-                        _sessions.Remove(sid)
-                        SendSmp(sid, 4, s, Nothing, 0, 0)
-                    End If
+                    _sessions.Remove(sid)
                 Case 8 ' DATA: one TDS packet
                     If Not _sessions.TryGetValue(sid, s) Then
                         s = New SmpSession()
@@ -149,9 +147,9 @@ Friend Class TdsConnection
     Private Sub SendSmp(sid As Integer, flags As Integer, s As SmpSession, data As Byte(), offset As Integer, count As Integer)
         Dim b As New ByteBuilder()
         b.U8(&H53) : b.U8(flags) : b.U16(sid) : b.I32(16 + count)
-        b.I32(CInt(If(flags = 8, s.SendSeq, s.SendSeq)))
+        b.Raw(BitConverter.GetBytes(s.SendSeq))
         If flags = 8 Then s.SendSeq += 1UI
-        b.I32(CInt(s.RecvSeq + 4UI))
+        b.Raw(BitConverter.GetBytes(s.RecvSeq + 4UI))
         If count > 0 Then b.Buf.Write(data, offset, count)
         Dim frame = b.ToArray()
         _net.Write(frame, 0, frame.Length)

@@ -151,11 +151,13 @@ Friend Class TdsWriter
     End Sub
 
     Friend Sub Row(cols As ColType(), values As Object())
-        StartToken()
-        U8(&HD1)
+        Dim row As New ByteBuilder() ' whole, so that a value that cannot be sent leaves no half row behind
+        row.U8(&HD1)
         For i = 0 To cols.Length - 1
-            cols(i).WriteValue(Me, values(i))
+            cols(i).WriteValue(row, values(i))
         Next
+        StartToken()
+        Raw(row.ToArray())
         SendFull()
     End Sub
 

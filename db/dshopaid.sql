@@ -11893,3 +11893,23 @@ CREATE TABLE IF NOT EXISTS `PickListMaster` (
 
 CREATE TABLE IF NOT EXISTS `h_Batches` LIKE `Batches`;
 CREATE TABLE IF NOT EXISTS `h_PurchaseCreditDebitInfo` LIKE `PurchaseCreditDebitInfo`;
+
+-- The licence rows Fennoren.Secure and Fennoren.Crypt read and rewrite by position (one value a
+-- row, in the order stored): BufferObj row i pairs with TypesTemp row (count - 1 - i).
+CREATE TABLE IF NOT EXISTS `BufferObj` (
+  `Info` VARCHAR(500)
+);
+CREATE TABLE IF NOT EXISTS `TypesTemp` (
+  `Info` VARCHAR(500)
+);
+
+-- The free stock a bill took from each batch when free stock is kept per product
+-- (dsp_ReduceBatchFreeStock writes it, dsp_AddBatchFreeStock gives it back; 024 deletes a
+-- cancelled bill's rows by BillDate and BNumber).
+CREATE TABLE IF NOT EXISTS `BillFreeDetails` (
+  `BNumber` VARCHAR(255),
+  `BillDate` DATETIME,
+  `ProductCode` INT,
+  `BatchCode` INT,
+  `FreeStock` DOUBLE
+);

@@ -1,0 +1,124 @@
+Imports Fennoren
+Imports Fennoren.DShopaid
+Imports Fennoren.DShopaid.Data4Sql
+
+' L1: a Data4Sql row class over Fennoren.GenericWrapper, on the shop database.
+Public Class RowTests
+
+    ' The wrapper updates a column by expression ("<operator>|<value>" queued under
+    ' "@param_<Column>"); no row class queues one itself, a subclass reaches it.
+    Private Class ExpressedArea
+        Inherits Area
+        Public Sub New(condition As String, con As IDbConnection)
+            MyBase.New(condition, con)
+        End Sub
+        Public Sub Express(column As String, op As String, value As Object)
+            DirtyFields(column) = column
+            ExpressionParams("@param_" & column) = op & "|" & value
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub AreaIsInsertedLoadedUpdatedAndDeleted()
+        Dim code = ShopDb.NewCode()
+        Dim cond = "Areacode = " & code
+        Using con = ShopDb.Open()
+            Try
+                Dim created As New DateTime(2024, 5, 6, 7, 8, 9)
+                Dim a As New Area(con)
+                a.Areacode = code
+                a.Description = "North Zone"
+                a.isActive = True
+                a.CreationDate = created
+                a.LastBillAckNumber = 10
+                Assert.Equal(1, a.Update())
+
+                Dim read As New Area(cond, con)
+                Assert.Equal("North Zone", read.Description)
+                Assert.True(read.isActive)
+                Assert.Equal(created, read.CreationDate)
+                Assert.Equal(10, read.LastBillAckNumber)
+
+                read.Description = "North Zone 2"
+                read.StateCode = 7
+                Assert.Equal(1, read.Update())
+                Dim expressed As New ExpressedArea(cond, con)
+                Assert.Equal("North Zone 2", expressed.Description)
+                Assert.Equal(7, expressed.StateCode)
+                expressed.Express("LastBillAckNumber", "+", 5)
+                expressed.Express("CityCode", "+", 3)
+                Assert.Equal(1, expressed.Update())
+                Dim again As New Area(cond, con)
+                Assert.Equal(15, again.LastBillAckNumber)
+                Assert.Equal(3, again.CityCode)
+                Assert.Equal("North Zone 2", again.Description)
+
+                Assert.Equal(1, again.Delete())
+                Assert.Throws(Of AreaNotFoundException)(Function() New Area(cond, con))
+            Finally
+                ShopDb.Run(con, "DELETE FROM Area WHERE Areacode = @p0", code)
+            End Try
+        End Using
+    End Sub
+
+    ' A locked load holds the row for its transaction: another transaction cannot lock it
+    ' until the first ends, and a rolled back change is gone.
+    <Fact>
+    Public Sub LockedLoadHoldsTheRowUntilTheTransactionEnds()
+        Dim code = ShopDb.NewCode()
+        Dim cond = "Areacode = " & code
+        Using con = ShopDb.Open(), other = ShopDb.Open()
+            Try
+                Dim a As New Area(con)
+                a.Areacode = code
+                a.LastBillAckNumber = 1
+                a.Update()
+
+                Using tran = con.BeginTransaction()
+                    Dim locked As New Area(cond, con, tran, True)
+                    Using probe As New SqlCommand("SELECT Areacode FROM Area WITH (UPDLOCK) WHERE " & cond, other, other.BeginTransaction())
+                        probe.CommandTimeout = 1
+                        Assert.Throws(Of SqlException)(Function() probe.ExecuteScalar())
+                    End Using
+                    other.Close()
+                    locked.LastBillAckNumber = 2
+                    Assert.Equal(1, locked.Update())
+                    tran.Rollback()
+                End Using
+                Assert.Equal(1, New Area(cond, con).LastBillAckNumber)
+            Finally
+                ShopDb.Run(con, "DELETE FROM Area WHERE Areacode = @p0", code)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConditionMatchingTwoRowsIsAnOverflow()
+        Dim abbreviation = "T" & ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                For i = 1 To 2
+                    Dim a As New Area(con)
+                    a.Areacode = ShopDb.NewCode()
+                    a.Abbreviation = abbreviation
+                    a.Update()
+                Next
+                Assert.Throws(Of AreaOverflowException)(Function() New Area("Abbreviation = '" & abbreviation & "'", con))
+            Finally
+                ShopDb.Run(con, "DELETE FROM Area WHERE Abbreviation = @p0", abbreviation)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WrapperRefusesClosedConnectionBlankConditionAndLockWithoutTransaction()
+        Using con = ShopDb.Open()
+            Assert.Throws(Of ConditionNullException)(Function() New Area("", con))
+            Assert.Throws(Of TransactionNullException)(Function() New Area("Areacode = 1", con, Nothing, True))
+            con.Close()
+            Assert.Throws(Of DBConnectionClosedException)(Function() New Area("Areacode = 1", con))
+            Assert.Throws(Of DBConnectionClosedException)(Function() New Area(con))
+        End Using
+    End Sub
+
+End Class

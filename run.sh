@@ -3,6 +3,7 @@
 #   ./run.sh build     build every part in Fennoren.sln
 #   ./run.sh test      build, start the databases and the site, run all tests, stop what it started
 #   ./run.sh db        start the databases and leave them running (Ctrl-C stops them)
+#   ./run.sh desktop   build, start the databases and the shop program (main window MDIForm; Xvfb without a display)
 #   ./run.sh web       build, start the databases and the PharmaNet site on 127.0.0.1:$WEB_PORT (8080)
 set -euo pipefail
 cd "$(dirname "$0")"
@@ -43,6 +44,11 @@ start_mariadb() {
   fi
 }
 
+# MDIForm names its database server dbserver.example: on this machine that is 127.0.0.1.
+map_db_host() {
+  grep -qs "dbserver.example" /etc/hosts || echo "127.0.0.1 dbserver.example" >>/etc/hosts
+}
+
 # The SQL Server stand-in (stubs/SqlServer) on 127.0.0.1:$SQL_PORT, handing statements on to MariaDB.
 start_sqlserver() {
   if (exec 3<>/dev/tcp/127.0.0.1/$SQL_PORT) 2>/dev/null; then return; fi
@@ -76,7 +82,8 @@ start_web() {
 run_tests() {
   rm -rf "$RUN/TestResults"
   local rc=0
-  dotnet test "$ROOT/Fennoren.sln" --no-build -v q --nologo \
+  local x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)   # the desktop forms need a display
+  "${x[@]}" dotnet test "$ROOT/Fennoren.sln" --no-build -v q --nologo \
     --logger "trx" --results-directory "$RUN/TestResults" || rc=$?
   return $rc
 }
@@ -86,6 +93,7 @@ case "${1:-}" in
   test)
     build
     rm -rf "$RUN/testdb"
+    map_db_host
     start_mariadb "$RUN/testdb"
     start_sqlserver
     start_web
@@ -94,11 +102,18 @@ case "${1:-}" in
     start_mariadb "$RUN/db"
     start_sqlserver
     echo "MariaDB on 127.0.0.1:$DB_PORT, SQL Server stand-in on 127.0.0.1:$SQL_PORT; Ctrl-C stops"; wait ;;
+  desktop)
+    build
+    map_db_host
+    start_mariadb "$RUN/db"
+    start_sqlserver
+    x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)
+    "${x[@]}" mono "$ROOT/024_FennorenWinDShopaidHelper/src/bin/Debug/Fennoren.Win.DShopaid.Helper.exe" ;;
   web)
     build
     start_mariadb "$RUN/db"
     start_sqlserver
     start_web
     echo "PharmaNet on http://127.0.0.1:$WEB_PORT/StockAndSales/Start.aspx; Ctrl-C stops"; wait ;;
-  *) echo "usage: $0 build|test|db|web" >&2; exit 2 ;;
+  *) echo "usage: $0 build|test|db|desktop|web" >&2; exit 2 ;;
 esac

@@ -4,13 +4,14 @@
 #   ./run.sh test      build, start the databases and the site, run all tests, stop what it started
 #   ./run.sh db        start the databases and leave them running (Ctrl-C stops them)
 #   ./run.sh desktop   build, start the databases and the shop program (main window MDIForm; Xvfb without a display)
+#   ./run.sh service   build, start the databases and the StockNSale web service on 127.0.0.1:$SERVICE_PORT (8081)
 #   ./run.sh web       build, start the databases and the PharmaNet site on 127.0.0.1:$WEB_PORT (8080)
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
 RUN=${RUN_DIR:-$ROOT/.run}
 # Ports: a second copy (a developer's own) may set others.
-export DB_PORT=${DB_PORT:-3306} SQL_PORT=${SQL_PORT:-1433} WEB_PORT=${WEB_PORT:-8080}
+export DB_PORT=${DB_PORT:-3306} SQL_PORT=${SQL_PORT:-1433} WEB_PORT=${WEB_PORT:-8080} SERVICE_PORT=${SERVICE_PORT:-8081}
 mkdir -p "$RUN"
 export MONO_IOMAP=all
 export DSHOP_SA_PASSWORD=${DSHOP_SA_PASSWORD:-YOUR_PASSWORD}
@@ -30,7 +31,7 @@ start_mariadb() {
     fresh=1
   fi
   mariadbd --no-defaults --user=root --datadir="$data" --socket="$sock" --port="$DB_PORT" \
-    --bind-address=127.0.0.1 --skip-log-bin --skip-name-resolve --lower-case-table-names=1 >"$RUN/mariadb.log" 2>&1 &
+    --bind-address=127.0.0.1 --skip-log-bin --skip-name-resolve --lower-case-table-names=1 --max-connections=1000 >"$RUN/mariadb.log" 2>&1 &
   PIDS+=($!)
   for _ in $(seq 100); do mariadb-admin --socket="$sock" ping >/dev/null 2>&1 && break; sleep 0.2; done
   if [ $fresh = 1 ]; then
@@ -79,6 +80,13 @@ start_web() {
   xsp_start "$WEB_PORT" /StockAndSales "$RUN/site" web
 }
 
+# The StockNSale service (007) on http://127.0.0.1:$SERVICE_PORT/StockNSale.asmx
+start_service() {
+  xsp_host
+  rm -rf "$RUN/service"; DSHOP_DATASOURCE=127.0.0.1,$SQL_PORT "$ROOT/stubs/Xsp/layout-service.sh" "$RUN/service" >/dev/null
+  xsp_start "$SERVICE_PORT" / "$RUN/service" service
+}
+
 run_tests() {
   rm -rf "$RUN/TestResults"
   local rc=0
@@ -115,5 +123,11 @@ case "${1:-}" in
     start_sqlserver
     start_web
     echo "PharmaNet on http://127.0.0.1:$WEB_PORT/StockAndSales/Start.aspx; Ctrl-C stops"; wait ;;
-  *) echo "usage: $0 build|test|db|desktop|web" >&2; exit 2 ;;
+  service)
+    build
+    start_mariadb "$RUN/db"
+    start_sqlserver
+    start_service
+    echo "StockNSale on http://127.0.0.1:$SERVICE_PORT/StockNSale.asmx; Ctrl-C stops"; wait ;;
+  *) echo "usage: $0 build|test|db|desktop|web|service" >&2; exit 2 ;;
 esac

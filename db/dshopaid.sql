@@ -424,6 +424,7 @@ CREATE TABLE IF NOT EXISTS `Bank` (
   `MobileNumber` VARCHAR(255),
   `OldCode` VARCHAR(255),
   `ChequeTemplateId` INT,
+  `EligibleforCashPickup` TINYINT(1),
   PRIMARY KEY (`Bankcode`)
 );
 
@@ -1388,6 +1389,8 @@ CREATE TABLE IF NOT EXISTS `CPaymentInformation` (
   `GoodsValue` DOUBLE,
   `DueDate` DATETIME,
   `IsCCNRefund` INT,
+  `LocationId` INT,
+  `TempReceiptDateTime` DATETIME,
   PRIMARY KEY (`Bill_Voucher_DateTime`, `TransNo`)
 );
 
@@ -1434,7 +1437,9 @@ CREATE TABLE IF NOT EXISTS `CPaymentInformationforApproval` (
   `ShiftDate` DATETIME,
   `GoodsValue` DOUBLE,
   `DueDate` DATETIME,
-  `IsCCNRefund` INT
+  `IsCCNRefund` INT,
+  `LocationId` INT,
+  `TempReceiptDateTime` DATETIME
 );
 
 -- CPendingCheque
@@ -2228,7 +2233,8 @@ CREATE TABLE IF NOT EXISTS `DayEnd` (
   `CreationDate` DATETIME,
   `ModifiedDate` DATETIME,
   `CreatedByUser` VARCHAR(255),
-  `ModifiedByUser` VARCHAR(255)
+  `ModifiedByUser` VARCHAR(255),
+  `SystemName` VARCHAR(255)
 );
 
 -- Deliveryaddress
@@ -2511,6 +2517,7 @@ CREATE TABLE IF NOT EXISTS `Doctor` (
   `ModifiedDate` DATETIME,
   `ModifiedbyUser` VARCHAR(255),
   `Commision` DOUBLE,
+  `LicenseNo` VARCHAR(255),
   PRIMARY KEY (`DoctorCode`)
 );
 
@@ -4574,6 +4581,10 @@ CREATE TABLE IF NOT EXISTS `InsuranceCompany` (
   `CreatedbyUser` VARCHAR(255),
   `ModifiedbyUser` VARCHAR(255),
   `isActive` TINYINT(1),
+  `RedemptionBasedOn` INT,
+  `InsLicenseNo` VARCHAR(255),
+  `ProcessedThroughTPA` TINYINT(1),
+  `TPACode` INT,
   PRIMARY KEY (`InsuranceCompanycode`)
 );
 
@@ -5668,7 +5679,10 @@ CREATE TABLE IF NOT EXISTS `MPendingSupplierDCDetail` (
   `IsStatisticsUpdated` TINYINT(1),
   `TotalAmount` DOUBLE,
   `TotalTax` DOUBLE,
-  `ModifyNumber` INT
+  `ModifyNumber` INT,
+  `PurchasedUOMCode` INT,
+  `PurchasedUOMQty` DOUBLE,
+  `PriceUOMValue` DOUBLE
 );
 
 -- MPendingSupplierDCHeader
@@ -6993,6 +7007,9 @@ CREATE TABLE IF NOT EXISTS `PendingSupplierDCDetail` (
   `Margin` DOUBLE,
   `TransNo` VARCHAR(255),
   `ExiseDuty` DOUBLE,
+  `PurchasedUOMCode` INT,
+  `PurchasedUOMQty` DOUBLE,
+  `PriceUOMValue` DOUBLE,
   PRIMARY KEY (`ID`)
 );
 
@@ -7950,6 +7967,27 @@ CREATE TABLE IF NOT EXISTS `Products` (
   `AcceptWMQty` INT,
   `SingleBatchBasedOnRate` INT,
   `TenderNo` VARCHAR(255),
+  `Strength1` VARCHAR(255),
+  `Strength2` VARCHAR(255),
+  `Strength3` VARCHAR(255),
+  `Strength4` VARCHAR(255),
+  `Strength5` VARCHAR(255),
+  `IngredientCode1` INT,
+  `IngredientCode2` INT,
+  `IngredientCode3` INT,
+  `IngredientCode4` INT,
+  `IngredientCode5` INT,
+  `OrderType` INT,
+  `StockUOM` INT,
+  `PriceUOM` INT,
+  `DefaultSaleUOM` INT,
+  `DefaultPurchaseUOM` INT,
+  `ReportingUOM` INT,
+  `LastPurchasedUOM` INT,
+  `TreatmentCodes` VARCHAR(255),
+  `InsuranceType` INT,
+  `CoverageGroupCodes` VARCHAR(255),
+  `MultipleUOM` INT,
   PRIMARY KEY (`ProductCode`)
 );
 
@@ -9735,6 +9773,11 @@ CREATE TABLE IF NOT EXISTS `SalesRep` (
   `LastBillAckPageNo` INT,
   `CanFixAppointment` TINYINT(1),
   `IsInternalSalesrep` INT,
+  `AllowSMS` TINYINT(1),
+  `WaiterBasedOperation` TINYINT(1),
+  `PickListGeneration` TINYINT(1),
+  `EnableCashPickup` TINYINT(1),
+  `CashPickupPassword` VARCHAR(255),
   PRIMARY KEY (`Salesmancode`)
 );
 

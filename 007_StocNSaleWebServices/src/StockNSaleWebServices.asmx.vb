@@ -410,7 +410,7 @@ Partial Public Class StockNSale
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & " After " & ErrMess & " UpdateProductTrans()")
         Finally
-            ModCon.Dispose()
+            If ModCon IsNot Nothing Then ModCon.Dispose()
         End Try
     End Function
 

@@ -302,7 +302,7 @@ Partial Public Class StockNSale
         End Try
     End Function
     Public Shared Function FormatDateParameter(ByVal D As Date) As String
-
+        Return D.ToString("yyyy-MM-ddTHH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
     End Function
     Public Shared Function Truncate(ByVal TableName As String, ByVal TempCon As IDbConnection, Optional ByVal Trans As IDbTransaction = Nothing)
         Dim mCmd As IDbCommand

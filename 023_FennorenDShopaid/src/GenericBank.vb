@@ -31,6 +31,7 @@ Public MustInherit Class GenericBank
     Private m_MobileNumber As System.String
     Private m_OldCode As System.String
     Private m_ChequeTemplateId As Integer
+    Private m_EligibleforCashPickup As Boolean
 
     ''' <summary>
     ''' Every property below follows one pattern. While IsAffected is True, both the getter and the
@@ -482,6 +483,28 @@ Public MustInherit Class GenericBank
         End Set
     End Property
 
+    Public Property EligibleforCashPickup() As Boolean
+        Get
+            If IsAffected = False Then
+                Return m_EligibleforCashPickup
+            Else
+                Throw New NoCurrentBankException
+            End If
+        End Get
+        Set(ByVal Value As Boolean)
+            If (IsAffected = False) Then
+                If (ExpressionParams.ContainsKey("@param_EligibleforCashPickup") = True) Then
+                    Throw New Fennoren.ExpressionFoundException("EligibleforCashPickup")
+                End If
+                m_EligibleforCashPickup = Value
+                DirtyFields("EligibleforCashPickup") = "EligibleforCashPickup"
+                AssignmentParams("@param_EligibleforCashPickup") = Value
+            Else
+                Throw New NoCurrentBankException
+            End If
+        End Set
+    End Property
+
     '''<summary>
     '''	Constructs an instance of the 'GenericBank' class.
     '''	</summary>
@@ -596,6 +619,9 @@ Public MustInherit Class GenericBank
 
             If (Reader.IsDBNull(Reader.GetOrdinal("ChequeTemplateId")) = False) Then
                 m_ChequeTemplateId = CType(Reader.GetValue(Reader.GetOrdinal("ChequeTemplateId")), System.Int32)
+            End If
+            If (Reader.IsDBNull(Reader.GetOrdinal("EligibleforCashPickup")) = False) Then
+                m_EligibleforCashPickup = CType(Reader.GetValue(Reader.GetOrdinal("EligibleforCashPickup")), System.Boolean)
             End If
 
         Catch ex As System.IndexOutOfRangeException

@@ -53,6 +53,8 @@ Public MustInherit Class GenericCPaymentInformation
     Private m_GoodsValue As Double
     Private m_DueDate As Date
     Private m_IsCCNRefund As Integer
+    Private m_LocationId As Integer
+    Private m_TempReceiptDateTime As Date
     ''' <summary>
     ''' Table is assigned only after MyBase.New returns, so the base constructor runs before this
     ''' class has named its table. Both constructors must keep the same table name.
@@ -220,6 +222,12 @@ Public MustInherit Class GenericCPaymentInformation
                 ' This is the last column read. Reaching the end means every member above reflects
                 ' this row or its previous value where the column was NULL.
                 m_IsCCNRefund = CInt(Reader.GetValue(Reader.GetOrdinal("IsCCNRefund")))
+            End If
+            If Reader.IsDBNull(Reader.GetOrdinal("LocationId")) = False Then
+                m_LocationId = CInt(Reader.GetValue(Reader.GetOrdinal("LocationId")))
+            End If
+            If Reader.IsDBNull(Reader.GetOrdinal("TempReceiptDateTime")) = False Then
+                m_TempReceiptDateTime = CDate(Reader.GetValue(Reader.GetOrdinal("TempReceiptDateTime")))
             End If
         Catch ex As IndexOutOfRangeException
             ' The reader is closed before the error is raised, so the caller must not expect to
@@ -1095,6 +1103,46 @@ Public MustInherit Class GenericCPaymentInformation
                 m_IsCCNRefund = Value
                 DirtyFields("IsCCNRefund") = "IsCCNRefund"
                 AssignmentParams("@param_IsCCNRefund") = Value
+            Else
+                Throw New NoCurrentCPaymentInformationException()
+            End If
+        End Set
+    End Property
+
+    Public Property LocationId() As Integer
+        Get
+            If IsAffected = False Then
+                Return m_LocationId
+            Else
+                Throw New NoCurrentCPaymentInformationException()
+            End If
+        End Get
+        Set(ByVal Value As Integer)
+            If IsAffected = False Then
+                If ExpressionParams.ContainsKey("@param_LocationId") = True Then Throw New ExpressionFoundException("LocationId")
+                m_LocationId = Value
+                DirtyFields("LocationId") = "LocationId"
+                AssignmentParams("@param_LocationId") = Value
+            Else
+                Throw New NoCurrentCPaymentInformationException()
+            End If
+        End Set
+    End Property
+
+    Public Property TempReceiptDateTime() As Date
+        Get
+            If IsAffected = False Then
+                Return m_TempReceiptDateTime
+            Else
+                Throw New NoCurrentCPaymentInformationException()
+            End If
+        End Get
+        Set(ByVal Value As Date)
+            If IsAffected = False Then
+                If ExpressionParams.ContainsKey("@param_TempReceiptDateTime") = True Then Throw New ExpressionFoundException("TempReceiptDateTime")
+                m_TempReceiptDateTime = Value
+                DirtyFields("TempReceiptDateTime") = "TempReceiptDateTime"
+                AssignmentParams("@param_TempReceiptDateTime") = Value
             Else
                 Throw New NoCurrentCPaymentInformationException()
             End If

@@ -24,6 +24,7 @@ Public MustInherit Class GenericDayEnd
     Private m_ModifiedDate As DateTime
     Private m_CreatedByUser As String
     Private m_ModifiedByUser As String
+    Private m_SystemName As String
 
 #End Region
 
@@ -175,6 +176,29 @@ Public MustInherit Class GenericDayEnd
         End Set
     End Property
 
+    Public Property SystemName() As String
+        Get
+            If Not IsAffected Then
+                Return Me.m_SystemName
+            Else
+                Throw New NoCurrentDayEndException
+            End If
+        End Get
+        Set(ByVal value As String)
+            If Not IsAffected Then
+                If Me.ExpressionParams.ContainsKey("@param_SystemName") Then
+                    Throw New ExpressionFoundException("SystemName")
+                Else
+                    Me.m_SystemName = value
+                    Me.DirtyFields("SystemName") = "SystemName"
+                    Me.AssignmentParams("@param_SystemName") = value
+                End If
+            Else
+                Throw New NoCurrentDayEndException
+            End If
+        End Set
+    End Property
+
 
 #End Region
 
@@ -220,6 +244,9 @@ Public MustInherit Class GenericDayEnd
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("ModifiedByUser")) Then
                 Me.m_ModifiedByUser = CStr(Reader.GetValue(Reader.GetOrdinal("ModifiedByUser")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("SystemName")) Then
+                Me.m_SystemName = CStr(Reader.GetValue(Reader.GetOrdinal("SystemName")))
             End If
 
         Catch ex As IndexOutOfRangeException

@@ -68,6 +68,10 @@ Public MustInherit Class GenericInsuranceCompany
 
 
    Private m_isActive As Boolean
+   Private m_RedemptionBasedOn As Int32
+   Private m_InsLicenseNo As String
+   Private m_ProcessedThroughTPA As Boolean
+   Private m_TPACode As Int32
 
 
 #End Region
@@ -472,6 +476,82 @@ Public MustInherit Class GenericInsuranceCompany
       End Set
    End Property
 
+   Public Property RedemptionBasedOn() As Int32
+      Get
+         If Not IsAffected Then Return m_RedemptionBasedOn
+         Throw New NoCurrentInsuranceCompanyException
+      End Get
+      Set(ByVal Value As Int32)
+         If Not IsAffected Then
+            If ExpressionParams.ContainsKey("@param_RedemptionBasedOn") Then
+               Throw New ExpressionFoundException("RedemptionBasedOn")
+            End If
+            m_RedemptionBasedOn = Value
+            DirtyFields("RedemptionBasedOn") = "RedemptionBasedOn"
+            AssignmentParams("@param_RedemptionBasedOn") = Value
+         Else
+            Throw New NoCurrentInsuranceCompanyException
+         End If
+      End Set
+   End Property
+
+   Public Property InsLicenseNo() As String
+      Get
+         If Not IsAffected Then Return m_InsLicenseNo
+         Throw New NoCurrentInsuranceCompanyException
+      End Get
+      Set(ByVal Value As String)
+         If Not IsAffected Then
+            If ExpressionParams.ContainsKey("@param_InsLicenseNo") Then
+               Throw New ExpressionFoundException("InsLicenseNo")
+            End If
+            m_InsLicenseNo = Value
+            DirtyFields("InsLicenseNo") = "InsLicenseNo"
+            AssignmentParams("@param_InsLicenseNo") = Value
+         Else
+            Throw New NoCurrentInsuranceCompanyException
+         End If
+      End Set
+   End Property
+
+   Public Property ProcessedThroughTPA() As Boolean
+      Get
+         If Not IsAffected Then Return m_ProcessedThroughTPA
+         Throw New NoCurrentInsuranceCompanyException
+      End Get
+      Set(ByVal Value As Boolean)
+         If Not IsAffected Then
+            If ExpressionParams.ContainsKey("@param_ProcessedThroughTPA") Then
+               Throw New ExpressionFoundException("ProcessedThroughTPA")
+            End If
+            m_ProcessedThroughTPA = Value
+            DirtyFields("ProcessedThroughTPA") = "ProcessedThroughTPA"
+            AssignmentParams("@param_ProcessedThroughTPA") = Value
+         Else
+            Throw New NoCurrentInsuranceCompanyException
+         End If
+      End Set
+   End Property
+
+   Public Property TPACode() As Int32
+      Get
+         If Not IsAffected Then Return m_TPACode
+         Throw New NoCurrentInsuranceCompanyException
+      End Get
+      Set(ByVal Value As Int32)
+         If Not IsAffected Then
+            If ExpressionParams.ContainsKey("@param_TPACode") Then
+               Throw New ExpressionFoundException("TPACode")
+            End If
+            m_TPACode = Value
+            DirtyFields("TPACode") = "TPACode"
+            AssignmentParams("@param_TPACode") = Value
+         Else
+            Throw New NoCurrentInsuranceCompanyException
+         End If
+      End Set
+   End Property
+
 
 #End Region
 
@@ -535,6 +615,10 @@ Public MustInherit Class GenericInsuranceCompany
          If Not Reader.IsDBNull(Reader.GetOrdinal("ModifiedbyUser")) Then m_ModifiedbyUser = CType(Reader.GetValue(Reader.GetOrdinal("ModifiedbyUser")), String)
 
          If Not Reader.IsDBNull(Reader.GetOrdinal("isActive")) Then m_isActive = CType(Reader.GetValue(Reader.GetOrdinal("isActive")), Boolean)
+         If Not Reader.IsDBNull(Reader.GetOrdinal("RedemptionBasedOn")) Then m_RedemptionBasedOn = CType(Reader.GetValue(Reader.GetOrdinal("RedemptionBasedOn")), Int32)
+         If Not Reader.IsDBNull(Reader.GetOrdinal("InsLicenseNo")) Then m_InsLicenseNo = CType(Reader.GetValue(Reader.GetOrdinal("InsLicenseNo")), String)
+         If Not Reader.IsDBNull(Reader.GetOrdinal("ProcessedThroughTPA")) Then m_ProcessedThroughTPA = CType(Reader.GetValue(Reader.GetOrdinal("ProcessedThroughTPA")), Boolean)
+         If Not Reader.IsDBNull(Reader.GetOrdinal("TPACode")) Then m_TPACode = CType(Reader.GetValue(Reader.GetOrdinal("TPACode")), Int32)
 
 
       Catch Ex As System.IndexOutOfRangeException

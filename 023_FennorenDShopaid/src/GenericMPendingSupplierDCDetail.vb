@@ -49,6 +49,9 @@ Imports Fennoren.Win.ShopaidExceptions
     Private m_TotalAmount As Double
     Private m_TotalTax As Double
     Private m_ModifyNumber As Integer
+    Private m_PurchasedUOMCode As Integer
+    Private m_PurchasedUOMQty As Double
+    Private m_PriceUOMValue As Double
 
 #End Region
 
@@ -708,6 +711,72 @@ Imports Fennoren.Win.ShopaidExceptions
         End Set
     End Property
 
+    Public Property PurchasedUOMCode() As Integer
+        Get
+            If Not IsAffected Then
+                Return m_PurchasedUOMCode
+            Else
+                Throw New NoCurrentMPendingSupplierDCDetailException()
+            End If
+        End Get
+        Set(ByVal Value As Integer)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PurchasedUOMCode") = True Then
+                    Throw New ExpressionFoundException("PurchasedUOMCode")
+                End If
+                m_PurchasedUOMCode = Value
+                DirtyFields("PurchasedUOMCode") = "PurchasedUOMCode"
+                AssignmentParams("@param_PurchasedUOMCode") = Value
+            Else
+                Throw New NoCurrentMPendingSupplierDCDetailException()
+            End If
+        End Set
+    End Property
+
+    Public Property PurchasedUOMQty() As Double
+        Get
+            If Not IsAffected Then
+                Return m_PurchasedUOMQty
+            Else
+                Throw New NoCurrentMPendingSupplierDCDetailException()
+            End If
+        End Get
+        Set(ByVal Value As Double)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PurchasedUOMQty") = True Then
+                    Throw New ExpressionFoundException("PurchasedUOMQty")
+                End If
+                m_PurchasedUOMQty = Value
+                DirtyFields("PurchasedUOMQty") = "PurchasedUOMQty"
+                AssignmentParams("@param_PurchasedUOMQty") = Value
+            Else
+                Throw New NoCurrentMPendingSupplierDCDetailException()
+            End If
+        End Set
+    End Property
+
+    Public Property PriceUOMValue() As Double
+        Get
+            If Not IsAffected Then
+                Return m_PriceUOMValue
+            Else
+                Throw New NoCurrentMPendingSupplierDCDetailException()
+            End If
+        End Get
+        Set(ByVal Value As Double)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PriceUOMValue") = True Then
+                    Throw New ExpressionFoundException("PriceUOMValue")
+                End If
+                m_PriceUOMValue = Value
+                DirtyFields("PriceUOMValue") = "PriceUOMValue"
+                AssignmentParams("@param_PriceUOMValue") = Value
+            Else
+                Throw New NoCurrentMPendingSupplierDCDetailException()
+            End If
+        End Set
+    End Property
+
 #End Region
 
 #Region "Protected Constructors"
@@ -841,6 +910,15 @@ Imports Fennoren.Win.ShopaidExceptions
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("ModifyNumber")) Then
                 m_ModifyNumber = CInt(Reader.GetValue(Reader.GetOrdinal("ModifyNumber")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PurchasedUOMCode")) Then
+                m_PurchasedUOMCode = CInt(Reader.GetValue(Reader.GetOrdinal("PurchasedUOMCode")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PurchasedUOMQty")) Then
+                m_PurchasedUOMQty = CDbl(Reader.GetValue(Reader.GetOrdinal("PurchasedUOMQty")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PriceUOMValue")) Then
+                m_PriceUOMValue = CDbl(Reader.GetValue(Reader.GetOrdinal("PriceUOMValue")))
             End If
 
         Catch ex As IndexOutOfRangeException

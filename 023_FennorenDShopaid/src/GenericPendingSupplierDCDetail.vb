@@ -54,6 +54,9 @@ Public MustInherit Class GenericPendingSupplierDCDetail
     Private m_Margin As Double
     Private m_TransNo As String
     Private m_ExiseDuty As Double
+    Private m_PurchasedUOMCode As Integer
+    Private m_PurchasedUOMQty As Double
+    Private m_PriceUOMValue As Double
 
 #End Region
 
@@ -1411,6 +1414,84 @@ Public MustInherit Class GenericPendingSupplierDCDetail
         End Set
     End Property
 
+    Public Property PurchasedUOMCode() As Integer
+        Get
+            If Not Me.IsAffected Then
+                Return m_PurchasedUOMCode
+            Else
+                Throw New NoCurrentPendingSupplierDCDetailException
+            End If
+        End Get
+
+        Set(Value As Integer)
+            If Not Me.IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PurchasedUOMCode") Then
+                    Throw New ExpressionFoundException("PurchasedUOMCode")
+                End If
+
+                m_PurchasedUOMCode = Value
+
+                Me.DirtyFields("PurchasedUOMCode") = "PurchasedUOMCode"
+
+                AssignmentParams("@param_PurchasedUOMCode") = Value
+            Else
+                Throw New NoCurrentPendingSupplierDCDetailException
+            End If
+        End Set
+    End Property
+
+    Public Property PurchasedUOMQty() As Double
+        Get
+            If Not Me.IsAffected Then
+                Return m_PurchasedUOMQty
+            Else
+                Throw New NoCurrentPendingSupplierDCDetailException
+            End If
+        End Get
+
+        Set(Value As Double)
+            If Not Me.IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PurchasedUOMQty") Then
+                    Throw New ExpressionFoundException("PurchasedUOMQty")
+                End If
+
+                m_PurchasedUOMQty = Value
+
+                Me.DirtyFields("PurchasedUOMQty") = "PurchasedUOMQty"
+
+                AssignmentParams("@param_PurchasedUOMQty") = Value
+            Else
+                Throw New NoCurrentPendingSupplierDCDetailException
+            End If
+        End Set
+    End Property
+
+    Public Property PriceUOMValue() As Double
+        Get
+            If Not Me.IsAffected Then
+                Return m_PriceUOMValue
+            Else
+                Throw New NoCurrentPendingSupplierDCDetailException
+            End If
+        End Get
+
+        Set(Value As Double)
+            If Not Me.IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PriceUOMValue") Then
+                    Throw New ExpressionFoundException("PriceUOMValue")
+                End If
+
+                m_PriceUOMValue = Value
+
+                Me.DirtyFields("PriceUOMValue") = "PriceUOMValue"
+
+                AssignmentParams("@param_PriceUOMValue") = Value
+            Else
+                Throw New NoCurrentPendingSupplierDCDetailException
+            End If
+        End Set
+    End Property
+
 #End Region
 
 #Region " Constructors "
@@ -1628,6 +1709,15 @@ Public MustInherit Class GenericPendingSupplierDCDetail
 
             If Not Reader.IsDBNull(Reader.GetOrdinal("ExiseDuty")) Then
                 m_ExiseDuty = CDbl(Reader.GetValue(Reader.GetOrdinal("ExiseDuty")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PurchasedUOMCode")) Then
+                m_PurchasedUOMCode = CInt(Reader.GetValue(Reader.GetOrdinal("PurchasedUOMCode")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PurchasedUOMQty")) Then
+                m_PurchasedUOMQty = CDbl(Reader.GetValue(Reader.GetOrdinal("PurchasedUOMQty")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PriceUOMValue")) Then
+                m_PriceUOMValue = CDbl(Reader.GetValue(Reader.GetOrdinal("PriceUOMValue")))
             End If
 
         Catch ex As System.IndexOutOfRangeException

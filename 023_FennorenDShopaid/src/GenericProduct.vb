@@ -210,6 +210,27 @@ Inherits GenericWrapper
 	Private m_AcceptWMQty As Integer
 	Private m_SingleBatchBasedOnRate As Integer
 	Private m_TenderNo As String
+	Private m_Strength1 As String
+	Private m_Strength2 As String
+	Private m_Strength3 As String
+	Private m_Strength4 As String
+	Private m_Strength5 As String
+	Private m_IngredientCode1 As Integer
+	Private m_IngredientCode2 As Integer
+	Private m_IngredientCode3 As Integer
+	Private m_IngredientCode4 As Integer
+	Private m_IngredientCode5 As Integer
+	Private m_OrderType As Integer
+	Private m_StockUOM As Integer
+	Private m_PriceUOM As Integer
+	Private m_DefaultSaleUOM As Integer
+	Private m_DefaultPurchaseUOM As Integer
+	Private m_ReportingUOM As Integer
+	Private m_LastPurchasedUOM As Integer
+	Private m_TreatmentCodes As String
+	Private m_InsuranceType As Integer
+	Private m_CoverageGroupCodes As String
+	Private m_MultipleUOM As Integer
 
 
 	''' <summary>
@@ -7614,6 +7635,468 @@ Inherits GenericWrapper
 
 	End Property
 
+	Public Property Strength1() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_Strength1
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_Strength1") Then
+					Throw New ExpressionFoundException("Strength1")
+				End If
+				m_Strength1 = Value
+				DirtyFields.Item("Strength1") = "Strength1"
+				AssignmentParams.Item("@param_Strength1") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property Strength2() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_Strength2
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_Strength2") Then
+					Throw New ExpressionFoundException("Strength2")
+				End If
+				m_Strength2 = Value
+				DirtyFields.Item("Strength2") = "Strength2"
+				AssignmentParams.Item("@param_Strength2") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property Strength3() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_Strength3
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_Strength3") Then
+					Throw New ExpressionFoundException("Strength3")
+				End If
+				m_Strength3 = Value
+				DirtyFields.Item("Strength3") = "Strength3"
+				AssignmentParams.Item("@param_Strength3") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property Strength4() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_Strength4
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_Strength4") Then
+					Throw New ExpressionFoundException("Strength4")
+				End If
+				m_Strength4 = Value
+				DirtyFields.Item("Strength4") = "Strength4"
+				AssignmentParams.Item("@param_Strength4") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property Strength5() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_Strength5
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_Strength5") Then
+					Throw New ExpressionFoundException("Strength5")
+				End If
+				m_Strength5 = Value
+				DirtyFields.Item("Strength5") = "Strength5"
+				AssignmentParams.Item("@param_Strength5") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property IngredientCode1() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_IngredientCode1
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_IngredientCode1") Then
+					Throw New ExpressionFoundException("IngredientCode1")
+				End If
+				m_IngredientCode1 = Value
+				DirtyFields.Item("IngredientCode1") = "IngredientCode1"
+				AssignmentParams.Item("@param_IngredientCode1") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property IngredientCode2() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_IngredientCode2
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_IngredientCode2") Then
+					Throw New ExpressionFoundException("IngredientCode2")
+				End If
+				m_IngredientCode2 = Value
+				DirtyFields.Item("IngredientCode2") = "IngredientCode2"
+				AssignmentParams.Item("@param_IngredientCode2") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property IngredientCode3() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_IngredientCode3
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_IngredientCode3") Then
+					Throw New ExpressionFoundException("IngredientCode3")
+				End If
+				m_IngredientCode3 = Value
+				DirtyFields.Item("IngredientCode3") = "IngredientCode3"
+				AssignmentParams.Item("@param_IngredientCode3") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property IngredientCode4() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_IngredientCode4
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_IngredientCode4") Then
+					Throw New ExpressionFoundException("IngredientCode4")
+				End If
+				m_IngredientCode4 = Value
+				DirtyFields.Item("IngredientCode4") = "IngredientCode4"
+				AssignmentParams.Item("@param_IngredientCode4") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property IngredientCode5() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_IngredientCode5
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_IngredientCode5") Then
+					Throw New ExpressionFoundException("IngredientCode5")
+				End If
+				m_IngredientCode5 = Value
+				DirtyFields.Item("IngredientCode5") = "IngredientCode5"
+				AssignmentParams.Item("@param_IngredientCode5") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property OrderType() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_OrderType
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_OrderType") Then
+					Throw New ExpressionFoundException("OrderType")
+				End If
+				m_OrderType = Value
+				DirtyFields.Item("OrderType") = "OrderType"
+				AssignmentParams.Item("@param_OrderType") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property StockUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_StockUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_StockUOM") Then
+					Throw New ExpressionFoundException("StockUOM")
+				End If
+				m_StockUOM = Value
+				DirtyFields.Item("StockUOM") = "StockUOM"
+				AssignmentParams.Item("@param_StockUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property PriceUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_PriceUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_PriceUOM") Then
+					Throw New ExpressionFoundException("PriceUOM")
+				End If
+				m_PriceUOM = Value
+				DirtyFields.Item("PriceUOM") = "PriceUOM"
+				AssignmentParams.Item("@param_PriceUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property DefaultSaleUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_DefaultSaleUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_DefaultSaleUOM") Then
+					Throw New ExpressionFoundException("DefaultSaleUOM")
+				End If
+				m_DefaultSaleUOM = Value
+				DirtyFields.Item("DefaultSaleUOM") = "DefaultSaleUOM"
+				AssignmentParams.Item("@param_DefaultSaleUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property DefaultPurchaseUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_DefaultPurchaseUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_DefaultPurchaseUOM") Then
+					Throw New ExpressionFoundException("DefaultPurchaseUOM")
+				End If
+				m_DefaultPurchaseUOM = Value
+				DirtyFields.Item("DefaultPurchaseUOM") = "DefaultPurchaseUOM"
+				AssignmentParams.Item("@param_DefaultPurchaseUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property ReportingUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_ReportingUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_ReportingUOM") Then
+					Throw New ExpressionFoundException("ReportingUOM")
+				End If
+				m_ReportingUOM = Value
+				DirtyFields.Item("ReportingUOM") = "ReportingUOM"
+				AssignmentParams.Item("@param_ReportingUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property LastPurchasedUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_LastPurchasedUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_LastPurchasedUOM") Then
+					Throw New ExpressionFoundException("LastPurchasedUOM")
+				End If
+				m_LastPurchasedUOM = Value
+				DirtyFields.Item("LastPurchasedUOM") = "LastPurchasedUOM"
+				AssignmentParams.Item("@param_LastPurchasedUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property TreatmentCodes() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_TreatmentCodes
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_TreatmentCodes") Then
+					Throw New ExpressionFoundException("TreatmentCodes")
+				End If
+				m_TreatmentCodes = Value
+				DirtyFields.Item("TreatmentCodes") = "TreatmentCodes"
+				AssignmentParams.Item("@param_TreatmentCodes") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property InsuranceType() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_InsuranceType
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_InsuranceType") Then
+					Throw New ExpressionFoundException("InsuranceType")
+				End If
+				m_InsuranceType = Value
+				DirtyFields.Item("InsuranceType") = "InsuranceType"
+				AssignmentParams.Item("@param_InsuranceType") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property CoverageGroupCodes() As String
+		Get
+			If Not Me.IsAffected Then
+				Return m_CoverageGroupCodes
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As String)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_CoverageGroupCodes") Then
+					Throw New ExpressionFoundException("CoverageGroupCodes")
+				End If
+				m_CoverageGroupCodes = Value
+				DirtyFields.Item("CoverageGroupCodes") = "CoverageGroupCodes"
+				AssignmentParams.Item("@param_CoverageGroupCodes") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
+	Public Property MultipleUOM() As Integer
+		Get
+			If Not Me.IsAffected Then
+				Return m_MultipleUOM
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Get
+		Set(ByVal Value As Integer)
+			If Not Me.IsAffected Then
+				If ExpressionParams.ContainsKey("@param_MultipleUOM") Then
+					Throw New ExpressionFoundException("MultipleUOM")
+				End If
+				m_MultipleUOM = Value
+				DirtyFields.Item("MultipleUOM") = "MultipleUOM"
+				AssignmentParams.Item("@param_MultipleUOM") = Value
+			Else
+				Throw New NoCurrentProductException
+			End If
+		End Set
+	End Property
+
 
 	''' <summary>
 	''' This overload binds the record to a connection without loading a row. Transaction may be
@@ -8651,6 +9134,69 @@ Inherits GenericWrapper
 			If Not Reader.IsDBNull(Reader.GetOrdinal("TenderNo")) Then
 		
 				m_TenderNo = Reader.GetValue(Reader.GetOrdinal("TenderNo"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("Strength1")) Then
+				m_Strength1 = Reader.GetValue(Reader.GetOrdinal("Strength1"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("Strength2")) Then
+				m_Strength2 = Reader.GetValue(Reader.GetOrdinal("Strength2"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("Strength3")) Then
+				m_Strength3 = Reader.GetValue(Reader.GetOrdinal("Strength3"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("Strength4")) Then
+				m_Strength4 = Reader.GetValue(Reader.GetOrdinal("Strength4"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("Strength5")) Then
+				m_Strength5 = Reader.GetValue(Reader.GetOrdinal("Strength5"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("IngredientCode1")) Then
+				m_IngredientCode1 = Reader.GetValue(Reader.GetOrdinal("IngredientCode1"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("IngredientCode2")) Then
+				m_IngredientCode2 = Reader.GetValue(Reader.GetOrdinal("IngredientCode2"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("IngredientCode3")) Then
+				m_IngredientCode3 = Reader.GetValue(Reader.GetOrdinal("IngredientCode3"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("IngredientCode4")) Then
+				m_IngredientCode4 = Reader.GetValue(Reader.GetOrdinal("IngredientCode4"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("IngredientCode5")) Then
+				m_IngredientCode5 = Reader.GetValue(Reader.GetOrdinal("IngredientCode5"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("OrderType")) Then
+				m_OrderType = Reader.GetValue(Reader.GetOrdinal("OrderType"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("StockUOM")) Then
+				m_StockUOM = Reader.GetValue(Reader.GetOrdinal("StockUOM"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("PriceUOM")) Then
+				m_PriceUOM = Reader.GetValue(Reader.GetOrdinal("PriceUOM"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("DefaultSaleUOM")) Then
+				m_DefaultSaleUOM = Reader.GetValue(Reader.GetOrdinal("DefaultSaleUOM"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("DefaultPurchaseUOM")) Then
+				m_DefaultPurchaseUOM = Reader.GetValue(Reader.GetOrdinal("DefaultPurchaseUOM"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("ReportingUOM")) Then
+				m_ReportingUOM = Reader.GetValue(Reader.GetOrdinal("ReportingUOM"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("LastPurchasedUOM")) Then
+				m_LastPurchasedUOM = Reader.GetValue(Reader.GetOrdinal("LastPurchasedUOM"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("TreatmentCodes")) Then
+				m_TreatmentCodes = Reader.GetValue(Reader.GetOrdinal("TreatmentCodes"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("InsuranceType")) Then
+				m_InsuranceType = Reader.GetValue(Reader.GetOrdinal("InsuranceType"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("CoverageGroupCodes")) Then
+				m_CoverageGroupCodes = Reader.GetValue(Reader.GetOrdinal("CoverageGroupCodes"))
+			End If		
+			If Not Reader.IsDBNull(Reader.GetOrdinal("MultipleUOM")) Then
+				m_MultipleUOM = Reader.GetValue(Reader.GetOrdinal("MultipleUOM"))
 			End If		
 		
 		Catch e As Exception

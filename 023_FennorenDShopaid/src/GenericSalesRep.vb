@@ -85,6 +85,11 @@ Imports Fennoren.ErrorMessage
     Private m_CanFixAppointment As Boolean
 
     Private m_IsInternalSalesrep As Integer
+    Private m_AllowSMS As Boolean
+    Private m_WaiterBasedOperation As Boolean
+    Private m_PickListGeneration As Boolean
+    Private m_EnableCashPickup As Boolean
+    Private m_CashPickupPassword As String
 
 
     '------------------------------------------------------------------------------------
@@ -246,6 +251,21 @@ Imports Fennoren.ErrorMessage
                 ' This column is read as an Integer, not a Boolean, so any numeric code the
                 ' database holds is kept as is rather than collapsed to True or False.
                 m_IsInternalSalesrep = CInt(Reader.GetValue(Reader.GetOrdinal("IsInternalSalesrep")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("AllowSMS")) Then
+                m_AllowSMS = CBool(Reader.GetValue(Reader.GetOrdinal("AllowSMS")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("WaiterBasedOperation")) Then
+                m_WaiterBasedOperation = CBool(Reader.GetValue(Reader.GetOrdinal("WaiterBasedOperation")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("PickListGeneration")) Then
+                m_PickListGeneration = CBool(Reader.GetValue(Reader.GetOrdinal("PickListGeneration")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("EnableCashPickup")) Then
+                m_EnableCashPickup = CBool(Reader.GetValue(Reader.GetOrdinal("EnableCashPickup")))
+            End If
+            If Not Reader.IsDBNull(Reader.GetOrdinal("CashPickupPassword")) Then
+                m_CashPickupPassword = CStr(Reader.GetValue(Reader.GetOrdinal("CashPickupPassword")))
             End If
         Catch ex As Exception
             ' Any lookup or conversion failure propagates to the caller. Members assigned before
@@ -1156,6 +1176,121 @@ Imports Fennoren.ErrorMessage
                     m_IsInternalSalesrep = Value
                     DirtyFields("IsInternalSalesrep") = "IsInternalSalesrep"
                     AssignmentParams("@param_IsInternalSalesrep") = Value
+                End If
+            Else
+                Throw New NoCurrentSalesRepException
+            End If
+        End Set
+    End Property
+
+    Public Property AllowSMS() As Boolean
+        Get
+            If IsAffected Then
+                Throw New NoCurrentSalesRepException
+            Else
+                Return m_AllowSMS
+            End If
+        End Get
+        Set(ByVal Value As Boolean)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_AllowSMS") Then
+                    Throw New ExpressionFoundException("AllowSMS")
+                Else
+                    m_AllowSMS = Value
+                    DirtyFields("AllowSMS") = "AllowSMS"
+                    AssignmentParams("@param_AllowSMS") = Value
+                End If
+            Else
+                Throw New NoCurrentSalesRepException
+            End If
+        End Set
+    End Property
+
+    Public Property WaiterBasedOperation() As Boolean
+        Get
+            If IsAffected Then
+                Throw New NoCurrentSalesRepException
+            Else
+                Return m_WaiterBasedOperation
+            End If
+        End Get
+        Set(ByVal Value As Boolean)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_WaiterBasedOperation") Then
+                    Throw New ExpressionFoundException("WaiterBasedOperation")
+                Else
+                    m_WaiterBasedOperation = Value
+                    DirtyFields("WaiterBasedOperation") = "WaiterBasedOperation"
+                    AssignmentParams("@param_WaiterBasedOperation") = Value
+                End If
+            Else
+                Throw New NoCurrentSalesRepException
+            End If
+        End Set
+    End Property
+
+    Public Property PickListGeneration() As Boolean
+        Get
+            If IsAffected Then
+                Throw New NoCurrentSalesRepException
+            Else
+                Return m_PickListGeneration
+            End If
+        End Get
+        Set(ByVal Value As Boolean)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_PickListGeneration") Then
+                    Throw New ExpressionFoundException("PickListGeneration")
+                Else
+                    m_PickListGeneration = Value
+                    DirtyFields("PickListGeneration") = "PickListGeneration"
+                    AssignmentParams("@param_PickListGeneration") = Value
+                End If
+            Else
+                Throw New NoCurrentSalesRepException
+            End If
+        End Set
+    End Property
+
+    Public Property EnableCashPickup() As Boolean
+        Get
+            If IsAffected Then
+                Throw New NoCurrentSalesRepException
+            Else
+                Return m_EnableCashPickup
+            End If
+        End Get
+        Set(ByVal Value As Boolean)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_EnableCashPickup") Then
+                    Throw New ExpressionFoundException("EnableCashPickup")
+                Else
+                    m_EnableCashPickup = Value
+                    DirtyFields("EnableCashPickup") = "EnableCashPickup"
+                    AssignmentParams("@param_EnableCashPickup") = Value
+                End If
+            Else
+                Throw New NoCurrentSalesRepException
+            End If
+        End Set
+    End Property
+
+    Public Property CashPickupPassword() As String
+        Get
+            If IsAffected Then
+                Throw New NoCurrentSalesRepException
+            Else
+                Return m_CashPickupPassword
+            End If
+        End Get
+        Set(ByVal Value As String)
+            If Not IsAffected Then
+                If ExpressionParams.ContainsKey("@param_CashPickupPassword") Then
+                    Throw New ExpressionFoundException("CashPickupPassword")
+                Else
+                    m_CashPickupPassword = Value
+                    DirtyFields("CashPickupPassword") = "CashPickupPassword"
+                    AssignmentParams("@param_CashPickupPassword") = Value
                 End If
             Else
                 Throw New NoCurrentSalesRepException

@@ -219,7 +219,7 @@ Partial Public Class CalcUtil
                         ' series "PI" and GrnNo 42 give "PI01000042". The same key is used for
                         ' credit/debit notes, unadjusted returns and the authorisation RefNo.
                         FAV = InvSeries & "01" & Format(GrnNo, "000000")
-                        UpdateFAStatistics(FAUPDATIONTYPE.CANCELLATION, FAVOUCHERTYPE.PURCHASE, FAV, CDate(Format(GrnDate, "dd/MM/yy")), conadmin, trans)
+                        FAUtil.UpdateFAStatistics(FAUPDATIONTYPE.CANCELLATION, FAVOUCHERTYPE.PURCHASE, FAV, CDate(Format(GrnDate, "dd/MM/yy")), conadmin, trans)
                         CancelRemark = ""
                         If Tid = 3 Then
                             ' Option 0 asks for an optional remark. Option 1 repeats the prompt

@@ -172,10 +172,10 @@ Partial Public Class CalcUtil
                                         ProductTrans.DCIssuedQuantity = 0
                                     End Try
 
-                                    Dim Param As Util.MyParameterCollection = New Util.MyParameterCollection()
+                                    Dim Param As MyParameterCollection = New MyParameterCollection()
 
-                                    Param.Add(New Util.MyParameter("@BatchCode", Dt.Rows(i).Item("BatchCode")))
-                                    Param.Add(New Util.MyParameter("@MonthOfStatistics", FormatDateParameter(.DCDate)))
+                                    Param.Add(New MyParameter("@BatchCode", Dt.Rows(i).Item("BatchCode")))
+                                    Param.Add(New MyParameter("@MonthOfStatistics", FormatDateParameter(.DCDate)))
                                     ' The first column caps the quantity removed from the batch
                                     ' and the second caps the free quantity.
                                     Ds1 = Util.GetDataSet4SP("dsp_GetMinStock", Param, con, trans)
@@ -282,9 +282,9 @@ Partial Public Class CalcUtil
                                         MonthEndBatch.Update()
 
                                         Fennoren.DShopaid.Data4Sql.ProductTrans.UpdateStockValue(Startdate, pCode, con, trans)
-                                        Param = New Util.MyParameterCollection()
-                                        Param.Add(New Util.MyParameter("@Pcode", pCode))
-                                        Param.Add(New Util.MyParameter("@Monthofstatistics", FormatDateParameter(Startdate)))
+                                        Param = New MyParameterCollection()
+                                        Param.Add(New MyParameter("@Pcode", pCode))
+                                        Param.Add(New MyParameter("@Monthofstatistics", FormatDateParameter(Startdate)))
                                         Util.GetDataSet4SP("dsp_UpdateOPeningStkvalue", Param, con, trans)
 
                                         ' Moves to the first day of the next month.

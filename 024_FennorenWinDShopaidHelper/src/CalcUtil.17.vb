@@ -3,7 +3,7 @@ Imports Fennoren.DShopaid
 Imports Fennoren.DShopaid.Data4Sql
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports System.Data.IDbConnection
+Imports IDbConnection = System.Data.IDbConnection
 Imports System
 Imports System.Data
 Imports System.Runtime.InteropServices

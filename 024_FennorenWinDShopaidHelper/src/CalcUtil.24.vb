@@ -103,15 +103,15 @@ Partial Public Class CalcUtil
                 If CDbl(Util.GetOptionParameter(4, "Customer CR/DB Cancellation", True, False, Nothing, Nothing, Nothing)) = 0 Then
                     CCreditDebitNote.CancellationReason = ""
                 ElseIf CDbl(Util.GetOptionParameter(4, "Customer CR/DB Cancellation", True, False, Nothing, Nothing, Nothing)) = 1 Then
-                    sCancellationRemarks = Fennoren.DShopaid.Win.Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
+                    sCancellationRemarks = Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
                     CCreditDebitNote.CancellationReason = sCancellationRemarks
                 ElseIf CDbl(Util.GetOptionParameter(4, "Customer CR/DB Cancellation", True, False, Nothing, Nothing, Nothing)) = 2 Then
-                    sCancellationRemarks = Fennoren.DShopaid.Win.Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
+                    sCancellationRemarks = Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
                     ' The loop only ends when a non-blank remark is entered, and the prompt is
                     ' shown while the caller's transaction is still open.
                     While sCancellationRemarks.Trim = ""
                         DevExpress.XtraEditors.XtraMessageBox.Show("Enter Valid Remark - [Compulsory]", CalcUtil.msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        sCancellationRemarks = Fennoren.DShopaid.Win.Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
+                        sCancellationRemarks = Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
                     End While
                     CCreditDebitNote.CancellationReason = sCancellationRemarks
                 End If
@@ -199,7 +199,7 @@ Partial Public Class CalcUtil
                     End If
                 End If
                 If sUpdateMe <> "" Then
-                    Fennoren.DShopaid.Win.Util.Update("CustomerTrans", sUpdateMe, Con, Trans, Sql, Nothing)
+                    Util.Update("CustomerTrans", sUpdateMe, Con, Trans, Sql, Nothing)
                 End If
 
             ElseIf Master = 27 Or Master = 26 Then 'For Purchase and Purchase Return
@@ -241,13 +241,13 @@ Partial Public Class CalcUtil
                 If CDbl(Util.GetOptionParameter(4, "Supplier CR/DB Cancellation", True, False, Nothing, Nothing, Nothing)) = 0 Then
                     SCreditDebitNote.CancellationReason = ""
                 ElseIf CDbl(Util.GetOptionParameter(4, "Supplier CR/DB Cancellation", True, False, Nothing, Nothing, Nothing)) = 1 Then
-                    sRemark = Fennoren.DShopaid.Win.Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
+                    sRemark = Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
                     SCreditDebitNote.CancellationReason = sRemark
                 ElseIf CDbl(Util.GetOptionParameter(4, "Supplier CR/DB Cancellation", True, False, Nothing, Nothing, Nothing)) = 2 Then
-                    sRemark = Fennoren.DShopaid.Win.Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
+                    sRemark = Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
                     While sRemark.Trim = ""
                         DevExpress.XtraEditors.XtraMessageBox.Show("Enter Valid Remark - [Compulsory]", CalcUtil.msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        sRemark = Fennoren.DShopaid.Win.Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
+                        sRemark = Util.AcceptRemarks(Nothing, Nothing, Nothing, False, False, False)
                     End While
                     SCreditDebitNote.CancellationReason = sRemark
                 End If
@@ -328,7 +328,7 @@ Partial Public Class CalcUtil
                     End If
                 End If
                 If sUpdateMe <> "" Then
-                    Fennoren.DShopaid.Win.Util.Update("SupplierTrans", sUpdateMe, Con, Trans, Sql, Nothing)
+                    Util.Update("SupplierTrans", sUpdateMe, Con, Trans, Sql, Nothing)
                 End If
 
                 ' Master 26 reverses with the negated amount, e.g. 500 becomes -500; 27 passes it
@@ -433,7 +433,7 @@ Partial Public Class CalcUtil
 
             GetOrganizationDetails = FinalBillAddress
         Catch ex As Exception
-            DevExpress.XtraEditors.XtraMessageBox.Show(Fennoren.DShopaid.Win.Util.FormatErrorMessage(ex, Fennoren.DShopaid.Win.ErrorMsgFormat.CompleteMessage), CalcUtil.msgheader)
+            DevExpress.XtraEditors.XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.CompleteMessage), CalcUtil.msgheader)
         End Try
     End Function
 

@@ -551,7 +551,7 @@ Partial Public Class FormUtil
 						'Lock the Batch if the transfer needs approval
 						If approvalbasedinternaltransfer = True Then
 							.IsLocked = True
-							.BatchLockType = BatchLockTypes.InternalTransferLock
+							.BatchLockType = BatchLockType.INTERNALTRANSFER
 						End If
 
 						.Update()

@@ -17,11 +17,6 @@ Partial Public Class FormUtil
 
 #Region " Declarations "
 
-    Private Structure SECURITY_ATTRIBUTES
-        Public nLength As Integer
-        Public lpSecurityDescriptor As Integer
-        Public bInheritHandle As Integer
-    End Structure
 
 #End Region
    
@@ -76,7 +71,7 @@ Partial Public Class FormUtil
             ' every row, then match the staged rows against the live table by key (here Transno
             ' and Transactiondate). Only rows still at 0 after that are copied into the live
             ' table.
-            Util.CreateXmlTable("e:\CDP_0208.xml", "DummyCCreditDebitNote", "CCreditDebitNote", TempConn, Tf)
+            Util1.CreateXmlTable("e:\CDP_0208.xml", "DummyCCreditDebitNote", "CCreditDebitNote", TempConn, Tf)
             Util.Update("DummyCCreditdebitNote", "isupdated=0", TempConn, Tf, Nothing, Nothing)
             Util.UpdateExistingRows(TempConn, "isupdated", 2, "DummyCCreditdebitNote", "CCreditDebitNote", "Transno", "Transno", "Transactiondate", "transactiondate", Nothing, Tf)
             ' Staged rows whose isupdated is null after the key match are set back to 0, so they
@@ -99,7 +94,7 @@ Partial Public Class FormUtil
             sqlStr2 = "notenumber,seriestransid,seriesname,transno,transactiondate,amount,customercode"
             Util.InsertSelectiveColumn(TempConn, sqlStr2, sqlstr1, "DummyCCreditDebitNote", "CPaymentinformation", "Isupdated=1", Tf)
             'Pending Debits amount
-            Util.CreateXmlTable("e:\Cpn.xml", "DummyCCreditDebitNote1", "CCreditdebitNote", TempConn, Tf)
+            Util1.CreateXmlTable("e:\Cpn.xml", "DummyCCreditDebitNote1", "CCreditdebitNote", TempConn, Tf)
             Util.Update("DummyCCreditdebitNote1", "isupdated=0", TempConn, Tf, Nothing, Nothing)
             Util.UpdateExistingRows(TempConn, "isupdated", 2, "DummyCCreditdebitNote1", "CCreditDebitNote", "Transno", "Transno", "Transactiondate", "transactiondate", Nothing, Tf)
             Util.Update("DummyCCreditDebitNote1", "isupdated=0", TempConn, Tf, "isupdated is null", Nothing)
@@ -119,7 +114,7 @@ Partial Public Class FormUtil
             sqlStr2 = "notenumber,seriestransid,seriesname,transno,transactiondate,amount,customercode"
             Util.InsertSelectiveColumn(TempConn, sqlStr2, sqlstr1, "DummyCCreditDebitNote1", "CPaymentinformation", "Isupdated=1", Tf)
             'Cheques
-            Util.CreateXmlTable("e:\CPCh.xml", "DummyCCheques", "CCheques", TempConn, Tf)
+            Util1.CreateXmlTable("e:\CPCh.xml", "DummyCCheques", "CCheques", TempConn, Tf)
             Dim Str As String
             ' ReceiptNumber is part of the match key below, so surrounding spaces are trimmed
             ' first. Otherwise a padded number would not match the row already stored.

@@ -320,14 +320,14 @@ Partial Public Class ImportExportUtil
         Catch ex As Exception
             ' Logged with no transaction argument, before the row's transaction is rolled
             ' back.
-            UpdateErrorDescInSyncErrorLog(con, Nothing, Fennoren.Win.DShopaid.Helper.ImportExportUtil.ErrorType.Master, TableName, Fennoren.Win.DShopaid.Util.FormatErrorMessage(ex, Fennoren.Win.DShopaid.Lib.ErrorMsgFormat.ExtendedMessage), TransDateTime)
+            UpdateErrorDescInSyncErrorLog(con, Nothing, Fennoren.Win.DShopaid.Helper.ImportExportUtil.ErrorType.Master, TableName, Util.FormatErrorMessage(ex, ErrorMsgFormat.ExtendedMessage), TransDateTime)
 
             If Not trans Is Nothing Then
                 trans.Rollback()
             End If
 
             ' The error is also shown to the user, with the shared msgheader as the caption.
-            DevExpress.XtraEditors.XtraMessageBox.Show(Fennoren.Win.DShopaid.Util.FormatErrorMessage(ex, Fennoren.Win.DShopaid.Lib.ErrorMsgFormat.ExtendedMessage), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            DevExpress.XtraEditors.XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.ExtendedMessage), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Return False
         End Try
@@ -562,7 +562,7 @@ Partial Public Class ImportExportUtil
 
 
         Catch ex As Exception
-            UpdateErrorDescInSyncErrorLog(con, Nothing, Fennoren.Win.DShopaid.Helper.ImportExportUtil.ErrorType.Master, TableName, Fennoren.Win.DShopaid.Util.FormatErrorMessage(ex, Fennoren.Win.DShopaid.Lib.ErrorMsgFormat.ExtendedMessage), TransDateTime)
+            UpdateErrorDescInSyncErrorLog(con, Nothing, Fennoren.Win.DShopaid.Helper.ImportExportUtil.ErrorType.Master, TableName, Util.FormatErrorMessage(ex, ErrorMsgFormat.ExtendedMessage), TransDateTime)
 
 
             If Not trans Is Nothing Then

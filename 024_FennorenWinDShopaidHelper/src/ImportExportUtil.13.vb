@@ -336,7 +336,7 @@ Partial Public Class ImportExportUtil
 
                             Query += " Where ProductCode=" & Val(dt.Rows(rowIdx)("ProductCode")) & " and Locationid=" & Val(dt.Rows(rowIdx)("Locationid")) & " and RackCode=" & Val(dt.Rows(rowIdx)("RackCode"))
 
-                            Util.ExecuteQryNSP(con, Fennoren.DShopaid.Data4Sql.CmdType.Text, Fennoren.Win.Shopaid4Sql.ExecuteMode.ExecuteNonQuery, trans, Query, Nothing, Nothing)
+                            Util.ExecuteQryNSP(con, CmdType.Text, ExecuteMode.ExecuteNonQuery, trans, Query, Nothing, Nothing)
 
                         Else
                             Query = ""
@@ -359,7 +359,7 @@ Partial Public Class ImportExportUtil
                             ' Drops the comma after the last value before closing the list.
                             Query = Mid(Query, 1, Len(Query) - 1)
                             Query += ")"
-                            Util.ExecuteQryNSP(con, Fennoren.DShopaid.Data4Sql.CmdType.Text, Fennoren.Win.Shopaid4Sql.ExecuteMode.ExecuteNonQuery, trans, Query, Nothing, Nothing)
+                            Util.ExecuteQryNSP(con, CmdType.Text, ExecuteMode.ExecuteNonQuery, trans, Query, Nothing, Nothing)
                         End If
                     End If
                     ' Per-row commit, the same as in the garment type import. Earlier rows survive

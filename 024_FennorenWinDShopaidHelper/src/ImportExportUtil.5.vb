@@ -6,7 +6,7 @@ Imports Fennoren.DShopaid
 Imports Fennoren.Win.DShopaid.Billcopies
 Imports Fennoren.Win.DShopaid.Helper.Util
 Imports InternalXMLUtil
-Imports Interop.SpeechLib
+Imports SpeechLib
 Imports Fennoren.Win.DShopaid.PrintSettings
 Imports Fennoren.Win.DShopaid.InwardCopies.CInwardCopies
 Imports Fennoren.Win.DShopaid.FacPack

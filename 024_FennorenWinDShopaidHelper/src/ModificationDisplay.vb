@@ -178,15 +178,15 @@ Public Class ModificationDisplay
             msmasterform = New Fennoren.DShopaid.Data4Sql.MasterSetting(whereclause, tempcon, Nothing, False)
             If msmasterform.FieldType = 11 Then
                 If Type = 0 Then
-                    Return GetASBText(tempcon, fieldvalue, msmasterform.AsbMasterClass, msmasterform.AsbInputField, msmasterform.AsbOutputField)
+                    Return FormUtil.GetASBText(tempcon, fieldvalue, msmasterform.AsbMasterClass, msmasterform.AsbInputField, msmasterform.AsbOutputField)
                 Else
                     ' When input and output fields match, a current value is looked up through the
                     ' field name of fieldid 1 in the lookup master's autolist.
                     If UCase(msmasterform.AsbInputField) = UCase(msmasterform.AsbOutputField) Then
                         msmasterautolist = New Fennoren.DShopaid.Data4Sql.MasterAutolist("Formid=" & msmasterform.AsbMasterClass & " and fieldid=1", tempcon, Nothing, False)
-                        Return GetASBText(tempcon, fieldvalue, msmasterform.AsbMasterClass, msmasterautolist.FieldName, msmasterform.AsbOutputField)
+                        Return FormUtil.GetASBText(tempcon, fieldvalue, msmasterform.AsbMasterClass, msmasterautolist.FieldName, msmasterform.AsbOutputField)
                     Else
-                        Return GetASBText(tempcon, fieldvalue, msmasterform.AsbMasterClass, msmasterform.AsbInputField, msmasterform.AsbOutputField)
+                        Return FormUtil.GetASBText(tempcon, fieldvalue, msmasterform.AsbMasterClass, msmasterform.AsbInputField, msmasterform.AsbOutputField)
                     End If
 
                 End If

@@ -28,7 +28,7 @@ Partial Public Class ProductUOMWtihTax
             ' layout and only the default-unit spread is adjusted.
             If Val(Productcode) > 0 Then
 
-                Dim prd As New Data4Sql.Product("Productcode=" & Productcode, Util.UserCon, Nothing, False)
+                Dim prd As New Fennoren.DShopaid.Data4Sql.Product("Productcode=" & Productcode, Util.UserCon, Nothing, False)
                 lblProduct.Text = prd.ProductName
                 Me.Text = Me.Text & " - " & prd.ProductName & "( " & Productcode & " )"
 

@@ -19,7 +19,7 @@ Partial Public Class SpreadList
     Public Ev2 As MyEvent2
     Private ACctrl As Control
     Private AcSpCtrl As FarPoint.Win.Spread.FpSpread
-    Private SpreadHeaderColor As New FarPoint.Win.Spread.CellType.GradientTextCellType
+    Private SpreadHeaderColor As New GradientTextCellType
     Public M_Activefrm As DevExpress.XtraEditors.XtraForm
     Public M_Activectrl As FarPoint.Win.Spread.FpSpread
     ''' <summary>

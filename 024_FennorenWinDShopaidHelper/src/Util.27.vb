@@ -49,9 +49,9 @@ Partial Public Class Util
         Array.Reverse(SS)
         EncryptKey = New String(SS)
 
-        myp = New ServerConnection.MyParameterCollection
-        myp.Add(New ServerConnection.MyParameter("@BNumber", BillNo))
-        myp.Add(New ServerConnection.MyParameter("@BillDate", BillDate))
+        myp = New MyParameterCollection
+        myp.Add(New MyParameter("@BNumber", BillNo))
+        myp.Add(New MyParameter("@BillDate", BillDate))
         LogStr.Append("BillNo-" & BillNo & " / BillDate-" & BillDate & vbNewLine)
         Try
             LogStr.Append("Line 1: Start" & vbNewLine)

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Imports Interop.MSXML2
+Imports MSXML2
 Imports System
 Imports System.Data
 Imports System.Data.SqlClient

@@ -53,7 +53,7 @@ Partial Public Class Util
                     Dim sk As New Data4Sql.Setting4Shortcutkey(where, cn, Nothing, False)
                     sKeys = sk.Keys
 
-                    If sk.OptionGroupId <> Data4Sql.OptionGroup.Nothing And sk.ParameterId <> 0 Then
+                    If sk.OptionGroupId <> 0 And sk.ParameterId <> 0 Then
                         ON4Role = "optiongroupid=" & sk.OptionGroupId & " and "
                         ON4Role &= "parameterid=" & sk.ParameterId & " and isrolespecific=1"
                         Try

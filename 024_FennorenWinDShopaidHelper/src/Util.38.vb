@@ -101,7 +101,7 @@ Partial Public Class Util
                     CheckAndCorrectXml(FileName, SourceTable, TempCon, TempTrans)
                     ' The corrected file is loaded into a table rebuilt from scratch. IsOK becomes
                     ' False only if the correction or this rebuild throws.
-                    CreateXmlTable(FileName, TableName, SourceTable, TempCon, TempTrans)
+                    Util1.CreateXmlTable(FileName, TableName, SourceTable, TempCon, TempTrans)
                     IsOK = True
                 Catch ex1 As Exception
                     IsOK = False

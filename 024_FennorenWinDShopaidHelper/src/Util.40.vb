@@ -51,7 +51,7 @@ Partial Public Class Util
             If Not TerminalColName Is Nothing Then
                 strquery += "," & TerminalColName
             End If
-            Dim DsSeriesName As DataSet = Fennoren.DShopaid.Data4Sql.Util.GetDataSet4Query(strquery, TempCon, TempTrans)
+            Dim DsSeriesName As DataSet = Util.GetDataSet4Query(strquery, TempCon, TempTrans)
             Dim term As Int16
             For index = 0 To DsSeriesName.Tables(0).Rows.Count - 1
                 Try
@@ -108,7 +108,7 @@ Partial Public Class Util
                     ' The new SeriesID is the current maximum plus one, so a max of 7 gives 8.
                     ' Max without Group By returns a single row, holding NULL when
                     ' NumberSeries is empty.
-                    Ds = Fennoren.DShopaid.Data4Sql.Util.GetDataSet4Query("Select Max(SeriesId) from NumberSeries", TempCon, TempTrans)
+                    Ds = Util.GetDataSet4Query("Select Max(SeriesId) from NumberSeries", TempCon, TempTrans)
                     If Ds.Tables(0).Rows.Count = 1 Then
                         objGenericSeries.SeriesID = Val(Ds.Tables(0).Rows(0)(0)) + 1
                     Else
@@ -175,7 +175,7 @@ Partial Public Class Util
     ''' caller's transaction when one is passed. A CommandTimeout of 0 means the query never
     ''' times out.
     ''' </summary>
-    Public Shared Function GetDataSet4Query(ByVal QueryString As String, ByVal TempCon As SqlConnection, Optional ByVal TempTrans As SqlTransaction = Nothing) As DataSet
+    Public Shared Function GetDataSet4Query(ByVal QueryString As String, ByVal TempCon As Object, Optional ByVal TempTrans As SqlTransaction = Nothing) As DataSet
         Dim objCommand As IDbCommand
         Dim objAdapter As IDbDataAdapter
         Dim Ds As DataSet
@@ -239,7 +239,7 @@ Partial Public Class Util
             sql.Append(" on " & srcHdrTable & "." & splitTransNo(0) & "=" & SrcDetTable & "." & splitTransNo(1) & vbCrLf)
             sql.Append(" and " & srcHdrTable & "." & splitTransDate(0) & "=" & SrcDetTable & "." & splitTransDate(1) & vbCrLf)
             sql.Append(" where " & srcHdrTable & ".IsUpdated=1")
-            ds = Fennoren.DShopaid.Data4Sql.Util.GetDataSet4Query(sql.ToString(), TempCon, TempTrans)
+            ds = Util.GetDataSet4Query(sql.ToString(), TempCon, TempTrans)
             index = 0
             TempRowCnt = ds.Tables(0).Rows.Count
             ' Each selected row is taken as a free item whose main item is the row with Id one
@@ -251,7 +251,7 @@ Partial Public Class Util
                 index1 = 0
                 'Added to get even free qty for the freeproducts
                 ds1 = New DataSet
-                ds1 = Fennoren.DShopaid.Data4Sql.Util.GetDataSet4Query("Select ProductCode from " & TableDetail & " where Id=" & tempid2 - 1, TempCon, TempTrans)
+                ds1 = Util.GetDataSet4Query("Select ProductCode from " & TableDetail & " where Id=" & tempid2 - 1, TempCon, TempTrans)
                 ' When no row has Id one below the current row, nothing is tagged and only
                 ' this row is skipped.
                 If ds1.Tables(0).Rows.Count >= 1 Then

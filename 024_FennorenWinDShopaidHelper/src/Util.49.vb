@@ -10,7 +10,7 @@ Imports System.ComponentModel
 Imports Fennoren
 Imports System.Security.Cryptography
 Imports System.Management
-Imports System.Web.Mail
+Imports WebMail = System.Web.Mail
 Imports System.Runtime.InteropServices
 Imports FarPoint.Win.Spread.Model
 Imports FarPoint.Win.Spread
@@ -25,7 +25,7 @@ Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Text.ASCIIEncoding
+Imports ASCIIEncoding = System.Text.ASCIIEncoding
 Imports FarPoint.Excel
 Imports Fennoren.win.DShopaid.PrintSettings
 Imports Fennoren.Win.ShopaidExceptions

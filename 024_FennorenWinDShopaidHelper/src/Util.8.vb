@@ -41,12 +41,6 @@ Imports Fennoren.Win.ShopAid.Spread
 #End If
 
 Partial Public Class Util
-    Public Shared TerminalNo As Short
-    Public Shared UserName As String
-    Public Shared Database As String
-    Public Shared ServerIP As String
-    Public Shared data As String
-    Public Shared ToDate As DateTime
 
     Public Shared Function UpdateTempStock(ByVal Bcode As Long, ByVal Qty As Double, ByVal AdjustmentMode As String, ByVal Con As IDbConnection, ByVal Trans As IDbTransaction, Optional ByVal PPrice As Double = 0, Optional ByVal PtaxCode As Short = 0, Optional ByVal SPrice As Double = 0, Optional ByVal StaxCode As Short = 0, Optional ByVal MRP As Double = 0, Optional ByVal AdjustmentType As String = "", Optional ByVal GrnDate As Date = #1/1/2001#, Optional ByVal ModificationCount As Integer = 0) As String
         Dim b As Batch

@@ -59,7 +59,7 @@ Partial Public Class Util
                                 If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = "01/01/2000" Then
                                     ActualMonthtoEnd = MonthToEnd
                                 Else
-                                    ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, LastMonthTrans)
+                                    ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
                                 End If
                                 ' Rows already exist past the current month. The transaction is
                                 ' dropped without commit, so nothing from this run is saved.
@@ -388,7 +388,7 @@ Prod:
                             If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = "01/01/2000" Then
                                 ActualMonthtoEnd = MonthToEnd
                             Else
-                                ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, LastMonthTrans)
+                                ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
                             End If
                             While ActualMonthtoEnd <= MonthToEnd
                                 If Not ActualMonthtoEnd = MonthToEnd Then
@@ -485,7 +485,7 @@ Prod:
 
                         ' Each division row carries its own OperatingDate, so divisions can be
                         ' closed up to different months.
-                        Dim DtDivisions As DataSet = GetDataSet4SP("dsp_GetDivisions4MonthEnd", , Transcon, trans)
+                        Dim DtDivisions As DataSet = GetDataSet4SP("dsp_GetDivisions4MonthEnd", Nothing, Transcon, trans)
                         For Each dr As DataRow In DtDivisions.Tables(0).Rows
                             'perform backup incase no backup is taken
                             If Not bBackupTaken Then
@@ -524,7 +524,7 @@ Prod:
                                 If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = "01/01/2000" Then
                                     ActualMonthtoEnd = MonthToEnd
                                 Else
-                                    ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, LastMonthTrans)
+                                    ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
                                 End If
                                 ' A division already past its operating month stops the run. The
                                 ' transaction is dropped uncommitted, including work for earlier

@@ -26,6 +26,7 @@ Imports DSMaintainance = Fennoren.DShopaid.Data4Sql
 Imports System.Runtime.InteropServices
 
 Partial Public Class Util
+    Inherits Globe
 
     Public Shared OrgName As Object
     Public Shared LicenseNo As String

@@ -1,4 +1,4 @@
-Imports Interop.MSXML2
+Imports MSXML2
 Imports System.ComponentModel
 Imports System.Data.SqlClient
 Imports System.Management

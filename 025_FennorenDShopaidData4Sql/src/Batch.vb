@@ -563,8 +563,8 @@ Public Class Batch
                                           ByVal TransactionMode As Short, _
                                           ByVal Stock As Double, _
                                           ByVal FreeStock As Double, _
-                                          ByVal DiscStock As Double, _
-                                          ByVal Con As IDbConnection, _
+                                          Optional ByVal DiscStock As Double = 0, _
+                                          Optional ByVal Con As IDbConnection = Nothing, _
                                           Optional ByVal Trans As IDbTransaction = Nothing)
         Dim ActionCommand As IDbCommand
         Try

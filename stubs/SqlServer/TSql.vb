@@ -465,6 +465,8 @@ Friend Module TSql
         Dim forUpdate = False
         s = RemoveHints(s, forUpdate)
         s = TopToLimit(s)
+        ' T-SQL's DELETE may leave out FROM
+        s = Regex.Replace(s, "^(\s*DELETE\s+)(?!FROM\b)([\w\[\]\.]+\s*(?:\bWHERE\b|$))", "$1FROM $2", RegexOptions.IgnoreCase)
         s = RewriteFunctions(s, lits)
         s = SysTables(s)
         s = Concat(s)

@@ -2,7 +2,7 @@
 ' (sp_executesql and stored procedures) and transaction requests, and writes their results as TDS tokens.
 Imports System.Globalization
 
-Partial Friend Class Executor
+Friend Class Executor
     Private _db As MySqlConnection
     Private _initialDb As String
     Private _currentDb As String
@@ -36,7 +36,6 @@ Partial Friend Class Executor
             .AllowUserVariables = True, .ConvertZeroDateTime = True, .SslMode = MySqlSslMode.None,
             .Pooling = False, .CharacterSet = "utf8mb4", .DefaultCommandTimeout = 0}
         If database <> "" Then csb.Database = database
-        _myHost = host : _myPort = port : _user = user : _password = password
         Try
             _db = New MySqlConnection(csb.ConnectionString)
             _db.Open()
@@ -47,7 +46,6 @@ Partial Friend Class Executor
         End Try
         _initialDb = If(database = "", "master", database)
         _currentDb = _initialDb
-        TSql.FilesFolder = DataFolderForClient()
         Return Nothing
     End Function
 
@@ -217,8 +215,6 @@ Partial Friend Class Executor
                 Dim bare = procName.Split("."c).Last().Trim("["c, "]"c)
                 If bare.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
                     ExecuteSql(params)
-                ElseIf IsDatabaseProcedure(bare) Then
-                    DatabaseProcedure(bare, params.Select(Function(x) Tuple.Create(x.Name, x.Value)).ToList())
                 Else
                     CallProcedure(bare, params)
                 End If
@@ -235,9 +231,7 @@ Partial Friend Class Executor
 
     Private Shared Function LiteralTok(v As Object) As Tok
         If v Is Nothing OrElse IsDBNull(v) Then Return New Tok(TK.Word, "NULL")
-        ' A string parameter reads as a date the way a literal does (month/day/year), as SQL Server converts it.
-        If TypeOf v Is String Then Return New Tok(TK.Str, TSql.NormalizeDate(ColType.Literal(v)), True)
-        If TypeOf v Is Date OrElse TypeOf v Is Guid OrElse TypeOf v Is Byte() OrElse TypeOf v Is TimeSpan Then
+        If TypeOf v Is String OrElse TypeOf v Is Date OrElse TypeOf v Is Guid OrElse TypeOf v Is Byte() OrElse TypeOf v Is TimeSpan Then
             Return New Tok(TK.Str, ColType.Literal(v), True)
         End If
         Return New Tok(TK.Num, ColType.Literal(v))
@@ -397,8 +391,6 @@ Partial Friend Class Executor
                 Exec(toks) : Return
             Case "PRINT", "GO"
                 Return
-            Case "BACKUP", "RESTORE", "DBCC"
-                DatabaseStatement(TSql.Join(toks)) : Return
             Case "RETURN"
                 Throw New ReturnSignal()
         End Select
@@ -504,14 +496,6 @@ Partial Friend Class Executor
             Dim expr = TSql.Tokenize("SELECT ")
             expr.AddRange(args(0).Item2)
             RunDynamic(Scalar(Rewrite(expr)))
-            Return
-        End If
-        If IsDatabaseProcedure(proc) Then
-            DatabaseProcedure(proc, args.Select(Function(a)
-                                                    Dim expr = TSql.Tokenize("SELECT ")
-                                                    expr.AddRange(a.Item2)
-                                                    Return Tuple.Create(a.Item1, Scalar(Rewrite(expr)))
-                                                End Function).ToList())
             Return
         End If
         Dim values As New List(Of String)()

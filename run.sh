@@ -12,6 +12,7 @@ ROOT=$PWD
 RUN=${RUN_DIR:-$ROOT/.run}
 # Ports: a second copy (a developer's own) may set others.
 export DB_PORT=${DB_PORT:-3306} SQL_PORT=${SQL_PORT:-1433} WEB_PORT=${WEB_PORT:-8080} SERVICE_PORT=${SERVICE_PORT:-8081}
+export DSHOP_DATASOURCE=${DSHOP_DATASOURCE:-127.0.0.1,$SQL_PORT}
 mkdir -p "$RUN"
 export MONO_IOMAP=all
 export DSHOP_SA_PASSWORD=${DSHOP_SA_PASSWORD:-YOUR_PASSWORD}

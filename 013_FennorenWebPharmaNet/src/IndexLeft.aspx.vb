@@ -102,7 +102,7 @@ Partial Class IndexLeft
             If opt = 0 Then
                 TblUser = New PNetRegister("UserName='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Value) & "'", Con)
                 Session("UniversalCustomerCode") = TblUser.UniversalCustomerCode
-                If Session("UniversalCustomerCode").ToString.Trim.ToLower <> Session("DistCode").ToString.Trim.ToLower And Session("DistCode") <> "" Then
+                If Session("UniversalCustomerCode").ToString.Trim.ToLower <> CStr(Session("DistCode") & "").Trim.ToLower And Session("DistCode") <> "" Then
                     Page.ClientScript.RegisterStartupScript(Me.GetType(), "redir", "<script>window.open('../Distributorpages/Message.aspx','main');</script>")
                     Exit Sub
                 End If

@@ -4,4 +4,8 @@ Imports DevExpress.XtraReports.UI
 ''' </summary>
 Public Class RStockAndSalesStatementReport
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
 End Class

@@ -19,23 +19,23 @@
 <asp:TextBox ID="txtPhoneNo" runat="server" />
 <asp:TextBox ID="txtEmail" runat="server" />
 <asp:TextBox ID="txtWeb" runat="server" />
-<asp:DropDownList ID="ddlSoftware" runat="server"></asp:DropDownList>
+<asp:DropDownList ID="ddlSoftware" runat="server"><asp:ListItem Value="1" Text="Own software" /><asp:ListItem Value="2" Text="Other software" /></asp:DropDownList>
 <asp:TextBox ID="txtLicenseNo" runat="server" />
-<asp:DropDownList ID="ddlCusType" runat="server"></asp:DropDownList>
+<asp:DropDownList ID="ddlCusType" runat="server"><asp:ListItem Value="1" Text="Retail" /><asp:ListItem Value="2" Text="Wholesale" /><asp:ListItem Value="3" Text="Other" /></asp:DropDownList>
 <asp:TextBox ID="txtITIncharge" runat="server" />
 <asp:TextBox ID="txtITMobNo" runat="server" />
 <asp:TextBox ID="txtPlanPeriod" runat="server" />
-<asp:DropDownList ID="ddlPlanType" runat="server"></asp:DropDownList>
+<asp:DropDownList ID="ddlPlanType" runat="server"><asp:ListItem Value="1" Text="Basic" /><asp:ListItem Value="2" Text="Silver" /><asp:ListItem Value="3" Text="Gold" /></asp:DropDownList>
 <asp:TextBox ID="txtPlanSDate" runat="server" />
 <asp:TextBox ID="txtUCusCode" runat="server" />
 <asp:TextBox ID="txtNoOfSystems" runat="server" />
 <asp:TextBox ID="txtRemarks" runat="server" />
 <asp:TextBox ID="txtAntivirusOther" runat="server" />
-<asp:DropDownList ID="ddlSoftVer" runat="server"></asp:DropDownList>
-<asp:DropDownList ID="ddlPackage" runat="server"></asp:DropDownList>
-<asp:DropDownList ID="ddlInternetConxn" runat="server"></asp:DropDownList>
-<asp:DropDownList ID="ddlOS" runat="server"></asp:DropDownList>
-<asp:DropDownList ID="ddlAntivirus" runat="server"></asp:DropDownList>
+<asp:DropDownList ID="ddlSoftVer" runat="server"><asp:ListItem Value="1" Text="1.0" /><asp:ListItem Value="2" Text="2.0" /></asp:DropDownList>
+<asp:DropDownList ID="ddlPackage" runat="server"><asp:ListItem Value="1" Text="Standard" /><asp:ListItem Value="2" Text="Full" /></asp:DropDownList>
+<asp:DropDownList ID="ddlInternetConxn" runat="server"><asp:ListItem Value="1" Text="Yes" /><asp:ListItem Value="2" Text="No" /></asp:DropDownList>
+<asp:DropDownList ID="ddlOS" runat="server"><asp:ListItem Value="1" Text="Windows" /><asp:ListItem Value="2" Text="DOS" /></asp:DropDownList>
+<asp:DropDownList ID="ddlAntivirus" runat="server"><asp:ListItem Value="1" Text="Installed" /><asp:ListItem Value="2" Text="Other" /><asp:ListItem Value="3" Text="None" /></asp:DropDownList>
 <asp:TextBox ID="txtCusOther" runat="server" />
 <asp:Button ID="btnSubmit" runat="server" Text="Submit" />
 <input type="text" id="txtAppDate" runat="server" />

@@ -9,7 +9,7 @@
 </head>
 <body>
 <form id="form1" runat="server">
-<asb:AutoSuggestBox ID="ASBDivision" runat="server" />
+<asb:AutoSuggestBox ID="ASBDivision" runat="server" DataType="Division4WholeSaler" />
 <input type="checkbox" id="chkAll" runat="server" />
 <asb:AutoSuggestBox ID="ASBExecutive" runat="server" />
 <span id="lblMessage" runat="server"></span>

@@ -11,6 +11,14 @@
 <select id="ddlMonth" runat="server"></select>
 <select id="ddlYear" runat="server"></select>
 <input type="hidden" id="hdnUserName" runat="server" />
+<input type="button" id="btnShow" value="Show" onclick="ShowStatement();" />
+<script type="text/javascript">
+// The statement of the chosen month and year (the report page reads Month as yyyy-mm-dd).
+function ShowStatement() {
+  var m = document.getElementById('ddlMonth').value, y = document.getElementById('ddlYear').value;
+  window.location.href = 'ShowStockAndSalesStatementReport.aspx?Month=' + y + '-' + (m.length == 1 ? '0' + m : m) + '-01';
+}
+</script>
 </form>
 </body>
 </html>

@@ -10,7 +10,16 @@
 <div id="divTitle" runat="server"></div>
 <input type="hidden" id="hdnMessage" runat="server" />
 <input type="hidden" id="hdnUserName" runat="server" />
-<asb:AutoSuggestBox ID="ASBProduct" runat="server" />
+<asb:AutoSuggestBox ID="ASBProduct" runat="server" DataType="ProductList4SS" />
+<input type="button" id="btnShow" value="Show" onclick="ShowStatement();" />
+<script type="text/javascript">
+// The month-by-month statement of the product picked in the suggestion box.
+function ShowStatement() {
+  var code = document.getElementById('ASBProduct_value').value, name = document.getElementById('ASBProduct').value;
+  if (code == '') { alert('Please select a product'); return; }
+  window.location.href = 'ShowStockAndSalesStatementReportProductwise.aspx?ProductCode=' + encodeURIComponent(code) + '&ProductName=' + encodeURIComponent(name);
+}
+</script>
 </form>
 </body>
 </html>

@@ -9,12 +9,33 @@
 </head>
 <body>
 <form id="form1" runat="server">
-<dxrp:ASPxRoundPanel ID="ASPxRoundPanel1" runat="server" />
-<asb:AutoSuggestBox ID="ASBProduct" runat="server" />
-<dxrp:ASPxRoundPanel ID="ASPxRoundPanel2" runat="server" />
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel1" runat="server" HeaderText="Product" />
+<asb:AutoSuggestBox ID="ASBProduct" runat="server" DataType="UniversalProducts" IncludeMoreMenuItem="true" />
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel2" runat="server" HeaderText="Details" />
 <dxwgv:ASPxGridView ID="ASPxGridView1" runat="server" />
-<dxrp:ASPxRoundPanel ID="ASPxRoundPanel3" runat="server" />
+<dxrp:ASPxRoundPanel ID="ASPxRoundPanel3" runat="server" HeaderText="Drugs" />
 <dxwgv:ASPxGridView ID="ASPxGridView2" runat="server" />
 </form>
+<script type="text/javascript">
+// A grid callback without leaving the page: the form is posted in the background to raise the grid's
+// CustomCallback, and the grid's new rows replace its old ones.
+function gridCallback(id, arg) {
+  var f = document.forms[0], d = new FormData(f), x = new XMLHttpRequest();
+  d.set('__EVENTTARGET', id); d.set('__EVENTARGUMENT', arg);
+  x.open('POST', f.action, true);
+  x.onload = function () {
+    var t = document.createElement('div'); t.innerHTML = x.responseText;
+    var n = t.querySelector('#' + id); if (n) document.getElementById(id).innerHTML = n.innerHTML;
+  };
+  x.send(d);
+}
+// A picked product fills the product and drug grids.
+var asbPick = asb.pick;
+asb.pick = function (id, el) {
+  asbPick(id, el);
+  var code = el.getAttribute('data-value');
+  gridCallback('ASPxGridView1', code); gridCallback('ASPxGridView2', code);
+};
+</script>
 </body>
 </html>

@@ -188,6 +188,7 @@ Public Class GetOrderList
         TxtWriter.RenderBeginTag("br")
         TxtWriter.WriteBeginTag("table")
         TxtWriter.WriteAttribute("border", "1")
+        TxtWriter.Write(HtmlTextWriter.TagRightChar)
         TxtWriter.RenderBeginTag("tr")
         TxtWriter.RenderBeginTag("th")
         TxtWriter.Write("ProductName")
@@ -206,6 +207,7 @@ Public Class GetOrderList
         orderfrom = CType(namemonth(), String)
         CheckFolderName(SupplierCode)
         Dim path As String = Helper.GetDataPath() & "/" & SupplierCode & "/Recv/Orders/" & Session("UniversalCustomerCode") & Right("00" & Helper.GetDateTime.Day, 2) & orderfrom & "." & Right("000" & CType(LastOrderNo + 1, String), 3) & ".txt"
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         Dim fs As New IO.FileStream(path, IO.FileMode.CreateNew, IO.FileAccess.Write)
         Dim sw As New IO.StreamWriter(fs)
         sw.WriteLine(Session("UniversalCustomerCode"))

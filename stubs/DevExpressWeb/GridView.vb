@@ -68,7 +68,8 @@ Namespace DevExpress.Web.ASPxGridView
             Dim text = MyBase.FormatDataValue(dataValue, False)
             Dim grid = TryCast(Control?.Parent, ASPxGridView)
             If grid IsNot Nothing Then text = grid.DisplayText(Me, dataValue, text)
-            Return If(encode, HttpUtility.HtmlEncode(text), text)
+            ' An empty value comes back as the cell's "&nbsp;", which stays markup.
+            Return If(encode AndAlso text <> "&nbsp;", HttpUtility.HtmlEncode(text), text)
         End Function
     End Class
 
@@ -425,7 +426,8 @@ Namespace DevExpress.Web.ASPxGridView
                 s.Compute(BoundItems)
             Next
             grid.ShowFooter = TotalSummary.Count > 0
-            grid.DataSource = DataSource
+            ' A source that is no table nor collection (a page clears a grid with "") pages as its items.
+            grid.DataSource = If(TypeOf DataSource Is ICollection OrElse TypeOf DataSource Is IListSource OrElse DataSource Is Nothing, DataSource, BoundItems)
             grid.DataMember = DataMember
             grid.DataBind()
             RaiseEvent DataBound(Me, EventArgs.Empty)
@@ -474,6 +476,8 @@ Namespace DevExpress.Web.ASPxGridView
             Dim args As New ASPxDataDeletingEventArgs(Copy(e.Keys), Copy(e.Values))
             RaiseEvent RowDeleting(Me, args)
             e.Cancel = args.Cancel
+            ' The grid shows its data source as the page has left it (a page that removes the row itself cancels).
+            Rebind()
         End Sub
 
         Private Sub grid_RowUpdating(sender As Object, e As GridViewUpdateEventArgs) Handles grid.RowUpdating

@@ -27,7 +27,7 @@ for p in 006 011 012 013 014 015 016 017 018 019 020 021 022; do
 done
 
 # The site root
-sed -e "s|127.0.0.1,1433|127.0.0.1,${SQL_PORT:-1433}|g" -e "s|<add key=\"DataPath\" value=\"[^\"]*\" />|<add key=\"DataPath\" value=\"$OUT/App_Data/PNetData\" />|" \
+sed -e "s|127.0.0.1,1433|127.0.0.1,${SQL_PORT:-1433}|g" -e "s|<network host=\"127.0.0.1\" port=\"2525\"|<network host=\"127.0.0.1\" port=\"${SMTP_PORT:-2525}\"|" -e "s|<add key=\"DataPath\" value=\"[^\"]*\" />|<add key=\"DataPath\" value=\"$OUT/App_Data/PNetData\" />|" \
   "$P013/web.config" >"$OUT/web.config"
 cp "$P021/Global.asax" "$OUT/Global.asax"
 cp "$P013/Start.aspx" "$OUT/Start.aspx"

@@ -2,12 +2,12 @@ Imports Fennoren
 Imports System.Data.Common
 
 ' Where the pharmacy-network database (db/pnet.sql) that ./run.sh starts is found: through the
-' SQL Server stand-in on 127.0.0.1,1433, as the web site reaches it. PNET_PROVIDER=MYSQL with a
+' SQL Server stand-in on 127.0.0.1 (port SQL_PORT, 1433 when unset), as the web site reaches it. PNET_PROVIDER=MYSQL with a
 ' MySQL connection string in PNET_CONNECTION goes to MariaDB directly instead.
 Public Module PNetDb
     Public Function Open() As DbConnection
         Dim cs As String = If(Environment.GetEnvironmentVariable("PNET_CONNECTION"),
-            "Data Source=127.0.0.1,1433;Initial Catalog=PharmaNet;User ID=sa;Pooling=false;Password=" &
+            "Data Source=127.0.0.1," & If(Environment.GetEnvironmentVariable("SQL_PORT"), "1433") & ";Initial Catalog=PharmaNet;User ID=sa;Pooling=false;Password=" &
             If(Environment.GetEnvironmentVariable("DSHOP_SA_PASSWORD"), "YOUR_PASSWORD"))
         Dim con As DbConnection
         If String.Equals(Environment.GetEnvironmentVariable("PNET_PROVIDER"), "MYSQL", StringComparison.OrdinalIgnoreCase) Then

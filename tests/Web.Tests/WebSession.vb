@@ -2,6 +2,8 @@ Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
 
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>  ' one site and database: the pages share sessions and rows
+
 ' A browser-like visit of the site that ./run.sh test serves (WEB_PORT, default 8080): cookies kept,
 ' redirects followed, and a form posted back with the hidden fields (view state) of the last page.
 Public Class WebSession

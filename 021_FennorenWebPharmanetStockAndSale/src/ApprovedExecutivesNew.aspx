@@ -18,7 +18,7 @@
 <dxe:ASPxButton ID="btnSave" runat="server" Text="Save" />
 <dxe:ASPxButton ID="btnOpen" runat="server" Text="Open" />
 </dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
-<asp:GridView ID="ASPxGridView1" runat="server" />
+<asp:GridView ID="ASPxGridView1" runat="server" AllowPaging="true" PageSize="8"><PagerTemplate><asp:PlaceHolder ID="ph" runat="server" /></PagerTemplate></asp:GridView>
 <asp:Label ID="lblName" runat="server" />
 <asp:TextBox ID="txtName" runat="server" />
 <asp:Label ID="lblCompany" runat="server" />

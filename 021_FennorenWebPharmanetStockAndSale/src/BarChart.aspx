@@ -1,5 +1,6 @@
 <%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmanetStockAndSale.BarChart" %>
 <%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraCharts.Web" TagPrefix="dxchartsui" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraCharts" TagPrefix="dxcharts" %>
 <!DOCTYPE html>
 <html>
 <head runat="server">
@@ -7,7 +8,7 @@
 </head>
 <body>
 <form id="form1" runat="server">
-<dxchartsui:WebChartControl ID="WebChartControl1" runat="server" />
+<dxchartsui:WebChartControl ID="WebChartControl1" runat="server"><Series><dxcharts:Series Name="SaleQty" /><dxcharts:Series Name="PurchaseQty" /><dxcharts:Series Name="Stock" /></Series></dxchartsui:WebChartControl>
 </form>
 </body>
 </html>

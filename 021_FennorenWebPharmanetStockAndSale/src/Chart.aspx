@@ -1,5 +1,6 @@
 <%@ Page Language="VB" AutoEventWireup="false" Inherits="Fennoren.Web.PharmanetStockAndSale.Chart" %>
 <%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraCharts.Web" TagPrefix="dxchartsui" %>
+<%@ Register Assembly="DevExpressWeb" Namespace="DevExpress.XtraCharts" TagPrefix="dxcharts" %>
 <!DOCTYPE html>
 <html>
 <head runat="server">
@@ -8,7 +9,7 @@
 <body>
 <form id="form1" runat="server">
 <asp:Label ID="lblName" runat="server" />
-<dxchartsui:WebChartControl ID="WebChartControl1" runat="server" />
+<dxchartsui:WebChartControl ID="WebChartControl1" runat="server"><Series><dxcharts:Series Name="SaleQty" /><dxcharts:Series Name="PurchaseQty" /><dxcharts:Series Name="Stock" /></Series></dxchartsui:WebChartControl>
 </form>
 </body>
 </html>

@@ -11,7 +11,7 @@
 <dxwgv:ASPxGridView ID="ASPxGridView1" runat="server" />
 <asp:Label ID="lblTo" runat="server" />
 <asp:TextBox ID="txtTo" runat="server" />
-<asb:AutoSuggestBox ID="ASBDivision" runat="server" />
+<asb:AutoSuggestBox ID="ASBDivision" runat="server" DataType="Division4WholeSaler" />
 <div id="AllDivision" runat="server"></div>
 <input type="checkbox" id="chkAlldivision" runat="server" />
 <asp:Label ID="lblIsActive" runat="server" />

@@ -344,7 +344,10 @@ Partial Public Class Message
             cmd.Connection = Con
             cmd.CommandText = "Update MessageDetails SET ViewState=1 WHERE MessageID=@MessageID"
             AddParameter(cmd, "@MessageID", MessageId)
+            ' Page_Load has closed Con after binding the grid.
+            Con.Open()
             cmd.ExecuteNonQuery()
+            Con.Close()
             chkAllExecutive.Checked = True
             If Type = 1 Then
                 txtFrom.Text = ""

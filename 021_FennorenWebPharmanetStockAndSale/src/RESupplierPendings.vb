@@ -24,6 +24,9 @@ Public Class RESupplierPendings
         Dim Header As New DevExpress.XtraReports.UI.ReportHeaderBand
         Dim Detail As New DevExpress.XtraReports.UI.DetailBand
         Dim Footer As New DevExpress.XtraReports.UI.GroupFooterBand
+        Header.Height = 40
+        Detail.Height = 20
+        Footer.Height = 20
         XrLabel1.Text = "Supplier Pendings"
         XrLabel1.Size = New System.Drawing.Size(800, 20)
         XrTable4.Rows.Add(NewRow(New String() {"Claim Date", "Claim No", "Claim Amt", "Adj Amt", "Balance", "Days", "Reference"}))
@@ -38,6 +41,12 @@ Public Class RESupplierPendings
         For Each T As DevExpress.XtraReports.UI.XRTable In New DevExpress.XtraReports.UI.XRTable() {XrTable4, XrTable5, XrTable1}
             T.Size = New System.Drawing.Size(800, 20)
             T.Borders = DevExpress.XtraPrinting.BorderSide.All
+            For Each Row As DevExpress.XtraReports.UI.XRTableRow In T.Rows
+                Row.Size = New System.Drawing.Size(800, 20)
+                For Each Cell As DevExpress.XtraReports.UI.XRTableCell In Row.Cells
+                    Cell.Size = New System.Drawing.Size(800 \ Row.Cells.Count, 20)
+                Next
+            Next
         Next
         Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Header, Detail, Footer})
     End Sub

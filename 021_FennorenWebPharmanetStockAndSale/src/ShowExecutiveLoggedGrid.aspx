@@ -10,7 +10,7 @@
 </head>
 <body>
 <form id="form1" runat="server">
-<dxwgve:ASPxGridViewExporter ID="ASPxGridViewExporter1" runat="server" />
+<dxwgve:ASPxGridViewExporter ID="ASPxGridViewExporter1" runat="server" GridViewID="grvExecutiveLogged" />
 <div id="divNo" runat="server"></div>
 <dxrp:ASPxRoundPanel ID="ASPxRoundPanel2" runat="server"><PanelCollection><dxrp:PanelContent ID="PanelContent1" runat="server">
 <dxe:ASPxComboBox ID="listExportFormat" runat="server"><asp:ListItem Text="PDF" Value="pdf" /><asp:ListItem Text="XLS" Value="xls" /><asp:ListItem Text="MHT" Value="mht" /><asp:ListItem Text="RTF" Value="rtf" /><asp:ListItem Text="TXT" Value="txt" /><asp:ListItem Text="HTML" Value="html" /></dxe:ASPxComboBox>

@@ -12,7 +12,7 @@
 <form id="form1" runat="server">
 <input type="hidden" id="hdnMessage" runat="server" />
 <span id="lblErrorMsg" runat="server"></span>
-<dxpgwx:ASPxPivotGridExporter ID="ASPxPivotGridExporter1" runat="server" />
+<dxpgwx:ASPxPivotGridExporter ID="ASPxPivotGridExporter1" runat="server" ASPxPivotGridID="pivotGrid" />
 <dxrp:ASPxRoundPanel ID="Rdnpl" runat="server"><PanelCollection><dxrp:PanelContent ID="PanelContent1" runat="server">
 <dxe:ASPxComboBox ID="listExportFormat" runat="server"><asp:ListItem Text="PDF" Value="pdf" /><asp:ListItem Text="XLS" Value="xls" /><asp:ListItem Text="MHT" Value="mht" /><asp:ListItem Text="RTF" Value="rtf" /><asp:ListItem Text="TXT" Value="txt" /><asp:ListItem Text="HTML" Value="html" /></dxe:ASPxComboBox>
 <dxe:ASPxButton ID="btnSave" runat="server" Text="Save" />
@@ -21,7 +21,7 @@
 <dxe:ASPxButton ID="btnClear" runat="server" Text="Clear" />
 <asp:Label ID="lblTitle" runat="server" />
 </dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
-<dxwpg:ASPxPivotGrid ID="pivotGrid" runat="server"><Fields><dxwpg:PivotGridField ID="field1" /><dxwpg:PivotGridField ID="field2" /><dxwpg:PivotGridField ID="field3" /><dxwpg:PivotGridField ID="field4" /><dxwpg:PivotGridField ID="field5" /><dxwpg:PivotGridField ID="field6" /><dxwpg:PivotGridField ID="field7" /><dxwpg:PivotGridField ID="FldProduct" /></Fields></dxwpg:ASPxPivotGrid>
+<dxwpg:ASPxPivotGrid ID="pivotGrid" runat="server"><Fields><dxwpg:PivotGridField ID="field1" FieldName="PackageInformation" Caption="Pack" Area="RowArea" AreaIndex="1" /><dxwpg:PivotGridField ID="field2" FieldName="OpeningStock" Caption="Opening Stock" Area="DataArea" AreaIndex="0" /><dxwpg:PivotGridField ID="field3" FieldName="PurchaseQuantity" Caption="Purchase Qty" Area="DataArea" AreaIndex="1" /><dxwpg:PivotGridField ID="field4" FieldName="SaleQuantity" Caption="Sale Qty" Area="DataArea" AreaIndex="2" /><dxwpg:PivotGridField ID="field5" FieldName="StockInHand" Caption="Closing Stock" Area="DataArea" AreaIndex="3" /><dxwpg:PivotGridField ID="field6" FieldName="SaleValue" Caption="Sale Value" Area="DataArea" AreaIndex="4" /><dxwpg:PivotGridField ID="field7" FieldName="StockValue" Caption="Stock Value" Area="DataArea" AreaIndex="5" /><dxwpg:PivotGridField ID="FldProduct" FieldName="ProductName" Caption="Product" Area="RowArea" AreaIndex="0" /></Fields></dxwpg:ASPxPivotGrid>
 </form>
 </body>
 </html>

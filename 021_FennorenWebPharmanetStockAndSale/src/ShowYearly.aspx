@@ -10,7 +10,7 @@
 </head>
 <body>
 <form id="form1" runat="server">
-<dxpgwx:ASPxPivotGridExporter ID="ASPxPivotGridExporter1" runat="server" />
+<dxpgwx:ASPxPivotGridExporter ID="ASPxPivotGridExporter1" runat="server" ASPxPivotGridID="PivotGrid" />
 <div id="divNo" runat="server"></div>
 <input type="hidden" id="hdnMessage" runat="server" />
 <dxrp:ASPxRoundPanel ID="ASPxRoundPanel1" runat="server"><PanelCollection><dxrp:PanelContent ID="PanelContent1" runat="server">
@@ -21,7 +21,7 @@
 <dxe:ASPxButton ID="btnClear" runat="server" Text="Clear" />
 <asp:Label ID="lblTitle" runat="server" />
 </dxrp:PanelContent></PanelCollection></dxrp:ASPxRoundPanel>
-<dxwpg:ASPxPivotGrid ID="PivotGrid" runat="server"><Fields><dxwpg:PivotGridField ID="field7" /><dxwpg:PivotGridField ID="field3" /><dxwpg:PivotGridField ID="field4" /><dxwpg:PivotGridField ID="FldProduct" /></Fields></dxwpg:ASPxPivotGrid>
+<dxwpg:ASPxPivotGrid ID="PivotGrid" runat="server"><Fields><dxwpg:PivotGridField ID="field7" FieldName="Month" Caption="Month" Area="ColumnArea" AreaIndex="0" /><dxwpg:PivotGridField ID="field3" FieldName="SaleQuantity" Caption="Sale Qty" Area="DataArea" AreaIndex="0" /><dxwpg:PivotGridField ID="field4" FieldName="SaleValue" Caption="Sale Value" Area="DataArea" AreaIndex="1" /><dxwpg:PivotGridField ID="FldProduct" FieldName="ProductName" Caption="Product" Area="RowArea" AreaIndex="0" /></Fields></dxwpg:ASPxPivotGrid>
 </form>
 </body>
 </html>

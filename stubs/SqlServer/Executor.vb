@@ -2,7 +2,7 @@
 ' (sp_executesql and stored procedures) and transaction requests, and writes their results as TDS tokens.
 Imports System.Globalization
 
-Friend Class Executor
+Partial Friend Class Executor
     Private _db As MySqlConnection
     Private _initialDb As String
     Private _currentDb As String
@@ -36,6 +36,7 @@ Friend Class Executor
             .AllowUserVariables = True, .ConvertZeroDateTime = True, .SslMode = MySqlSslMode.None,
             .Pooling = False, .CharacterSet = "utf8mb4", .DefaultCommandTimeout = 0}
         If database <> "" Then csb.Database = database
+        _myHost = host : _myPort = port : _user = user : _password = password
         Try
             _db = New MySqlConnection(csb.ConnectionString)
             _db.Open()
@@ -46,6 +47,10 @@ Friend Class Executor
         End Try
         _initialDb = If(database = "", "master", database)
         _currentDb = _initialDb
+        Try
+            TSql.FilesFolder = DataFolderForClient()
+        Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+        End Try
         Return Nothing
     End Function
 
@@ -215,6 +220,8 @@ Friend Class Executor
                 Dim bare = procName.Split("."c).Last().Trim("["c, "]"c)
                 If bare.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
                     ExecuteSql(params)
+                ElseIf IsDatabaseProcedure(bare) Then
+                    DatabaseProcedure(bare, params.Select(Function(x) Tuple.Create(x.Name, x.Value)).ToList())
                 Else
                     CallProcedure(bare, params)
                 End If
@@ -231,7 +238,9 @@ Friend Class Executor
 
     Private Shared Function LiteralTok(v As Object) As Tok
         If v Is Nothing OrElse IsDBNull(v) Then Return New Tok(TK.Word, "NULL")
-        If TypeOf v Is String OrElse TypeOf v Is Date OrElse TypeOf v Is Guid OrElse TypeOf v Is Byte() OrElse TypeOf v Is TimeSpan Then
+        ' A string parameter reads as a date the way a literal does (month/day/year), as SQL Server converts it.
+        If TypeOf v Is String Then Return New Tok(TK.Str, TSql.NormalizeDate(ColType.Literal(v)), True)
+        If TypeOf v Is Date OrElse TypeOf v Is Guid OrElse TypeOf v Is Byte() OrElse TypeOf v Is TimeSpan Then
             Return New Tok(TK.Str, ColType.Literal(v), True)
         End If
         Return New Tok(TK.Num, ColType.Literal(v))
@@ -269,11 +278,11 @@ Friend Class Executor
     ''' <summary>Parameters of a MariaDB procedure in their order: name and mode.</summary>
     Private Function ProcParams(name As String) As List(Of String())
         Dim r As New List(Of String())()
-        Using cmd As New MySqlCommand("SELECT PARAMETER_NAME, PARAMETER_MODE FROM information_schema.PARAMETERS WHERE SPECIFIC_SCHEMA = DATABASE() AND SPECIFIC_NAME = " &
+        Using cmd As New MySqlCommand("SELECT PARAMETER_NAME, PARAMETER_MODE, DATA_TYPE FROM information_schema.PARAMETERS WHERE SPECIFIC_SCHEMA = DATABASE() AND SPECIFIC_NAME = " &
                                       ColType.Literal(name) & " AND ROUTINE_TYPE = 'PROCEDURE' AND ORDINAL_POSITION > 0 ORDER BY ORDINAL_POSITION", _db)
             Using rd = cmd.ExecuteReader()
                 While rd.Read()
-                    r.Add(New String() {rd.GetString(0), rd.GetString(1)})
+                    r.Add(New String() {rd.GetString(0), rd.GetString(1), rd.GetString(2)})
                 End While
             End Using
         End Using
@@ -281,12 +290,12 @@ Friend Class Executor
     End Function
 
     ''' <summary>Orders arguments given by name (or position) as the procedure declares its parameters.</summary>
-    Private Function Arrange(Of T)(proc As String, supplied As List(Of T), getName As Func(Of T, String)) As List(Of Tuple(Of T, String))
+    Private Function Arrange(Of T)(proc As String, supplied As List(Of T), getName As Func(Of T, String)) As List(Of Tuple(Of T, String, String))
         Dim declared = ProcParams(proc)
-        Dim r As New List(Of Tuple(Of T, String))()
+        Dim r As New List(Of Tuple(Of T, String, String))()
         If declared.Count = 0 Then
             For Each a In supplied
-                r.Add(Tuple.Create(a, "IN"))
+                r.Add(Tuple.Create(a, "IN", ""))
             Next
             Return r
         End If
@@ -296,7 +305,7 @@ Friend Class Executor
             Dim pname = declared(i)(0)
             Dim match = If(byName, supplied.FirstOrDefault(Function(a) same(a, pname)), Nothing)
             If match Is Nothing AndAlso i < supplied.Count AndAlso (Not byName OrElse getName(supplied(i)) = "") Then match = supplied(i)
-            r.Add(Tuple.Create(match, declared(i)(1)))
+            r.Add(Tuple.Create(match, declared(i)(1), declared(i)(2)))
         Next
         Return r
     End Function
@@ -319,6 +328,9 @@ Friend Class Executor
                 sets.Add(v & " = " & ColType.Literal(rp.Value))
                 args.Add(v)
                 If rp.Output Then outputs.Add(rp) : vars.Add(v)
+            ElseIf TypeOf rp.Value Is String AndAlso (a.Item3 = "date" OrElse a.Item3 = "datetime" OrElse a.Item3 = "timestamp") Then
+                ' text for a date parameter is read as SQL Server reads it (month/day/year)
+                args.Add(TSql.NormalizeDate(ColType.Literal(rp.Value)))
             Else
                 args.Add(ColType.Literal(rp.Value))
             End If
@@ -391,6 +403,8 @@ Friend Class Executor
                 Exec(toks) : Return
             Case "PRINT", "GO"
                 Return
+            Case "BACKUP", "RESTORE", "DBCC"
+                DatabaseStatement(TSql.Join(toks)) : Return
             Case "RETURN"
                 Throw New ReturnSignal()
         End Select
@@ -496,6 +510,14 @@ Friend Class Executor
             Dim expr = TSql.Tokenize("SELECT ")
             expr.AddRange(args(0).Item2)
             RunDynamic(Scalar(Rewrite(expr)))
+            Return
+        End If
+        If IsDatabaseProcedure(proc) Then
+            DatabaseProcedure(proc, args.Select(Function(a)
+                                                    Dim expr = TSql.Tokenize("SELECT ")
+                                                    expr.AddRange(a.Item2)
+                                                    Return Tuple.Create(a.Item1, Scalar(Rewrite(expr)))
+                                                End Function).ToList())
             Return
         End If
         Dim values As New List(Of String)()

@@ -638,6 +638,17 @@ Friend Module TSql
             " UNION ALL SELECT TRIGGER_NAME, CRC32(LOWER(TRIGGER_NAME)), 'TR', 'TR' FROM information_schema.TRIGGERS WHERE TRIGGER_SCHEMA = " & schema & ")"
     End Function
 
+    ''' <summary>Folder of the databases' files as clients see it (DatabaseFiles.vb), for sysfiles.</summary>
+    Friend FilesFolder As String = "\"
+
+    ''' <summary>sysfiles: the current database's data file (fileid 1) and log file (2).</summary>
+    Private Function SysFiles(schema As String) As String
+        Dim folder = Quote(FilesFolder)
+        Return "(SELECT 1 AS fileid, 1 AS groupid, CAST(IFNULL((SELECT SUM(t.DATA_LENGTH + t.INDEX_LENGTH) FROM information_schema.TABLES t WHERE t.TABLE_SCHEMA = " & schema & "), 0) / 8192 AS SIGNED) AS size, -1 AS maxsize, 10 AS growth, 2 AS status, 0 AS perf, " &
+            "CONCAT(" & schema & ", '_Data') AS name, CONCAT(" & folder & ", " & schema & ", '_Data.MDF') AS filename " &
+            "UNION ALL SELECT 2, 0, 0, -1, 10, 66, 0, CONCAT(" & schema & ", '_log'), CONCAT(" & folder & ", " & schema & ", '_log.LDF'))"
+    End Function
+
     Private Function SysColumns(schema As String) As String
         Return "(SELECT COLUMN_NAME AS name, CRC32(LOWER(TABLE_NAME)) AS id, ORDINAL_POSITION AS colid FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = " & schema & ")"
     End Function
@@ -735,10 +746,11 @@ Friend Module TSql
     End Function
 
     Private Function SysTables(s As String) As String
-        Return Regex.Replace(s, "(?:([\w\[\]]+)\s*\.\s*)?\b(sysobjects|syscolumns)\b(?!\s*\.)(\s+(?:AS\s+)?(?!(?:WHERE|ORDER|GROUP|INNER|LEFT|RIGHT|JOIN|ON|UNION|HAVING|CROSS|FULL|OUTER|LIMIT|FOR|WITH)\b)[A-Za-z_]\w*)?",
+        Return Regex.Replace(s, "(?:([\w\[\]]+)\s*\.\s*)?\b(sysobjects|syscolumns|sysfiles)\b(?!\s*\.)(\s+(?:AS\s+)?(?!(?:WHERE|ORDER|GROUP|INNER|LEFT|RIGHT|JOIN|ON|UNION|HAVING|CROSS|FULL|OUTER|LIMIT|FOR|WITH)\b)[A-Za-z_]\w*)?",
             Function(m)
                 Dim schema = If(m.Groups(1).Success, Quote(m.Groups(1).Value.Trim("["c, "]"c)), "DATABASE()")
-                Dim table = If(m.Groups(2).Value.Equals("syscolumns", StringComparison.OrdinalIgnoreCase), SysColumns(schema), SysObjects(schema))
+                Dim kind = m.Groups(2).Value.ToLowerInvariant()
+                Dim table = If(kind = "syscolumns", SysColumns(schema), If(kind = "sysfiles", SysFiles(schema), SysObjects(schema)))
                 Return table & If(m.Groups(3).Success, m.Groups(3).Value, " AS " & m.Groups(2).Value)
             End Function, RegexOptions.IgnoreCase)
     End Function

@@ -117,7 +117,7 @@ case "${1:-}" in
     start_mariadb "$RUN/db"
     start_sqlserver
     x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)
-    "${x[@]}" mono "$ROOT/024_FennorenWinDShopaidHelper/src/bin/Debug/Fennoren.Win.DShopaid.Helper.exe" ;;
+    LANG=en_GB.UTF-8 "${x[@]}" mono "$ROOT/024_FennorenWinDShopaidHelper/src/bin/Debug/Fennoren.Win.DShopaid.Helper.exe" ;;
   web)
     build
     start_mariadb "$RUN/db"

@@ -396,7 +396,7 @@ Partial Public Class FormUtil
             End If
             ' This class is loaded by file path from the application folder, unlike UpdateMasters,
             ' which loads its assembly by name.
-            ObjAsm = System.Reflection.Assembly.LoadFrom(Util.AppPath & "\Fennoren.Win.Shopaid4Sql.dll")
+            ObjAsm = System.Reflection.Assembly.LoadFrom(Util.AppPath & "\Fennoren.DShopaid.Data4Sql.dll")
             Dim ObjClass As Type = ObjAsm.GetType("Fennoren.DShopaid.Data4Sql." & AsbclassName)
             ' Single quotes in the value are doubled for the filter. Example: field Name with
             ' value O'Brien gives [Name] = 'O''Brien'.

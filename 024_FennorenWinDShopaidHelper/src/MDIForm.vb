@@ -49,6 +49,8 @@ Partial Public Class MDIForm
         Dim OrgInfo As Secure.OrgInfo
         OrgInfo = XX.GetOrgInformation(Util.UserCon)
         Util.SaveOrgDetails(OrgInfo)
+        ' The tax codes a batch's stock value is worked out with (Batch.UpdateStockValue).
+        Fennoren.Util1.GetTaxInDataset(Util.UserCon)
         Dim frmX As New NewProduct
 
         ' Setting MdiParent works only because the designer sets IsMdiContainer to True; otherwise

@@ -22,7 +22,7 @@ Partial Public Class ShortcutHelp
         Dim ds As DataSet
 
 
-        Dim i, strl As Integer
+        Dim i As Integer, strl As Integer = -1
         Dim MultiLoc As Integer
         Dim Util As New Util
         Try
@@ -86,7 +86,7 @@ Partial Public Class ShortcutHelp
                     End If
                     .Rows(i).Locked = True
                 Next
-                If strl <> Nothing Then SprShortcut.ActiveSheet.Rows(strl).Remove()
+                If strl >= 0 Then SprShortcut.ActiveSheet.Rows(strl).Remove()
             End With
             If Util.PackageId = 1 Or Util.PackageId = 6 Then msgheader = "Shopaid.Net-DE" Else msgheader = "Shopaid.Net-RE"
         Catch ex As Exception

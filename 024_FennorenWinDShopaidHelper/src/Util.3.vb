@@ -15,7 +15,8 @@ Partial Public Class Util
 
     Public Shared Function GetAutoliststruct(ByVal criteria As String) As MALStruct
         ' criteria is a DataTable filter expression; only the first match is read, and no match
-        ' makes sr(0) throw IndexOutOfRangeException.
+        ' makes sr(0) throw IndexOutOfRangeException. The layouts are read once, when first wanted.
+        If DsMasterautolist Is Nothing Then GetMasterAutolistInDataset(UserCon)
         Dim sr As DataRow() = DsMasterautolist.Tables(0).Select(criteria)
         Dim myMALStruct As New MALStruct
         With myMALStruct

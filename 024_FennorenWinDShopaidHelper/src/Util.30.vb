@@ -232,10 +232,11 @@ Partial Public Class Util
             'Do the backup
 
             ClientIp = Util.GetSystemIpaddress(Environment.MachineName)
-            ' ServerIP may carry an instance name, e.g. "SRV\SQLEXPRESS", so only the part before
-            ' the first backslash is compared with this machine.
-            Dim Ips() As String = ServerIP.Split("\")
+            ' ServerIP may carry an instance name, e.g. "SRV\SQLEXPRESS", or a port, "SRV,1433", so
+            ' only the part before them is compared with this machine; the loopback address is it.
+            Dim Ips() As String = ServerIP.Split("\"c, ","c)
             ConfigIp = Ips(0)
+            If ConfigIp = "127.0.0.1" Or UCase(ConfigIp) = "LOCALHOST" Then ClientIp = ConfigIp
 
             Dim dt As Date
             dt = Util.GetDate(Nothing, Nothing, "")
@@ -395,7 +396,7 @@ Partial Public Class Util
                 ' In the default mode, the file next to the database is only a staging copy. It is
                 ' copied to the target folder and then removed.
                 File.Copy(srcpath & ".bak", destpath & ".bak", True)
-                File.Delete(srcpath & ".Bak")
+                File.Delete(srcpath & ".bak")
             End If
 
         Catch ex As Exception

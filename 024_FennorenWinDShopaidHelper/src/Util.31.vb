@@ -401,10 +401,8 @@ Partial Public Class Util
             Dim DataCmd As OleDb.OleDbDataAdapter
 
             Dim data As New DataSet
-            DataCmd = GetCommand4Excel(Query, Path)
-
             ' On error the message is shown and Nothing is returned.
-            DataCmd.Fill(data)
+            ExcelWorkbook.Fill(Query, Path, data)
 
             Return data
         Catch ex As Exception

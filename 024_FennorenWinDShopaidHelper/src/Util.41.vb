@@ -467,7 +467,7 @@ Partial Public Class Util
 
             If Not DefaultRemarks Then
                 If ConsiderAcceptRemark Then
-                    If Not GetOptionParameter(1, "AcceptRemarks", False, False, Nothing, Nothing, Nothing) Then
+                    If Val(GetOptionParameter(1, "AcceptRemarks", False, False, Nothing, Nothing, Nothing)) = 0 Then
                         AcceptRemarks = ""
                         Exit Function
                     End If

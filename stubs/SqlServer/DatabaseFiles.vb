@@ -40,6 +40,7 @@ Partial Friend Class Executor
     ''' existing folder or file found whatever the case of its name.</summary>
     Friend Shared Function HostPath(clientPath As String) As String
         Dim p = clientPath.Trim().Replace("\"c, "/"c)
+        If p.StartsWith("//") Then Throw New IOException("Cannot open backup device '" & clientPath & "': network paths are not reachable from this server.")
         If Regex.IsMatch(p, "^[A-Za-z]:/") Then p = p.Substring(2)
         Dim parts = p.Split(New Char() {"/"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim cur = If(p.StartsWith("/"), "/", "")
@@ -62,6 +63,15 @@ Partial Friend Class Executor
     Private Function LogFile(db As String) As String
         Return Path.Combine(DataFolderPath(), db & "_log.LDF")
     End Function
+
+    ''' <summary>A dropped database's files go with it.</summary>
+    Private Sub DropFiles(name As String)
+        Dim db = NameText(name)
+        For Each f In {DataFile(db), LogFile(db)}
+            Dim host = HostPath(f)
+            If IO.File.Exists(host) Then IO.File.Delete(host)
+        Next
+    End Sub
 
     Private Function DatabaseExists(db As String) As Boolean
         Return Convert.ToInt64(Scalar("SELECT COUNT(*) FROM information_schema.SCHEMATA WHERE SCHEMA_NAME = " & ColType.Literal(db))) > 0

@@ -405,6 +405,12 @@ Partial Friend Class Executor
                 Return
             Case "BACKUP", "RESTORE", "DBCC"
                 DatabaseStatement(TSql.Join(toks)) : Return
+            Case "DROP"
+                If w2 = "DATABASE" Then
+                    ExecSql(TSql.Rewrite(toks, _rowCount, _tranCount))
+                    DropFiles(sig.Last().Text)
+                    Return
+                End If
             Case "RETURN"
                 Throw New ReturnSignal()
         End Select

@@ -435,6 +435,50 @@ Friend Module TSql
         Return False
     End Function
 
+    ''' <summary>UPDATE t SET … FROM sources [WHERE …] becomes MariaDB's UPDATE sources SET … [WHERE …], with
+    ''' t put first in the table list when the sources do not name it.</summary>
+    Private Sub UpdateFrom(t As List(Of Tok))
+        Dim depth = 0, setAt = -1, fromAt = -1, whereAt = -1, updateAt = -1
+        For i = 0 To t.Count - 1
+            If t(i).IsOp("(") Then depth += 1
+            If t(i).IsOp(")") Then depth -= 1
+            If depth <> 0 OrElse t(i).Kind <> TK.Word Then Continue For
+            Select Case t(i).U
+                Case "UPDATE" : If updateAt < 0 Then updateAt = i
+                Case "SET" : If setAt < 0 Then setAt = i
+                Case "FROM" : If setAt >= 0 AndAlso fromAt < 0 Then fromAt = i
+                Case "WHERE" : If fromAt >= 0 AndAlso whereAt < 0 Then whereAt = i
+            End Select
+        Next
+        If updateAt < 0 OrElse setAt < 0 OrElse fromAt < 0 Then Return
+        Dim target = t.GetRange(updateAt + 1, setAt - updateAt - 1)
+        Dim assignments = t.GetRange(setAt, fromAt - setAt)
+        Dim sourcesEnd = If(whereAt < 0, t.Count, whereAt)
+        Dim sources = t.GetRange(fromAt + 1, sourcesEnd - fromAt - 1)
+        Dim rest = t.GetRange(sourcesEnd, t.Count - sourcesEnd)
+        Dim bare = Function(k As Tok) k.Text.Trim("["c, "]"c, """"c).ToLowerInvariant()
+        Dim targetName = Significant(target).LastOrDefault()
+        If targetName Is Nothing Then Return
+        Dim d = 0, named = False
+        For Each src In sources
+            If src.IsOp("(") Then d += 1
+            If src.IsOp(")") Then d -= 1
+            If d = 0 AndAlso (src.Kind = TK.Word OrElse src.Kind = TK.Name) AndAlso bare(src) = bare(targetName) Then named = True
+        Next
+        Dim r As New List(Of Tok)(t.GetRange(0, updateAt + 1))
+        r.Add(New Tok(TK.Space, " "))
+        If Not named Then
+            r.AddRange(target)
+            r.Add(New Tok(TK.Op, ","))
+        End If
+        r.AddRange(sources)
+        r.Add(New Tok(TK.Space, " "))
+        r.AddRange(assignments)
+        r.AddRange(rest)
+        t.Clear()
+        t.AddRange(r)
+    End Sub
+
     ''' <summary>Rewrites one statement. RowCount and TranCount stand for @@ROWCOUNT and @@TRANCOUNT.</summary>
     Friend Function Rewrite(input As List(Of Tok), rowCount As Long, tranCount As Integer, Optional allowForUpdate As Boolean = True) As Rewritten
         Dim t As New List(Of Tok)()
@@ -448,6 +492,7 @@ Friend Module TSql
         res.First = If(f Is Nothing, "", f.U)
         res.Discard = AssignSelect(t)
         If SelectInto(t) Then res.First = "SELECTINTO"
+        If res.First = "UPDATE" Then UpdateFrom(t)
         ' string literals step aside while the text is rewritten
         Dim lits As New List(Of String)()
         Dim sb As New StringBuilder()
@@ -469,6 +514,7 @@ Friend Module TSql
         s = Regex.Replace(s, "^(\s*DELETE\s+)(?!FROM\b)([\w\[\]\.]+\s*(?:\bWHERE\b|$))", "$1FROM $2", RegexOptions.IgnoreCase)
         s = RewriteFunctions(s, lits)
         s = SysTables(s)
+        s = QualifyStar(s)
         s = Concat(s)
         s = Regex.Replace(s, "@@(IDENTITY|ROWCOUNT|TRANCOUNT|ERROR|SPID|SERVERNAME)\b",
             Function(m)
@@ -485,6 +531,33 @@ Friend Module TSql
         If forUpdate AndAlso allowForUpdate AndAlso res.First = "SELECT" Then s = s.TrimEnd() & " FOR UPDATE"
         res.Sql = Regex.Replace(s, "[" & PhOpen & ParamOpen & "](\d+)[" & PhClose & ParamClose & "]", Function(m) lits(CInt(m.Groups(1).Value)))
         Return res
+    End Function
+
+    ''' <summary>SELECT x, * FROM t: MariaDB takes a * after other columns only as t.*.</summary>
+    Private Function QualifyStar(s As String) As String
+        Dim m = Regex.Match(s, ",\s*\*(?=\s+FROM\b)", RegexOptions.IgnoreCase)
+        While m.Success
+            Dim p = s.IndexOf("FROM", m.Index + m.Length, StringComparison.OrdinalIgnoreCase) + 4
+            While p < s.Length AndAlso Char.IsWhiteSpace(s(p))
+                p += 1
+            End While
+            Dim source As String = Nothing
+            If p < s.Length AndAlso s(p) = "("c Then
+                Dim close = CloseParen(s, p)
+                If close > 0 Then
+                    Dim a = Regex.Match(s.Substring(close + 1), "^\s*(?:AS\s+)?([\w\[\]`""]+)", RegexOptions.IgnoreCase)
+                    If a.Success Then source = a.Groups(1).Value
+                End If
+            Else
+                Dim n = Regex.Match(s.Substring(p), "^([\w\[\]`"".]+)(?:\s+(?:AS\s+)?(?!(?:WHERE|ORDER|GROUP|INNER|LEFT|RIGHT|JOIN|ON|UNION|HAVING|CROSS|FULL|OUTER|LIMIT|FOR|WITH)\b)([\w\[\]`""]+))?", RegexOptions.IgnoreCase)
+                If n.Success Then source = If(n.Groups(2).Success, n.Groups(2).Value, n.Groups(1).Value)
+            End If
+            If source Is Nothing Then Exit While
+            Dim star = s.IndexOf("*"c, m.Index)
+            s = s.Substring(0, star) & source & ".*" & s.Substring(star + 1)
+            m = Regex.Match(s, ",\s*\*(?=\s+FROM\b)", RegexOptions.IgnoreCase)
+        End While
+        Return s
     End Function
 
     Private Const HintWord As String = "(?:NOLOCK|UPDLOCK|XLOCK|ROWLOCK|PAGLOCK|TABLOCK|TABLOCKX|HOLDLOCK|NOWAIT|READPAST|READUNCOMMITTED|READCOMMITTED|READCOMMITTEDLOCK|REPEATABLEREAD|SERIALIZABLE|FASTFIRSTROW|INDEX\s*\(\s*[^()]*\)|INDEX\s*=\s*[\w\[\]]+)"
@@ -650,7 +723,8 @@ Friend Module TSql
     End Function
 
     Private Function SysColumns(schema As String) As String
-        Return "(SELECT COLUMN_NAME AS name, CRC32(LOWER(TABLE_NAME)) AS id, ORDINAL_POSITION AS colid FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = " & schema & ")"
+        Return "(SELECT COLUMN_NAME AS name, CRC32(LOWER(TABLE_NAME)) AS id, ORDINAL_POSITION AS colid FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = " & schema &
+            " UNION ALL SELECT CONCAT('@', PARAMETER_NAME), CRC32(LOWER(SPECIFIC_NAME)), ORDINAL_POSITION FROM information_schema.PARAMETERS WHERE SPECIFIC_SCHEMA = " & schema & " AND ORDINAL_POSITION > 0)"
     End Function
 
     Private Function ObjectId(args As List(Of String), lits As List(Of String)) As String

@@ -121,14 +121,16 @@ Public Class CustomerNew
             Statistics.Update()
             Trans.Commit()
 
+            ' A saved row object reads no more (its properties throw NoCurrentCustomerException), so
+            ' what was entered is kept from the screen.
             Util.NewCustInfo.CustomerCode = Code
-            Util.NewCustInfo.CustomerName = Cust.Customername
-            Util.NewCustInfo.Address1 = Cust.Address1
-            Util.NewCustInfo.Address2 = Cust.Address2
+            Util.NewCustInfo.CustomerName = Trim(txtName.Text)
+            Util.NewCustInfo.Address1 = Trim(txtAddress1.Text)
+            Util.NewCustInfo.Address2 = Trim(txtAddress2.Text)
             Util.NewCustInfo.City = Trim(txtCity.Text)
-            Util.NewCustInfo.PinCode = Cust.Pincode
-            Util.NewCustInfo.OfficePhone = Cust.Officephone
-            Util.NewCustInfo.Cpphone = Cust.CPPhone
+            Util.NewCustInfo.PinCode = Trim(txtPinCode.Text)
+            Util.NewCustInfo.OfficePhone = Trim(txtOfficePhone.Text)
+            Util.NewCustInfo.Cpphone = Trim(txtMobile.Text)
             If dtpDateOfBirth.Checked Then Util.NewCustInfo.DateOfBirth = dtpDateOfBirth.Value.Date
             Return Code
         Catch ex As Exception

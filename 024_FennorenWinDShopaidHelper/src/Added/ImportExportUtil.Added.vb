@@ -4,31 +4,28 @@ Imports DevExpress.XtraEditors
 Partial Public Class ImportExportUtil
 
     ''' <summary>
-    ''' Reads the master files of the central office (MS*.xml, written by WriteMasterXml) into the
-    ''' masters of this shop: each table of the file goes through the import of its master, all in
-    ''' one transaction.
+    ''' Reads the master files of the central office (MS*.xml, written deflated by WriteMasterXml)
+    ''' into the masters of this shop: each table of the file goes through the import of its
+    ''' master, which commits row by row in transactions of its own.
     ''' </summary>
     Public Class MasterImportStatus
         ''' <summary>
         ''' Imports one master file and returns a line telling which tables were imported; on a
-        ''' failure nothing of the file is kept and the line names the table and the error.
+        ''' failure the line names the table and the error (the rows imported before it stay).
         ''' </summary>
         Public Function ReadMasterXml(ByVal con As IDbConnection, ByVal TransDate As Date, ByVal FileName As String) As String
             Dim Importer As New ImportExportUtil
-            Dim ds As DataSet = Importer.XmlString2DataSet(File.ReadAllText(FileName))
+            Dim ds As DataSet = Importer.XmlString2DataSet(Importer.DeCompress(File.ReadAllBytes(FileName)))
             If ds Is Nothing Then Return Path.GetFileName(FileName) & ": not a master file"
             Dim Imported As New List(Of String)
-            Dim Trans As IDbTransaction = con.BeginTransaction(IsolationLevel.ReadCommitted)
             Dim Current As String = ""
             Try
                 For Each dt As DataTable In ds.Tables
                     Current = dt.TableName
-                    If Importer.ImportMasterTable(dt, Format(TransDate, "MM/dd/yy"), con, Trans) Then Imported.Add(dt.TableName)
+                    If Importer.ImportMasterTable(dt, Format(TransDate, "d"), con, Nothing) Then Imported.Add(dt.TableName)
                 Next
-                Trans.Commit()
                 Return Path.GetFileName(FileName) & ": " & String.Join(", ", Imported.ToArray())
             Catch ex As Exception
-                Trans.Rollback()
                 Return Path.GetFileName(FileName) & ": " & Current & " - " & Util.FormatErrorMessage(ex, ErrorMsgFormat.SingleLine)
             End Try
         End Function

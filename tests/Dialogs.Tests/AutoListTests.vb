@@ -1,0 +1,102 @@
+Imports FarPoint.Win.Spread
+
+' D5: the auto-list of a grid cell (Util.ShowAutoSuggestBox4Spread, SpreadList, the AutoList*
+' procedures) and its column chooser (FrmColPopUp), in the product screen's division cell; and the
+' auto-list of a text box (SpreadList.ShowSpreadList, Util.AutoList).
+<Collection("Shop")>
+Public Class AutoListTests
+    Private Const DivisionRow As Integer = 5
+
+    ' Two divisions whose names start alike: "Zeta<n> Cardio" (code Z<n>A) and "Zeta<n> Derma" (Z<n>B).
+    Private Shared Function Divisions() As Integer
+        Dim n = Shop.NewCode()
+        Shop.Exec("INSERT INTO Divisions (DivisionCode, DivisionName, isActive) VALUES (@p0, @p1, 1), (@p2, @p3, 1)",
+                  "Z" & n & "A", "Zeta" & n & " Cardio", "Z" & n & "B", "Zeta" & n & " Derma")
+        Return n
+    End Function
+
+    ' The product screen (as its menu item opens it), on its division cell.
+    Private Shared Function ProductScreen() As FpSpread
+        Dim f As New NewProduct With {.MdiParent = Shop.Main}
+        f.Show()
+        Application.DoEvents()
+        Dim g = Shop.Find(Of FpSpread)(f, "sprProduct")
+        g.Focus()
+        g.ActiveSheet.SetActiveCell(DivisionRow, 1)
+        Return g
+    End Function
+
+    ' Typing in the division cell: the cell holds typed, the editor one character more (the list
+    ' searches what the cell holds).
+    Private Shared Sub TypeInDivision(g As FpSpread, typed As String)
+        g.ActiveSheet.Cells(DivisionRow, 1).Text = typed
+        g.EditMode = True
+        Application.DoEvents()
+        g.Controls.OfType(Of DataGridView)().First().EditingControl.Text = typed & "x"
+        Application.DoEvents()
+    End Sub
+
+    ' Clicks the entry of the column chooser's menu with that caption, as the user picks it.
+    Private Shared Sub ChooseColumn(popup As FrmColPopUp, caption As String)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim menu = CType(GetType(FrmColPopUp).GetProperty("ColPopUp", flags).GetValue(popup), DevExpress.XtraBars.PopupMenu)
+        For i = 0 To menu.ItemLinks.Count - 1
+            Dim link = menu.ItemLinks(i)
+            Dim item = CType(GetType(DevExpress.XtraBars.BarItemLink).GetField("MenuItem", flags).GetValue(link), ToolStripMenuItem)
+            If item.Text = caption Then item.PerformClick() : Return
+        Next
+        Throw New InvalidOperationException("no column " & caption)
+    End Sub
+
+    Private Shared Sub CloseScreens()
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) TypeOf x Is NewProduct OrElse TypeOf x Is SpreadList).ToList()
+            f.Close()
+        Next
+        Util.IsShowing = False
+    End Sub
+
+    <Fact>
+    Public Sub DivisionTypedIsPickedFromItsAutoList()
+        Shop.SignIn()
+        Dim n = Divisions()
+        Dim result = Shop.OnUi(Function()
+                                   Dim g = ProductScreen()
+                                   TypeInDivision(g, "Zeta" & n & " C")
+                                   Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
+                                   Dim rows As New List(Of String)
+                                   For i = 0 To list.RowCount - 1
+                                       rows.Add(list.Cells(i, 0).Text & "=" & list.Cells(i, 1).Text)
+                                   Next
+                                   MyForms.FSpreadList.FpAutoList_KeyPress(MyForms.FSpreadList.FpAutoList, New KeyPressEventArgs(ChrW(13)))
+                                   Dim picked = New Object() {rows, g.ActiveSheet.Cells(DivisionRow, 1).Text, g.ActiveSheet.Cells(DivisionRow, 1).Tag}
+                                   CloseScreens()
+                                   Return picked
+                               End Function)
+        Assert.Equal({"Z" & n & "A=Zeta" & n & " Cardio"}, CType(result(0), List(Of String)).ToArray())
+        Assert.Equal("Zeta" & n & " Cardio", CStr(result(1)))
+        Assert.Equal("Z" & n & "A", CStr(result(2)))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnChosenInThePopUpIsSearched()
+        Shop.SignIn()
+        Dim n = Divisions()
+        Dim result = Shop.OnUi(Function()
+                                   Dim g = ProductScreen()
+                                   ' the key that opens the column chooser of the cell's list
+                                   GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                       Invoke(g, New Object() {New KeyEventArgs(Keys.Apps)})
+                                   Application.DoEvents()
+                                   ChooseColumn(MyForms.FColPopUp, "DivisionCode")
+                                   TypeInDivision(g, "Z" & n & "B")
+                                   Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
+                                   Dim rows As New List(Of String)
+                                   For i = 0 To list.RowCount - 1
+                                       rows.Add(list.Cells(i, 0).Text & "=" & list.Cells(i, 1).Text)
+                                   Next
+                                   CloseScreens()
+                                   Return rows
+                               End Function)
+        Assert.Equal({"Z" & n & "B=Zeta" & n & " Derma"}, result.ToArray())
+    End Sub
+End Class

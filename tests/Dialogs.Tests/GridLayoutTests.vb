@@ -1,0 +1,73 @@
+Imports FarPoint.Win.Spread
+
+' D7: a grid's column layout chosen in a dialog and kept per screen and grid (SpreadHeaderInfo):
+' SpreadColumnsList and sprDisplaysettings, each opened on a grid of a screen.
+<Collection("Shop")>
+Public Class GridLayoutTests
+
+    ' A screen's grid of code, name and rate columns.
+    Private Shared Function Grid(name As String) As FpSpread
+        Dim g As New FpSpread With {.Name = name}
+        g.Sheets.Add(New SheetView())
+        g.ActiveSheet.ColumnCount = 3
+        Dim labels = {"Code", "Product Name", "Rate"}, widths = {60.0F, 200.0F, 80.0F}
+        For i = 0 To 2
+            g.ActiveSheet.Columns(i).Label = labels(i)
+            g.ActiveSheet.Columns(i).Width = widths(i)
+        Next
+        Return g
+    End Function
+
+    Private Shared Function Saved(moduleName As String, grid As String) As String
+        Using con = Shop.Db(), cmd As New SqlCommand("SELECT ColumnIndexes, ColumnWidth, VisibleColumn, LockedColumn FROM SpreadHeaderInfo WHERE ModuleName = @p0 AND SpreadName = @p1", con)
+            cmd.Parameters.AddWithValue("@p0", moduleName)
+            cmd.Parameters.AddWithValue("@p1", grid)
+            Using r = cmd.ExecuteReader()
+                Assert.True(r.Read(), "no layout saved for " & moduleName)
+                Return r.GetString(0) & " / " & r.GetString(1) & " / " & r.GetString(2) & " / " & r.GetString(3)
+            End Using
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SpreadColumnsListSavesTheColumnsShownAndAppliesThem()
+        Shop.SignIn()
+        Dim moduleName = "Layout " & Shop.NewCode()
+        Shop.WhenShown(Of SpreadColumnsList)(
+            Sub(f)
+                Dim sheet = Shop.Find(Of FpSpread)(f, "SprSpreadHeaders").ActiveSheet
+                sheet.Cells(2, 3).Value = False
+                Shop.Click(f, "BtnUpdate")
+            End Sub)
+        Dim rateShown = Shop.OnUi(Function()
+                                      Dim screen As New DevExpress.XtraEditors.XtraForm
+                                      Dim g = Grid("sprProducts")
+                                      screen.Controls.Add(g)
+                                      Dim f As New SpreadColumnsList
+                                      f.GetSpreadColumns(screen, moduleName, g, New Hashtable, New Hashtable)
+                                      f.ShowDialog()
+                                      Return g.ActiveSheet.Columns(2).Visible
+                                  End Function)
+        Assert.Equal("Code|Product Name|Rate / 60|200|80 / 1|1|0 / 0|0|0", Saved(moduleName, "sprProducts"))
+        Assert.False(rateShown)
+    End Sub
+
+    <Fact>
+    Public Sub DisplaySettingsSaveTheSelectedColumns()
+        Shop.SignIn()
+        Dim moduleName = "Display " & Shop.NewCode()
+        Shop.WhenShown(Of sprDisplaysettings)(
+            Sub(f)
+                Dim sheet = Shop.Find(Of FpSpread)(f, "sprsettings").ActiveSheet
+                sheet.Cells(1, 0).Value = 0
+                sheet.Cells(2, 2).Text = "95"
+                Shop.Click(f, "btnok")
+            End Sub)
+        Shop.OnUi(Sub()
+                      Dim f As New sprDisplaysettings With {.ModuleName = moduleName, .Lockedcol = "1"}
+                      f.LaodSprSettings(Grid("sprBill"), "1")
+                      f.ShowDialog()
+                  End Sub)
+        Assert.Equal("Code|Product Name|Rate / 60|0|95 / 1|0|1 / 0|0|0", Saved(moduleName, "sprBill"))
+    End Sub
+End Class

@@ -1,0 +1,144 @@
+Imports Fennoren.Win.DShopaid.Helper
+Imports Util = Fennoren.Win.DShopaid.Helper.Util
+
+' D19: masters sent from the central office: the export writes the masters changed since a time
+' to a deflated MSddMMyyyy.xml (ImportExportUtil.WriteMasterXml, dsp_SyncMasterExport) and the
+' shop's import reads such a file back into its masters (MasterImportStatus.ReadMasterXml).
+<Collection("Shop")>
+Public Class MasterTests
+    Public Sub New()
+        Shop.Start()
+    End Sub
+
+    <Fact>
+    Public Sub ExportedMastersAreReadBack()
+        Dim code = ShopDb.NewCode(), mfr = "M" & code
+        Dim since = New Date(2029, 1, 1).AddMinutes(code Mod 500000)
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "masters" & code)
+        IO.Directory.CreateDirectory(dir)
+        Dim started = Now.AddSeconds(-2)
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(3, "MasterExportPath", dir)
+            Try
+                ShopDb.Run(con, "INSERT INTO Tax (Taxcode, Description, Centralsalestax, Localsalestax, Surcharge, Taxonmrp, InActive, Mrpinclusive, Taxmode, TaxApplicable, CESS, FAValueAt, SurchargeOnTCS, ServiceTax, EffectiveTaxPercentage, CreationDate, ModifiedDate, CreatedbyUser, ModifiedbyUser, OldCode, CommodityCode) " &
+                           "VALUES (@p0, 'GST 12', 0, 12, 0, 0, 0, 1, 0, 1, 0, 0, 0, 0, 0, @p1, @p1, 'ho', 'ho', 'T12', 'C1')", code, since)
+                ShopDb.Run(con, "INSERT INTO Manufacturers (Manufacturercode, Manufacturername, Abbreviation, Address1, Address2, Address3, Pincode, Citycode, State, Email, Contactperson1, Contactperson2, isActive, CreationDate, ModifiedDate) " &
+                           "VALUES (@p0, 'Acme Pharma', 'ACM', 'Plot 4', 'Road 2', 'Area 9', '600001', 3, 'TN', 'acme@x.test', 'Ravi', 'Anu', 1, @p1, @p1)", mfr, since)
+                Assert.True(New ImportExportUtil().WriteMasterXml(con, since, 1))
+                Dim file = IO.Path.Combine(dir, "MS" & since.ToString("ddMMyyyy") & ".xml")
+                Assert.True(IO.File.Exists(file), file)
+                Assert.NotEqual(CByte(AscW("<"c)), IO.File.ReadAllBytes(file)(0))
+
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM Manufacturers WHERE Manufacturercode = @p0", mfr)
+                Dim told = New ImportExportUtil.MasterImportStatus().ReadMasterXml(con, since, file)
+                Assert.Contains("Manufacturers", told)
+                Assert.Contains("Tax", told)
+                Dim tax As New Fennoren.DShopaid.Data4Sql.Tax("Taxcode = " & code, con)
+                Assert.Equal("GST 12", tax.Description)
+                Assert.Equal(12.0, tax.Localsalestax)
+                Assert.True(tax.Mrpinclusive)
+                Dim m As New Fennoren.DShopaid.Data4Sql.Manufacturer("Manufacturercode = '" & mfr & "'", con)
+                Assert.Equal("Acme Pharma", m.Manufacturername)
+                Assert.Equal("ACM", m.Abbreviation)
+                Assert.Equal("Plot 4", m.Address1)
+                Assert.Equal("600001", m.Pincode)
+                ' Each manufacturer is also a division, with its month's statistics row.
+                Assert.Equal("Acme Pharma", CStr(ShopDb.Scalar(con, "SELECT DivisionName FROM Divisions WHERE DivisionCode = @p0", mfr)))
+                Assert.Equal(New Date(since.Year, since.Month, 1), CDate(ShopDb.Scalar(con, "SELECT MonthOfStatistics FROM DivisionTrans WHERE DivisionCode = @p0", mfr)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM Manufacturers WHERE Manufacturercode = @p0", mfr)
+                ShopDb.Run(con, "DELETE FROM Divisions WHERE DivisionCode = @p0", mfr)
+                ShopDb.Run(con, "DELETE FROM DivisionTrans WHERE DivisionCode = @p0", mfr)
+                ShopDb.Run(con, "DELETE FROM SyncErrorLog WHERE TransactionMaster IN ('Manufacture', 'Division', 'Tax') AND ErrDate >= @p0", started)
+                IO.Directory.Delete(dir, True)
+            End Try
+        End Using
+    End Sub
+
+    ' A file that is no master file is refused by name; an unset export folder writes nothing.
+    <Fact>
+    Public Sub ImportRefusesAForeignFileAndExportNeedsAFolder()
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "<Products><ProductCode>1</ProductCode></Products>")
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(3, "MasterExportPath", Nothing)
+            Try
+                Assert.EndsWith(": not a master file", New ImportExportUtil.MasterImportStatus().ReadMasterXml(con, Date.Today, file))
+                Assert.True(New ImportExportUtil().WriteMasterXml(con, Date.Today, 1))
+            Finally
+                IO.File.Delete(file)
+            End Try
+        End Using
+    End Sub
+    ' A master exported to Excel (ExportDataToExcel, saved by the grid as the export screen does)
+    ' is read back from the workbook (GetDataset4Excel) and imported (ImportDataFromExcel).
+    <Fact>
+    Public Sub ManufacturerSheetIsExportedAndImported()
+        Dim code = ShopDb.NewCode(), mfr = "X" & code, file = IO.Path.Combine(IO.Path.GetTempPath(), "mfr" & code & ".xls")
+        Using con = ShopDb.Open(), dlg As New Dialogs()
+            Try
+                ShopDb.Run(con, "INSERT INTO Manufacturers (Manufacturercode, Manufacturername, Abbreviation, Pincode, State, isActive, CreationDate, ModifiedDate) " &
+                           "VALUES (@p0, 'Zen Labs', 'ZEN', '560001', 'KA', 1, '2026-02-03', '2026-02-04')", mfr)
+                Dim exported = Util.ExportDataToExcel("Manufacturer")
+                Dim grid As New FarPoint.Win.Spread.FpSpread()
+                grid.Sheets.Add(New FarPoint.Win.Spread.SheetView())
+                grid.DataSource = exported.Tables(0)
+                Assert.True(grid.SaveExcel(file, FarPoint.Excel.ExcelSaveFlags.SaveAsFiltered))
+                ShopDb.Run(con, "DELETE FROM Manufacturers WHERE Manufacturercode = @p0", mfr)
+
+                Dim read = Util.GetDataset4Excel("Select * from [Sheet1$]", file)
+                Dim sheet = read.Tables(0)
+                Assert.Equal("Manufacturer Code", sheet.Columns(0).ColumnName)
+                Assert.Equal("IsUpdated", sheet.Columns(sheet.Columns.Count - 1).ColumnName)
+                Dim only As New DataView(sheet, "[Manufacturer Code] = '" & mfr & "'", "", DataViewRowState.CurrentRows)
+                Assert.Equal(1, only.Count)
+                Util.ImportDataFromExcel("Manufact", only.ToTable().DefaultView, 0, False, New Windows.Forms.ProgressBar())
+                Assert.Empty(dlg.Seen)
+                Dim m As New Fennoren.DShopaid.Data4Sql.Manufacturer("Manufacturercode = '" & mfr & "'", con)
+                Assert.Equal("Zen Labs", m.Manufacturername)
+                Assert.Equal("ZEN", m.Abbreviation)
+                Assert.Equal("560001", m.Pincode)
+                Assert.Equal(New Date(2026, 2, 3), m.CreationDate)
+            Finally
+                ShopDb.Run(con, "DELETE FROM Manufacturers WHERE Manufacturercode = @p0", mfr)
+                If IO.File.Exists(file) Then IO.File.Delete(file)
+            End Try
+        End Using
+    End Sub
+
+    ' A workbook without the sheet the query names is refused (the message box tells it).
+    <Fact>
+    Public Sub MissingSheetIsTold()
+        Dim file = IO.Path.GetTempFileName()
+        Dim grid As New FarPoint.Win.Spread.FpSpread()
+        grid.Sheets.Add(New FarPoint.Win.Spread.SheetView())
+        grid.SaveExcel(file, FarPoint.Excel.ExcelSaveFlags.SaveAsFiltered)
+        Using dlg As New Dialogs()
+            Assert.Null(Util.GetDataset4Excel("Select * from [Products$]", file))
+            Assert.Contains(dlg.Seen, Function(m) m.Contains("no sheet Products"))
+        End Using
+        IO.File.Delete(file)
+    End Sub
+    ' A user's .xlsx workbook: the named sheet, header row as column names, numbers kept as numbers.
+    <Fact>
+    Public Sub UsersWorkbookSheetIsRead()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "book" & ShopDb.NewCode() & ".xlsx")
+        Dim dlg As New Dialogs()
+        Try
+            Xlsx.Write(file, "Products", {New Object() {"Product Code", "Product Name", "MRP"},
+                                          New Object() {101, "Aspirin", 12.5},
+                                          New Object() {102, "Zinc", 40}})
+            Dim ds = Util.GetDataset4Excel("Select * from [Products$]", file)
+            Assert.True(ds IsNot Nothing, String.Join(" | ", dlg.Seen))
+            Dim t = ds.Tables(0)
+            Assert.Equal({"Product Code", "Product Name", "MRP"}, t.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName).ToArray())
+            Assert.Equal(2, t.Rows.Count)
+            Assert.Equal("Zinc", t.Rows(1)("Product Name"))
+            Assert.Equal(12.5, CDbl(t.Rows(0)("MRP")))
+            Assert.Equal(GetType(Double), t.Columns("Product Code").DataType)
+        Finally
+            dlg.Dispose()
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,160 @@
+Imports Fennoren.DShopaid
+Imports Fennoren.DShopaid.Data4Sql
+
+' L2: stock and batches (025 Batch, Product, BGBatch, ExpiryBatch) on the shop database.
+Public Class StockTests
+
+    Private Shared Sub NewProduct(con As IDbConnection, code As Integer)
+        ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName, AllowNegativeStock) VALUES (@p0, @p1, 0)", code, "Item " & code)
+    End Sub
+
+    Private Shared Sub NewBatch(con As IDbConnection, bc As Integer, pc As Integer, stock As Double, free As Double)
+        ShopDb.Run(con, "INSERT INTO Batches (BatchCode, ProductCode, Stock, FreeStock, DisStock, BatchDescription, MRP, SalePrice, SaleUnit, ItemCost, LocationId) " &
+                   "VALUES (@p0, @p1, @p2, @p3, 0, @p4, 12.5, 10, 1, 8, 1)", bc, pc, stock, free, "B" & bc)
+    End Sub
+
+    Private Shared Sub Clean(con As IDbConnection, pc As Integer)
+        For Each t In {"Batches", "h_Batches", "MonthEndBatches", "ProductTrans", "BillFreeDetails", "ProductSaleInformation", "PurchaseTrans", "Products"}
+            ShopDb.Run(con, "DELETE FROM " & t & " WHERE ProductCode = @p0", pc)
+        Next
+    End Sub
+
+    ' A bc given back by a cancelled bill is made again from the bill's ln (its prices,
+    ' bc text, place), with the stock handed in; a second call leaves it as it is.
+    <Fact>
+    Public Sub CreateNewBatchMakesTheBatchOfASaleLineOnce()
+        Dim pc = ShopDb.NewCode(), bc = ShopDb.NewCode(), ln = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                ShopDb.Run(con, "INSERT INTO ProductSaleInformation (ID, Productcode, Batchcode, Batchdescription, Expirydate, MRP, SalePrice, Saleunit, Itemcost, Locationid, Quantity) " &
+                           "VALUES (@p0, @p1, @p2, 'LOT-7', '2027-03-31', 25, 20, 10, 15.5, 2, 4)", ln, pc, bc)
+                Batch.CreateNewBatch(bc, ln, 1, 6, 1, 0, con, Nothing)
+                Batch.CreateNewBatch(bc, ln, 1, 99, 0, 0, con, Nothing)
+                Dim b As New Batch("BatchCode = " & bc, con)
+                Assert.Equal(pc, b.ProductCode)
+                Assert.Equal(6.0, b.Stock)
+                Assert.Equal(1.0, b.FreeStock)
+                Assert.Equal("LOT-7", b.BatchDescription)
+                Assert.Equal(25.0, b.MRP)
+                Assert.Equal(15.5, b.ItemCost)
+                Assert.Equal(2, b.LocationId)
+                Assert.Equal(New Date(2027, 3, 31), b.ExpiryDate)
+            Finally
+                Clean(con, pc)
+            End Try
+        End Using
+    End Sub
+
+    ' A goods receipt ln (mode other than 1) is read from the purchase lines, live or history.
+    <Fact>
+    Public Sub CreateNewBatchTakesAPurchaseLineFromHistory()
+        Dim pc = ShopDb.NewCode(), bc = ShopDb.NewCode(), ln = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                ShopDb.Run(con, "INSERT INTO h_PurchaseTrans (ID, Productcode, Batchcode, Batchdescription, MRP, Saleprice, Saleunit, Purchaseprice, Purchaseunit, Itemcost, Locationid) " &
+                           "VALUES (@p0, @p1, @p2, 'P-1', 30, 27, 1, 20, 1, 21, 1)", ln, pc, bc)
+                Batch.CreateNewBatch(bc, ln, 2, 12, 0, 0, con, Nothing)
+                Dim b As New Batch("BatchCode = " & bc, con)
+                Assert.Equal(12.0, b.Stock)
+                Assert.Equal(20.0, b.PurchasePrice)
+                Assert.Equal(27.0, b.SalePrice)
+            Finally
+                ShopDb.Run(con, "DELETE FROM h_PurchaseTrans WHERE ProductCode = @p0", pc)
+                Clean(con, pc)
+            End Try
+        End Using
+    End Sub
+
+    ' A pc's stock is the sum over its batches, now or at a month's end.
+    <Fact>
+    Public Sub GetTotalStockSumsTheBatchesNowAndAtAMonthEnd()
+        Dim pc = ShopDb.NewCode(), b1 = ShopDb.NewCode(), b2 = b1 + 1
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                NewBatch(con, b1, pc, 7, 0)
+                NewBatch(con, b2, pc, 5.5, 2)
+                Assert.Equal(12.5, Product.GetTotalStock(pc, con))
+                Assert.True(Batch.CheckStockAvailable(con))
+                Batch.CreateMonthEndBatch(New Date(2026, 6, 1), con, Nothing, "ProductCode = " & pc)
+                Assert.Equal(2L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM MonthEndBatches WHERE ProductCode = @p0 AND MonthofStatistics = '2026-05-01'", pc)))
+                Assert.Equal(12.5, Product.GetTotalStock(pc, New Date(2026, 5, 1), con))
+                Assert.Equal(0.0, Product.GetTotalStock(pc, New Date(2026, 4, 1), con))
+                Assert.Equal(0.0, Product.GetTotalStock(ShopDb.NewCode(), con))
+            Finally
+                Clean(con, pc)
+            End Try
+        End Using
+    End Sub
+
+    ' Free stock a bill takes from a pc's batches goes back to the same batches when the
+    ' bill is cancelled, once; more than the batches hold is refused.
+    <Fact>
+    Public Sub FreeStockTakenByABillComesBackOnCancel()
+        Dim pc = ShopDb.NewCode(), b1 = ShopDb.NewCode(), b2 = b1 + 1
+        Dim bill = "SB" & pc, day = New Date(2026, 5, 6)
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                NewBatch(con, b1, pc, 10, 3)
+                NewBatch(con, b2, pc, 10, 4)
+                Assert.False(Batch.ReduceFreeStock(New Date(2026, 6, 1), bill, day, pc, 8, con))
+                Assert.True(Batch.ReduceFreeStock(New Date(2026, 6, 1), bill, day, pc, 5, con))
+                Assert.Equal(0.0, New Batch("BatchCode = " & b1, con).FreeStock)
+                Assert.Equal(2.0, New Batch("BatchCode = " & b2, con).FreeStock)
+                Assert.True(Batch.AddFreeStock(bill, day, con))
+                Assert.Equal(3.0, New Batch("BatchCode = " & b1, con).FreeStock)
+                Assert.Equal(4.0, New Batch("BatchCode = " & b2, con).FreeStock)
+                Assert.False(Batch.AddFreeStock(bill, day, con))
+                Assert.Equal(3.0, New Batch("BatchCode = " & b1, con).FreeStock)
+            Finally
+                Clean(con, pc)
+            End Try
+        End Using
+    End Sub
+
+    ' A month's pc statistics rows are made for the products that hold stock.
+    <Fact>
+    Public Sub CreateProductTransAddsTheMonthRowOfAStockedProduct()
+        Dim pc = ShopDb.NewCode(), empty = pc + 1, bc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                NewProduct(con, empty)
+                NewBatch(con, bc, pc, 4, 0)
+                Product.CreateProductTrans(New Date(2031, 7, 1), con, Nothing, "Products.ProductCode IN (" & pc & "," & empty & ")")
+                Assert.Equal(1L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM ProductTrans WHERE ProductCode = @p0 AND MonthOfStatistics = '2031-07-01'", pc)))
+                Assert.Equal(0L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM ProductTrans WHERE ProductCode = @p0", empty)))
+            Finally
+                Clean(con, pc)
+                Clean(con, empty)
+                ShopDb.Run(con, "DELETE FROM ProductTrans WHERE ProductCode = 0 AND MonthOfStatistics = '2031-07-01'")
+            End Try
+        End Using
+    End Sub
+    ' Bulk-godown and expiry batches are carried into the month-end tables of the month before.
+    <Fact>
+    Public Sub BGAndExpiryBatchesGoToTheMonthEnd()
+        Dim pc = ShopDb.NewCode(), bc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                ShopDb.Run(con, "INSERT INTO BGBatches (BatchCode, ProductCode, Stock, FreeStock, DisStock, BatchDescription, MRP) VALUES (@p0, @p1, 40, 2, 0, 'BG1', 9)", bc, pc)
+                ShopDb.Run(con, "INSERT INTO ExpiryBatches (GenBatchCode, BatchCode, ProductCode, Stock, FreeStock, DisStock, BatchDescription, ExpiryDate) VALUES (@p0, @p0, @p1, 3, 0, 0, 'EX1', '2026-01-31')", bc, pc)
+                Assert.True(BGBatch.CheckStockAvailable(con))
+                BGBatch.CreateMonthEndBatch(New Date(2026, 3, 1), con, Nothing, "ProductCode = " & pc)
+                Assert.Equal(40.0, CDbl(ShopDb.Scalar(con, "SELECT Stock FROM MonthEndBGBatches WHERE BatchCode = @p0 AND MonthofStatistics = '2026-02-01'", bc)))
+                Assert.True(ExpiryBatch.GetLastCode(con) >= bc)
+                ExpiryBatch.CreateMonthEndExpiryBatch(New Date(2026, 3, 1), con)
+                Assert.Equal(3.0, CDbl(ShopDb.Scalar(con, "SELECT Stock FROM MonthEndExpiryBatches WHERE ProductCode = @p0 AND MonthOfStatistics = '2026-02-01'", pc)))
+            Finally
+                For Each t In {"BGBatches", "MonthEndBGBatches", "ExpiryBatches", "MonthEndExpiryBatches"}
+                    ShopDb.Run(con, "DELETE FROM " & t & " WHERE ProductCode = @p0", pc)
+                Next
+                Clean(con, pc)
+            End Try
+        End Using
+    End Sub
+End Class

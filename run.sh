@@ -92,7 +92,8 @@ run_tests() {
   rm -rf "$RUN/TestResults"
   local rc=0
   local x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a)   # the desktop forms need a display
-  "${x[@]}" dotnet test "$ROOT/Fennoren.sln" --no-build -v q --nologo \
+  # one test project at a time: they share the databases and the site
+  "${x[@]}" dotnet test "$ROOT/Fennoren.sln" --no-build -v q --nologo -m:1 \
     --logger "trx" --results-directory "$RUN/TestResults" || rc=$?
   return $rc
 }

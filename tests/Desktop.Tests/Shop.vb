@@ -174,17 +174,18 @@ Public NotInheritable Class Shop
         End Using
     End Function
 
-    ' Without a display (DISPLAY unset) an Xvfb of this run's own is started and stopped at exit.
+    ' Without a display (DISPLAY unset) an Xvfb of this run's own is started; it is stopped when the
+    ' test process is gone.
     Private Shared Sub EnsureDisplay()
         If Not String.IsNullOrEmpty(Environment.GetEnvironmentVariable("DISPLAY")) Then Return
         For n = 90 To 130
             If File.Exists("/tmp/.X11-unix/X" & n) OrElse File.Exists("/tmp/.X" & n & "-lock") Then Continue For
-            Dim x = Process.Start(New ProcessStartInfo("Xvfb", ":" & n & " -screen 0 1280x1024x24 -nolisten tcp") With {.UseShellExecute = False})
+            Process.Start(New ProcessStartInfo("sh", "-c ""Xvfb :" & n & " -screen 0 1280x1024x24 -nolisten tcp & x=$!; " &
+                "while kill -0 " & Process.GetCurrentProcess().Id & " 2>/dev/null; do sleep 1; done; kill $x""") With {.UseShellExecute = False})
             For i = 1 To 100
                 If File.Exists("/tmp/.X11-unix/X" & n) Then Exit For
                 Thread.Sleep(100)
             Next
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not x.HasExited Then x.Kill()
             Environment.SetEnvironmentVariable("DISPLAY", ":" & n)
             Return
         Next

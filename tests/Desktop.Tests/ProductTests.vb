@@ -176,9 +176,11 @@ Public Class ProductTests
             other.Update()
         End Using
 
+        Dim nextFree = CInt(Shop.Scalar("SELECT MAX(ProductCode) FROM Products")) + 1
+
         Dim shown = Save(f, Entry())
 
-        Assert.Equal("Product Added Successfully And Product Code " & (preview + 1), Assert.Single(shown))
+        Assert.Equal("Product Added Successfully And Product Code " & nextFree, Assert.Single(shown))
         Assert.Equal("Saved at another terminal", CStr(Shop.Scalar("SELECT ProductName FROM Products WHERE ProductCode = @p0", preview)))
     End Sub
 

@@ -99,4 +99,33 @@ Public Class AutoListTests
                                End Function)
         Assert.Equal({"Z" & n & "B=Zeta" & n & " Derma"}, result.ToArray())
     End Sub
+
+    ' FrmSearchIndex's look-up of a grid cell (no screen of 024 calls it: a screen calls it as here).
+    <Fact>
+    Public Sub SearchIndexListsTheAreasTyped()
+        Shop.SignIn()
+        Dim n = Shop.NewCode()
+        Shop.Exec("INSERT INTO Area (Areacode, Description, isActive) VALUES (@p0, @p1, 1)", n, "Qarea" & n)
+        Dim rows = Shop.OnUi(Function()
+                                 Dim screen As New DevExpress.XtraEditors.XtraForm With {.MdiParent = Shop.Main}
+                                 Dim g As New FpSpread With {.Name = "sprArea"}
+                                 g.Sheets.Add(New SheetView())
+                                 g.ActiveSheet.ColumnCount = 2
+                                 g.ActiveSheet.RowCount = 1
+                                 screen.Controls.Add(g)
+                                 screen.Show()
+                                 g.ActiveSheet.SetActiveCell(0, 1)
+                                 g.ActiveSheet.Cells(0, 1).Text = "Qarea" & n
+                                 FrmSearchIndex.AutoSuggestBox4Spread(g, 0, 0, AUTOLISTMASTER.AREA, 0)
+                                 Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
+                                 Dim r As New List(Of String)
+                                 For i = 0 To list.RowCount - 1
+                                     r.Add(list.Cells(i, 0).Text & "=" & list.Cells(i, 1).Text)
+                                 Next
+                                 screen.Close()
+                                 CloseScreens()
+                                 Return r
+                             End Function)
+        Assert.Equal({n & "=Qarea" & n}, rows.ToArray())
+    End Sub
 End Class

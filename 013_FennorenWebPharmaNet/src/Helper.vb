@@ -487,8 +487,13 @@ Public Class Helper
         Return sBuff
     End Function
 
+    Enum ErrorMsgFormat
+        HTML = 1
+        ConsoleApp = 2
+    End Enum
+
     Public Shared Function FormatErrorMessage(ByVal Ex As Exception, _
-                                              Optional ByVal FormatType As ErrorMsgFormat = ErrorMsgFormat.Text) As String
+                                              Optional ByVal FormatType As Fennoren.ErrorMsgFormat = Fennoren.ErrorMsgFormat.Text) As String
         Dim sBuff As String
         Dim sStack As String
         Dim sText() As String
@@ -502,7 +507,7 @@ Public Class Helper
 
         'The formats read as plain text take the line layout, the others the HTML one
         Select Case FormatType
-            Case ErrorMsgFormat.ConsoleApp, ErrorMsgFormat.JavaScript, ErrorMsgFormat.Script, ErrorMsgFormat.Text, ErrorMsgFormat.SingleLine, ErrorMsgFormat.Xml
+            Case Fennoren.ErrorMsgFormat.ConsoleApp, Fennoren.ErrorMsgFormat.JavaScript, Fennoren.ErrorMsgFormat.Script, Fennoren.ErrorMsgFormat.Text, Fennoren.ErrorMsgFormat.SingleLine, Fennoren.ErrorMsgFormat.Xml
                 FormatType = ErrorMsgFormat.ConsoleApp
             Case Else
                 FormatType = ErrorMsgFormat.HTML

@@ -2,7 +2,7 @@
 ' but that no part builds, written in the one pattern of the existing families (see 009
 ' MonthEndBatch.vb): <X>Exception over DShopaidException, <X>NotFoundException and
 ' <X>OverflowException keeping the failed condition, NoCurrent<X>Exception for a row already
-' written or deleted. Members an existing family already has are not repeated here.
+' written or deleted. Members an existing family already has, or that no line names, are not written.
 
 #Region " AdmissionDischargeDetail "
 
@@ -45,14 +45,6 @@ Public Class AdmissionDischargeDetailOverflowException
     Public Sub New(ByVal AdmissionDischargeDetailCondition As String)
         MyBase.New("AdmissionDischargeDetail Overflow")
         m_Condition = AdmissionDischargeDetailCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentAdmissionDischargeDetailException
-    Inherits AdmissionDischargeDetailException
-    Public Sub New()
-        MyBase.New("No Current AdmissionDischargeDetail")
     End Sub
 End Class
 
@@ -372,14 +364,6 @@ Public Class BilltenderdetailOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentBilltenderdetailException
-    Inherits BilltenderdetailException
-    Public Sub New()
-        MyBase.New("No Current Billtenderdetail")
-    End Sub
-End Class
-
 #End Region
 
 #Region " BillTrackingMaster "
@@ -423,14 +407,6 @@ Public Class BillTrackingMasterOverflowException
     Public Sub New(ByVal BillTrackingMasterCondition As String)
         MyBase.New("BillTrackingMaster Overflow")
         m_Condition = BillTrackingMasterCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentBillTrackingMasterException
-    Inherits BillTrackingMasterException
-    Public Sub New()
-        MyBase.New("No Current BillTrackingMaster")
     End Sub
 End Class
 
@@ -480,14 +456,6 @@ Public Class CancelledCChequeOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentCancelledCChequeException
-    Inherits CancelledCChequeException
-    Public Sub New()
-        MyBase.New("No Current CancelledCCheque")
-    End Sub
-End Class
-
 #End Region
 
 #Region " CashPickup "
@@ -534,14 +502,6 @@ Public Class CashPickupOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentCashPickupException
-    Inherits CashPickupException
-    Public Sub New()
-        MyBase.New("No Current CashPickup")
-    End Sub
-End Class
-
 #End Region
 
 #Region " CChequesforApproval "
@@ -585,14 +545,6 @@ Public Class CChequesforApprovalOverflowException
     Public Sub New(ByVal CChequesforApprovalCondition As String)
         MyBase.New("CChequesforApproval Overflow")
         m_Condition = CChequesforApprovalCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentCChequesforApprovalException
-    Inherits CChequesforApprovalException
-    Public Sub New()
-        MyBase.New("No Current CChequesforApproval")
     End Sub
 End Class
 
@@ -660,14 +612,6 @@ Public Class CILoyaltyDetailOverflowException
     Public Sub New(ByVal CILoyaltyDetailCondition As String)
         MyBase.New("CILoyaltyDetail Overflow")
         m_Condition = CILoyaltyDetailCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentCILoyaltyDetailException
-    Inherits CILoyaltyDetailException
-    Public Sub New()
-        MyBase.New("No Current CILoyaltyDetail")
     End Sub
 End Class
 
@@ -879,14 +823,6 @@ Public Class CPaymentAdjustmentforApprovalOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentCPaymentAdjustmentforApprovalException
-    Inherits CPaymentAdjustmentforApprovalException
-    Public Sub New()
-        MyBase.New("No Current CPaymentAdjustmentforApproval")
-    End Sub
-End Class
-
 #End Region
 
 #Region " CPaymentInformationforApproval "
@@ -930,14 +866,6 @@ Public Class CPaymentInformationforApprovalOverflowException
     Public Sub New(ByVal CPaymentInformationforApprovalCondition As String)
         MyBase.New("CPaymentInformationforApproval Overflow")
         m_Condition = CPaymentInformationforApprovalCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentCPaymentInformationforApprovalException
-    Inherits CPaymentInformationforApprovalException
-    Public Sub New()
-        MyBase.New("No Current CPaymentInformationforApproval")
     End Sub
 End Class
 
@@ -987,14 +915,6 @@ Public Class CPendingChequesforApprovalOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentCPendingChequesforApprovalException
-    Inherits CPendingChequesforApprovalException
-    Public Sub New()
-        MyBase.New("No Current CPendingChequesforApproval")
-    End Sub
-End Class
-
 #End Region
 
 #Region " CustomerContactDetail "
@@ -1038,14 +958,6 @@ Public Class CustomerContactDetailOverflowException
     Public Sub New(ByVal CustomerContactDetailCondition As String)
         MyBase.New("CustomerContactDetail Overflow")
         m_Condition = CustomerContactDetailCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentCustomerContactDetailException
-    Inherits CustomerContactDetailException
-    Public Sub New()
-        MyBase.New("No Current CustomerContactDetail")
     End Sub
 End Class
 
@@ -1149,14 +1061,6 @@ Public Class DashboardPropertiesOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentDashboardPropertiesException
-    Inherits DashboardPropertiesException
-    Public Sub New()
-        MyBase.New("No Current DashboardProperties")
-    End Sub
-End Class
-
 #End Region
 
 #Region " DashBoardTransaction "
@@ -1200,14 +1104,6 @@ Public Class DashBoardTransactionOverflowException
     Public Sub New(ByVal DashBoardTransactionCondition As String)
         MyBase.New("DashBoardTransaction Overflow")
         m_Condition = DashBoardTransactionCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentDashBoardTransactionException
-    Inherits DashBoardTransactionException
-    Public Sub New()
-        MyBase.New("No Current DashBoardTransaction")
     End Sub
 End Class
 
@@ -1257,14 +1153,6 @@ Public Class DtransOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentDtransException
-    Inherits DtransException
-    Public Sub New()
-        MyBase.New("No Current Dtrans")
-    End Sub
-End Class
-
 #End Region
 
 #Region " DummyQuotationDetail "
@@ -1311,14 +1199,6 @@ Public Class DummyQuotationDetailOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentDummyQuotationDetailException
-    Inherits DummyQuotationDetailException
-    Public Sub New()
-        MyBase.New("No Current DummyQuotationDetail")
-    End Sub
-End Class
-
 #End Region
 
 #Region " DummyQuotationHeader "
@@ -1362,14 +1242,6 @@ Public Class DummyQuotationHeaderOverflowException
     Public Sub New(ByVal DummyQuotationHeaderCondition As String)
         MyBase.New("DummyQuotationHeader Overflow")
         m_Condition = DummyQuotationHeaderCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentDummyQuotationHeaderException
-    Inherits DummyQuotationHeaderException
-    Public Sub New()
-        MyBase.New("No Current DummyQuotationHeader")
     End Sub
 End Class
 
@@ -1789,14 +1661,6 @@ Public Class FACostAllocationTransOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentFACostAllocationTransException
-    Inherits FACostAllocationTransException
-    Public Sub New()
-        MyBase.New("No Current FACostAllocationTrans")
-    End Sub
-End Class
-
 #End Region
 
 #Region " FACostCategory "
@@ -1840,14 +1704,6 @@ Public Class FACostCategoryOverflowException
     Public Sub New(ByVal FACostCategoryCondition As String)
         MyBase.New("FACostCategory Overflow")
         m_Condition = FACostCategoryCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentFACostCategoryException
-    Inherits FACostCategoryException
-    Public Sub New()
-        MyBase.New("No Current FACostCategory")
     End Sub
 End Class
 
@@ -1897,14 +1753,6 @@ Public Class FACostCategoryTransOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentFACostCategoryTransException
-    Inherits FACostCategoryTransException
-    Public Sub New()
-        MyBase.New("No Current FACostCategoryTrans")
-    End Sub
-End Class
-
 #End Region
 
 #Region " FACostCentre "
@@ -1951,14 +1799,6 @@ Public Class FACostCentreOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentFACostCentreException
-    Inherits FACostCentreException
-    Public Sub New()
-        MyBase.New("No Current FACostCentre")
-    End Sub
-End Class
-
 #End Region
 
 #Region " FACostCentreTrans "
@@ -2002,14 +1842,6 @@ Public Class FACostCentreTransOverflowException
     Public Sub New(ByVal FACostCentreTransCondition As String)
         MyBase.New("FACostCentreTrans Overflow")
         m_Condition = FACostCentreTransCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentFACostCentreTransException
-    Inherits FACostCentreTransException
-    Public Sub New()
-        MyBase.New("No Current FACostCentreTrans")
     End Sub
 End Class
 
@@ -2275,14 +2107,6 @@ Public Class FALinkedCostCategoryOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentFALinkedCostCategoryException
-    Inherits FALinkedCostCategoryException
-    Public Sub New()
-        MyBase.New("No Current FALinkedCostCategory")
-    End Sub
-End Class
-
 #End Region
 
 #Region " FALinkedCostCategoryTrans "
@@ -2326,14 +2150,6 @@ Public Class FALinkedCostCategoryTransOverflowException
     Public Sub New(ByVal FALinkedCostCategoryTransCondition As String)
         MyBase.New("FALinkedCostCategoryTrans Overflow")
         m_Condition = FALinkedCostCategoryTransCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentFALinkedCostCategoryTransException
-    Inherits FALinkedCostCategoryTransException
-    Public Sub New()
-        MyBase.New("No Current FALinkedCostCategoryTrans")
     End Sub
 End Class
 
@@ -2383,14 +2199,6 @@ Public Class FALinkedCostCentreOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentFALinkedCostCentreException
-    Inherits FALinkedCostCentreException
-    Public Sub New()
-        MyBase.New("No Current FALinkedCostCentre")
-    End Sub
-End Class
-
 #End Region
 
 #Region " FALinkedCostCentreTrans "
@@ -2434,14 +2242,6 @@ Public Class FALinkedCostCentreTransOverflowException
     Public Sub New(ByVal FALinkedCostCentreTransCondition As String)
         MyBase.New("FALinkedCostCentreTrans Overflow")
         m_Condition = FALinkedCostCentreTransCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentFALinkedCostCentreTransException
-    Inherits FALinkedCostCentreTransException
-    Public Sub New()
-        MyBase.New("No Current FALinkedCostCentreTrans")
     End Sub
 End Class
 

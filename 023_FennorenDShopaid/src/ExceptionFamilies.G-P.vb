@@ -2,7 +2,7 @@
 ' but that no part builds, written in the one pattern of the existing families (see 009
 ' MonthEndBatch.vb): <X>Exception over DShopaidException, <X>NotFoundException and
 ' <X>OverflowException keeping the failed condition, NoCurrent<X>Exception for a row already
-' written or deleted. Members an existing family already has are not repeated here.
+' written or deleted. Members an existing family already has, or that no line names, are not written.
 
 #Region " GarmentType "
 
@@ -543,14 +543,6 @@ Public Class InsuranceProductDetailOverflowException
     Public Sub New(ByVal InsuranceProductDetailCondition As String)
         MyBase.New("InsuranceProductDetail Overflow")
         m_Condition = InsuranceProductDetailCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentInsuranceProductDetailException
-    Inherits InsuranceProductDetailException
-    Public Sub New()
-        MyBase.New("No Current InsuranceProductDetail")
     End Sub
 End Class
 
@@ -1439,14 +1431,6 @@ Public Class L_SchemeCategoryOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentL_SchemeCategoryException
-    Inherits L_SchemeCategoryException
-    Public Sub New()
-        MyBase.New("No Current L_SchemeCategory")
-    End Sub
-End Class
-
 #End Region
 
 #Region " L_SchemeCategoryDetail "
@@ -1490,14 +1474,6 @@ Public Class L_SchemeCategoryDetailOverflowException
     Public Sub New(ByVal L_SchemeCategoryDetailCondition As String)
         MyBase.New("L_SchemeCategoryDetail Overflow")
         m_Condition = L_SchemeCategoryDetailCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentL_SchemeCategoryDetailException
-    Inherits L_SchemeCategoryDetailException
-    Public Sub New()
-        MyBase.New("No Current L_SchemeCategoryDetail")
     End Sub
 End Class
 
@@ -1706,14 +1682,6 @@ Public Class LockDivisionsOverflowException
     Public Sub New(ByVal LockDivisionsCondition As String)
         MyBase.New("LockDivisions Overflow")
         m_Condition = LockDivisionsCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentLockDivisionsException
-    Inherits LockDivisionsException
-    Public Sub New()
-        MyBase.New("No Current LockDivisions")
     End Sub
 End Class
 
@@ -2099,14 +2067,6 @@ Public Class MarginMatrixOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentMarginMatrixException
-    Inherits MarginMatrixException
-    Public Sub New()
-        MyBase.New("No Current MarginMatrix")
-    End Sub
-End Class
-
 #End Region
 
 #Region " MonthEndBGBatch "
@@ -2150,14 +2110,6 @@ Public Class MonthEndBGBatchOverflowException
     Public Sub New(ByVal MonthEndBGBatchCondition As String)
         MyBase.New("MonthEndBGBatch Overflow")
         m_Condition = MonthEndBGBatchCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentMonthEndBGBatchException
-    Inherits MonthEndBGBatchException
-    Public Sub New()
-        MyBase.New("No Current MonthEndBGBatch")
     End Sub
 End Class
 
@@ -2427,14 +2379,6 @@ Public Class PaymentSlipInfoOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentPaymentSlipInfoException
-    Inherits PaymentSlipInfoException
-    Public Sub New()
-        MyBase.New("No Current PaymentSlipInfo")
-    End Sub
-End Class
-
 #End Region
 
 #Region " PhysicalInventory "
@@ -2573,40 +2517,6 @@ Public Class PhysicalInventoryHeaderException
     Inherits DShopaidException
     Public Sub New(ByVal Message As String)
         MyBase.New(Message)
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class PhysicalInventoryHeaderNotFoundException
-    Inherits PhysicalInventoryHeaderException
-    Private m_Condition As String
-
-    Public ReadOnly Property FailedCondition() As String
-        Get
-            Return If(m_Condition <> "", m_Condition, "Condition not specified in the exception")
-        End Get
-    End Property
-
-    Public Sub New(ByVal PhysicalInventoryHeaderCondition As String)
-        MyBase.New("PhysicalInventoryHeader Not Found")
-        m_Condition = PhysicalInventoryHeaderCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class PhysicalInventoryHeaderOverflowException
-    Inherits PhysicalInventoryHeaderException
-    Private m_Condition As String
-
-    Public ReadOnly Property OverflowCondition() As String
-        Get
-            Return If(m_Condition <> "", m_Condition, "Condition not specified in the exception")
-        End Get
-    End Property
-
-    Public Sub New(ByVal PhysicalInventoryHeaderCondition As String)
-        MyBase.New("PhysicalInventoryHeader Overflow")
-        m_Condition = PhysicalInventoryHeaderCondition
     End Sub
 End Class
 

@@ -2,7 +2,7 @@
 ' but that no part builds, written in the one pattern of the existing families (see 009
 ' MonthEndBatch.vb): <X>Exception over DShopaidException, <X>NotFoundException and
 ' <X>OverflowException keeping the failed condition, NoCurrent<X>Exception for a row already
-' written or deleted. Members an existing family already has are not repeated here.
+' written or deleted. Members an existing family already has, or that no line names, are not written.
 
 #Region " QuotationDetail "
 
@@ -554,14 +554,6 @@ Public Class reportsprintdesignCustomizedOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentreportsprintdesignCustomizedException
-    Inherits reportsprintdesignCustomizedException
-    Public Sub New()
-        MyBase.New("No Current reportsprintdesignCustomized")
-    End Sub
-End Class
-
 #End Region
 
 #Region " reportssprintsettingsCustomized "
@@ -605,14 +597,6 @@ Public Class reportssprintsettingsCustomizedOverflowException
     Public Sub New(ByVal reportssprintsettingsCustomizedCondition As String)
         MyBase.New("reportssprintsettingsCustomized Overflow")
         m_Condition = reportssprintsettingsCustomizedCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentreportssprintsettingsCustomizedException
-    Inherits reportssprintsettingsCustomizedException
-    Public Sub New()
-        MyBase.New("No Current reportssprintsettingsCustomized")
     End Sub
 End Class
 
@@ -662,14 +646,6 @@ Public Class SchemeCategoryOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentSchemeCategoryException
-    Inherits SchemeCategoryException
-    Public Sub New()
-        MyBase.New("No Current SchemeCategory")
-    End Sub
-End Class
-
 #End Region
 
 #Region " SchemeCategoryDetail "
@@ -716,14 +692,6 @@ Public Class SchemeCategoryDetailOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentSchemeCategoryDetailException
-    Inherits SchemeCategoryDetailException
-    Public Sub New()
-        MyBase.New("No Current SchemeCategoryDetail")
-    End Sub
-End Class
-
 #End Region
 
 #Region " SlabMasterCommission "
@@ -767,14 +735,6 @@ Public Class SlabMasterCommissionOverflowException
     Public Sub New(ByVal SlabMasterCommissionCondition As String)
         MyBase.New("SlabMasterCommission Overflow")
         m_Condition = SlabMasterCommissionCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentSlabMasterCommissionException
-    Inherits SlabMasterCommissionException
-    Public Sub New()
-        MyBase.New("No Current SlabMasterCommission")
     End Sub
 End Class
 
@@ -2523,14 +2483,6 @@ Public Class TierMasterOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentTierMasterException
-    Inherits TierMasterException
-    Public Sub New()
-        MyBase.New("No Current TierMaster")
-    End Sub
-End Class
-
 #End Region
 
 #Region " TierProductLink "
@@ -2574,14 +2526,6 @@ Public Class TierProductLinkOverflowException
     Public Sub New(ByVal TierProductLinkCondition As String)
         MyBase.New("TierProductLink Overflow")
         m_Condition = TierProductLinkCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class NoCurrentTierProductLinkException
-    Inherits TierProductLinkException
-    Public Sub New()
-        MyBase.New("No Current TierProductLink")
     End Sub
 End Class
 
@@ -3279,14 +3223,6 @@ Public Class UserinoutStatusOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentUserinoutStatusException
-    Inherits UserinoutStatusException
-    Public Sub New()
-        MyBase.New("No Current UserinoutStatus")
-    End Sub
-End Class
-
 #End Region
 
 #Region " VATOutputBreakup "
@@ -3453,14 +3389,6 @@ Public Class WaiterTableLinkOverflowException
     End Sub
 End Class
 
-<Serializable()> _
-Public Class NoCurrentWaiterTableLinkException
-    Inherits WaiterTableLinkException
-    Public Sub New()
-        MyBase.New("No Current WaiterTableLink")
-    End Sub
-End Class
-
 #End Region
 
 #Region " WarehouseStock "
@@ -3486,23 +3414,6 @@ Public Class WarehouseStockNotFoundException
 
     Public Sub New(ByVal WarehouseStockCondition As String)
         MyBase.New("WarehouseStock Not Found")
-        m_Condition = WarehouseStockCondition
-    End Sub
-End Class
-
-<Serializable()> _
-Public Class WarehouseStockOverflowException
-    Inherits WarehouseStockException
-    Private m_Condition As String
-
-    Public ReadOnly Property OverflowCondition() As String
-        Get
-            Return If(m_Condition <> "", m_Condition, "Condition not specified in the exception")
-        End Get
-    End Property
-
-    Public Sub New(ByVal WarehouseStockCondition As String)
-        MyBase.New("WarehouseStock Overflow")
         m_Condition = WarehouseStockCondition
     End Sub
 End Class

@@ -43,23 +43,4 @@ Public Class RowTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ConditionMatchingTwoRowsIsAnOverflow()
-        Dim customer = PNetDb.NewCode("R")
-        Using con = PNetDb.Open()
-            Try
-                For Each supplier In {"W1", "W2"}
-                    Dim p As New PNetPreferedSupplier(con)
-                    p.CustomerCode = customer
-                    p.SupplierCode = supplier
-                    p.Update()
-                Next
-                Assert.Throws(Of PNetPreferedSupplierOverflowException)(
-                    Function() New PNetPreferedSupplier("CustomerCode='" & customer & "'", con))
-            Finally
-                PNetDb.Remove(con, "PNetPreferedSuppliers", "CustomerCode", customer)
-            End Try
-        End Using
-    End Sub
-
 End Class

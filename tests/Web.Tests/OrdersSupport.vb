@@ -94,16 +94,6 @@ Public NotInheritable Class OrdersDb
         End SyncLock
     End Function
 
-    ''' <summary>The password as the site stores it (013 Helper.Encrypt).</summary>
-    Public Shared Function Encrypt(s As String) As String
-        Dim sb As New StringBuilder, sign = 1
-        For i = 1 To s.Length
-            sb.Append(ChrW(AscW(s(i - 1)) + (i + 1) * sign))
-            sign = -sign
-        Next
-        Return sb.ToString()
-    End Function
-
     ''' <summary>The password of every member a test makes.</summary>
     Public Const Password As String = "secret"
 
@@ -111,7 +101,7 @@ Public NotInheritable Class OrdersDb
     ''' in the seeded city 1; type 1 retail, 2 wholesale.</summary>
     Public Shared Sub AddMember(code As String, name As String, customerType As Integer, email As String)
         Exec("INSERT INTO PNetRegister (UserName, Password, SubscriberName, CustomerType, UniversalCustomerCode, City, EmailId, IsActive, ApplicationDate, PlanType, OperatingSystem) VALUES (@p0, @p1, @p2, @p3, @p4, 1, @p5, 1, CURRENT_TIMESTAMP, 1, 1)",
-             code.ToLowerInvariant(), Encrypt(Password), name, customerType, code, email)
+             code.ToLowerInvariant(), Fennoren.Web.PharmaNet.Helper.Encrypt(Password), name, customerType, code, email)
         Exec("INSERT INTO PNetMembers (UserCode, UserName, Address1, AreaCode, CityCode, DistrictCode, StateCode, Email, CustomerType, LastOrderNumber) VALUES (@p0, @p1, 'Main Road', 1, 1, 1, 'TN', @p2, @p3, 0)",
              code, name, email, CStr(customerType))
     End Sub

@@ -52,20 +52,11 @@ Public Module ReportsDb
         Return prefix & Guid.NewGuid().ToString("N").Substring(0, 8)
     End Function
 
-    ''' <summary>A password as the site stores it (013 Helper.Encrypt).</summary>
-    Public Function Encrypt(s As String) As String
-        Dim sb As New Text.StringBuilder
-        For i = 1 To s.Length
-            sb.Append(ChrW(AscW(s(i - 1)) + (i + 1) * If(i Mod 2 = 1, 1, -1)))
-        Next
-        Return sb.ToString()
-    End Function
-
     ''' <summary>An executive of W0001 (user name@DEMO, password rep), approved for the division.</summary>
     Public Function NewApprovedExecutive(user As String, divisionCode As String, divisionName As String) As Integer
         Dim id = NewNumber()
         Exec("PharmaNet", "INSERT INTO ExecutiveRegister (ExecutiveID, Name, CompanyName, UserID, Password, RegisteredOn, IsActive) " &
-             "VALUES (@p0, @p1, 'Test Pharma', @p2, @p3, @p4, 1)", id, "Exec " & user, user & "@DEMO", Encrypt("rep"), Date.Now)
+             "VALUES (@p0, @p1, 'Test Pharma', @p2, @p3, @p4, 1)", id, "Exec " & user, user & "@DEMO", Fennoren.Web.PharmaNet.Helper.Encrypt("rep"), Date.Now)
         Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLink (ExecutiveID, DistributorCode, RequestedOn, IsApproved, ApprovedOn) " &
              "VALUES (@p0, 'W0001', @p1, 1, @p1)", id, Date.Now)
         Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLinkApproved (ExecutiveID, DistributorCode, RequestedOn, IsApproved, ApprovedOn, DivisionCode, DivisionName, ModifiedOn) " &

@@ -170,7 +170,7 @@ Partial Public Class Util
 
         Dim SeriesName As String = IIf(Balance > 0, "C", "R")
         Dim TransId As Integer = IIf(Balance > 0, 1, 2)
-        Dim BillNo As Long = NumberSeries4Terminal.GetLastCode(Con, Trans, "TerminalNo=1 and SeriesName='" & SeriesName & "'") + 1
+        Dim BillNo As Long = Val(System.Convert.ToString(ExecuteScalarWithParameters("Select Max(LastBillNo) From NumberSeries4Terminal With (UpdLock) Where TerminalNo=1 And SeriesName=@Series", Con, Trans, "@Series", SeriesName))) + 1
         Dim TransNo As String = SeriesName & "01" & Format(BillNo, "000000")
         Dim Today As Date = GetDate(Con, Trans, "")
 
@@ -301,6 +301,15 @@ Partial Public Class Util
         Using Cmd As IDbCommand = NewCommandWithParameters(Sql, Con, Trans, NamesAndValues)
             Return Cmd.ExecuteScalar()
         End Using
+    End Function
+
+    Friend Shared Function GetRowWithParameters(ByVal Sql As String, ByVal Con As IDbConnection, ByVal Trans As IDbTransaction, ByVal ParamArray NamesAndValues() As Object) As DataRow
+        Dim Rows As New DataTable
+        Using Cmd As IDbCommand = NewCommandWithParameters(Sql, Con, Trans, NamesAndValues)
+            Rows.Load(Cmd.ExecuteReader())
+        End Using
+        If Rows.Rows.Count = 0 Then Return Nothing
+        Return Rows.Rows(0)
     End Function
 
     Private Shared Function ExecuteNonQueryWithParameters(ByVal Sql As String, ByVal Con As IDbConnection, ByVal Trans As IDbTransaction, ByVal ParamArray NamesAndValues() As Object) As Integer

@@ -137,24 +137,16 @@ Public Class frmUserAuthentication
         If Not UserDataTable Is Nothing AndAlso UserDataTable.Columns.Contains("UserName") Then
             If UserDataTable.Select("UserName='" & Replace(Name, "'", "''") & "'").Length = 0 Then Return "This user cannot authorise this option"
         End If
-        Dim Authoriser As Fennoren.DShopaid.Data4Sql.User
-        Try
-            Authoriser = New Fennoren.DShopaid.Data4Sql.User("Username='" & Replace(Name, "'", "''") & "'", Con, Nothing, False)
-        Catch ex As Fennoren.DShopaid.UserNotFoundException
-            Return "Invalid User Name or Password"
-        End Try
-        If Convert.ToString(Authoriser.Password) <> txtPassword.Text Then Return "Invalid User Name or Password"
-        If Authoriser.Disableuser Then Return "This user is disabled"
+        Dim Authoriser As DataRow = Util.GetRowWithParameters("Select * From Users Where Username=@Name", Con, Nothing, "@Name", Name)
+        If Authoriser Is Nothing Then Return "Invalid User Name or Password"
+        If Convert.ToString(Authoriser("Password")) <> txtPassword.Text Then Return "Invalid User Name or Password"
+        If Not IsDBNull(Authoriser("Disableuser")) AndAlso CBool(Authoriser("Disableuser")) Then Return "This user is disabled"
 
-        Dim Option4User As Fennoren.DShopaid.Data4Sql.OptionParameter
-        Try
-            Option4User = New Fennoren.DShopaid.Data4Sql.OptionParameter("Parameterkey='" & Replace(Key, "'", "''") & "'", Con, Nothing)
-        Catch ex As Exception
-            Return "Option '" & Key & "' not found"
-        End Try
+        Dim Option4User As DataRow = Util.GetRowWithParameters("Select * From OptionParameter Where Parameterkey=@Key", Con, Nothing, "@Key", Key)
+        If Option4User Is Nothing Then Return "Option '" & Key & "' not found"
         Dim Allowed As String = ""
         Try
-            Dim RoleOption As New Fennoren.DShopaid.Data4Sql.Option4Role("ParameterId=" & Val(Option4User.Parameterid) & " and OptionGroupId=" & Val(Option4User.Optiongroupid) & " and GroupId=" & Val(Authoriser.RoleId), Con, Nothing, False)
+            Dim RoleOption As New Fennoren.DShopaid.Data4Sql.Option4Role("ParameterId=" & Val(Option4User("Parameterid")) & " and OptionGroupId=" & Val(Option4User("Optiongroupid")) & " and GroupId=" & Val(Authoriser("RoleId")), Con, Nothing, False)
             Allowed = Convert.ToString(RoleOption.ParameterValue)
         Catch ex As Fennoren.DShopaid.Option4RoleNotFoundException
         End Try
@@ -168,8 +160,8 @@ Public Class frmUserAuthentication
         Log.Remarks = txtRemarks.Text
         Log.ModuleId = ModuleId
         Log.Reason = Reasonid
-        Log.OptionGroupID = Val(Option4User.Optiongroupid)
-        Log.ParameterID = Val(Option4User.Parameterid)
+        Log.OptionGroupID = Val(Option4User("Optiongroupid"))
+        Log.ParameterID = Val(Option4User("Parameterid"))
         Log.Update()
         Return ""
     End Function

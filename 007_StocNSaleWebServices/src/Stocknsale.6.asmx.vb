@@ -370,6 +370,8 @@ Partial Public Class StockNSale
         Dim s As String = ""
         Dim i As Integer = 0
         Dim buffer As Byte() = New Byte(4095) {}
+        Dim chars As Char() = New Char(4096) {}
+        Dim utf8 As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder()
         Dim inp As Stream
         inp = New InflaterInputStream(New MemoryStream(BytInput))
         Dim bytesRead As Integer
@@ -378,7 +380,7 @@ Partial Public Class StockNSale
                 bytesRead = inp.Read(buffer, 0, buffer.Length)
                 If bytesRead > 0 Then
                     i = i + bytesRead
-                    s = s & System.Text.Encoding.ASCII.GetString(buffer, 0, bytesRead)
+                    s = s & New String(chars, 0, utf8.GetChars(buffer, 0, bytesRead, chars, 0))
                 Else
                     Exit While
                 End If

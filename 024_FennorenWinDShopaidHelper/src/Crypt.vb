@@ -30,6 +30,8 @@ Public Class Crypt
 
         Dim inputDecomStream As System.IO.Stream
         Dim bytOutput As Byte() = New Byte(4096 - 1) {}
+        Dim chrOutput As Char() = New Char(4096) {}
+        Dim utf8 As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder()
 
         inputDecomStream = New NZlib.Streams.InflaterInputStream(New System.IO.MemoryStream(bytInput))
 
@@ -38,7 +40,7 @@ Public Class Crypt
                 Dim intTempBytesRead As Integer = inputDecomStream.Read(bytOutput, 0, bytOutput.Length)
                 If intTempBytesRead > 0 Then
                     intTotalBytesRead += intTempBytesRead
-                    strOutput = String.Concat(strOutput, System.Text.Encoding.ASCII.GetString(bytOutput, 0, intTempBytesRead))
+                    strOutput = String.Concat(strOutput, New String(chrOutput, 0, utf8.GetChars(bytOutput, 0, intTempBytesRead, chrOutput, 0)))
                 Else
                     Exit While
                 End If

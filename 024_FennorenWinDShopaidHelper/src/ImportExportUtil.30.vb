@@ -511,6 +511,8 @@ Partial Public Class ImportExportUtil
         Dim strRet As String = ""
         Dim nLen As Integer = 0
         Dim bytData(4095) As Byte
+        Dim chrData(4096) As Char
+        Dim utf8 As Decoder = Encoding.UTF8.GetDecoder()
 
         Dim s As Stream = New InflaterInputStream(New MemoryStream(bytInput))
 
@@ -520,9 +522,7 @@ Partial Public Class ImportExportUtil
                 Dim Size As Integer = s.Read(bytData, 0, bytData.Length)
                 If (Size > 0) Then
                     nLen += Size
-                    ' Each chunk is decoded as ASCII, so bytes above 127 come back as '?'. Only
-                    ' ASCII text round-trips unchanged.
-                    strRet += Encoding.ASCII.GetString(bytData, 0, Size)
+                    strRet += New String(chrData, 0, utf8.GetChars(bytData, 0, Size, chrData, 0))
 
                 Else
                     Exit While

@@ -269,6 +269,7 @@ Namespace FarPoint.Win.Spread
         Private _editModePermanent As Boolean
         Private _hPolicy, _vPolicy As ScrollBarPolicy
         Private _editor As Control
+        Private _syncingEditor As Boolean   ' a cell and its editor are being brought together (no EditChange)
         Private _dragRow As Integer = -1
         Private _init As Integer
         Private _pendingTop As Integer = -1
@@ -712,6 +713,21 @@ Namespace FarPoint.Win.Spread
 #End Region
 
 #Region "Grid to sheet"
+        ''' <summary>The editor of sheet's cell r, c while that cell is in edit; Nothing when it is not.</summary>
+        Friend Function EditorOf(sheet As SheetView, r As Integer, c As Integer) As Control
+            If sheet IsNot ActiveSheet OrElse Not _grid.IsCurrentCellInEditMode OrElse _grid.CurrentCellAddress <> New Point(c, r) Then Return Nothing
+            Return _grid.EditingControl
+        End Function
+        ''' <summary>Text that code sets on the cell in edit goes into its editor, with no EditChange (nobody typed it).</summary>
+        Friend Sub SetEditorText(editor As Control, text As String)
+            If _syncingEditor OrElse editor.Text = text Then Return
+            _syncingEditor = True
+            Try
+                editor.Text = text
+            Finally
+                _syncingEditor = False
+            End Try
+        End Sub
         Friend Function CellAt(r As Integer, c As Integer) As Cell
             Return ActiveSheet.Cells(r, c)
         End Function
@@ -737,7 +753,12 @@ Namespace FarPoint.Win.Spread
             If s Is Nothing OrElse e.RowIndex >= s.RowCount OrElse e.ColumnIndex >= s.ColumnCount Then Return
             Dim t = TypeAt(e.RowIndex, e.ColumnIndex)
             Dim cell = CellAt(e.RowIndex, e.ColumnIndex)
-            cell.Value = If(t Is Nothing, If(e.Value Is Nothing, "", Convert.ToString(e.Value)), t.FromGrid(e.Value))
+            _syncingEditor = True
+            Try
+                cell.Value = If(t Is Nothing, If(e.Value Is Nothing, "", Convert.ToString(e.Value)), t.FromGrid(e.Value))
+            Finally
+                _syncingEditor = False
+            End Try
         End Sub
 
         ' Colours, font and alignment of a data or header cell from its style.
@@ -883,7 +904,7 @@ Namespace FarPoint.Win.Spread
             Return New EditorNotifyEventArgs(_grid.CurrentCellAddress.Y, _grid.CurrentCellAddress.X, _editor)
         End Function
         Private Sub Editor_TextChanged(sender As Object, e As EventArgs)
-            If _grid.IsCurrentCellInEditMode Then RaiseEvent EditChange(Me, EditorArgs())
+            If _grid.IsCurrentCellInEditMode AndAlso Not _syncingEditor Then RaiseEvent EditChange(Me, EditorArgs())
         End Sub
         Private Sub Editor_DropDown(sender As Object, e As EventArgs)
             RaiseEvent ComboDropDown(Me, EditorArgs())

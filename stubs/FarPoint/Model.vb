@@ -542,20 +542,32 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Object)
                 SetP("Value", If(IsDBNull(v), Nothing, v))
+                Dim ed = Editor()
+                If ed IsNot Nothing Then _area.Sheet.Spread.SetEditorText(ed, StoredText())
             End Set
         End Property
+        ''' <summary>The cell's text; while the cell is in edit, the text in its editor.</summary>
         Public Property Text As String
             Get
-                Dim t = Type
-                Dim v = Value
-                If t IsNot Nothing Then Return t.Format(v)
-                Return If(v Is Nothing, "", Convert.ToString(v))
+                Dim ed = Editor()
+                Return If(ed IsNot Nothing, ed.Text, StoredText())
             End Get
             Set(s As String)
                 Dim t = Type
                 Value = If(t IsNot Nothing, t.Parse(s), s)
             End Set
         End Property
+        Private Function StoredText() As String
+            Dim t = Type
+            Dim v = Value
+            If t IsNot Nothing Then Return t.Format(v)
+            Return If(v Is Nothing, "", Convert.ToString(v))
+        End Function
+        ' The editor of this cell while it is in edit; Nothing when it is not.
+        Private Function Editor() As Control
+            Dim spread = If(_area Is _area.Sheet, _area.Sheet.Spread, Nothing)
+            Return If(spread Is Nothing, Nothing, spread.EditorOf(_area.Sheet, _r1, _c1))
+        End Function
         Public Property Tag As Object
             Get
                 Return GetP("Tag", False)

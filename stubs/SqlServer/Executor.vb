@@ -405,6 +405,9 @@ Partial Friend Class Executor
                 Return
             Case "BACKUP", "RESTORE", "DBCC"
                 DatabaseStatement(TSql.Join(toks)) : Return
+            Case "TRUNCATE"
+                ' SQL Server takes a TRUNCATE back with its transaction; MariaDB's commits at once
+                If _tranCount > 0 Then toks = TSql.Tokenize("DELETE FROM " & TSql.Join(toks.Skip(toks.IndexOf(sig(1)) + 1)))
             Case "DROP"
                 If w2 = "DATABASE" Then
                     ExecSql(TSql.Rewrite(toks, _rowCount, _tranCount))

@@ -15,24 +15,22 @@ Public Class AutoListTests
         Return n
     End Function
 
-    ' The product screen (as its menu item opens it), on its division cell.
-    Private Shared Function ProductScreen() As FpSpread
+    ' The product screen (as its menu item opens it), on its division cell or the row given.
+    Private Shared Function ProductScreen(Optional row As Integer = DivisionRow) As FpSpread
         Dim f As New NewProduct With {.MdiParent = Shop.Main}
         f.Show()
         Application.DoEvents()
         Dim g = Shop.Find(Of FpSpread)(f, "sprProduct")
         g.Focus()
-        g.ActiveSheet.SetActiveCell(DivisionRow, 1)
+        g.ActiveSheet.SetActiveCell(row, 1)
         Return g
     End Function
 
-    ' Typing in the division cell: the cell holds typed, the editor one character more (the list
-    ' searches what the cell holds).
-    Private Shared Sub TypeInDivision(g As FpSpread, typed As String)
-        g.ActiveSheet.Cells(DivisionRow, 1).Text = typed
+    ' Typing in the active cell, as a user types: the text goes into the cell's editor.
+    Private Shared Sub TypeIn(g As FpSpread, typed As String)
         g.EditMode = True
         Application.DoEvents()
-        g.Controls.OfType(Of DataGridView)().First().EditingControl.Text = typed & "x"
+        g.Controls.OfType(Of DataGridView)().First().EditingControl.Text = typed
         Application.DoEvents()
     End Sub
 
@@ -61,7 +59,7 @@ Public Class AutoListTests
         Dim n = Divisions()
         Dim result = Shop.OnUi(Function()
                                    Dim g = ProductScreen()
-                                   TypeInDivision(g, "Zeta" & n & " C")
+                                   TypeIn(g, "Zeta" & n & " C")
                                    Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
                                    Dim rows As New List(Of String)
                                    For i = 0 To list.RowCount - 1
@@ -88,7 +86,7 @@ Public Class AutoListTests
                                        Invoke(g, New Object() {New KeyEventArgs(Keys.Apps)})
                                    Application.DoEvents()
                                    ChooseColumn(MyForms.FColPopUp, "DivisionCode")
-                                   TypeInDivision(g, "Z" & n & "B")
+                                   TypeIn(g, "Z" & n & "B")
                                    Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
                                    Dim rows As New List(Of String)
                                    For i = 0 To list.RowCount - 1
@@ -98,6 +96,32 @@ Public Class AutoListTests
                                    Return rows
                                End Function)
         Assert.Equal({"Z" & n & "B=Zeta" & n & " Derma"}, result.ToArray())
+    End Sub
+
+    ' The product name cell, with the option "Product Auto List Help" on: the products whose names
+    ' begin with what is typed are listed.
+    <Fact>
+    Public Sub ProductNameTypedListsTheMatchingProducts()
+        Shop.SignIn()
+        Dim n = Shop.NewCode()
+        Shop.Exec("INSERT INTO Products (ProductCode, ProductName, isActive) VALUES (@p0, @p1, 1), (@p2, @p3, 1)", n, "Qprod" & n & " Tab", n + 1, "Qprod" & (n + 1))
+        Shop.Exec("UPDATE Optionparameter SET Parametervalue = '1' WHERE Parameterkey = 'Product Auto List Help'")
+        Try
+            Dim rows = Shop.OnUi(Function()
+                                     Dim g = ProductScreen(1)
+                                     TypeIn(g, "Qprod" & n & " T")
+                                     Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
+                                     Dim r As New List(Of String)
+                                     For i = 0 To list.RowCount - 1
+                                         r.Add(list.Cells(i, 0).Text & "=" & list.Cells(i, 1).Text)
+                                     Next
+                                     CloseScreens()
+                                     Return r
+                                 End Function)
+            Assert.Equal({n & "=Qprod" & n & " Tab"}, rows.ToArray())
+        Finally
+            Shop.Exec("UPDATE Optionparameter SET Parametervalue = '0' WHERE Parameterkey = 'Product Auto List Help'")
+        End Try
     End Sub
 
     ' FrmSearchIndex's look-up of a grid cell (no screen of 024 calls it: a screen calls it as here).

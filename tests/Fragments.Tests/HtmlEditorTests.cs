@@ -1,4 +1,5 @@
 using System.IO;
+using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Web;
 using System.Web.UI;
@@ -15,6 +16,20 @@ namespace Fragments.Tests {
 			Assert.Equal("bold", button.CommandName);
 			Assert.Equal("Bold (CTRL+B)", button.ToolTip);
 			Assert.True(button.IsCheckable);
+		}
+
+		[Fact]
+		public void FontSizeListRendersTheCaptionSetAfterTheDefaultToolbars() {
+			ASPxHtmlEditor editor = new ASPxHtmlEditor { ID = "he" };
+			editor.Toolbars.CreateDefaultToolbarsInternal();
+			ToolbarFontSizeEdit size = null;
+			foreach(HtmlEditorToolbar toolbar in editor.Toolbars)
+				foreach(HtmlEditorToolbarItem item in toolbar.Items) if(item is ToolbarFontSizeEdit) size = (ToolbarFontSizeEdit)item;
+			size.DefaultCaption = "(Size)";
+			MethodInfo create = typeof(HtmlEditorToolbarDropDownBase).GetMethod("CreateComboBoxInstance", BindingFlags.NonPublic | BindingFlags.Instance);
+			StringWriter html = new StringWriter();
+			((ToolbarComboBox)create.Invoke(size, new object[] { editor })).RenderControl(new HtmlTextWriter(html));
+			Assert.Contains("<option value=\"\">(Size)</option>", html.ToString());
 		}
 
 		[Fact]

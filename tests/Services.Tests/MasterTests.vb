@@ -22,7 +22,7 @@ Public Class MasterTests
                 ShopDb.Run(con, "INSERT INTO Tax (Taxcode, Description, Centralsalestax, Localsalestax, Surcharge, Taxonmrp, InActive, Mrpinclusive, Taxmode, TaxApplicable, CESS, FAValueAt, SurchargeOnTCS, ServiceTax, EffectiveTaxPercentage, CreationDate, ModifiedDate, CreatedbyUser, ModifiedbyUser, OldCode, CommodityCode) " &
                            "VALUES (@p0, 'GST 12', 0, 12, 0, 0, 0, 1, 0, 1, 0, 0, 0, 0, 0, @p1, @p1, 'ho', 'ho', 'T12', 'C1')", code, since)
                 ShopDb.Run(con, "INSERT INTO Manufacturers (Manufacturercode, Manufacturername, Abbreviation, Address1, Address2, Address3, Pincode, Citycode, State, Email, Contactperson1, Contactperson2, isActive, CreationDate, ModifiedDate) " &
-                           "VALUES (@p0, 'Acme Pharma', 'ACM', 'Plot 4', 'Road 2', 'Area 9', '600001', 3, 'TN', 'acme@x.test', 'Ravi', 'Anu', 1, @p1, @p1)", mfr, since)
+                           "VALUES (@p0, 'Laboratoires Sérvier', 'ACM', 'Plot 4', 'Road 2', 'Area 9', '600001', 3, 'TN', 'acme@x.test', 'Ravi', 'Anu', 1, @p1, @p1)", mfr, since)
                 Assert.True(New ImportExportUtil().WriteMasterXml(con, since, 1))
                 Dim file = IO.Path.Combine(dir, "MS" & since.ToString("ddMMyyyy") & ".xml")
                 Assert.True(IO.File.Exists(file), file)
@@ -38,12 +38,12 @@ Public Class MasterTests
                 Assert.Equal(12.0, tax.Localsalestax)
                 Assert.True(tax.Mrpinclusive)
                 Dim m As New Fennoren.DShopaid.Data4Sql.Manufacturer("Manufacturercode = '" & mfr & "'", con)
-                Assert.Equal("Acme Pharma", m.Manufacturername)
+                Assert.Equal("Laboratoires Sérvier", m.Manufacturername)
                 Assert.Equal("ACM", m.Abbreviation)
                 Assert.Equal("Plot 4", m.Address1)
                 Assert.Equal("600001", m.Pincode)
                 ' Each manufacturer is also a division, with its month's statistics row.
-                Assert.Equal("Acme Pharma", CStr(ShopDb.Scalar(con, "SELECT DivisionName FROM Divisions WHERE DivisionCode = @p0", mfr)))
+                Assert.Equal("Laboratoires Sérvier", CStr(ShopDb.Scalar(con, "SELECT DivisionName FROM Divisions WHERE DivisionCode = @p0", mfr)))
                 Assert.Equal(New Date(since.Year, since.Month, 1), CDate(ShopDb.Scalar(con, "SELECT MonthOfStatistics FROM DivisionTrans WHERE DivisionCode = @p0", mfr)))
             Finally
                 ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", code)

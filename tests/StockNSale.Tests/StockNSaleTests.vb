@@ -103,16 +103,34 @@ Public Class StockNSaleTests
     End Sub
 
     <Fact>
+    Public Sub UpdateSupplierPendings_KeepsTheClaimsWhenTheUploadFails()
+        Run(Distributor, "INSERT INTO SupplierPendings (DivisionCode, ClaimDate, ClaimNo, ClaimAmt, AdjAmt, Balance) VALUES ('D0', @p0, 'CL-KEPT', 10, 0, 10)", Date.Today)
+        Dim before = Databases.Rows(Distributor, "SELECT ClaimNo FROM SupplierPendings ORDER BY ClaimNo").Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+        Dim claims As New DataTable("Table")
+        claims.Columns.Add("ClaimNo", GetType(String))
+        claims.Columns.Add("ClaimAmt", GetType(String))
+        claims.Rows.Add("CL-BAD", "twelve")
+        Dim rows As New DataSet()
+        rows.Tables.Add(claims)
+
+        Assert.Equal("Input string was not in a correct format.", Soap.Call("UpdateSupplierPendings", "ServerIp", "127.0.0.1", "Databasename", Distributor, "bytInput", Upload(rows), "TblName", "SupplierPendings"))
+
+        Dim after = Databases.Rows(Distributor, "SELECT ClaimNo FROM SupplierPendings ORDER BY ClaimNo").Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+        Assert.Contains("CL-KEPT", after)
+        Assert.Equal(before, after)
+    End Sub
+
+    <Fact>
     Public Sub UpdateManufacturerMaster_AddsThenUpdatesTheManufacturer()
         Dim code = "M" & NewCode()
         Run(Shop, "INSERT INTO Manufacturers (Manufacturercode, Manufacturername, Phone, isActive) VALUES (@p0, 'Acme Pharma', '0441234', 1)", code)
         Assert.Equal("SUCCESS", Master("UpdateManufacturerMaster", Databases.Rows(Shop, "SELECT * FROM Manufacturers WHERE Manufacturercode = @p0", code)))
-        Run(Shop, "UPDATE Manufacturers SET Manufacturername = 'Acme Pharma Ltd' WHERE Manufacturercode = @p0", code)
+        Run(Shop, "UPDATE Manufacturers SET Manufacturername = 'Laboratoires Sérvier' WHERE Manufacturercode = @p0", code)
         Assert.Equal("SUCCESS", Master("UpdateManufacturerMaster", Databases.Rows(Shop, "SELECT * FROM Manufacturers WHERE Manufacturercode = @p0", code)))
 
         Dim landed = Databases.Rows(Distributor, "SELECT Manufacturername, Phone FROM Manufacturers WHERE Manufacturercode = @p0", code).Tables(0)
         Assert.Equal(1, landed.Rows.Count)
-        Assert.Equal("Acme Pharma Ltd", landed.Rows(0)("Manufacturername"))
+        Assert.Equal("Laboratoires Sérvier", landed.Rows(0)("Manufacturername"))
         Assert.Equal("0441234", landed.Rows(0)("Phone"))
     End Sub
 

@@ -145,8 +145,9 @@ namespace DevExpress.Web.ASPxHtmlEditor {
 namespace DevExpress.Web.ASPxHtmlEditor.Internal {
 	public class ToolbarComboBoxProperties : PropertiesBase {
 		ListEditItemCollection items;
-		public ToolbarComboBoxProperties(HtmlEditorToolbarDropDownBase owner, string defaultCaption) : base(owner) { DefaultCaption = defaultCaption; }
-		public string DefaultCaption { get; set; }
+		public ToolbarComboBoxProperties(HtmlEditorToolbarDropDownBase owner, string defaultCaption) : base(owner) { }
+		// The owner's caption as it stands when the combo box is built.
+		public string DefaultCaption { get { return ((HtmlEditorToolbarDropDownBase)Owner).DefaultCaption; } }
 		public ListEditItemCollection Items { get { return items ?? (items = CreateItems()); } }
 		protected virtual ListEditItemCollection CreateItems() { return new ListEditItemCollection(this); }
 	}

@@ -48,6 +48,7 @@ Partial Public Class MDIForm
         Dim XX As New Secure
         Dim OrgInfo As Secure.OrgInfo
         OrgInfo = XX.GetOrgInformation(Util.UserCon)
+        If OrgInfo.InvalidLicense Or OrgInfo.DemoExpired Or OrgInfo.DateCheckExpired Then DevExpress.XtraEditors.XtraMessageBox.Show("The licence is not valid or has expired.", "DShopaid", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
         Util.SaveOrgDetails(OrgInfo)
         ' The tax codes a batch's stock value is worked out with (Batch.UpdateStockValue).
         Fennoren.Util1.GetTaxInDataset(Util.UserCon)
@@ -88,6 +89,7 @@ Partial Public Class MDIForm
             Dim XX As New Secure
             Dim OrgInfo As Secure.OrgInfo
             OrgInfo = XX.GetOrgInformation(Util.UserCon)
+            If OrgInfo.InvalidLicense Or OrgInfo.DemoExpired Or OrgInfo.DateCheckExpired Then DevExpress.XtraEditors.XtraMessageBox.Show("The licence is not valid or has expired.", "DShopaid", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
             Util.SaveOrgDetails(OrgInfo)
             NewCustomer = New CustomerNew
 

@@ -17,5 +17,11 @@ Namespace My
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = Global.Fennoren.Win.DShopaid.Helper.My.Forms.MDIForm
         End Sub
+
+        ' A failure that leaves an event handler of a window (the main window's "new p") opens no
+        ' message box and ends nothing: the main window stays open.
+        Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Global.Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
+            e.ExitApplication = False
+        End Sub
     End Class
 End Namespace

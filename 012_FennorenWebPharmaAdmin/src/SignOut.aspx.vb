@@ -27,7 +27,7 @@ Partial Public Class SignOut
         Catch ex As PNetAdminUserNotFoundException
             lblResult.Text = "Incorrect UserName and Password"
             Clear()
-        Catch ex As Exception
+        Catch ex As Exception When Not TypeOf ex Is System.Threading.ThreadAbortException
             lblResult.Text = "Login Failed:" & ex.Message
         End Try
     End Sub

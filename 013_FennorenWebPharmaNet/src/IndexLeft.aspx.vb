@@ -125,6 +125,7 @@ Partial Class IndexLeft
                 End If
 
                 Session("UserName") = txtUserName.Value.ToLower
+                Session("PassWord") = txtPassword.Value
                 If Request.QueryString("DistCode") <> "" Then
                     Session("DistCode") = Request.QueryString("DistCode")
                     Session("DistAbbr") = Request.QueryString("DistAbbr")

@@ -161,6 +161,7 @@ Partial Public Class IndexNew
                         Page.ClientScript.RegisterStartupScript(Me.GetType(), "redir", "<script>window.open('../htmlpages/WelcomeUser.htm?t1=' + document.getElementById('HiddenField1').value,'main');</script>")
                     End If
                     Session("UserName") = txtUserName.Value.ToLower
+                    Session("PassWord") = txtPassword.Value
 
                     If Request.QueryString("DistCode") <> "" Then
                         Session.Item("DistCode") = Request.QueryString("DistCode")

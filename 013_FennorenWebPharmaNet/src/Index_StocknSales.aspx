@@ -15,5 +15,10 @@
 <input type="hidden" id="hdnDistCode" runat="server" />
 <input type="hidden" id="hdnpasswordvisible" runat="server" />
 </form>
+<script type="text/javascript">
+// On to the menu (SelectNewIndex: the left index beside the main frame) in place of the login's frames.
+var n = document.getElementById('hdnNewExecutuive').value;
+window.open('SelectNewIndex.aspx' + (n == 'False' ? '' : '?IsNewExecutive=' + encodeURIComponent(n.split('|')[0])), '_parent');
+</script>
 </body>
 </html>

@@ -162,7 +162,7 @@ Partial Class Login4StockNSales
             hdnMessage.Value = "Duplicate UserName Exist! Please Check"
             txtPassword.Text = ""
             txtPassword.Focus()
-        Catch ex As Exception
+        Catch ex As Exception When Not TypeOf ex Is System.Threading.ThreadAbortException
             If ex.Message.Contains("InActive User") Then
                 hdnMessage.Value = "In Active User"
             Else

@@ -58,7 +58,7 @@ Partial Public Class ShowProductEquivalence
                 Strength4 = Request.QueryString("Strength4")
                 Strength5 = Request.QueryString("Strength5")
 
-                dtProducts.Columns.Add("DrugCode")
+                dtProducts.Columns.Add("DrugCode", GetType(Integer))
                 dtProducts.Columns.Add("DrugStrength")
                 dtProducts.Columns.Add("DrugName")
 
@@ -87,7 +87,7 @@ Partial Public Class ShowProductEquivalence
                 Dim view As DataView = New DataView(dtProducts, "DrugCode is not null", "DrugCode", DataViewRowState.CurrentRows)
                 Dim dr As DataRow
 
-                For Each dr In view.Table.Rows
+                For Each dr In view.ToTable().Rows
 
                     ' Each code is left-padded with zeros to five characters, so "42" becomes
                     ' "00042". A longer code keeps only its last five, so "123456" becomes

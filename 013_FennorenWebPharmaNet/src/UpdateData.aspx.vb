@@ -47,7 +47,8 @@ Partial Class UpdateData
                     For Each xmlProduct In xmlProducts
                         If xmlProduct.HasChildNodes Then
 
-                            query = "ManufacturerCode='" & Replace(xmlProduct("ManufacturerCode").InnerText, "'", "''") & "' AND ProductCode=" & CInt(xmlProduct("ProductCode").InnerText) & " AND MonthOfStatistics='" & Replace(xmlProduct("MonthOfStatics").InnerText, "'", "''") & "'"
+                            dataPath = xmlProduct("MonthOfStatics").InnerText.Split("/"c)
+                            query = "ManufacturerCode='" & Replace(xmlProduct("ManufacturerCode").InnerText, "'", "''") & "' AND ProductCode=" & CInt(xmlProduct("ProductCode").InnerText) & " AND MonthOfStatistics='" & Replace(dataPath(1) & "/01/" & dataPath(2), "'", "''") & "'"
                             Try
                                 Dim msSale As New PNetManufacturerwiseStockAndSale(query, conn)
 
@@ -92,8 +93,6 @@ Partial Class UpdateData
                                 msSale.SaleValue = xmlProduct("SaleValue").InnerText
                                 msSale.SaleValueWithoutTax = xmlProduct("SaleValueWithoutTax").InnerText
                                 msSale.PendingOrder = xmlProduct("PendingOrder").InnerText
-
-                                dataPath = xmlProduct("MonthOfStatics").InnerText.Split("/"c)
 
                                 msSale.MonthOfStatistics = dataPath(1) & "/01/" & dataPath(2)
 

@@ -11,7 +11,7 @@
 <form id="form1" runat="server">
 <dxwgv:ASPxGridView ID="grdSuppliers" runat="server" />
 My prefered suppliers (double-click one to take it out):
-<dxe:ASPxListBox ID="ASPxListBox1" runat="server" ondblclick="removeSupplier()" />
+<dxe:ASPxListBox ID="ASPxListBox1" runat="server" DataTextField="UserName" DataValueField="UserCode" ondblclick="removeSupplier()" />
 <asp:Button ID="btnUpdate" runat="server" Text="Update" />
 <asp:Label ID="Label1" runat="server" />
 </form>

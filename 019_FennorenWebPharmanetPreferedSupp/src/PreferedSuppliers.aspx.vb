@@ -23,6 +23,10 @@ Public Class PreferedSuppliers
             Dim pm As New PNetMember(cnn, Nothing)
             grdSuppliers.DataSource = pm.GetMembers("PrefSuppliers")
             grdSuppliers.DataBind()
+            If Not IsPostBack Then
+                ASPxListBox1.DataSource = New PNetPreferedSupplier(cnn).GetPrefSup4CustomerWise(CStr(Session("UniversalCustomerCode")))
+                ASPxListBox1.DataBind()
+            End If
 
         Catch ex As Exception
             Response.Write(ex.Message)

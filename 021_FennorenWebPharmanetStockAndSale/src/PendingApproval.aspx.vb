@@ -141,6 +141,7 @@ Partial Public Class PendingApproval
                     ED = New ExecutiveDistributorLink("ExecutiveID=" & EID & " and DistributorCode='" & WCode & "'", Con, Trans)
                     ED.IsApproved = True
                     ED.ApprovedOn = Date.Now
+                    ED.DivisionCode = CType(DivisionTable.Rows(0).Item(0), String)
                     ED.Update()
 
 
@@ -176,6 +177,7 @@ Partial Public Class PendingApproval
                     ED = New ExecutiveDistributorLink("ExecutiveID=" & EID & " and DistributorCode='" & WCode & "'", Con, Trans)
                     ED.IsApproved = True
                     ED.ApprovedOn = Date.Now
+                    ED.DivisionCode = ASBDivision.SelectedValue
                     ED.Update()
 
 

@@ -68,6 +68,22 @@ Public Class OrdersTests
         Assert.DoesNotContain("<td>" & codes(2) & "</td>", page)
     End Sub
 
+    ' W7, by drugs: they may be entered in any order; their codes go in numeric order, with their strengths.
+    <Fact>
+    Public Sub EquivalenceByDrugsTakesThemInAnyOrder()
+        Dim codes = {OrdersDb.NewNumber(), OrdersDb.NewNumber()}
+        Dim low = 900 + OrdersDb.NewNumber() Mod 99, high = 1000 + OrdersDb.NewNumber() Mod 8000   ' as text, high sorts first
+        For Each code In codes
+            OrdersDb.Exec("INSERT INTO UniversalProducts (ProductCode, ProductName, MRP, Drugs, DrugsWithStrength) VALUES (@p0, @p1, 10, @p2, '30mg500mg')",
+                          code, "Eqv" & code, low.ToString("00000") & high.ToString("00000"))
+        Next
+
+        Dim page = New WebSession().Get("aspxpages/ShowProductEquivalence.aspx?Mode=0&Type=1&Drug1=" & high & "&Strength1=500mg&Drug2=" & low & "&Strength2=30mg")
+
+        Assert.Contains("<td>" & codes(0) & "</td>", page)
+        Assert.Contains("<td>" & codes(1) & "</td>", page)
+    End Sub
+
     ' W8: the retailer orders from its wish list; the order is saved, written to the supplier's
     ' order folder and mailed to the supplier.
     <Fact>
@@ -270,6 +286,22 @@ Public Class OrdersTests
         Assert.Equal(a & "=1," & b & "=2", Priorities(r))
     End Sub
 
+    ' W13: the list opens with the retailer's preferred suppliers, so one added there keeps the others.
+    <Fact>
+    Public Sub PreferredSuppliersListOpensWithTheChosenOnes()
+        Dim r = OrdersDb.NewCode("R"), a = OrdersDb.NewCode("WA"), b = OrdersDb.NewCode("WB")
+        OrdersDb.AddMember(r, "Retail " & r, 1, "")
+        OrdersDb.AddMember(a, "Wholesale " & a, 2, "")
+        OrdersDb.Exec("INSERT INTO PNetPreferedSuppliers (CustomerCode, SupplierCode, OrderPriority) VALUES (@p0, @p1, 1)", r, a)
+        Dim web = OrdersDb.LoggedIn(r)
+        Dim items = PortalDb.FieldValue(web.Get("aspxpages/PreferedSuppliers.aspx"), "ASPxListBox1_items")
+        Assert.Equal("Wholesale " & a & vbTab & a, items)
+
+        web.Post("ASPxListBox1$items", items & vbLf & "Wholesale " & b & vbTab & b, "btnUpdate", "Update")
+
+        Assert.Equal(a & "=," & b & "=", Priorities(r))
+    End Sub
+
     ' W14: a wholesaler's offer file updates the offers of the products it sells.
     <Fact>
     Public Sub OfferUploadUpdatesTheWholesalersOffer()
@@ -300,6 +332,25 @@ Public Class OrdersTests
 
         Assert.Equal("Second Pharma", OrdersDb.Scalar("SELECT ManufacturerName FROM PNetMfr4SS WHERE ManufacturerCode = @p0", code))
         Assert.Equal(1, CInt(OrdersDb.Scalar("SELECT COUNT(*) FROM PNetMfr4SS WHERE ManufacturerCode = @p0", code)))
+    End Sub
+
+    ' W15: a month's stock and sale uploaded again (its month day-first) replaces the row of that month.
+    <Fact>
+    Public Sub StockAndSaleUploadedAgainReplacesTheMonth()
+        Dim mfr = OrdersDb.NewCode("M"), figures = String.Concat({"OpeningStock", "Receipt", "PrevSale", "SalesFree", "Adjustment", "ClosingStock", "StockFree",
+            "StockValue", "StockValueWithoutTax", "SaleValue", "SaleValueWithoutTax", "PendingOrder"}.Select(Function(f) "<" & f & ">1</" & f & ">"))
+        Dim web As New WebSession
+        For Each sales In {7, 8}
+            web.Get("aspxpages/UpdateData.aspx")
+            web.UploadFile("fileBrowser", "ss.xml", "<Manufacturers><Manufacturer><ManufacturerCode>" & mfr & "</ManufacturerCode><ProductCode>5</ProductCode><ProductName>P</ProductName>" &
+                           figures & "<Sales>" & sales & "</Sales><MonthOfStatics>01/11/2026</MonthOfStatics></Manufacturer></Manufacturers>", "btnReport", "Report")
+            Assert.Contains("Stock and sale are Updated Successfully", web.Html)
+        Next
+
+        Dim rows = OrdersDb.Rows("SELECT Sales, MonthOfStatistics FROM PNetManufacturerwiseStockAndSale WHERE ManufacturerCode = @p0", mfr).Rows
+        Assert.Equal(1, rows.Count)
+        Assert.Equal(8.0, CDbl(rows(0)("Sales")))
+        Assert.Equal(#11/1/2026#, CDate(rows(0)("MonthOfStatistics")))
     End Sub
 
     ' W15: each product's drug codes (five digits each, in code order) and strengths are rebuilt from its drug links.

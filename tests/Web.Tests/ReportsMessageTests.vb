@@ -41,6 +41,27 @@ Public Class ReportsMessageTests
         Assert.Matches("<tr style=""color:Blue;"">\s*<td>ADMIN</td><td>" & user & "@DEMO</td><td>" & subject & "</td>", d.Html)
     End Sub
 
+    ' An executive approved for a division (PendingApproval) gets the message sent to all executives of it.
+    <Fact>
+    Public Sub MessageToAllExecutivesOfADivisionReachesItsApprovedExecutive()
+        Dim user = ReportsDb.NewName("e"), division = CStr(ReportsDb.NewNumber()), id = ReportsDb.NewNumber()
+        ReportsDb.Exec("PharmaNet", "INSERT INTO ExecutiveRegister (ExecutiveID, Name, UserID, Password, IsActive) VALUES (@p0, @p1, @p2, @p3, 0)",
+                       id, "Exec " & user, user & "@DEMO", ReportsDb.Encrypt("rep"))
+        ReportsDb.Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLink (ExecutiveID, DistributorCode, RequestedOn, IsApproved) VALUES (@p0, 'W0001', @p1, 0)", id, Date.Now)
+        Dim d = Sessions.Distributor()
+        d.Get("DistributorPages/PendingApproval.aspx")
+        d.Post("txtEID", CStr(id), "hdnEmployeeDetails", "Exec " & user & "|Test Pharma|Cardio|Rep|" & user & "@DEMO",
+               "ASBDivision", "Cardio", "ASBDivision$value", division, "btnAdd", "Add")
+        d.Post("btnAccept", "Accept")
+        Dim subject = ReportsDb.NewName("Meeting ")
+        d.Get("DistributorPages/Message.aspx")
+
+        d.Post("ASBDivision", "Cardio", "ASBDivision$value", division, "chkAllExecutive", "on", "txtSubject", subject, "txtMessage", "Monday 10am", "btnSend", "Send")
+
+        Assert.Equal("Message has been Sent Successfully.", ReportsDb.Field(d.Html, "hdnMessage"))
+        Assert.Equal(user & "@DEMO", ReportsDb.Scalar("PharmaNet", "SELECT ToUser FROM MessageDetails WHERE Subject = @p0", subject))
+    End Sub
+
     <Fact>
     Public Sub OpeningAMessageToTheDistributorMarksItRead()
         Dim subject = ReportsDb.NewName("Need stock ")

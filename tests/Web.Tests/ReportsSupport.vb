@@ -57,8 +57,8 @@ Public Module ReportsDb
         Dim id = NewNumber()
         Exec("PharmaNet", "INSERT INTO ExecutiveRegister (ExecutiveID, Name, CompanyName, UserID, Password, RegisteredOn, IsActive) " &
              "VALUES (@p0, @p1, 'Test Pharma', @p2, @p3, @p4, 1)", id, "Exec " & user, user & "@DEMO", Fennoren.Web.PharmaNet.Helper.Encrypt("rep"), Date.Now)
-        Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLink (ExecutiveID, DistributorCode, RequestedOn, IsApproved, ApprovedOn) " &
-             "VALUES (@p0, 'W0001', @p1, 1, @p1)", id, Date.Now)
+        Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLink (ExecutiveID, DistributorCode, RequestedOn, IsApproved, ApprovedOn, DivisionCode) " &
+             "VALUES (@p0, 'W0001', @p1, 1, @p1, @p2)", id, Date.Now, divisionCode)
         Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLinkApproved (ExecutiveID, DistributorCode, RequestedOn, IsApproved, ApprovedOn, DivisionCode, DivisionName, ModifiedOn) " &
              "VALUES (@p0, 'W0001', @p1, 1, @p1, @p2, @p3, @p1)", id, Date.Now, divisionCode, divisionName)
         Return id

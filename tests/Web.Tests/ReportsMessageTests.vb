@@ -46,7 +46,7 @@ Public Class ReportsMessageTests
     Public Sub MessageToAllExecutivesOfADivisionReachesItsApprovedExecutive()
         Dim user = ReportsDb.NewName("e"), division = CStr(ReportsDb.NewNumber()), id = ReportsDb.NewNumber()
         ReportsDb.Exec("PharmaNet", "INSERT INTO ExecutiveRegister (ExecutiveID, Name, UserID, Password, IsActive) VALUES (@p0, @p1, @p2, @p3, 0)",
-                       id, "Exec " & user, user & "@DEMO", ReportsDb.Encrypt("rep"))
+                       id, "Exec " & user, user & "@DEMO", Fennoren.Web.PharmaNet.Helper.Encrypt("rep"))
         ReportsDb.Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLink (ExecutiveID, DistributorCode, RequestedOn, IsApproved) VALUES (@p0, 'W0001', @p1, 0)", id, Date.Now)
         Dim d = Sessions.Distributor()
         d.Get("DistributorPages/PendingApproval.aspx")

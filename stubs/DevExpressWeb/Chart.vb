@@ -28,13 +28,11 @@ Namespace DevExpress.XtraCharts
 
     Public Class CustomDrawSeriesPointEventArgs
         Inherits EventArgs
-        Public Sub New(series As Series, point As SeriesPoint, labelText As String)
+        Public Sub New(series As Series, labelText As String)
             Me.Series = series
-            Me.SeriesPoint = point
             Me.LabelText = labelText
         End Sub
         Public ReadOnly Property Series As Series
-        Public ReadOnly Property SeriesPoint As SeriesPoint
         Public Property LabelText As String
     End Class
 End Namespace
@@ -63,7 +61,7 @@ Namespace DevExpress.XtraCharts.Web
             Dim labels As New Dictionary(Of SeriesPoint, String)
             For Each s In Series
                 For Each p In s.Points
-                    Dim e As New CustomDrawSeriesPointEventArgs(s, p, p.Value.ToString(CultureInfo.CurrentCulture))
+                    Dim e As New CustomDrawSeriesPointEventArgs(s, p.Value.ToString(CultureInfo.CurrentCulture))
                     RaiseEvent CustomDrawSeriesPoint(Me, e)
                     labels(p) = e.LabelText
                 Next

@@ -13,23 +13,19 @@ Imports DevExpress.XtraPrinting
 Namespace DevExpress.Web.Data
     Public Class ASPxDataDeletingEventArgs
         Inherits CancelEventArgs
-        Public Sub New(keys As OrderedDictionary, values As OrderedDictionary)
+        Public Sub New(keys As OrderedDictionary)
             Me.Keys = keys
-            Me.Values = values
         End Sub
         Public ReadOnly Property Keys As OrderedDictionary
-        Public ReadOnly Property Values As OrderedDictionary
     End Class
 
     Public Class ASPxDataUpdatingEventArgs
         Inherits CancelEventArgs
-        Public Sub New(keys As OrderedDictionary, oldValues As OrderedDictionary, newValues As OrderedDictionary)
+        Public Sub New(keys As OrderedDictionary, newValues As OrderedDictionary)
             Me.Keys = keys
-            Me.OldValues = oldValues
             Me.NewValues = newValues
         End Sub
         Public ReadOnly Property Keys As OrderedDictionary
-        Public ReadOnly Property OldValues As OrderedDictionary
         Public ReadOnly Property NewValues As OrderedDictionary
     End Class
 End Namespace
@@ -107,7 +103,7 @@ Namespace DevExpress.Web.ASPxGridView
             For Each b In CustomButtons
                 Dim shown As New GridViewCommandColumnCustomButton With {.ID = b.ID, .Text = b.Text}
                 shown.Image.Url = b.Image.Url
-                If grid IsNot Nothing Then grid.OnCustomButtonInitialize(New ASPxGridViewCustomButtonEventArgs(shown, row.RowIndex))
+                If grid IsNot Nothing Then grid.OnCustomButtonInitialize(New ASPxGridViewCustomButtonEventArgs(shown))
                 Dim img As New WebControls.Image With {.ImageUrl = shown.Image.Url, .AlternateText = shown.Text, .ToolTip = shown.Text}
                 img.Attributes("data-button") = shown.ID
                 If grid IsNot Nothing AndAlso grid.KeyFieldName <> "" Then img.Attributes("data-key") = StandIn.Rows.Text(StandIn.Rows.Value(row.DataItem, grid.KeyFieldName))
@@ -123,11 +119,6 @@ Namespace DevExpress.Web.ASPxGridView
         Friend Sub New(fields As DataControlFieldCollection)
             Me.fields = fields
         End Sub
-        Default Public ReadOnly Property Item(index As Integer) As DataControlField
-            Get
-                Return fields(index)
-            End Get
-        End Property
         Default Public ReadOnly Property Item(name As String) As DataControlField
             Get
                 For Each f As DataControlField In fields
@@ -313,12 +304,10 @@ Namespace DevExpress.Web.ASPxGridView
 
     Public Class ASPxGridViewCustomButtonEventArgs
         Inherits EventArgs
-        Public Sub New(button As GridViewCommandColumnCustomButton, visibleIndex As Integer)
+        Public Sub New(button As GridViewCommandColumnCustomButton)
             Me.Button = button
-            Me.VisibleIndex = visibleIndex
         End Sub
         Public ReadOnly Property Button As GridViewCommandColumnCustomButton
-        Public ReadOnly Property VisibleIndex As Integer
     End Class
 
     ''' <summary>The grid: an inner ASP.NET GridView renders the table, pages, edits and deletes, under the
@@ -473,7 +462,7 @@ Namespace DevExpress.Web.ASPxGridView
         End Sub
 
         Private Sub grid_RowDeleting(sender As Object, e As GridViewDeleteEventArgs) Handles grid.RowDeleting
-            Dim args As New ASPxDataDeletingEventArgs(Copy(e.Keys), Copy(e.Values))
+            Dim args As New ASPxDataDeletingEventArgs(Copy(e.Keys))
             RaiseEvent RowDeleting(Me, args)
             e.Cancel = args.Cancel
             ' The grid shows its data source as the page has left it (a page that removes the row itself cancels).
@@ -490,7 +479,7 @@ Namespace DevExpress.Web.ASPxGridView
                     If field IsNot Nothing AndAlso box IsNot Nothing AndAlso Page.Request.Form(box.UniqueID) IsNot Nothing Then newValues(field.DataField) = Page.Request.Form(box.UniqueID)
                 Next
             End If
-            Dim args As New ASPxDataUpdatingEventArgs(Copy(e.Keys), Copy(e.OldValues), newValues)
+            Dim args As New ASPxDataUpdatingEventArgs(Copy(e.Keys), newValues)
             RaiseEvent RowUpdating(Me, args)
             e.Cancel = args.Cancel
         End Sub

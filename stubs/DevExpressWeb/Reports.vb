@@ -36,12 +36,10 @@ Namespace DevExpress.XtraReports.UI
         End Sub
         Public Sub New(propertyName As String, dataSource As Object, dataMember As String, formatString As String)
             Me.PropertyName = propertyName
-            Me.DataSource = dataSource
             Me.DataMember = dataMember
             Me.FormatString = formatString
         End Sub
         Public ReadOnly Property PropertyName As String
-        Public ReadOnly Property DataSource As Object
         Public ReadOnly Property DataMember As String
         Public ReadOnly Property FormatString As String
     End Class

@@ -21,7 +21,7 @@ namespace DevExpress.Web.ASPxScheduler {
 namespace DevExpress.Web.ASPxScheduler.Internal {
 	public class ASPxReminderEngine : DevExpress.XtraScheduler.ReminderEngine { }
 	public class ASPxAppointmentDataManager : DataManager { }
-	public class AppointmentIdMapping : DevExpress.XtraScheduler.MappingBase { public AppointmentIdMapping() : base("Id") { } }
+	public class AppointmentIdMapping : DevExpress.XtraScheduler.MappingBase { }
 	public class ASPxAppointmentMappingsTokenInfos : MappingsTokenInfos { public ASPxAppointmentMappingsTokenInfos() { Add("Id"); } }
 }
 namespace DevExpress.XtraScheduler.Data {
@@ -42,10 +42,8 @@ namespace DevExpress.XtraScheduler {
 	public class Appointment { public object Id { get; internal set; } }
 	public class ReminderEngine { }
 	public enum AppointmentMappingType { AllDay, Description, End, Label, Location, RecurrenceInfo, ReminderInfo, ResourceId, Start, Status, Subject, Type, Id }
-	public enum FieldValueType { Object, String, Integer, Decimal, DateTime, Boolean }
+	public enum FieldValueType { Object }
 	public class MappingBase {
-		public MappingBase(string name) { Name = name; }
-		public string Name { get; private set; }
 		public string Member { get; set; }
 	}
 	public class MappingCollection : List<MappingBase> { }
@@ -62,8 +60,6 @@ namespace DevExpress.XtraScheduler {
 	public abstract class ObjectStorageBase {
 		MappingInfoBase mappings;
 		CustomFieldMappingCollectionBase customFieldMappings;
-		protected ObjectStorageBase(SchedulerStorageBase storage) { Storage = storage; }
-		public SchedulerStorageBase Storage { get; private set; }
 		public virtual object DataSource { get; set; }
 		public virtual string DataMember { get; set; }
 		protected internal MappingInfoBase InnerMappings {
@@ -82,7 +78,7 @@ namespace DevExpress.XtraScheduler {
 	}
 	public abstract class AppointmentStorageBase : ObjectStorageBase {
 		DataManager dataManager;
-		protected AppointmentStorageBase(SchedulerStorageBase storage) : base(storage) { }
+		protected AppointmentStorageBase(SchedulerStorageBase storage) { }
 		public object DataManager { get { return dataManager ?? (dataManager = CreateDataManager()); } }
 		protected internal virtual DataManager CreateDataManager() { return new DataManager(); }
 		// Rows are keyed by the column the mappings name, so a mapping change re-keys the data.
@@ -90,7 +86,7 @@ namespace DevExpress.XtraScheduler {
 		protected override void OnMappingsChanged() { UpdateKeyFieldName(); }
 	}
 	public abstract class ResourceStorageBase : ObjectStorageBase {
-		protected ResourceStorageBase(SchedulerStorageBase storage) : base(storage) { }
+		protected ResourceStorageBase(SchedulerStorageBase storage) { }
 	}
 
 	// Maps object properties (by name) to data source members; a name must be known before it is set.
@@ -135,7 +131,7 @@ namespace DevExpress.XtraScheduler {
 			foreach(string name in MemberNames) MemberDictionary.Add(name, string.Empty);
 		}
 		public override string[] GetRequiredMappingNames() { return new string[] { "Start", "End" }; }
-		protected internal virtual MappingBase CreateMapping(AppointmentMappingType type) { return new MappingBase(type.ToString()); }
+		protected internal virtual MappingBase CreateMapping(AppointmentMappingType type) { return new MappingBase(); }
 		// Default source column of each member is the member's own name.
 		protected internal virtual Hashtable CreateDefaultMemberHash() {
 			Hashtable hash = new Hashtable();
@@ -174,10 +170,9 @@ namespace DevExpress.XtraScheduler {
 
 	public abstract class CustomFieldMappingBase {
 		protected CustomFieldMappingBase() : this(string.Empty, string.Empty, FieldValueType.Object) { }
-		protected CustomFieldMappingBase(string name, string member, FieldValueType valueType) { Name = name; Member = member; ValueType = valueType; }
+		protected CustomFieldMappingBase(string name, string member, FieldValueType valueType) { Name = name; Member = member; }
 		public string Name { get; set; }
 		public virtual string Member { get; set; }
-		public FieldValueType ValueType { get; set; }
 	}
 	public class AppointmentCustomFieldMapping : CustomFieldMappingBase {
 		public AppointmentCustomFieldMapping() { }

@@ -19,12 +19,10 @@ namespace DevExpress.Utils {
 	}
 }
 namespace DevExpress.Utils.Serializing {
-	public enum XtraSerializationVisibility { Hidden, Visible, Collection }
+	public enum XtraSerializationVisibility { Collection }
 	[AttributeUsage(AttributeTargets.Property)]
 	public sealed class XtraSerializablePropertyAttribute : Attribute {
-		public XtraSerializablePropertyAttribute(XtraSerializationVisibility visibility, params bool[] options) { Visibility = visibility; Options = options; }
-		public XtraSerializationVisibility Visibility { get; private set; }
-		public bool[] Options { get; private set; }
+		public XtraSerializablePropertyAttribute(XtraSerializationVisibility visibility, params bool[] options) { }
 	}
 	// Property name to invariant string value.
 	public interface IXtraPropertyCollection : IDictionary<string, string> { }

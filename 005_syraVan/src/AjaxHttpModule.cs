@@ -65,7 +65,7 @@ namespace syraVan
                                             if (mi[j].Name == querystringValues[2].ToString())
                                             {                                                
                                                 String[] parameterArray=new string[0];
-                                                if(querystringValues[3].Trim().Length!=0)
+                                                if(querystringValues.Length > 3 && querystringValues[3].Trim().Length!=0)
                                                     parameterArray = querystringValues[3].Trim().Split(new char[] { '|' });
         
                                                 object[] Parameters = new object[0] ;
@@ -91,10 +91,10 @@ namespace syraVan
                                                     }
                                                     catch(Exception ex)
                                                     {
-                                                        throw ex.InnerException;
+                                                        throw ex.InnerException ?? ex;
                                                     }
-                                                    ((HttpApplication)sender).Response.Write(Convert.ToString(returnValue));
                                                 }
+                                                ((HttpApplication)sender).Response.Write(Convert.ToString(returnValue));
                                             }
                                         }
                                     }
@@ -105,6 +105,7 @@ namespace syraVan
                             }
                             catch(Exception)
                             {                                
+                                throw;
                             }
                             
                         }
@@ -120,7 +121,8 @@ namespace syraVan
                     ((HttpApplication)sender).Context.Response.End();
                     
                 }
-                ((HttpApplication)sender).Context.Response.End();
+                if (((HttpApplication)sender).Request.Url.ToString().Split(new char[] { '?' }).Length > 2)
+                    ((HttpApplication)sender).Context.Response.End();
             }
         }
 

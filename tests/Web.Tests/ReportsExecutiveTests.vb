@@ -77,6 +77,9 @@ Public Class ReportsExecutiveTests
         ' ApprovedExecutivesNew has no module methods (it is no syraVan.BasePage)
         Assert.DoesNotContain("Success", ModuleCall(d, "ApprovedExecutivesNew", id))
         Assert.Equal(1, IsActive(id))
+        ' a page whose address names the module is served; a call without its parameter part is reported
+        Assert.Contains("ASPxGridView1", d.Get("DistributorPages/ApprovedExecutives.aspx?from=syraVan"))
+        Assert.Contains("ErrorCheck: ", d.Get("DistributorPages/syraVan?ApprovedExecutives?UpdateIsActive"))
         Assert.NotEqual("", ReportsDb.Field(Sessions.Executive(user & "@demo", "rep").Html, "hdnValues"))
     End Sub
 

@@ -36,7 +36,7 @@ start_mariadb() {
   PIDS+=($!)
   for _ in $(seq 100); do mariadb-admin --socket="$sock" ping >/dev/null 2>&1 && break; sleep 0.2; done
   if [ $fresh = 1 ]; then
-    # The users the program's connection strings name (Util.8.vb: sa and YOUR_USER).
+    # The users the program's connection strings name (Util.DataAccess.vb: sa and YOUR_USER).
     mariadb --socket="$sock" -e "
       CREATE USER 'sa'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'sa'@'%' WITH GRANT OPTION;
       CREATE USER 'YOUR_USER'@'%' IDENTIFIED BY '$DSHOP_SA_PASSWORD'; GRANT ALL ON *.* TO 'YOUR_USER'@'%';"

@@ -1,5 +1,5 @@
 ' Where the shop database (db/dshopaid.sql) that ./run.sh starts is found: through the SQL Server
-' stand-in on 127.0.0.1, as the shop program reaches it (Util.8.vb). DSHOP_DATASOURCE names
+' stand-in on 127.0.0.1, as the shop program reaches it (Util.DataAccess.vb). DSHOP_DATASOURCE names
 ' another server ("127.0.0.1,14339", say).
 Public Module ShopDb
     Public Function Open() As SqlConnection

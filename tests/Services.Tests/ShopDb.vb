@@ -1,5 +1,5 @@
 ' The shop database (db/dshopaid.sql + db/dshopaid-services.sql) through the SQL Server stand-in on
-' 127.0.0.1 (port SQL_PORT, 1433 when unset), as the shop program reaches it (Util.8.vb).
+' 127.0.0.1 (port SQL_PORT, 1433 when unset), as the shop program reaches it (Util.DataAccess.vb).
 Public Module ShopDb
     Public ReadOnly Property DataSource As String
         Get

@@ -1,4 +1,4 @@
--- DShopaid: what the shop program's dialogs (jobs D4-D16) call by name, MariaDB dialect, loaded after
+-- DShopaid: what the shop program's dialogs call by name, MariaDB dialect, loaded after
 -- db/dshopaid.sql: the auto-list procedures of the masters the forms list (AutoList*, AutolistWidth),
 -- shortcut help, number series, month end, database care, EAN look-up; the few tables and the seed
 -- rows a dialog cannot start without (option rows, auto-list layouts, shortcut keys).

@@ -1,6 +1,6 @@
 Imports Fennoren
 
-' L6: the licence rows (BufferObj, paired in reverse order with TypesTemp) are checked, never passed.
+' The licence rows (BufferObj, paired in reverse order with TypesTemp) are checked, never passed.
 Public Class LicenceTests
 
     ' Rows that do not pair up: one table holds a row the other lacks, or a pair differs

@@ -2,7 +2,7 @@ Imports Fennoren
 Imports Fennoren.DShopaid
 Imports Fennoren.DShopaid.Data4Sql
 
-' L1: a Data4Sql row class over Fennoren.GenericWrapper, on the shop database.
+' A Data4Sql row class over Fennoren.GenericWrapper, on the shop database.
 Public Class RowTests
 
     ' The wrapper updates a column by expression ("<operator>|<value>" queued under

@@ -1,7 +1,7 @@
 Imports Fennoren.DShopaid.Data4Sql
 Imports Fennoren.Win.DShopaid.Helper
 
-' D3: "New Customer" in the main window reads the licence rows first; the new customer screen
+' "New Customer" in the main window reads the licence rows first; the new customer screen
 ' (CustomerNew) saves a customer with its month's statistics row.
 <Collection("Shop")>
 Public Class CustomerTests

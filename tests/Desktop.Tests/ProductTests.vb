@@ -2,7 +2,7 @@ Imports FarPoint.Win.Spread
 Imports Fennoren.DShopaid.Data4Sql
 Imports Fennoren.Win.DShopaid.Helper
 
-' D2: a product entered on the new product screen (NewProduct, as "new p" opens it after the licence
+' A product entered on the new product screen (NewProduct, as "new p" opens it after the licence
 ' check) with its unit, taxes and a batch with opening stock, saved by the screen's own OK.
 <Collection("Shop")>
 Public Class ProductTests

@@ -1,6 +1,6 @@
 Imports Fennoren.Win.DShopaid.Helper
 
-' D1: the main window opens; its "new p" item connects to the shop database and reads the licence
+' The main window opens; its "new p" item connects to the shop database and reads the licence
 ' rows (Secure.GetOrgInformation) before it opens anything. The database holds no licence rows (none
 ' is made here), so the check refuses: the program stops at the licence rows and opens no form.
 <Collection("Shop")>

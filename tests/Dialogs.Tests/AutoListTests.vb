@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D5: the auto-list of a grid cell (Util.ShowAutoSuggestBox4Spread, SpreadList, the AutoList*
+' The auto-list of a grid cell (Util.ShowAutoSuggestBox4Spread, SpreadList, the AutoList*
 ' procedures) and its column chooser (FrmColPopUp), in the product screen's division cell; and the
 ' auto-list of a text box (SpreadList.ShowSpreadList, Util.AutoList).
 <Collection("Shop")>

@@ -1,6 +1,6 @@
 Imports System.IO
 
-' D9: BackupDB backs the shop database up into the backup folder, with its audit log (BackupAuditLog);
+' BackupDB backs the shop database up into the backup folder, with its audit log (BackupAuditLog);
 ' the database care calls: a new database from the template (detach, copy, attach), its size
 ' (sp_helpdb) and shrinking it (dsp_ShrinkDb).
 <Collection("Shop")>

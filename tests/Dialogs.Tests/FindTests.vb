@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D6: a grid row found by product name (FindinSpread) or by its scanned EAN code
+' A grid row found by product name (FindinSpread) or by its scanned EAN code
 ' (FindSpreadWithEANCode, Dsp_GetProductCode), through Util's find functions; the grid moves to it.
 <Collection("Shop")>
 Public Class FindTests

@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D7: a grid's column layout chosen in a dialog and kept per screen and grid (SpreadHeaderInfo):
+' A grid's column layout chosen in a dialog and kept per screen and grid (SpreadHeaderInfo):
 ' SpreadColumnsList and sprDisplaysettings, each opened on a grid of a screen.
 <Collection("Shop")>
 Public Class GridLayoutTests

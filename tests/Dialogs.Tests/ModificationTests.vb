@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D11: a master's modification shown field by field (Util.DsiplayModifiedInformation, ModificationDisplay):
+' A master's modification shown field by field (Util.DsiplayModifiedInformation, ModificationDisplay):
 ' each field by its master setting (text, yes/no, looked-up name), the summary left on the control.
 <Collection("Shop")>
 Public Class ModificationTests

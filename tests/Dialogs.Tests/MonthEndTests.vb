@@ -1,6 +1,6 @@
 Imports System.IO
 
-' D8: the month end (MonthEnd dialog, Util.MonthEndProcedure4Form), each test on a copy of the shop
+' The month end (MonthEnd dialog, Util.MonthEndProcedure4Form), each test on a copy of the shop
 ' database (restored from a backup of it) with the month statistics of its own.
 <Collection("Shop")>
 Public Class MonthEndTests

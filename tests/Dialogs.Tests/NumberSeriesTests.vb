@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D10: the last bill number of the series ticked in UpdateNumberseriesNew is noted and set back to 0,
+' The last bill number of the series ticked in UpdateNumberseriesNew is noted and set back to 0,
 ' inside the caller's transaction (as the month end at year end opens it).
 <Collection("Shop")>
 Public Class NumberSeriesTests

@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D4: a product's units of measure and taxes (ProductUOMWtihTax), opened as the new-product screen
+' A product's units of measure and taxes (ProductUOMWtihTax), opened as the new-product screen
 ' opens it after saving a product: stock and price unit, one conversion (1 box = 10 strips), sales
 ' and purchase tax; the product and its conversion are saved.
 <Collection("Shop")>

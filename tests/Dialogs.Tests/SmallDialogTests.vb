@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 
-' D12 remarks, D13 shortcut help, D15 alert pop-up: each through the code that opens it.
+' Remarks, shortcut help, alert pop-up: each through the code that opens it.
 <Collection("Shop")>
 Public Class SmallDialogTests
 
@@ -52,7 +52,7 @@ Public Class SmallDialogTests
     End Sub
 End Class
 
-' D14: the fonts a user chose (Theme.xml in the program's folder) shown in CustomFontDialog and given
+' The fonts a user chose (Theme.xml in the program's folder) shown in CustomFontDialog and given
 ' back on OK.
 <Collection("Shop")>
 Public Class FontDialogTests

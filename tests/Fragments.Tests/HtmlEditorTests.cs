@@ -8,7 +8,7 @@ using DevExpress.Web.ASPxHtmlEditor.Internal;
 using Xunit;
 
 namespace Fragments.Tests {
-	// F1: HTML editor toolbar items and colour picker (002).
+	// HTML editor toolbar items and colour picker (002).
 	public class HtmlEditorTests {
 		[Fact]
 		public void BoldButtonSendsBoldAndIsCheckable() {

@@ -5,7 +5,7 @@ using DevExpress.XtraScheduler.Data;
 using Xunit;
 
 namespace Fragments.Tests {
-	// F2: scheduler storage mappings (003).
+	// Scheduler storage mappings (003).
 	public class SchedulerTests {
 		[Fact]
 		public void AppointmentIdMappingKeysTheDataAndIsRequired() {

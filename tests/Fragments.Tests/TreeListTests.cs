@@ -5,7 +5,7 @@ using DevExpress.Web.ASPxTreeList.Internal;
 using Xunit;
 
 namespace Fragments.Tests {
-	// F3: tree list template helper (004).
+	// Tree list template helper (004).
 	public class TreeListTests {
 		class TemplateContainer : Control, INamingContainer { }
 

@@ -5,7 +5,7 @@ Imports Xunit
 ' Lists that 010 takes from procedures of db/pnet.sql.
 Public Class ProcedureTests
 
-    ' W7: equivalents share the product's drugs; Type 1 asks for the same strengths too.
+    ' Equivalents share the product's drugs; Type 1 asks for the same strengths too.
     <Fact>
     Public Sub EquivalentProductsShareTheDrugs()
         Dim drugs = PNetDb.NewCode("")
@@ -40,7 +40,7 @@ Public Class ProcedureTests
         End Using
     End Sub
 
-    ' W17: a wholesaler sees its waiting executives apart from the ones it has approved.
+    ' A wholesaler sees its waiting executives apart from the ones it has approved.
     <Fact>
     Public Sub PendingAndApprovedExecutivesAreListedApart()
         Dim wholesaler = PNetDb.NewCode("W")

@@ -2,7 +2,7 @@ Imports Fennoren.PNet
 Imports Fennoren.PNet.Data4Sql
 Imports Xunit
 
-' L1: a PNet row class writes, finds, changes and removes its row.
+' A PNet row class writes, finds, changes and removes its row.
 Public Class RowTests
 
     <Fact>

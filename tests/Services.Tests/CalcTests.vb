@@ -1,7 +1,7 @@
 Imports Util1 = Fennoren.Util1
 Imports CalcUtil = Fennoren.Win.DShopaid.Helper.CalcUtil
 
-' D18: sale and purchase amounts (CalcUtil.Compute*) from the tax codes of the shop database
+' Sale and purchase amounts (CalcUtil.Compute*) from the tax codes of the shop database
 ' (Util1.GetTaxInDataset reads them through dsp_GetDSTax / dsp_GetDSInvalidTax).
 <Collection("Shop")>
 Public Class CalcTests

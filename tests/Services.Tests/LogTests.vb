@@ -1,7 +1,7 @@
 Imports Util = Fennoren.Win.DShopaid.Helper.Util
 
-' D23: the back-dated transaction log (Util.WriteBackDatedlog) and the import log
-' (Util.StoreLogInformation); D22: the add-on licence check (Util.IsValidAddOnService).
+' The back-dated transaction log (Util.WriteBackDatedlog) and the import log
+' (Util.StoreLogInformation); the add-on licence check (Util.IsValidAddOnService).
 <Collection("Shop")>
 Public Class LogTests
     Public Sub New()

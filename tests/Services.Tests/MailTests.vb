@@ -1,6 +1,6 @@
 Imports Util = Fennoren.Win.DShopaid.Helper.Util
 
-' D21: reports sent by e-mail (Util.SendEmailMessage*) through the mail server the options name
+' Reports sent by e-mail (Util.SendEmailMessage*) through the mail server the options name
 ' (ServerHostName, Port, mailid), here a sink on 127.0.0.1.
 <Collection("Shop")>
 Public Class MailTests

@@ -1,7 +1,7 @@
 Imports Fennoren.Win.DShopaid.Helper
 Imports Util = Fennoren.Win.DShopaid.Helper.Util
 
-' D19: masters sent from the central office: the export writes the masters changed since a time
+' Masters sent from the central office: the export writes the masters changed since a time
 ' to a deflated MSddMMyyyy.xml (ImportExportUtil.WriteMasterXml, dsp_SyncMasterExport) and the
 ' shop's import reads such a file back into its masters (MasterImportStatus.ReadMasterXml).
 <Collection("Shop")>

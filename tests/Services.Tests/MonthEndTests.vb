@@ -1,6 +1,6 @@
 Imports Fennoren.DShopaid.Data4Sql
 
-' L3: month-end and day-end statistics (025 MonthEndBatch, DayEnd, TransactionalMonthlyTables).
+' Month-end and day-end statistics (025 MonthEndBatch, DayEnd, TransactionalMonthlyTables).
 <Collection("Shop")>
 Public Class MonthEndTests
     Public Sub New()

@@ -1,6 +1,6 @@
 Imports Util = Fennoren.Win.DShopaid.Helper.Util
 
-' D20: the pharmacy-network order file of a bill (Util.CreatePNetFile): a header line and one
+' The pharmacy-network order file of a bill (Util.CreatePNetFile): a header line and one
 ' line per product, written to the network folder the options name. Paths are Windows style
 ' ("folder\file"): run.sh runs Mono with MONO_IOMAP=all.
 <Collection("Shop")>

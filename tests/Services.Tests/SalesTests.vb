@@ -1,6 +1,6 @@
 Imports Fennoren.DShopaid.Data4Sql
 
-' L4: sales, purchase and scheme helpers of the data library (025 SaleInformation, PurchaseTrans,
+' Sales, purchase and scheme helpers of the data library (025 SaleInformation, PurchaseTrans,
 ' FreeScheme).
 Public Class SalesTests
 

@@ -1,7 +1,7 @@
 Imports Fennoren.DShopaid.Data4Sql
 Imports Util = Fennoren.Win.DShopaid.Helper.Util
 
-' L5: settings, menus and report definitions (024 Util.GetOptionParameter; 025 OptionGroup, Role,
+' Settings, menus and report definitions (024 Util.GetOptionParameter; 025 OptionGroup, Role,
 ' ReportAction, MasterForm, NumberSeries4Terminal).
 <Collection("Shop")>
 Public Class SettingsTests

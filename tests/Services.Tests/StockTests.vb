@@ -1,7 +1,7 @@
 Imports Fennoren.DShopaid
 Imports Fennoren.DShopaid.Data4Sql
 
-' L2: stock and batches (025 Batch, Product, BGBatch, ExpiryBatch) on the shop database.
+' Stock and batches (025 Batch, Product, BGBatch, ExpiryBatch) on the shop database.
 Public Class StockTests
 
     Private Shared Sub NewProduct(con As IDbConnection, code As Integer)

@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Imports Xunit
 
 ' Product enquiry, equivalence, orders, order copies, wish lists, preferred suppliers and the uploads
-' of the PharmaNet site (jobs W6-W15), through xsp4 as a browser uses them. Each test makes its own
+' of the PharmaNet site, through xsp4 as a browser uses them. Each test makes its own
 ' members and products (codes no other run uses) in the database ./run.sh starts.
 Public Class OrdersTests
 
@@ -11,7 +11,7 @@ Public Class OrdersTests
         Return DateTime.Today.ToString("yyyy-MM-dd")
     End Function
 
-    ' W6: a product found by its first letters, then its drugs, unit and MRP.
+    ' A product found by its first letters, then its drugs, unit and MRP.
     <Fact>
     Public Sub ProductEnquiryFindsProductWithItsDrugs()
         Dim code = OrdersDb.NewNumber(), drug = OrdersDb.NewNumber()
@@ -45,7 +45,7 @@ Public Class OrdersTests
         Return codes
     End Function
 
-    ' W7: the products made of the same drugs as the one asked about.
+    ' The products made of the same drugs as the one asked about.
     <Fact>
     Public Sub EquivalentProductsHaveTheSameDrugs()
         Dim codes = AddEquivalents()
@@ -57,7 +57,7 @@ Public Class OrdersTests
         Assert.DoesNotContain("<td>" & codes(0) & "</td>", page)
     End Sub
 
-    ' W7, type 1: the same strengths as well.
+    ' Type 1: the same strengths as well.
     <Fact>
     Public Sub EquivalenceOfType1AsksForTheSameStrengths()
         Dim codes = AddEquivalents()
@@ -68,7 +68,7 @@ Public Class OrdersTests
         Assert.DoesNotContain("<td>" & codes(2) & "</td>", page)
     End Sub
 
-    ' W7, by drugs: they may be entered in any order; their codes go in numeric order, with their strengths.
+    ' By drugs: they may be entered in any order; their codes go in numeric order, with their strengths.
     <Fact>
     Public Sub EquivalenceByDrugsTakesThemInAnyOrder()
         Dim codes = {OrdersDb.NewNumber(), OrdersDb.NewNumber()}
@@ -84,7 +84,7 @@ Public Class OrdersTests
         Assert.Contains("<td>" & codes(1) & "</td>", page)
     End Sub
 
-    ' W8: the retailer orders from its wish list; the order is saved, written to the supplier's
+    ' The retailer orders from its wish list; the order is saved, written to the supplier's
     ' order folder and mailed to the supplier.
     <Fact>
     Public Sub OrderIsSavedWrittenToItsFileAndMailed()
@@ -115,7 +115,7 @@ Public Class OrdersTests
         Assert.Contains("<td>Ord" & code & "</td><td>4</td>", sent.Data)
     End Sub
 
-    ' W8: a post with no order in it takes no order number and saves nothing.
+    ' A post with no order in it takes no order number and saves nothing.
     <Fact>
     Public Sub EmptyOrderIsNotTaken()
         Dim r = OrdersDb.NewCode("R"), w = OrdersDb.NewCode("W")
@@ -138,7 +138,7 @@ Public Class OrdersTests
         Return web.Get("aspxpages/GetOrderFromPoFile.aspx?flag=1&FileName=" & fileName)
     End Function
 
-    ' W9: the lines of an uploaded purchase-order file go to the retailer's preferred supplier of each
+    ' The lines of an uploaded purchase-order file go to the retailer's preferred supplier of each
     ' product as one order a supplier; the lines with no supplier go to the retailer's own file.
     <Fact>
     Public Sub PurchaseOrderFileBecomesOrders()
@@ -166,7 +166,7 @@ Public Class OrdersTests
         Assert.Equal({r, Right("000000" & other, 6) & "|" & ("Po" & other).PadRight(25) & "|    3"}, IO.File.ReadAllLines(unassigned))
     End Sub
 
-    ' W9: a line whose product the network does not know is left out of the order.
+    ' A line whose product the network does not know is left out of the order.
     <Fact>
     Public Sub UnknownProductOfPoFileIsLeftOut()
         Dim r = OrdersDb.NewCode("R"), known = OrdersDb.NewNumber(), unknown = OrdersDb.NewNumber()
@@ -181,7 +181,7 @@ Public Class OrdersTests
         Assert.DoesNotContain(CStr(unknown), products)
     End Sub
 
-    ' W10: a non-member's cart keeps one line a product; a product added again adds to its line.
+    ' A non-member's cart keeps one line a product; a product added again adds to its line.
     <Fact>
     Public Sub NonMemberCartAddsToTheLineOfAProduct()
         Dim web As New WebSession
@@ -194,7 +194,7 @@ Public Class OrdersTests
         Assert.Contains("<td>Cart product</td><td>501</td><td>6</td><td>12.50</td><td>75.00</td>", web.Html)
     End Sub
 
-    ' W11: an order shows in the retailer's copies and, with its products, in the wholesaler's.
+    ' An order shows in the retailer's copies and, with its products, in the wholesaler's.
     <Fact>
     Public Sub OrderCopiesShowTheOrderToBothSides()
         Dim r = OrdersDb.NewCode("R"), w = OrdersDb.NewCode("W")
@@ -218,7 +218,7 @@ Public Class OrdersTests
         Return web.Get("aspxpages/ProcessWishList.aspx?SupCode=" & w & "&ProdCode=" & code & "&ProdName=Wish%20" & code)
     End Function
 
-    ' W12: a product joins the retailer's wish list for a supplier.
+    ' A product joins the retailer's wish list for a supplier.
     <Fact>
     Public Sub WishListItemIsAdded()
         Dim r = OrdersDb.NewCode("R"), w = OrdersDb.NewCode("W"), code = OrdersDb.NewNumber()
@@ -232,7 +232,7 @@ Public Class OrdersTests
         Assert.Equal("Wish " & code, OrdersDb.Scalar("SELECT ProductName FROM PNetWishListProducts WHERE CustomerCode = @p0 AND SupplierCode = @p1 AND ProductCode = @p2", r, w, code))
     End Sub
 
-    ' W12: a product already on the list is not added twice.
+    ' A product already on the list is not added twice.
     <Fact>
     Public Sub WishListTakesAProductOnce()
         Dim r = OrdersDb.NewCode("R"), w = OrdersDb.NewCode("W"), code = OrdersDb.NewNumber()
@@ -251,7 +251,7 @@ Public Class OrdersTests
         Return String.Join(",", t.Rows.Cast(Of DataRow)().Select(Function(x) x("SupplierCode") & "=" & If(IsDBNull(x("OrderPriority")), "", x("OrderPriority").ToString())))
     End Function
 
-    ' W13: the retailer picks its preferred suppliers, then puts them in the order it prefers them.
+    ' The retailer picks its preferred suppliers, then puts them in the order it prefers them.
     <Fact>
     Public Sub PreferredSuppliersAreChosenAndOrdered()
         Dim r = OrdersDb.NewCode("R"), a = OrdersDb.NewCode("WA"), b = OrdersDb.NewCode("WB")
@@ -272,7 +272,7 @@ Public Class OrdersTests
         Assert.Equal(a & "=2," & b & "=1", Priorities(r))
     End Sub
 
-    ' W13: a supplier added to the list comes last; one already on it is not added again.
+    ' A supplier added to the list comes last; one already on it is not added again.
     <Fact>
     Public Sub PreferredSupplierAddedOnceAtTheEnd()
         Dim r = OrdersDb.NewCode("R"), a = OrdersDb.NewCode("WA"), b = OrdersDb.NewCode("WB")
@@ -286,7 +286,7 @@ Public Class OrdersTests
         Assert.Equal(a & "=1," & b & "=2", Priorities(r))
     End Sub
 
-    ' W13: the list opens with the retailer's preferred suppliers, so one added there keeps the others.
+    ' The list opens with the retailer's preferred suppliers, so one added there keeps the others.
     <Fact>
     Public Sub PreferredSuppliersListOpensWithTheChosenOnes()
         Dim r = OrdersDb.NewCode("R"), a = OrdersDb.NewCode("WA"), b = OrdersDb.NewCode("WB")
@@ -302,7 +302,7 @@ Public Class OrdersTests
         Assert.Equal(a & "=," & b & "=", Priorities(r))
     End Sub
 
-    ' W14: a wholesaler's offer file updates the offers of the products it sells.
+    ' A wholesaler's offer file updates the offers of the products it sells.
     <Fact>
     Public Sub OfferUploadUpdatesTheWholesalersOffer()
         Dim w = OrdersDb.NewCode("W"), code = OrdersDb.NewNumber()
@@ -318,7 +318,7 @@ Public Class OrdersTests
         Assert.Equal({"10", "1", "5", "Buy 10 get 1", "till stock lasts"}, offer.ItemArray.Select(Function(v) v.ToString()).ToArray())
     End Sub
 
-    ' W15: a manufacturer master file is stored, and a second one with the same code renames it.
+    ' A manufacturer master file is stored, and a second one with the same code renames it.
     <Fact>
     Public Sub ManufacturerUploadIsStored()
         Dim code = OrdersDb.NewCode("M")
@@ -334,7 +334,7 @@ Public Class OrdersTests
         Assert.Equal(1, CInt(OrdersDb.Scalar("SELECT COUNT(*) FROM PNetMfr4SS WHERE ManufacturerCode = @p0", code)))
     End Sub
 
-    ' W15: a month's stock and sale uploaded again (its month day-first) replaces the row of that month.
+    ' A month's stock and sale uploaded again (its month day-first) replaces the row of that month.
     <Fact>
     Public Sub StockAndSaleUploadedAgainReplacesTheMonth()
         Dim mfr = OrdersDb.NewCode("M"), figures = String.Concat({"OpeningStock", "Receipt", "PrevSale", "SalesFree", "Adjustment", "ClosingStock", "StockFree",
@@ -353,7 +353,7 @@ Public Class OrdersTests
         Assert.Equal(#11/1/2026#, CDate(rows(0)("MonthOfStatistics")))
     End Sub
 
-    ' W15: each product's drug codes (five digits each, in code order) and strengths are rebuilt from its drug links.
+    ' Each product's drug codes (five digits each, in code order) and strengths are rebuilt from its drug links.
     <Fact>
     Public Sub DrugsOfProductsAreRebuiltFromTheirLinks()
         Dim code = OrdersDb.NewNumber()
@@ -370,7 +370,7 @@ Public Class OrdersTests
         Assert.Equal("500mg30mg", row("DrugsWithStrength"))
     End Sub
 
-    ' W15: the divisions of the site's Divisions.xml are added to the network's divisions.
+    ' The divisions of the site's Divisions.xml are added to the network's divisions.
     <Fact>
     Public Sub DivisionFileIsAdded()
         Dim code = OrdersDb.NewCode("DV")

@@ -1,10 +1,10 @@
 Imports Xunit
 
-' Issue 18, jobs W1 and W2: the menus that a login leads to, reached as a browser reaches them (GET,
+' The menus that a login leads to, reached as a browser reaches them (GET,
 ' then the form posted back with its view state); member demo/demo of db/pnet-portal.sql.
 Public Class PortalMenuTests
 
-    ' W1: a wrong password is refused; the member who logged in keeps the menu when the index is
+    ' A wrong password is refused; the member who logged in keeps the menu when the index is
     ' reloaded or the left index opened.
     <Fact>
     Public Sub MemberKeepsTheMenuOnReload()
@@ -19,7 +19,7 @@ Public Class PortalMenuTests
         Assert.Equal("DEMO", PortalDb.LabelText(w.Html, "lblResult"))
     End Sub
 
-    ' W2: every stock-and-sales login, of the member and of an executive in turn, leads on to its
+    ' Every stock-and-sales login, of the member and of an executive in turn, leads on to its
     ' menu (SelectNewIndex: IndexLeftNew beside the main frame), never back to the login form.
     <Fact>
     Public Sub StockAndSalesLoginReachesTheMenuEveryTime()

@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' Issue 11, jobs W1-W5 and W21-W24: the PharmaNet portal pages through xsp4, each visited as a
+' The PharmaNet portal pages through xsp4, each visited as a
 ' browser does (GET, then the form posted back with its view state). Seeded by db/pnet-portal.sql:
 ' member demo/demo (W0001, the distributor of db/distributor.sql, abbreviation DEMO) and admin
 ' admin/admin. Passwords written to the database directly are as 013 Helper.Encrypt stores them.
@@ -47,7 +47,7 @@ Public Class PortalTests
         Return user
     End Function
 
-    ' W1: the site starts at the member index; the member logs in to the portal menu and signs out.
+    ' The site starts at the member index; the member logs in to the portal menu and signs out.
     <Fact>
     Public Sub MemberLogsInFromTheStartAndSignsOut()
         Dim w As New WebSession
@@ -64,7 +64,7 @@ Public Class PortalTests
         Assert.EndsWith("/htmlpages/LoginRequest.htm", w.Url)
     End Sub
 
-    ' W1: the left-hand index logs a member in the same way, with a retailer's menu for an R code.
+    ' The left-hand index logs a member in the same way, with a retailer's menu for an R code.
     <Fact>
     Public Sub RetailerLogsInOnTheLeftIndex()
         Dim code = PortalDb.NewName("R").ToUpperInvariant()
@@ -77,7 +77,7 @@ Public Class PortalTests
         Assert.DoesNotContain("id=""rowPendingApproval""", w.Html)
     End Sub
 
-    ' W1: on a distributor's own site the member is welcomed with that distributor's code.
+    ' On a distributor's own site the member is welcomed with that distributor's code.
     <Fact>
     Public Sub DistributorsMemberIsWelcomedOnItsSite()
         Dim w = MemberLogin("aspxpages/IndexNew.aspx?DistCode=W0001&DistAbbr=DEMO", "demo", "demo")
@@ -86,7 +86,7 @@ Public Class PortalTests
         Assert.Equal("W0001|DEMO", PortalDb.FieldValue(w.Html, "hdnDistributor"))
     End Sub
 
-    ' W1 rule: another distributor's site turns the member away.
+    ' Another distributor's site turns the member away.
     <Fact>
     Public Sub MemberOfAnotherDistributorIsTurnedAway()
         Dim w = MemberLogin("aspxpages/IndexNew.aspx?DistCode=W0999&DistAbbr=OTHER", "demo", "demo")
@@ -94,7 +94,7 @@ Public Class PortalTests
         Assert.Equal("", PortalDb.LabelText(w.Html, "lblResult"))
     End Sub
 
-    ' W2: the distributor logs in to stock and sales as its own member and gets the index frames.
+    ' The distributor logs in to stock and sales as its own member and gets the index frames.
     <Fact>
     Public Sub DistributorOpensTheStockAndSalesIndex()
         Dim w As New WebSession
@@ -110,7 +110,7 @@ Public Class PortalTests
         Assert.Contains("window.open('../IndexPages/127/Index.htm?q=2', '_parent')", w.Html)
     End Sub
 
-    ' W2: an executive of the distributor (user@abbr) logs in: the login is logged and the active
+    ' An executive of the distributor (user@abbr) logs in: the login is logged and the active
     ' pop-up message of the executive's division is shown.
     <Fact>
     Public Sub ExecutiveLoginIsLoggedWithItsPopUpMessage()
@@ -128,7 +128,7 @@ Public Class PortalTests
         Assert.Equal(1, CInt(PortalDb.Scalar("SELECT COUNT(*) FROM ExecutiveLog WHERE ExecutiveID = @p0 AND DistributorCode = 'W0001'", id)))
     End Sub
 
-    ' W3: a new member registers; the application waits in PNetRegisterTemp and a mail confirms it.
+    ' A new member registers; the application waits in PNetRegisterTemp and a mail confirms it.
     <Fact>
     Public Sub NewMemberRegisters()
         Dim sink = SmtpSink.Instance
@@ -150,7 +150,7 @@ Public Class PortalTests
         Assert.Contains("Subject: Fennoren-PharmaNetwork Registration", msg.Data)
     End Sub
 
-    ' W3: a logged-in member changes the profile; PNetRegister keeps the change.
+    ' A logged-in member changes the profile; PNetRegister keeps the change.
     <Fact>
     Public Sub MemberUpdatesTheProfile()
         Dim code = PortalDb.NewName("R").ToUpperInvariant()
@@ -166,7 +166,7 @@ Public Class PortalTests
         Assert.Equal("9111111111", PortalDb.Scalar("SELECT MobileNo FROM PNetRegister WHERE UserName = @p0", user))
     End Sub
 
-    ' W4: the admin approves a pending application: it becomes a member, the approval is mailed and
+    ' The admin approves a pending application: it becomes a member, the approval is mailed and
     ' the member list shows it.
     <Fact>
     Public Sub AdminApprovesAPendingMember()
@@ -191,7 +191,7 @@ Public Class PortalTests
         Assert.True(FindOnGridPages(w, "GrdMembers", "<td>" & user & "</td>"))
     End Sub
 
-    ' W4: the admin deletes a pending application instead; no member is made.
+    ' The admin deletes a pending application instead; no member is made.
     <Fact>
     Public Sub AdminDeletesAPendingApplication()
         Dim user = PortalDb.NewName("d")
@@ -207,7 +207,7 @@ Public Class PortalTests
         Assert.Equal(0, CInt(PortalDb.Scalar("SELECT COUNT(*) FROM PNetRegister WHERE UserName = @p0", user)))
     End Sub
 
-    ' W5: the admin logs in to the admin menu and adds an admin user, once.
+    ' The admin logs in to the admin menu and adds an admin user, once.
     <Fact>
     Public Sub AdminLogsInAndAddsAUser()
         Dim w = AdminLogin()
@@ -224,7 +224,7 @@ Public Class PortalTests
         Assert.Equal(Pw1Stored, PortalDb.Scalar("SELECT Password FROM PNetAdminUsers WHERE UserName = @p0", user))
     End Sub
 
-    ' W5 rule: a wrong admin password is refused and the session gets no user.
+    ' A wrong admin password is refused and the session gets no user.
     <Fact>
     Public Sub AdminWithAWrongPasswordIsRefused()
         Dim w As New WebSession
@@ -235,7 +235,7 @@ Public Class PortalTests
         Assert.Equal("WELCOME  ", PortalDb.LabelText(w.Html, "lblUser"))
     End Sub
 
-    ' W21: the news is edited and the next visit reads it back from the news file.
+    ' The news is edited and the next visit reads it back from the news file.
     <Fact>
     Public Sub NewsIsEdited()
         Dim w As New WebSession
@@ -260,7 +260,7 @@ Public Class PortalTests
         End Try
     End Sub
 
-    ' W22: the contact form mails the visitor's comments to the site's address.
+    ' The contact form mails the visitor's comments to the site's address.
     <Fact>
     Public Sub ContactFormIsMailed()
         Dim sink = SmtpSink.Instance
@@ -276,7 +276,7 @@ Public Class PortalTests
         Assert.Contains("Please call me", msg.Data)
     End Sub
 
-    ' W23: the home page lists the newest products of the universal master.
+    ' The home page lists the newest products of the universal master.
     <Fact>
     Public Sub HomeListsRecentProducts()
         Dim name = PortalDb.NewName("Recent product ")
@@ -287,7 +287,7 @@ Public Class PortalTests
         Assert.Contains(">" & name & "<", w.Html)
     End Sub
 
-    ' W24: the SQL console logs in with the day's password and shows a query's rows.
+    ' The SQL console logs in with the day's password and shows a query's rows.
     <Fact>
     Public Sub QaConsoleShowsAQuery()
         Dim w As New WebSession
@@ -301,7 +301,7 @@ Public Class PortalTests
         Assert.Contains("<td style=""white-space:nowrap;"">W0001</td>", w.Html)
     End Sub
 
-    ' W24: with the second password an action query runs and reports the rows it changed.
+    ' With the second password an action query runs and reports the rows it changed.
     <Fact>
     Public Sub QaConsoleRunsAnUpdate()
         Dim user = PortalDb.NewName("q")

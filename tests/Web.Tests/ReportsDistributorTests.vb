@@ -1,7 +1,7 @@
 Imports System.Linq
 Imports Xunit
 
-' W18: the statements, summaries, yearly figures and charts of a division of the distributor (021),
+' The statements, summaries, yearly figures and charts of a division of the distributor (021),
 ' from the product transactions uploaded into its database (ProductTrans, Products).
 Public Class ReportsDistributorTests
     Private Shared ReadOnly Sessions As New ReportsSessions

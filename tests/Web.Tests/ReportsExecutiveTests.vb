@@ -1,7 +1,7 @@
 Imports System.Linq
 Imports Xunit
 
-' W17: an executive registers with the distributor (021 ExecutiveRegistration, GetUserName), the
+' An executive registers with the distributor (021 ExecutiveRegistration, GetUserName), the
 ' distributor approves it for a division (PendingApproval), lists it (ApprovedExecutives, with export)
 ' and switches it off and on through the syraVan module; 013 ResetPassword.
 Public Class ReportsExecutiveTests

@@ -1,7 +1,7 @@
 Imports System.Linq
 Imports Xunit
 
-' W19: executives' log-ins to the distributor, written by the stock-and-sales login, shown to the
+' Executives' log-ins to the distributor, written by the stock-and-sales login, shown to the
 ' distributor (013 ExecutiveLogDetails; 021 ShowExecutiveLoggedGrid, as DivisionwiseLogInReport opens it).
 Public Class ReportsLogTests
     Private Shared ReadOnly Sessions As New ReportsSessions

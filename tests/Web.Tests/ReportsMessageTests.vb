@@ -2,7 +2,7 @@ Imports System.Linq
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-' W20: messages between the distributor and its executives (021 Message, 013 IndexLeftNew's Inbox) and
+' Messages between the distributor and its executives (021 Message, 013 IndexLeftNew's Inbox) and
 ' the pop-up notices of divisions (021 DivisionPopUpMessage, h_DivisionPopUpMessage; 013 News,
 ' Index_StockNSales).
 Public Class ReportsMessageTests

@@ -1,7 +1,7 @@
 Imports System.Linq
 Imports Xunit
 
-' W16: a manufacturer's representative logs in (013 RepresentativeLogin) and reads the stock-and-sales
+' A manufacturer's representative logs in (013 RepresentativeLogin) and reads the stock-and-sales
 ' statement of a month, or of one product month by month (ShowStockAndSalesStatementReport(Productwise),
 ' XtraReports rendered by the viewer), from the figures uploaded into PNetManufacturerwiseStockAndSale.
 Public Class ReportsStatementTests

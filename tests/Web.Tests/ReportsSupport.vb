@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Net
 Imports System.Text.RegularExpressions
 
-' Test data for the distributor and executive pages (W16-W20), written where the site reads it: the
+' Test data for the distributor and executive pages, written where the site reads it: the
 ' central database PharmaNet and the distributor's PNetDistributor (db/distributor.sql: W0001,
 ' executives log in as name@demo), both through the SQL Server stand-in on 127.0.0.1,$SQL_PORT.
 ' Every test makes its own codes, so tests may run side by side and on a database that keeps rows.

@@ -169,7 +169,7 @@ Partial Public Class Util
         Dim Customer As New Fennoren.DShopaid.Data4Sql.Customer("CustomerCode=" & CustomerCode, Con, Trans, False)
 
         Dim SeriesName As String = IIf(Balance > 0, "C", "R")
-        Dim TransId As Integer = IIf(Balance > 0, 1, 2)
+        Dim TransId As Integer = If(Balance > 0, Helper.TRANSID.BILL, Helper.TRANSID.SALES_RETURN)
         Dim BillNo As Long = Val(System.Convert.ToString(ExecuteScalarWithParameters("Select Max(LastBillNo) From NumberSeries4Terminal With (UpdLock) Where TerminalNo=1 And SeriesName=@Series", Con, Trans, "@Series", SeriesName))) + 1
         Dim TransNo As String = SeriesName & "01" & Format(BillNo, "000000")
         Dim Today As Date = GetDate(Con, Trans, "")

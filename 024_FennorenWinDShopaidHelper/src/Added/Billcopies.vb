@@ -95,7 +95,7 @@ Namespace Global.Fennoren.Win.DShopaid.Billcopies
             Dim Con As IDbConnection = Util.GetConnection()
             Try
                 Con.Open()
-                Dim Number As Object = IIf(InputsBasedOnQNumber, CObj(QNumber), CObj(QuotationNumber))
+                Dim Number As Object = IIf(InputsBasedOnQNumber, QNumber, QuotationNumber)
                 Dim Lines As DataTable = ViewGrid.Query("Select D.ProductCode, M.ProductName, D.BatchDesc As Batch, D.Qty, D.FreeQty, D.Rate, D.MRP, D.DiscAmt As Discount, D.TaxAmount As Tax, D.TransactionAmount As Amount " & _
                     "From QuotationDetail D Left Join Products M On M.ProductCode = D.ProductCode Where D.QuotationNumber=@Number And D.QuotationDate=@QDate Order By D.Id", _
                     Con, "@Number", Number, "@QDate", Qdate.Date)

@@ -226,7 +226,7 @@ Partial Public Class CalcUtil
                                     ' always true at this point.
                                     If Not BP.ReturnAdjusted And SI.Deliverytype = 1 Then
                                         If SI.Deliverytype <> 0 Then
-                                            GoTo ASinoceritsvalid
+                                            GoTo PaymentChecksPassed
                                         End If
                                         If BillModification = True Then
                                             XtraMessageBox.Show("Amount Already Paid, Cannot Modify Return Bill", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -261,7 +261,7 @@ Partial Public Class CalcUtil
                 End If
             End If
 ' Reached by normal flow and by the jump for unadjusted credit returns.
-ASinoceritsvalid:
+PaymentChecksPassed:
 
             If BillMode = 15 Then
                 ' A DC that has been processed can be neither modified nor cancelled.

@@ -20,7 +20,7 @@ CREATE TABLE IF NOT EXISTS `PNetState` (
   PRIMARY KEY (`StateCode`)
 );
 
--- GenericPNetDistrict (PNetMap.vb)
+-- GenericPNetDistrict (GenericPNetCity-District.vb)
 CREATE TABLE IF NOT EXISTS `PNetDistrict` (
   `DistrictCode` INT NOT NULL,
   `DistrictName` VARCHAR(255),
@@ -33,7 +33,7 @@ CREATE TABLE IF NOT EXISTS `PNetDistrict` (
   PRIMARY KEY (`DistrictCode`)
 );
 
--- GenericPNetCity (PNetMap.vb)
+-- GenericPNetCity (GenericPNetCity-District.vb)
 CREATE TABLE IF NOT EXISTS `PNetCity` (
   `CityCode` INT NOT NULL,
   `CityName` VARCHAR(255),

@@ -445,7 +445,7 @@ Partial Public Class StockNSale
                 Catch ex As Exception
                     syncdateTime = Now()
                 End Try
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Products','" & syncdateTime & "','" & syncdateTime & "')", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Products','" & FormatDateParameter(syncdateTime) & "','" & FormatDateParameter(syncdateTime) & "')", Nothing, Nothing, 0)
                 Trans.Commit()
                 strResult = "SUCCESS"
 

@@ -126,7 +126,7 @@ Partial Public Class StockNSale
 
                 'Table DosStockNsaleImportDetail
                 ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & _
-                "Tax" & "','" & curDate & "','" & curDate & "')", Nothing, Nothing, 0)
+                "Tax" & "','" & FormatDateParameter(curDate) & "','" & FormatDateParameter(curDate) & "')", Nothing, Nothing, 0)
 
                 Trans.Commit()
                 UpdateTaxMaster = "SUCCESS"

@@ -216,6 +216,9 @@ Partial Public Class StockNSale
             If Trans Is Nothing = False Then
                 Trans.Dispose()
             End If
+            If ModCon Is Nothing = False Then
+                ModCon.Dispose()
+            End If
         End Try
 
     End Function

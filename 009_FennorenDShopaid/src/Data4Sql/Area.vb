@@ -52,8 +52,14 @@ Namespace Data4Sql
 				'pseudo-read will warn the calling object by throwing  an instance
 				'of AreaOverflowException.
 
-				DataReader.Read()
-				MyBase.SetFieldValuesToFieldMembers(CType(DataReader, IDataReader))
+				Try
+					DataReader.Read()
+					MyBase.SetFieldValuesToFieldMembers(CType(DataReader, IDataReader))
+				Catch
+					DataReader.Close()
+					SqlCmd.Dispose()
+					Throw
+				End Try
 				If DataReader.Read = True Then
 					DataReader.Close()
 					SqlCmd.Dispose()

@@ -53,7 +53,13 @@ Namespace Data4Sql
 				'of AreaSalesmanLinkOverflowException.
 
 				DataReader.Read()
-				MyBase.SetFieldValuesToFieldMembers(CType(DataReader, IDataReader))
+				Try
+					MyBase.SetFieldValuesToFieldMembers(CType(DataReader, IDataReader))
+				Catch
+					DataReader.Close()
+					SqlCmd.Dispose()
+					Throw
+				End Try
 				If DataReader.Read = True Then
 					DataReader.Close()
 					SqlCmd.Dispose()

@@ -37,7 +37,13 @@ Namespace Data4Sql
       Dim DrSel As SqlDataReader = DCmdSel.ExecuteReader
       If DrSel.HasRows Then
         DrSel.Read()
-        MyBase.SetFieldValuesToFieldMembers(DrSel)
+        Try
+          MyBase.SetFieldValuesToFieldMembers(DrSel)
+        Catch MapEx As Exception
+          DrSel.Close()
+          DCmdSel.Dispose()
+          Throw
+        End Try
         If DrSel.Read Then
           DrSel.Close()
           DCmdSel.Dispose()

@@ -89,10 +89,16 @@ Public Class BillLog
             Dim SqlReader As System.Data.SqlClient.SqlDataReader = Cmd.ExecuteReader
             If SqlReader.HasRows = True Then
 
-                'Read the records returned by the query
-                SqlReader.Read()
+                Try
+                    'Read the records returned by the query
+                    SqlReader.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(SqlReader)
+                    MyBase.SetFieldValuesToFieldMembers(SqlReader)
+                Catch
+                    SqlReader.Close()
+                    Cmd.Dispose()
+                    Throw
+                End Try
 
                 'Ensures that the query does not return more than one record
                 If SqlReader.Read = True Then

@@ -80,7 +80,8 @@ Public Class BillPayment
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
         Dim sSQL As String
-        Dim Cmd As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand = Nothing
+        Dim SqlReader As System.Data.SqlClient.SqlDataReader = Nothing
         Try
             'Purpose:     Retrieves the field values that match the criteria.
 
@@ -96,7 +97,7 @@ Public Class BillPayment
 
             'Declare a SqlClient.SqlDataReader and retrieve the value of fields from 
             'table to populate the base class's fields
-            Dim SqlReader As System.Data.SqlClient.SqlDataReader = Cmd.ExecuteReader
+            SqlReader = Cmd.ExecuteReader
             If SqlReader.HasRows = True Then
 
                 'Read the records returned by the query
@@ -126,6 +127,9 @@ Public Class BillPayment
             Throw excep
         Catch excep As Exception
             Throw excep
+        Finally
+            If SqlReader IsNot Nothing Then SqlReader.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
     End Sub
 
@@ -145,8 +149,11 @@ Public Class BillPayment
 
             End With
 
-            Com.ExecuteNonQuery()
-            Com.Dispose()
+            Try
+                Com.ExecuteNonQuery()
+            Finally
+                Com.Dispose()
+            End Try
 
         Catch excep As Exception
             Throw excep

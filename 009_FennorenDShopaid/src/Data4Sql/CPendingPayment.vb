@@ -56,10 +56,10 @@ Public Class CPendingPayment
     End Sub
     Public Shared Function CreateTrans(ByVal MonthofStatistics As DateTime, _
                                     ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
-        Dim TempCmd As SqlCommand
+        Dim TempCmd As SqlCommand = Nothing
         Try
             Dim tempsql As String
-            tempsql = "insert into H_CPendingPayments select '" & Format(MonthofStatistics, "MM/dd/yy") & "',* from CPendingPayments"
+            tempsql = "insert into H_CPendingPayments select '" & MonthofStatistics.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "',* from CPendingPayments"
             TempCmd = New SqlCommand
             With TempCmd
                 .Connection = TempCon
@@ -71,6 +71,8 @@ Public Class CPendingPayment
             TempCmd.ExecuteNonQuery()
         Catch Exc As Exception
             Throw (Exc)
+        Finally
+            If Not TempCmd Is Nothing Then TempCmd.Dispose()
         End Try
     End Function
     Public Shared Sub DeleteAll(ByVal Tempcon As IDbConnection, ByVal TempTrans As IDbTransaction, Optional ByVal Criteria As String = Nothing)

@@ -92,7 +92,13 @@ Public Class CategoryMaster
                 'Read the records returned by the query
                 SqlReader.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(SqlReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(SqlReader)
+                Catch
+                    SqlReader.Close()
+                    Cmd.Dispose()
+                    Throw
+                End Try
 
                 'Ensures that the query does not return more than one record
                 If SqlReader.Read = True Then

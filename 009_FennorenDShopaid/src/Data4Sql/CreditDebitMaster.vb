@@ -33,7 +33,13 @@ Public Class CreditDebitMaster
             rdr = cmdSel.ExecuteReader
             If rdr.HasRows Then
                 rdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(rdr)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(rdr)
+                Catch
+                    rdr.Close()
+                    cmdSel.Dispose()
+                    Throw
+                End Try
                 If rdr.Read() Then
                     rdr.Close()
                     cmdSel.Dispose()

@@ -60,8 +60,14 @@ Namespace Data4Sql
                 SQLCmd.Transaction = Me.Transaction
                 Dim sdtReader As SqlDataReader = SQLCmd.ExecuteReader()
                 If (sdtReader.HasRows) Then
-                    sdtReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    Try
+                        sdtReader.Read()
+                        MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    Catch
+                        sdtReader.Close()
+                        SQLCmd.Dispose()
+                        Throw
+                    End Try
                     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                     '  Given condition matches more than one row
                     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''

@@ -37,7 +37,7 @@ Namespace Data4Sql
         '      Date      :    01.JANUARY 2007   
         '-----------------------------------------------------------------------------------------
         Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-            MyBase.New(Condition, Connection, Transaction, False)
+            MyBase.New(Condition, Connection, Transaction, IsLockRequired)
             Me.ActionCommand = New SqlCommand()
             Try
                 Me.SetFieldValuesToFieldMembers(Nothing)
@@ -66,7 +66,13 @@ Namespace Data4Sql
                 Dim sdtReader As SqlDataReader = SQLCmd.ExecuteReader()
                 If (sdtReader.HasRows) Then
                     sdtReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    Catch
+                        sdtReader.Close()
+                        SQLCmd.Dispose()
+                        Throw
+                    End Try
 
                     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                     '  Given condition matches more than one row
@@ -93,7 +99,7 @@ Namespace Data4Sql
         End Sub
 
         Public Shared Function CreateCustomerTrans(ByVal MonthofStatistics As DateTime, ByVal TempCon As System.Data.IDbConnection, Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing)
-            Dim cmd As SqlCommand
+            Dim cmd As SqlCommand = Nothing
             Try
                 'Create Customer Trans 
                 Dim sql As String
@@ -109,6 +115,8 @@ Namespace Data4Sql
                 cmd.ExecuteNonQuery()
             Catch Ex As Exception
                 Throw Ex
+            Finally
+                If cmd IsNot Nothing Then cmd.Dispose()
             End Try
         End Function
 
@@ -141,11 +149,11 @@ Namespace Data4Sql
                     For i = 0 To CShort(xmlCount - 1)
                         rootElement = xmlDoc.CreateElement("Customer")
 
-                        rootElement.SetAttribute("Code", ds.Tables(0).Rows(0).Item("CustomerCode").ToString())
-                        rootElement.SetAttribute("Address1", ds.Tables(0).Rows(0).Item("Address1").ToString())
-                        rootElement.SetAttribute("Address2", ds.Tables(0).Rows(0).Item("Address2").ToString())
-                        rootElement.SetAttribute("Address3", ds.Tables(0).Rows(0).Item("Address3").ToString())
-                        rootElement.SetAttribute("Phone", ds.Tables(0).Rows(0).Item("Phone").ToString())
+                        rootElement.SetAttribute("Code", ds.Tables(0).Rows(i).Item("CustomerCode").ToString())
+                        rootElement.SetAttribute("Address1", ds.Tables(0).Rows(i).Item("Address1").ToString())
+                        rootElement.SetAttribute("Address2", ds.Tables(0).Rows(i).Item("Address2").ToString())
+                        rootElement.SetAttribute("Address3", ds.Tables(0).Rows(i).Item("Address3").ToString())
+                        rootElement.SetAttribute("Phone", ds.Tables(0).Rows(i).Item("Phone").ToString())
                         rootElement.SetAttribute("NOPending", ds.Tables(1).Rows(0).Item("NOPending").ToString())
                         xmlDoc.DocumentElement.AppendChild(rootElement)
                     Next

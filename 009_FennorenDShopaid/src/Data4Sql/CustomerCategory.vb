@@ -62,7 +62,13 @@ Namespace Data4Sql
                 Dim sdtReader As SqlDataReader = SQLCmd.ExecuteReader()
                 If (sdtReader.HasRows) Then
                     sdtReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(sdtReader)
+                    Catch
+                        sdtReader.Close()
+                        SQLCmd.Dispose()
+                        Throw
+                    End Try
 
                     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                     '  Given condition matches more than one row

@@ -153,9 +153,9 @@ Namespace Data4Sql
         Dim Command As SqlCommand
         Try
             If bStartDate = True Then
-                sSql = "select isnull(min(MonthofStatistics),'') from CustomerTrans"
+                sSql = "select min(MonthofStatistics) from CustomerTrans"
             Else
-                sSql = "select isnull(max(MonthofStatistics),'') from CustomerTrans"
+                sSql = "select max(MonthofStatistics) from CustomerTrans"
             End If
 
             Command = New SqlCommand()
@@ -166,7 +166,12 @@ Namespace Data4Sql
             If Trans Is Nothing = False Then
                 Command.Transaction = CType(Trans, SqlTransaction)
             End If
-            DefaultDate = Command.ExecuteScalar
+            Dim Result As Object = Command.ExecuteScalar
+            If Result Is Nothing OrElse IsDBNull(Result) Then
+                DefaultDate = ""
+            Else
+                DefaultDate = Result
+            End If
             Return DefaultDate
         Catch ex As Exception
             Throw ex
@@ -197,7 +202,7 @@ Namespace Data4Sql
             ' Update the last bill date only
             sSql = "Update CustomerTrans set LastBillDate=null,LastBillNumber=null"
             sSql += " where CustomerCode=" & CustomerCode & " and MonthOfStatistics='" & Format(BillDate, "MM/01/yy") & "'"
-            sSql += " and LastBillDate='" & Format(BillDate, "MM/01/yy") & "' and LastBillNumber=@LastBillNumber"
+            sSql += " and LastBillDate='" & Format(BillDate, "MM/dd/yy") & "' and LastBillNumber=@LastBillNumber"
             Command = New SqlCommand()
             Command.Connection = TransCon
             Command.Transaction = Trans

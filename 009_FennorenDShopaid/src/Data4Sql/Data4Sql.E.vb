@@ -37,7 +37,13 @@ Namespace Data4Sql
                 Dim R As SqlDataReader = Cmd.ExecuteReader
                 If R.HasRows Then
                     R.Read()
-                    MyBase.SetFieldValuesToFieldMembers(R)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(R)
+                    Catch
+                        R.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
                     If R.Read Then
                         R.Close()
                         Cmd.Dispose()
@@ -98,7 +104,13 @@ Namespace Data4Sql
 
                 If R.HasRows Then
                     R.Read()
-                    MyBase.SetFieldValuesToFieldMembers(R)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(R)
+                    Catch
+                        R.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
                     If R.Read Then
                         R.Close()
                         Cmd.Dispose()
@@ -155,7 +167,13 @@ Namespace Data4Sql
                 Dim R As SqlDataReader = Cmd.ExecuteReader
                 If R.HasRows Then
                     R.Read()
-                    MyBase.SetFieldValuesToFieldMembers(R)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(R)
+                    Catch
+                        R.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
                     If R.Read Then
                         R.Close()
                         Cmd.Dispose()
@@ -213,7 +231,13 @@ Namespace Data4Sql
                 Dim R As SqlDataReader = Cmd.ExecuteReader
                 If R.HasRows Then
                     R.Read()
-                    MyBase.SetFieldValuesToFieldMembers(R)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(R)
+                    Catch
+                        R.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
                     If R.Read Then
                         R.Close()
                         Cmd.Dispose()

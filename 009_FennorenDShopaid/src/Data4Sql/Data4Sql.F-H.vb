@@ -179,7 +179,7 @@ Public Class FreeScheme
             Dim sqlCmd As New SqlCommand
             With sqlCmd
                 .Connection = TempCon
-                .CommandText = "Select SchemeCode From FreeSchemes where ProductCode=" & Pcode & " and BatchCode=" & BCode & "  and IsDeleted=0 and cast(FSF as numeric(9,2))=" & Format(Fsf, "fixed") & " and Discounttype=" & DiscType & " and Discountvalue=" & DiscValue & " and FreeProductCode=" & FreePCode
+                .CommandText = "Select SchemeCode From FreeSchemes where ProductCode=" & Pcode & " and BatchCode=" & BCode & "  and IsDeleted=0 and cast(FSF as numeric(9,2))=" & Fsf.ToString("F2", System.Globalization.CultureInfo.InvariantCulture) & " and Discounttype=" & DiscType & " and Discountvalue=" & DiscValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & " and FreeProductCode=" & FreePCode
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With
@@ -251,7 +251,7 @@ Public Class FreeScheme
             Dim DS As New DataSet
 
             '10000 START - 22nd Oct 2000
-            SqlStr = "select Description, OrderQuantity,FreeQuantity,DiscountType from FreeSchemes where Productcode=" & PCode & " and isValid=1 order by orderquantity"
+            SqlStr = "select Description, OrderQuantity,FreeQuantity,DiscountType,DiscountValue from FreeSchemes where Productcode=" & PCode & " and isValid=1 order by orderquantity"
             '10000 END - 22nd Oct 2000
 
             SqlCmd = New SqlCommand(SqlStr, Con)
@@ -268,9 +268,9 @@ Public Class FreeScheme
                 For i = 0 To RowLen - 1
                     XmlElem = XmlDoc.CreateElement("FreeScheme")
                     If DS.Tables(0).Rows(i).Item(3) = 0 Then
-                        XmlElem.SetAttribute("DiscountAmount", DS.Tables(0).Rows(i).Item(3))
+                        XmlElem.SetAttribute("DiscountAmount", DS.Tables(0).Rows(i).Item(4))
                     Else
-                        XmlElem.SetAttribute("DiscountPercentage", DS.Tables(0).Rows(i).Item(3))
+                        XmlElem.SetAttribute("DiscountPercentage", DS.Tables(0).Rows(i).Item(4))
                     End If
 
                     XmlElem.SetAttribute("FreeProduct", DS.Tables(0).Rows(i).Item(0))

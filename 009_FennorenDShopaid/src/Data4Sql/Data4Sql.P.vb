@@ -153,10 +153,14 @@ Namespace Data4Sql
                     .CommandTimeout = 0
                 End With
                 Reader = Cmd.ExecuteReader
-                If Reader.Read Then
-                    If Not IsDBNull(Reader(0)) Then LastBatchCode = Reader(0)
-                End If
-                Reader.Close()
+                Try
+                    If Reader.Read Then
+                        If Not IsDBNull(Reader(0)) Then LastBatchCode = Reader(0)
+                    End If
+                Finally
+                    Reader.Close()
+                    Cmd.Dispose()
+                End Try
                 Return LastBatchCode
             Catch ex As Exception
                 Throw ex
@@ -199,7 +203,7 @@ Namespace Data4Sql
                 Dim TotalStock As Double
                 strSql = "select sum(Stock) as Stock " & _
                             "From MonthEndBatches " & _
-                           "where MonthofStatistics ='" & Format(MonOfStatistics, "MM/01/yy") & _
+                           "where MonthofStatistics ='" & Format(MonOfStatistics, "yyyyMM01") & _
                            "' Group by ProductCode" & _
                            " having ProductCode = " & Pcode
                 Cmd = New SqlClient.SqlCommand
@@ -257,7 +261,7 @@ Namespace Data4Sql
 
                 strSql = "Insert into ProductTrans" & _
                                 " (MonthofStatistics,ProductCode)" & _
-                                " Select '" & Format(MonthofStatistics, "MM/dd/yy") & _
+                                " Select '" & Format(MonthofStatistics, "yyyyMMdd") & _
                                 "',ProductCode from Products "
                 If Criteria IsNot Nothing Then
                     strSql = strSql & " where " & Criteria
@@ -286,7 +290,7 @@ Namespace Data4Sql
                 strSql = "Insert into ProductTrans" & _
                                 " (MonthofStatistics,ProductCode) "
                 strSql = strSql & _
-                        " Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',"
+                        " Select '" & Format(MonthofStatistics, "yyyyMMdd") & "',"
 
                 strSql = strSql & _
                             " Products.ProductCode" & _
@@ -297,10 +301,10 @@ Namespace Data4Sql
                             " on ProductTrans.ProductCode=Products .ProductCode"
 
                 strSql = strSql & _
-                            " and ProductTrans.MonthofStatistics='" & Format(MonthofStatistics, "MM/dd/yy") & "'"
+                            " and ProductTrans.MonthofStatistics='" & Format(MonthofStatistics, "yyyyMMdd") & "'"
 
                 strSql = strSql & " where CreationDate<=DateAdd(m,1,'" & _
-                                 Format(MonthofStatistics, "MM/dd/yy") & "')"
+                                 Format(MonthofStatistics, "yyyyMMdd") & "')"
 
                 strSql = strSql & _
                                 " and ProductTrans.ProductCode  is null"

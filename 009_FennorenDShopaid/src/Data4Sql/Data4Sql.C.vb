@@ -416,12 +416,16 @@ Public Class ChequeBookMaster
             End With
             Dim Dr As SqlDataReader = Cmd.ExecuteReader()
             Dim ChequeBookId As Integer
-            If Dr.Read = True Then
-                If IsDBNull(Dr(0)) = False Then
-                    ChequeBookId = Dr(0)
+            Try
+                If Dr.Read = True Then
+                    If IsDBNull(Dr(0)) = False Then
+                        ChequeBookId = Dr(0)
+                    End If
                 End If
-            End If
-            Dr.Close()
+            Finally
+                Dr.Close()
+                Cmd.Dispose()
+            End Try
             Return ChequeBookId
         Catch ex As Exception
             Throw ex

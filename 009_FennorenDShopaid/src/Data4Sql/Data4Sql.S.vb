@@ -50,7 +50,13 @@ Namespace Data4Sql
             tmpReader = Cmd.ExecuteReader()
             If tmpReader.HasRows Then
                 tmpReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(tmpReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(tmpReader)
+                Catch
+                    tmpReader.Close()
+                    Cmd.Dispose()
+                    Throw
+                End Try
                 If Not tmpReader.Read Then
                     tmpReader.Close()
                     Cmd.Dispose()
@@ -152,7 +158,7 @@ End Class
     Public Shared Function CreateSupplierTrans(ByVal MonthofStatistics As Date, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
         Try
             Dim tmpSQL As String = "Insert into SupplierTrans (MonthofStatistics,SupplierCode) "
-            tmpSQL = tmpSQL & "Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',SupplierCode from Suppliers"
+            tmpSQL = tmpSQL & "Select '" & MonthofStatistics.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "',SupplierCode from Suppliers"
             Dim cmd As New SqlClient.SqlCommand
             With cmd
                 .Connection = TempCon

@@ -37,8 +37,14 @@ Namespace Data4Sql
                 salComm.Transaction = Me.Transaction
                 Dim dR As SqlDataReader = salComm.ExecuteReader()
                 If dR.HasRows Then
-                    dR.Read()
-                    MyBase.SetFieldValuesToFieldMembers(DirectCast(dR, IDataReader))
+                    Try
+                        dR.Read()
+                        MyBase.SetFieldValuesToFieldMembers(DirectCast(dR, IDataReader))
+                    Catch
+                        dR.Close()
+                        salComm.Dispose()
+                        Throw
+                    End Try
                     If dR.Read() Then
                         dR.Close()
                         salComm.Dispose()

@@ -38,7 +38,13 @@ Namespace Data4Sql
                 Dim dR As SqlDataReader = salComm.ExecuteReader()
                 If dR.HasRows Then
                     dR.Read()
-                    MyBase.SetFieldValuesToFieldMembers(DirectCast(dR, IDataReader))
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(DirectCast(dR, IDataReader))
+                    Catch
+                        dR.Close()
+                        salComm.Dispose()
+                        Throw
+                    End Try
                     If dR.Read() Then
                         dR.Close()
                         salComm.Dispose()

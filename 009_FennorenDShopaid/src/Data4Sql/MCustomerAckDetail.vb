@@ -47,7 +47,14 @@ Namespace Data4Sql
                 Reader1.Read()
 
                 ' Check and set values to the field members
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    ' Close the reader and release the command before passing the error on
+                    Reader1.Close()
+                    Comm.Dispose()
+                    Throw
+                End Try
 
                 ' Make sure there was exactly one value
                 If (Reader1.Read()) Then

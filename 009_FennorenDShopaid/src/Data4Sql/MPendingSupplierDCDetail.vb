@@ -38,8 +38,8 @@ Namespace Data4Sql
         ' Parameters: Reader as IDataReader
         ''-----------------------------------------------------------------------------------------------------------------------
         Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-            Dim cmdSelect As SqlCommand
-            Dim drSelect As SqlDataReader
+            Dim cmdSelect As SqlCommand = Nothing
+            Dim drSelect As SqlDataReader = Nothing
             Dim sqlText As String
             Try
                 sqlText = "SELECT * FROM " & Table & _
@@ -69,6 +69,9 @@ Namespace Data4Sql
                 Throw exOverflow
             Catch ex As Exception
                 Throw ex
+            Finally
+                If drSelect IsNot Nothing Then drSelect.Close()
+                If cmdSelect IsNot Nothing Then cmdSelect.Dispose()
             End Try
         End Sub
 

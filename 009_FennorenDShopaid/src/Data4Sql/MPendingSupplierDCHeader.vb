@@ -68,6 +68,8 @@ Namespace Data4Sql
             Catch exOverflow As MPendingSupplierDCHeaderOverflowException
                 Throw exOverflow
             Catch ex As Exception
+                If drSelect IsNot Nothing Then drSelect.Close()
+                If cmdSelect IsNot Nothing Then cmdSelect.Dispose()
                 Throw ex
             End Try
         End Sub

@@ -69,6 +69,8 @@ Namespace Data4Sql
                 Throw exOverflow
             Catch ex As Exception
                 Throw ex
+            Finally
+                If Not drSelect Is Nothing AndAlso Not drSelect.IsClosed Then drSelect.Close()
             End Try
         End Sub
 

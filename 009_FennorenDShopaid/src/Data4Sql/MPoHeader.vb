@@ -69,6 +69,9 @@ Namespace Data4Sql
                 Throw exOverflow
             Catch ex As Exception
                 Throw ex
+            Finally
+                If drSelect IsNot Nothing AndAlso Not drSelect.IsClosed Then drSelect.Close()
+                If cmdSelect IsNot Nothing Then cmdSelect.Dispose()
             End Try
         End Sub
 

@@ -69,6 +69,9 @@ Namespace Data4Sql
                 Throw exOverflow
             Catch ex As Exception
                 Throw ex
+            Finally
+                If Not drSelect Is Nothing Then drSelect.Close()
+                If Not cmdSelect Is Nothing Then cmdSelect.Dispose()
             End Try
         End Sub
 

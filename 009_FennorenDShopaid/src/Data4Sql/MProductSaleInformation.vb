@@ -37,7 +37,13 @@ Public Class MProductSaleInformation
             ' The record is loacted. Extract the values in the record and set the values to the corresponding field members
             If DR.HasRows() = True Then
                 DR.Read()
-                MyBase.SetFieldValuesToFieldMembers(DR)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(DR)
+                Catch
+                    DR.Close()
+                    Cmd.Dispose()
+                    Throw
+                End Try
                 If DR.Read() = True Then
                     DR.Close()
                     Cmd.Dispose()

@@ -35,8 +35,14 @@ Namespace Data4Sql
                 Dim SearchReader As SqlDataReader
                 SearchReader = SearchCmd.ExecuteReader
                 If SearchReader.HasRows Then
-                    SearchReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(SearchReader)
+                    Try
+                        SearchReader.Read()
+                        MyBase.SetFieldValuesToFieldMembers(SearchReader)
+                    Catch
+                        SearchReader.Close()
+                        SearchCmd.Dispose()
+                        Throw
+                    End Try
                     If SearchReader.Read Then ' to account for MTransitDetail overflow
                         SearchReader.Close()
                         SearchCmd.Dispose()

@@ -37,8 +37,14 @@ Namespace Data4Sql
             ActionCommand.Transaction = CType(Transaction, SqlClient.SqlTransaction)
             Dim DataReader As SqlClient.SqlDataReader = ActionCommand.ExecuteReader
             If DataReader.HasRows = True Then
-                DataReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Try
+                    DataReader.Read()
+                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Catch
+                    DataReader.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If DataReader.Read Then
                     DataReader.Close()
                     ActionCommand.Dispose()

@@ -37,7 +37,13 @@ Namespace Data4Sql
             Dim DataReader As SqlClient.SqlDataReader = ActionCommand.ExecuteReader
             If DataReader.HasRows = True Then
                 DataReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Catch
+                    DataReader.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If DataReader.Read Then
                     DataReader.Close()
                     ActionCommand.Dispose()

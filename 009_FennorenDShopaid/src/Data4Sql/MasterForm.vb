@@ -42,7 +42,13 @@ Namespace Data4Sql
                         Throw New MasterFormNotFoundException(MyBase.Condition)
                     End If
                     sqlReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                    Catch
+                        sqlReader.Close()
+                        cmd.Dispose()
+                        Throw
+                    End Try
                     If sqlReader.Read Then
                         sqlReader.Close()
                         cmd.Dispose()
@@ -143,6 +149,7 @@ Namespace Data4Sql
                     Dim cmd As New SqlCommand
                     With cmd
                         .Connection = MyBase.Connection
+                        .Transaction = MyBase.Transaction
                         .CommandText = "SELECT FieldID AS FieldID FROM MasterSettings WHERE FormID=" & MyBase.FormID & " and ModuleId=0  order by FieldOrder"
                         .CommandType = CommandType.Text
                         .CommandTimeout = 0
@@ -175,6 +182,7 @@ Namespace Data4Sql
 					cmd = New SqlCommand()
                     With cmd
                         .Connection = MyBase.Connection
+                        .Transaction = MyBase.Transaction
                         .CommandText = "SELECT * FROM MasterSettings WHERE FormID=" & MyBase.FormID & " order by Fieldorder asc"
                         .CommandType = CommandType.Text
                         .CommandTimeout = 0
@@ -200,12 +208,14 @@ Namespace Data4Sql
                     Dim cmd As New SqlCommand
                     With cmd
                         .Connection = MyBase.Connection
+                        .Transaction = MyBase.Transaction
                         .CommandText = "Select * from MasterSettings where FormId=" & MyBase.FormID & " and isvisible=1 order by FieldOrder "
                         .CommandType = CommandType.Text
                         .CommandTimeout = 0
                     End With
 
                     Dim rdr As SqlDataReader = cmd.ExecuteReader
+                    Try
                     Dim xmlElement As MSXML2.IXMLDOMElement
 
                     If rdr.HasRows Then
@@ -280,8 +290,10 @@ Namespace Data4Sql
                         GetMasterSettingsXMLIsland = "-No Master Fields-"
                     End If
 
-                    rdr.Close()
-                    cmd.Dispose()
+                    Finally
+                        rdr.Close()
+                        cmd.Dispose()
+                    End Try
 
                 Catch ex As Exception
                     Throw ex
@@ -295,12 +307,14 @@ Namespace Data4Sql
                     Dim cmd As New SqlCommand
                     With cmd
                         .Connection = MyBase.Connection
+                        .Transaction = MyBase.Transaction
                         .CommandText = "Select * from MasterAutolist where FormId=" & MyBase.FormID & "  order by FieldOrder "
                         .CommandType = CommandType.Text
                         .CommandTimeout = 0
                     End With
 
                     Dim rdr As SqlDataReader = cmd.ExecuteReader
+                    Try
                     Dim xmlElement As MSXML2.IXMLDOMElement
 
                     If rdr.HasRows Then
@@ -357,8 +371,10 @@ Namespace Data4Sql
                         GetMasterAutolistXMLIsland = "-No Master Fields-"
                     End If
 
-                    rdr.Close()
-                    cmd.Dispose()
+                    Finally
+                        rdr.Close()
+                        cmd.Dispose()
+                    End Try
 
                 Catch ex As Exception
                     Throw ex
@@ -375,6 +391,7 @@ Namespace Data4Sql
                     cmd = New SqlCommand()
                     With cmd
                         .Connection = MyBase.Connection
+                        .Transaction = MyBase.Transaction
                         .CommandText = "SELECT * FROM MasterAutoList WHERE FormID=" & MyBase.FormID & " order by Fieldorder asc"
                         .CommandType = CommandType.Text
                         .CommandTimeout = 0
@@ -398,12 +415,14 @@ Namespace Data4Sql
                     Dim cmd As New SqlCommand
                     With cmd
                         .Connection = MyBase.Connection
+                        .Transaction = MyBase.Transaction
                         .CommandText = "Select * from MasterStatistics where FormId=" & FormId & " order by FieldId "
                         .CommandType = CommandType.Text
                         .CommandTimeout = 0
                     End With
 
                     Dim rdr As SqlDataReader = cmd.ExecuteReader
+                    Try
                     Dim xmlElement As MSXML2.IXMLDOMElement
 
                     If rdr.HasRows Then
@@ -436,8 +455,10 @@ Namespace Data4Sql
                         GetMasterStatisticInfo = "-No Master Fields-"
                     End If
 
-                    rdr.Close()
-                    cmd.Dispose()
+                    Finally
+                        rdr.Close()
+                        cmd.Dispose()
+                    End Try
 
                 Catch ex As Exception
                     Throw ex

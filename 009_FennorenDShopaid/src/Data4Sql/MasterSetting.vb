@@ -45,7 +45,13 @@ Namespace Data4Sql
                     Throw New MasterSettingNotFoundException(MyBase.Condition)
                 End If
                 sqlReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                Catch
+                    sqlReader.Close()
+                    cmd.Dispose()
+                    Throw
+                End Try
                 If sqlReader.Read Then
                     sqlReader.Close()
                     cmd.Dispose()

@@ -42,7 +42,13 @@ Public Class MasterStatistic
                 Throw New MasterStatisticNotFoundException(MyBase.Condition)
             End If
             sqlReader.Read()
-            MyBase.SetFieldValuesToFieldMembers(sqlReader)
+            Try
+                MyBase.SetFieldValuesToFieldMembers(sqlReader)
+            Catch
+                sqlReader.Close()
+                cmd.Dispose()
+                Throw
+            End Try
             If sqlReader.Read Then
                 sqlReader.Close()
                 cmd.Dispose()

@@ -35,9 +35,9 @@ Public Class ProductRateGroup
     End Sub
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-        Dim ExecuteCommand As SqlCommand
+        Dim ExecuteCommand As SqlCommand = Nothing
         Dim CommandString As String
-        Dim DataReader As SqlDataReader
+        Dim DataReader As SqlDataReader = Nothing
 
         Try
 
@@ -70,6 +70,9 @@ Public Class ProductRateGroup
             Throw Exc
         Catch Exc As Exception
             Throw Exc
+        Finally
+            If DataReader IsNot Nothing Then DataReader.Close()
+            If ExecuteCommand IsNot Nothing Then ExecuteCommand.Dispose()
         End Try
     End Sub
 

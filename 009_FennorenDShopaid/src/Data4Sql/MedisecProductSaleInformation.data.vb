@@ -43,9 +43,9 @@ Public Class ProductSaleInformation
     End Sub
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-        Dim ExecuteCommand As SqlCommand
+        Dim ExecuteCommand As SqlCommand = Nothing
         Dim CommandString As String
-        Dim DataReader As SqlDataReader
+        Dim DataReader As SqlDataReader = Nothing
 
         Try
 
@@ -78,6 +78,9 @@ Public Class ProductSaleInformation
             Throw Exc
         Catch Exc As Exception
             Throw Exc
+        Finally
+            If Not DataReader Is Nothing Then DataReader.Close()
+            If Not ExecuteCommand Is Nothing Then ExecuteCommand.Dispose()
         End Try
     End Sub
 
@@ -141,8 +144,10 @@ Public Class ProductSaleInformation
             dsDataSet = New DataSet()
             dsDAdapter.Fill(dsDataSet)
             RStable = New Hashtable
-            RStable.Add("BNumber", dsDataSet.Tables(0).Rows(0)(0))
-            RStable.Add("TransDate", dsDataSet.Tables(0).Rows(0)(1))
+            If dsDataSet.Tables(0).Rows.Count > 0 Then
+                RStable.Add("BNumber", dsDataSet.Tables(0).Rows(0)(0))
+                RStable.Add("TransDate", dsDataSet.Tables(0).Rows(0)(1))
+            End If
         Catch ex As Exception
             Throw ex
         Finally

@@ -49,7 +49,13 @@ Public Class ProductStrength
 
             If (DataReader.HasRows) Then
                 DataReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Catch
+                    DataReader.Close()
+                    ExecuteCommand.Dispose()
+                    Throw
+                End Try
                 If (DataReader.Read()) Then
                     DataReader.Close()
                     ExecuteCommand.Dispose()

@@ -46,7 +46,16 @@ Namespace Data4Sql
                 Reader1.Read()
 
                 ' Check and set values to the field members
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    ' Close the reader
+                    Reader1.Close()
+
+                    ' Release the lock on this record
+                    Comm.Dispose()
+                    Throw
+                End Try
 
                 ' Make sure there was exactly one value
                 If (Reader1.Read()) Then
@@ -106,6 +115,13 @@ Namespace Data4Sql
 		return LastCode
 	Catch ex As Exception
 		Throw ex
+	Finally
+		If ONReader IsNot Nothing Then
+			ONReader.Close()
+		End If
+		If Comm IsNot Nothing Then
+			Comm.Dispose()
+		End If
 	End Try
 	End Function
 End Class

@@ -46,7 +46,16 @@ Namespace Data4Sql
                 Reader1.Read()
 
                 ' Check and set values to the field members
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    ' Close the reader
+                    Reader1.Close()
+
+                    ' Release the lock on this record
+                    Comm.Dispose()
+                    Throw
+                End Try
 
                 ' Make sure there was exactly one value
                 If (Reader1.Read()) Then

@@ -280,6 +280,8 @@ Public Class MonthEndBatch
             Loop
         Catch ex As Exception
             Throw ex
+        Finally
+            If MyCMD IsNot Nothing Then MyCMD.Dispose()
         End Try
     End Function
     Public Shared Function Updatestock(ByVal BatchCode As Integer, ByVal FromDate As Date, ByVal ToDate As Date, ByVal Stock As Double, ByVal TempCon As System.Data.IDbConnection, Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing)
@@ -303,6 +305,8 @@ Public Class MonthEndBatch
             Loop
         Catch ex As Exception
             Throw ex
+        Finally
+            If MyCMD IsNot Nothing Then MyCMD.Dispose()
         End Try
     End Function
 

@@ -78,15 +78,19 @@ Namespace Data4Sql
                     .CommandTimeout = 0
                 End With
 
-                Dim LastCount As Integer
+                Dim LastCount As Int64
                 Dim LastDR As SqlDataReader
                 LastDR = SearchCmd.ExecuteReader()
-                If LastDR.Read() Then
-                    If Not IsDBNull(LastDR.Item(0)) Then
-                        LastCount = LastDR.Item(0)
+                Try
+                    If LastDR.Read() Then
+                        If Not IsDBNull(LastDR.Item(0)) Then
+                            LastCount = LastDR.Item(0)
+                        End If
                     End If
-                End If
-                LastDR.Close()
+                Finally
+                    LastDR.Close()
+                    SearchCmd.Dispose()
+                End Try
                 GetLastCode = LastCount
             Catch ex As Exception
                 Throw ex

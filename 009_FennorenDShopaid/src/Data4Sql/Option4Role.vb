@@ -36,7 +36,13 @@ Namespace Data4Sql
                 SearchReader = SearchCmd.ExecuteReader
                 If SearchReader.HasRows Then
                     SearchReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(SearchReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(SearchReader)
+                    Catch ex As Exception
+                        SearchReader.Close()
+                        SearchCmd.Dispose()
+                        Throw
+                    End Try
                     If SearchReader.Read Then ' to account for Option4Role overflow
                         SearchReader.Close()
                         SearchCmd.Dispose()

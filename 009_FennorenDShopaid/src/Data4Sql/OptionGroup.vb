@@ -31,12 +31,13 @@ Namespace Data4Sql
         End Sub
 
         Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+            Dim myCmd As SqlCommand = Nothing
+            Dim myRdr As SqlDataReader = Nothing
             Try
-                Dim myCmd As SqlCommand
                 Dim query As String = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
                 myCmd = New SqlCommand(query, MyBase.Connection)
                 myCmd.Transaction = MyBase.Transaction
-                Dim myRdr As SqlDataReader = myCmd.ExecuteReader
+                myRdr = myCmd.ExecuteReader
                 If myRdr.HasRows Then
                     myRdr.Read()
                     MyBase.SetFieldValuesToFieldMembers(myRdr)
@@ -60,6 +61,9 @@ Namespace Data4Sql
                 Throw oOFEx
             Catch ex As Exception
                 Throw ex
+            Finally
+                If Not myRdr Is Nothing Then myRdr.Close()
+                If Not myCmd Is Nothing Then myCmd.Dispose()
             End Try
         End Sub
 
@@ -129,7 +133,7 @@ Namespace Data4Sql
                     .CommandTimeout = 0
                 End With
                 RdrGroupid = CMDGetGroupid.ExecuteReader()
-                If RdrGroupid.Read Then
+                If RdrGroupid.Read AndAlso Not RdrGroupid.IsDBNull(0) Then
                     IntGroupid = CInt(RdrGroupid.Item(0))
                 End If
                 RdrGroupid.Close()
@@ -150,6 +154,7 @@ Namespace Data4Sql
                 CMDGetOptionsparam = New SqlCommand
                 With CMDGetOptionsparam
                     .Connection = MyBase.Connection
+                    .Transaction = MyBase.Transaction
                     If (IsRole = 0) Or (IsRole = 1) Then
                         .CommandText = "Select * from Optionparameter where [Optiongroupid]=" & MyBase.OptionGroupID & _
                         " and IsRoleSpecific=" & CStr(IsRole) & "order by Optiongroupid,Parameterid"
@@ -219,6 +224,8 @@ Namespace Data4Sql
                 CMDGetOptionsparam.Dispose()
             Catch ex As Exception
                 Throw ex
+            Finally
+                If Not Reader Is Nothing Then Reader.Close()
             End Try
         End Function
 
@@ -234,6 +241,7 @@ Namespace Data4Sql
                 CMDGetOptionsparam = New SqlCommand
                 With CMDGetOptionsparam
                     .Connection = MyBase.Connection
+                    .Transaction = MyBase.Transaction
                     query = "select OptionParameter.* "
                     query = query & ",(case when Option4Role.ParameterValue is null then OptionParameter.DefaultValue "
                     query = query & "else Option4Role.ParameterValue end) as PValue,"
@@ -307,6 +315,8 @@ Namespace Data4Sql
                 CMDGetOptionsparam.Dispose()
             Catch ex As Exception
                 Throw ex
+            Finally
+                If Not Reader Is Nothing Then Reader.Close()
             End Try
         End Function
     End Class

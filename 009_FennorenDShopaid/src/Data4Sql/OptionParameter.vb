@@ -89,7 +89,7 @@ Namespace Data4Sql
                     .CommandTimeout = 0
                 End With
                 RdrParamid = CMDGetParameterid.ExecuteReader()
-                If RdrParamid.Read Then
+                If RdrParamid.Read AndAlso Not RdrParamid.IsDBNull(0) Then
                     IntParameterid = CInt(RdrParamid.Item(0))
                 End If
                 RdrParamid.Close()

@@ -36,7 +36,13 @@ Public Class PasswordHistory
             Dim myRdr As SqlDataReader = myCmd.ExecuteReader
             If myRdr.HasRows Then
                 myRdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(myRdr)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(myRdr)
+                Catch
+                    myRdr.Close()
+                    myCmd.Dispose()
+                    Throw
+                End Try
                 If myRdr.Read() Then
                     ' make sure only one object is returned
                     myRdr.Close()

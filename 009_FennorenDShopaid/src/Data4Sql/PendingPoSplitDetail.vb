@@ -39,7 +39,13 @@ Namespace Data4Sql
 
                 If Reader1.HasRows Then
                     Reader1.Read()
-                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(Reader1)
+                    Catch
+                        Reader1.Close()
+                        SelectCommand.Dispose()
+                        Throw
+                    End Try
                     If Reader1.Read Then
                         Reader1.Close()
                         SelectCommand.Dispose()

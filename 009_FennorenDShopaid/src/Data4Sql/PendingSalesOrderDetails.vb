@@ -71,7 +71,7 @@ Namespace Data4Sql
                 ActionCommand.Transaction = CType(TempTrans, SqlTransaction)
                 ActionCommand.CommandTimeout = 0
                 ActionCommand.CommandType = CommandType.Text
-                ActionCommand.CommandText = "insert into PendingSalesOrderDetails SELECT OrderNumber,OrderDate,ProductCode,SUM(Qty),SUM(Qty),0 FROM SalesOrderDetail WHERE " & Criteria & " GROUP BY OrderNumber, OrderDate, ProductCode"
+                ActionCommand.CommandText = "insert into PendingSalesOrderDetails SELECT OrderNumber,OrderDate,ProductCode,SUM(Qty),SUM(Qty),0 FROM SalesOrderDetail" & If(String.IsNullOrEmpty(Criteria), "", " WHERE " & Criteria) & " GROUP BY OrderNumber, OrderDate, ProductCode"
                 UpdatePSOTabel = ActionCommand.ExecuteNonQuery()
             Catch sysEx As Exception
                 Throw (sysEx)

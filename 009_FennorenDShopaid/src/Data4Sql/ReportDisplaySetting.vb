@@ -43,7 +43,13 @@ Public Class ReportDisplaySetting
             If Reader1.HasRows Then
 
                 Reader1.Read()
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    Reader1.Close()
+                    command.Dispose()
+                    Throw
+                End Try
 
 
                 If Reader1.Read() Then

@@ -43,7 +43,13 @@ Namespace Data4Sql
                 Dim Reader2 As SqlClient.SqlDataReader = Command.ExecuteReader
                 If Reader2.HasRows Then
                     Reader2.Read()
-                    MyBase.SetFieldValuesToFieldMembers(Reader2)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(Reader2)
+                    Catch
+                        Reader2.Close()
+                        Command.Dispose()
+                        Throw
+                    End Try
                     If Reader2.Read Then
                         Reader2.Close()
                         Command.Dispose()

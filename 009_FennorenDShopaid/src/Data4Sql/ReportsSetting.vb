@@ -98,6 +98,7 @@ Namespace Data4Sql
                 ObjCom = New SqlClient.SqlCommand
                 With ObjCom
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandText = "SELECT * FROM ReportAction WHERE ReportId=" & ReportId & ""
                     .CommandType = CommandType.Text
                     .CommandTimeout = 0

@@ -82,6 +82,8 @@ Namespace Data4Sql
             Comm.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Comm IsNot Nothing Then Comm.Dispose()
         End Try
 
     End Function

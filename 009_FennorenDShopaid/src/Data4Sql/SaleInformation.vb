@@ -158,7 +158,8 @@ Namespace Data4Sql
                 ObjCom.CommandText = "SELECT MAX(BillDate) FROM SaleInformation " & _
                     "WHERE SalesmanCode=" & Scode & " AND BillDate < CONVERT(DATETIME,CONVERT(VARCHAR, getdate(), 103),103)"
                 ObjCom.CommandType = CommandType.Text
-                Datt = ObjCom.ExecuteScalar()
+                Dim Result As Object = ObjCom.ExecuteScalar()
+                If Result Is Nothing OrElse IsDBNull(Result) Then Datt = "" Else Datt = Result
                 Return Datt
             Catch ex As Exception
                 Throw ex
@@ -226,8 +227,8 @@ Namespace Data4Sql
                 With ObjCom
                     .Connection = Tempcon
                     .Transaction = TempTrans
-                    Dim Sql As String = "update Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " & Criteria & " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber)" & vbCrLf
-                    Sql &= "update H_Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " & Criteria & " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber)"
+                    Dim Sql As String = "update Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " & Criteria & " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber) where Bnumber in (Select Bnumber from dvw_Productsaleinformation where " & Criteria & ")" & vbCrLf
+                    Sql &= "update H_Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " & Criteria & " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber) where Bnumber in (Select Bnumber from dvw_Productsaleinformation where " & Criteria & ")"
                     .CommandText = Sql
                     .CommandTimeout = 0
                     .CommandType = CommandType.Text

@@ -37,7 +37,13 @@ Namespace Data4Sql
             Dim Rdr As System.Data.SqlClient.SqlDataReader = Comm.ExecuteReader()
             If Rdr.HasRows Then
                 Rdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(Rdr)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Rdr)
+                Catch
+                    Rdr.Close()
+                    Comm.Dispose()
+                    Throw
+                End Try
                 If Rdr.Read() Then
                     Rdr.Close()
                     Comm.Dispose()

@@ -46,7 +46,13 @@ Public Class SupplierTrans
             Dim Reader1 As System.Data.SqlClient.SqlDataReader = ActionCommand.ExecuteReader
             If Reader1.HasRows Then
                 Reader1.Read()
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    Reader1.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 ' A second row means Condition is not unique. Fields from the first row are
                 ' already set, but the exception aborts the load.
                 If Reader1.Read Then

@@ -107,6 +107,7 @@ Public Class Tax
                 Next
             Else
                 XmlString = "--No Category--"
+                Return XmlString
             End If
             XmlString = xmltaxcode.OuterXml
             Return XmlString

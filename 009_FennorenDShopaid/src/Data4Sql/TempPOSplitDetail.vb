@@ -54,8 +54,14 @@ Public Class TempPoSplitDetail
             Dim RecReader As SqlDataReader = Com.ExecuteReader
 
             If RecReader.HasRows Then
-                RecReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(RecReader)
+                Try
+                    RecReader.Read()
+                    MyBase.SetFieldValuesToFieldMembers(RecReader)
+                Catch
+                    RecReader.Close()
+                    Com.Dispose()
+                    Throw
+                End Try
                 If RecReader.Read Then
                     RecReader.Close()
                     Com.Dispose()

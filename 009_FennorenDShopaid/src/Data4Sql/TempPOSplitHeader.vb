@@ -55,7 +55,13 @@ Public Class TempPoSplitHeader
 
             If RecReader.HasRows Then
                 RecReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(RecReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(RecReader)
+                Catch
+                    RecReader.Close()
+                    Com.Dispose()
+                    Throw
+                End Try
                 If RecReader.Read Then
                     RecReader.Close()
                     Com.Dispose()

@@ -98,9 +98,10 @@ Public Class TempSaveDetailforSales
                 .CommandTimeout = 0
             End With
             DelCommand.ExecuteNonQuery()
-            DelCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If DelCommand IsNot Nothing Then DelCommand.Dispose()
         End Try
     End Sub
 #End Region

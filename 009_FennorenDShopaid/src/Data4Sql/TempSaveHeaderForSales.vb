@@ -98,9 +98,10 @@ Public Class TempSaveHeaderforSales
                 .CommandTimeout = 0
             End With
             DelCommand.ExecuteNonQuery()
-            DelCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not DelCommand Is Nothing Then DelCommand.Dispose()
         End Try
     End Sub
 #End Region

@@ -72,7 +72,7 @@ Public Class Terminal
 
     Public Shared Function ResetTerminals(ByVal TempCon As System.Data.IDbConnection, _
         Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing)
-        Dim CheckCommand As SqlCommand
+        Dim CheckCommand As SqlCommand = Nothing
         Try
             CheckCommand = New SqlCommand
             With CheckCommand
@@ -87,6 +87,8 @@ Public Class Terminal
             CheckCommand.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If CheckCommand IsNot Nothing Then CheckCommand.Dispose()
         End Try
     End Function
 #End Region

@@ -58,6 +58,8 @@ Public Class UserGroup
         Catch ex As Exception
             Throw ex ' This is any exception indicates Error could be qualified as unhandled exception? It is important to note here that 'No Data Found' is not an exception.
         Finally
+            If Not ActionReader Is Nothing Then ActionReader.Close()
+            If Not ActionCom Is Nothing Then ActionCom.Dispose()
         End Try
     End Sub
 #End Region '------------------------- -------------------------

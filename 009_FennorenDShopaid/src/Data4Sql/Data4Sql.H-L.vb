@@ -403,6 +403,8 @@ Namespace Data4Sql
                 Throw ex_ovr
 
             Catch ex As Exception
+                If sqlDatareader IsNot Nothing AndAlso Not sqlDatareader.IsClosed Then sqlDatareader.Close()
+                If sqlCmd IsNot Nothing Then sqlCmd.Dispose()
                 Throw ex
             End Try
 
@@ -925,6 +927,9 @@ Namespace Data4Sql
                 Return strToDate
             Catch ex As Exception
                 Throw ex
+            Finally
+                If datreader IsNot Nothing AndAlso Not datreader.IsClosed Then datreader.Close()
+                If sqlcom IsNot Nothing Then sqlcom.Dispose()
             End Try
         End Function
 

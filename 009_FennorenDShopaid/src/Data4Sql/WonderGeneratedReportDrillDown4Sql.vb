@@ -54,7 +54,13 @@ Namespace Data4Sql
                 ' Exactly one row must match. With zero rows, NotFound is thrown.
                 If DataReader.HasRows Then
                     DataReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(DataReader)
+                    Catch
+                        DataReader.Close()
+                        ActionCommand.Dispose()
+                        Throw
+                    End Try
                     ' A second row raises Overflow. By then the base class has already copied the
                     ' first row's values into the fields.
                     If DataReader.Read Then

@@ -30,8 +30,8 @@ Public Class WsConversionAbstract
 
 #Region " Sub overriding "
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-        Dim ActionCom As SqlCommand
-        Dim ActionReader As SqlDataReader
+        Dim ActionCom As SqlCommand = Nothing
+        Dim ActionReader As SqlDataReader = Nothing
         Dim SQLString As String
         Try
             SQLString = "SELECT * FROM " & Table & " WHERE " & Condition
@@ -60,6 +60,8 @@ Public Class WsConversionAbstract
         Catch ex As Exception
             Throw ex ' This is any exception indicates Error could be qualified as unhandled exception? It is important to note here that 'No Data Found' is not an exception.
         Finally
+            If ActionReader IsNot Nothing Then ActionReader.Close()
+            If ActionCom IsNot Nothing Then ActionCom.Dispose()
         End Try
     End Sub
 #End Region '------------------------- -------------------------

@@ -60,6 +60,8 @@ Public Class WsConversionDetail
         Catch ex As Exception
             Throw ex ' This is any exception indicates Error could be qualified as unhandled exception? It is important to note here that 'No Data Found' is not an exception.
         Finally
+            If ActionReader IsNot Nothing Then ActionReader.Close()
+            If ActionCom IsNot Nothing Then ActionCom.Dispose()
         End Try
     End Sub
 #End Region '------------------------- -------------------------

@@ -69,7 +69,7 @@ Public Class sysOrg
 
         Try
             Dim CommandText As String
-            CommandText = "if Exists(select * from Master.dbo.sysobjects where type='u' and id=object_Id('sysOrg')) "
+            CommandText = "if Exists(select * from Master.dbo.sysobjects where type='u' and id=object_Id('Master.dbo.sysOrg')) "
             CommandText &= " if (select count(*) from Master.dbo.sysorg) >0"
             CommandText &= " " & vbTab & vbTab & "select 1 as status"
             CommandText &= " else "

@@ -42,7 +42,13 @@ Public Class sysOrgData
             Dim Reader1 As System.Data.SqlClient.SqlDataReader = ActionCommand.ExecuteReader
             If Reader1.HasRows Then
                 Reader1.Read()
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    Reader1.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If Reader1.Read Then
                     Reader1.Close()
                     ActionCommand.Dispose()

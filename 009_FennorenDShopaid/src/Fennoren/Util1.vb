@@ -26,7 +26,7 @@ Public Class Util1
 
             MyParam = cmd.CreateParameter
             MyParam.ParameterName = "@SourceTbl"
-            MyParam.Value = IIf(InStr(UCase(SrcTbl), "DVW_") > 0, Mid(SrcTbl, 5), SrcTbl)
+            MyParam.Value = IIf(InStr(UCase(SrcTbl), "DVW_") = 1, Mid(SrcTbl, 5), SrcTbl)
             cmd.Parameters.Add(MyParam)
 
             MyParam = cmd.CreateParameter
@@ -206,6 +206,7 @@ Public Class Util1
             Sqlcmd.CommandText = "if exists(Select * from sysobjects where type='U' and id=object_id('" & TableName & "')) drop table " & TableName
             Sqlcmd.ExecuteNonQuery()
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Public Shared Sub DropColumn(ByVal TableName As String, ByVal ColumnName As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
@@ -221,6 +222,7 @@ Public Class Util1
             Sqlcmd.CommandText = "if exists(Select name from sysColumns where id=object_id('" & TableName & "') and upper(name)='" & UCase(ColumnName) & "') alter Table " & TableName & " drop column " & ColumnName
             Sqlcmd.ExecuteNonQuery()
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Public Shared Function GetDataSet4Query(ByVal QueryString As String, ByVal TempCon As IDbConnection, _

@@ -297,8 +297,16 @@ Imports System.Data.SqlClient
 		Try
 			Dim Key As String
 			For Each Key In PropertyTable.Keys
-				DirtyFields(Key) = "" & Key & ""
-				AssignmentParams("@param_" & Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
+				Dim Property_Info As System.Reflection.PropertyInfo = Me.GetType().GetProperty(Replace(Key, " ", ""))
+				If Not Property_Info Is Nothing AndAlso Property_Info.CanWrite AndAlso Property_Info.PropertyType.IsInstanceOfType(PropertyTable(Key)) Then
+					Property_Info.SetValue(Me, PropertyTable(Key), Nothing)
+				Else
+					If ExpressionParams.ContainsKey("@param_" & Replace(Key.ToString(), " ", "")) Then
+						Throw New ExpressionFoundException(Replace(Key.ToString(), " ", ""))
+					End If
+					DirtyFields(Key) = "" & Key & ""
+					AssignmentParams("@param_" & Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
+				End If
 			Next
 		Catch ex As Exception
 			Throw ex

@@ -226,7 +226,9 @@ Public MustInherit Class GenericDrugManufacturer
     Public Sub SetProperties(ByVal PropertyTable As Hashtable)
         Dim PropertyName As String
         Try
+            If IsAffected Then Throw New NoCurrentDrugManufacturerException
             For Each PropertyName In PropertyTable.Keys
+                If ExpressionParams.ContainsKey("@param_" & Replace(PropertyName.ToString, " ", "")) Then Throw New ExpressionFoundException(Replace(PropertyName.ToString, " ", ""))
                 DirtyFields.Item(PropertyName) = "" & PropertyName & ""
                 AssignmentParams.Item("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
             Next

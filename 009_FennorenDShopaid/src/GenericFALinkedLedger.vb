@@ -1388,9 +1388,12 @@ Imports System.Windows.Forms
         Try
             Dim key As String
             ' This writes straight into the tracking tables without calling the property setters.
-            ' The m_ fields keep their old values, so the getters go on returning them. Neither
-            ' the IsAffected check nor the ExpressionParams check is made, and values go into
-            ' AssignmentParams without conversion to the field's type.
+            ' The matching m_ field, when there is one and the value is of its type, is updated as
+            ' well so the getters return the new value. Neither the IsAffected check nor the
+            ' ExpressionParams check is made, and values go into AssignmentParams without
+            ' conversion to the field's type.
+            Dim fld As FieldInfo
+            Dim fieldValue As Object
             For Each key In PropertyTable.Keys
                 ' The DirtyFields entry keeps the key exactly as given, spaces included, while the
                 ' parameter name below has them removed. For a key "Ledger Name" this records
@@ -1400,6 +1403,12 @@ Imports System.Windows.Forms
                 ' both here and through its property keeps whichever assignment came last. An
                 ' empty table records nothing.
                 AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
+                fld = GetType(GenericFALinkedLedger).GetField("m_" & Replace(key.ToString, " ", ""), BindingFlags.NonPublic Or BindingFlags.Instance)
+                If Not fld Is Nothing Then
+                    fieldValue = PropertyTable(key)
+                    If IsDBNull(fieldValue) Then fieldValue = Nothing
+                    If fieldValue Is Nothing OrElse fld.FieldType.IsInstanceOfType(fieldValue) Then fld.SetValue(Me, fieldValue)
+                End If
             Next
         Catch ex As Exception
             Throw ex

@@ -210,13 +210,17 @@ Imports Fennoren.DALAttributes
 		Dim PropertyKey As String
 		Try
 			' Keys are not checked against property names, and IsAffected and ExpressionParams
-			' are not consulted. The members are not updated, so getters keep returning the
-			' old values. Spaces are stripped only from the parameter key. For example, "Group
+			' are not consulted. A member whose name matches the key is updated when the value
+			' fits its type. Spaces are stripped only from the parameter key. For example, "Group
 			' name" becomes DirtyFields("Group name") and
 			' AssignmentParams("@param_Groupname"). An empty table changes nothing.
 			For Each PropertyKey In PropertyTable.Keys
 				DirtyFields(PropertyKey) = "" & PropertyKey & ""
 				AssignmentParams("@param_" & Replace(PropertyKey.ToString, " ", "")) = PropertyTable(PropertyKey)
+				Dim memberField As FieldInfo = GetType(GenericGroup).GetField("m_" & Replace(PropertyKey.ToString, " ", ""), BindingFlags.NonPublic Or BindingFlags.Instance)
+				If Not memberField Is Nothing AndAlso (PropertyTable(PropertyKey) Is Nothing OrElse memberField.FieldType.IsInstanceOfType(PropertyTable(PropertyKey))) Then
+					memberField.SetValue(Me, PropertyTable(PropertyKey))
+				End If
 			Next
 		Catch ex As Exception
 			Throw ex

@@ -194,7 +194,7 @@ Public MustInherit Class GenericMenuPermission4Roles
         End Set
     End Property
 
-    Private m_Menutype As Integer
+    Private m_Menutype As String
     ''' <exception cref="ExpressionFoundException">If the value is already part of an expression.</exception>
     Public Property Menutype() As String
         Get
@@ -257,7 +257,7 @@ Public MustInherit Class GenericMenuPermission4Roles
             ' A MenuLevel of 300, for example, stops the load at this column.
             If Not Reader.IsDBNull(Reader.GetOrdinal("MenuLevel")) Then Me.m_MenuLevel = CType(Reader.GetValue(Reader.GetOrdinal("MenuLevel")), Byte)
             If Not Reader.IsDBNull(Reader.GetOrdinal("ModuleId")) Then Me.m_ModuleId = CType(Reader.GetValue(Reader.GetOrdinal("ModuleId")), Integer)
-            If Not Reader.IsDBNull(Reader.GetOrdinal("Menutype")) Then Me.m_Menutype = CType(Reader.GetValue(Reader.GetOrdinal("Menutype")), Integer)
+            If Not Reader.IsDBNull(Reader.GetOrdinal("Menutype")) Then Me.m_Menutype = CType(Reader.GetValue(Reader.GetOrdinal("Menutype")), String)
 
         Catch ex As Exception
             Throw ex

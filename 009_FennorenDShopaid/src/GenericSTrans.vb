@@ -170,6 +170,13 @@ Public MustInherit Class GenericSTrans
         Dim sKey As String
         Try
             For Each sKey In PropertyTable.Keys
+                Select Case Replace(sKey.ToString, " ", "")
+                    Case "Column1" : Me.Column1 = ToColumnValue(PropertyTable(sKey))
+                    Case "Column2" : Me.Column2 = ToColumnValue(PropertyTable(sKey))
+                    Case "Column3" : Me.Column3 = ToColumnValue(PropertyTable(sKey))
+                    Case "Column4" : Me.Column4 = ToColumnValue(PropertyTable(sKey))
+                End Select
+
                 Me.DirtyFields.Item(sKey) = sKey & ""
 
                 Me.AssignmentParams.Item("@param_" & Replace(sKey.ToString, " ", "")) = PropertyTable(sKey)
@@ -178,6 +185,11 @@ Public MustInherit Class GenericSTrans
             Throw ex
         End Try
     End Sub
+
+    Private Shared Function ToColumnValue(ByVal value As Object) As String
+        If value Is Nothing OrElse TypeOf value Is DBNull Then Return Nothing
+        Return CType(value, String)
+    End Function
 
     Public Overloads Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim xHash As New Hashtable()

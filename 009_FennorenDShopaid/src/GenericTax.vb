@@ -129,10 +129,10 @@ Public MustInherit Class GenericTax
         Dim item As String
         Try
             For Each item In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces, while the parameter name drops them. For
-                ' example, the key "Tax code" gives DirtyFields("Tax code") and
+                ' The DirtyFields key and the parameter name both drop any spaces. For
+                ' example, the key "Tax code" gives DirtyFields("Taxcode") and
                 ' AssignmentParams("@param_Taxcode").
-                DirtyFields(item) = "" & item & ""
+                DirtyFields(Replace(item.ToString, " ", "")) = "" & Replace(item.ToString, " ", "") & ""
                 ' A key that is not a String makes the For Each variable cast fail with
                 ' InvalidCastException.
                 AssignmentParams("@param_" + Replace(item.ToString, " ", "")) = PropertyTable(item)

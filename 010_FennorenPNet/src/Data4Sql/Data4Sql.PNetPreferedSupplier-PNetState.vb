@@ -660,8 +660,8 @@ Namespace Data4Sql
 
 #Region "Custom function"
         ''' <summary>
-        ''' Removes the preferred-supplier rows for one customer. The command is not given the
-        ''' instance's Transaction, so it runs outside it.
+        ''' Removes the preferred-supplier rows for one customer. The command is given the
+        ''' instance's Transaction, so it runs inside it.
         ''' </summary>
         Public Sub DelPNetPreferedSuppliers(ByVal CustomerCode As String)
 
@@ -670,6 +670,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_DelPNetPreferedSuppliers"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -683,7 +684,7 @@ Namespace Data4Sql
         End Sub
 
         ''' <summary>
-        ''' Removes the entry for one customer and supplier pair. As with the call above, no
+        ''' Removes the entry for one customer and supplier pair. Unlike the call above, no
         ''' transaction is attached.
         ''' </summary>
         Public Sub DeletePreferedSuppliers(ByVal CustomerCode As String, ByVal SupplierCode As String)

@@ -122,7 +122,13 @@ Namespace Data4Sql
                     RdrPNetArea.Read()
                     ' The first row is copied into the fields before the check for a second row,
                     ' so on overflow the fields already hold that first row.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetArea)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetArea)
+                    Catch
+                        RdrPNetArea.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' True here means at least two rows matched. The reader stops after this one
                     ' extra row and never counts further.

@@ -121,7 +121,13 @@ Namespace Data4Sql
                     RdrPNetCity.Read()
                     ' Fields are filled from the first row before the row count is known, so they
                     ' are already set when the overflow exception is raised.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetCity)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetCity)
+                    Catch
+                        RdrPNetCity.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' A second successful read means the condition matched more than one row. Only
                     ' one extra row is read, so three matches and thirty matches look the same.

@@ -121,7 +121,13 @@ Namespace Data4Sql
                     RdrPNetDistrict.Read()
                     ' The fields take the first row's values before the second row is checked, so
                     ' they are already filled when the overflow exception is raised.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetDistrict)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetDistrict)
+                    Catch
+                        RdrPNetDistrict.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' A second row means the condition was not unique. Only one extra row is read,
                     ' so the exception cannot say how many rows matched.

@@ -121,7 +121,13 @@ Namespace Data4Sql
                     RdrPNetDivision.Read()
                     ' The first row fills the fields before the second row is checked, so on
                     ' overflow they already hold the first row's values.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetDivision)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetDivision)
+                    Catch
+                        RdrPNetDivision.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' True means at least two rows matched the condition. Only one extra row is
                     ' read.

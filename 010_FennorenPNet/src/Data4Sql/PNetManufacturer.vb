@@ -121,7 +121,13 @@ Namespace Data4Sql
                     RdrPNetManufacturer.Read()
                     ' The fields are set from the first row before the uniqueness check, so they
                     ' hold that row even when the overflow exception follows.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetManufacturer)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetManufacturer)
+                    Catch
+                        RdrPNetManufacturer.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' A second successful read means the condition matched more than one row.
                     ' Reading stops at two, so the real count is never known.

@@ -122,7 +122,13 @@ Namespace Data4Sql
                     RdrPNetManufacturerwiseStockAndSale.Read()
                     ' The fields are loaded from the first row before the check for a second row,
                     ' so they are already set when the overflow exception is thrown.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetManufacturerwiseStockAndSale)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetManufacturerwiseStockAndSale)
+                    Catch
+                        RdrPNetManufacturerwiseStockAndSale.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' A second row means the condition is not unique. Reading stops here, so the
                     ' exception cannot tell two matches from many.

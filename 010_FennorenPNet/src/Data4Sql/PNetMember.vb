@@ -121,7 +121,13 @@ Namespace Data4Sql
                     RdrPNetMember.Read()
                     ' The first row fills the fields before uniqueness is checked, so they hold
                     ' that row even when the overflow exception follows.
-                    MyBase.SetFieldValuesToFieldMembers(RdrPNetMember)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(RdrPNetMember)
+                    Catch
+                        RdrPNetMember.Close()
+                        Cmd.Dispose()
+                        Throw
+                    End Try
 
                     ' True means the condition matched at least two members. Only one extra row is
                     ' read.
@@ -153,8 +159,8 @@ Namespace Data4Sql
         End Sub
 
         ''' <summary>
-        ''' This is an instance method, so it runs on this instance's connection. No transaction is
-        ''' set on the command, whatever the instance was given.
+        ''' This is an instance method, so it runs on this instance's connection and in the
+        ''' transaction the instance was given, if any.
         ''' </summary>
         Public Function GetMembers(ByVal MemberType As String) As DataSet
             Dim Da As DbDataAdapter
@@ -164,6 +170,7 @@ Namespace Data4Sql
                 Cmd = CreateCommand()
                 With Cmd
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     ' The procedure is chosen by an exact match on MemberType. Any other value,
                     ' including Nothing or an empty string, falls through to the all-members

@@ -127,8 +127,8 @@ Namespace Data4Sql
         '-------------------------------------------------------------------------
         Protected Overloads Overrides Sub SetFieldValuesToFieldMembers( _
                 ByVal Reader As System.Data.IDataReader)
-            Dim myCmd As System.Data.Common.DbCommand
-            Dim myDR As System.Data.Common.DbDataReader
+            Dim myCmd As System.Data.Common.DbCommand = Nothing
+            Dim myDR As System.Data.Common.DbDataReader = Nothing
 
             Try
                 'Proceed to load the values only if the member fields are to
@@ -183,6 +183,8 @@ Namespace Data4Sql
             Catch ovExcp As PNetMfr4SSOverflowException
                 Throw ovExcp
             Catch sysExcp As Exception
+                If myDR IsNot Nothing Then myDR.Close()
+                If myCmd IsNot Nothing Then myCmd.Dispose()
                 Throw sysExcp
             End Try
 

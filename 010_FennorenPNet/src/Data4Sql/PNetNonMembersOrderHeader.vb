@@ -142,9 +142,15 @@ Namespace Data4Sql
 
                 If myDR.HasRows = True Then
                     'All is well: the record exists.  Continue.
-                    myDR.Read() ' The pointer needs to be brought to the first record.
-                    ' The members hold the first row even if the overflow check below then throws.
-                    MyBase.SetFieldValuesToFieldMembers(myDR)
+                    Try
+                        myDR.Read() ' The pointer needs to be brought to the first record.
+                        ' The members hold the first row even if the overflow check below then throws.
+                        MyBase.SetFieldValuesToFieldMembers(myDR)
+                    Catch
+                        myDR.Close()
+                        myCmd.Dispose()
+                        Throw
+                    End Try
 
                     'Now, check the overflow condition: if there is more than one
                     'row of information retrieved for the given condition.
@@ -193,6 +199,7 @@ Namespace Data4Sql
                 dataCmd = Me.CreateCommand()
                 With dataCmd
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetCustomer4NonMembersOrdHead"
                     ' Each name given here has to match a parameter the stored procedure declares.
@@ -239,8 +246,8 @@ Namespace Data4Sql
             Catch ex As Exception
                 Throw ex
             Finally
-                dataCmd.Dispose()
-                reader.Close()
+                If dataCmd IsNot Nothing Then dataCmd.Dispose()
+                If reader IsNot Nothing Then reader.Close()
             End Try
         End Function
     End Class

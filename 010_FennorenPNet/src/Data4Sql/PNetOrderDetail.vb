@@ -175,6 +175,8 @@ Namespace Data4Sql
             Catch ovExcp As PNetOrderDetailOverflowException
                 Throw ovExcp
             Catch sysExcp As Exception
+                If myDR IsNot Nothing Then myDR.Close()
+                If myCmd IsNot Nothing Then myCmd.Dispose()
                 Throw sysExcp
             End Try
 
@@ -235,8 +237,8 @@ Namespace Data4Sql
             Catch ex As Exception
                 Throw ex
             Finally
-                dataCmd.Dispose()
-                reader.Close()
+                If reader IsNot Nothing Then reader.Close()
+                If dataCmd IsNot Nothing Then dataCmd.Dispose()
             End Try
         End Function
 

@@ -306,7 +306,7 @@ Namespace Data4Sql
                 Throw ex
             Finally
                 dataCmd.Dispose()
-                reader.Close()
+                If reader IsNot Nothing Then reader.Close()
             End Try
         End Function
 
@@ -371,7 +371,7 @@ Namespace Data4Sql
                 Throw ex
             Finally
                 dataCmd.Dispose()
-                reader.Close()
+                If reader IsNot Nothing Then reader.Close()
             End Try
         End Function
 

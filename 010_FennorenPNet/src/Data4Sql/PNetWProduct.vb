@@ -65,14 +65,16 @@ Namespace Data4Sql
 		''' before Overflow is thrown.
 		''' </summary>
 		Protected Overrides Sub SetFieldValuesToFieldMembers(Reader As IDataReader)
+			Dim g_cmdSelect As DbCommand = Nothing
+			Dim g_Rdr As DbDataReader = Nothing
 			Try
-				Dim g_cmdSelect As DbCommand = CreateCommand()
+				g_cmdSelect = CreateCommand()
 				With g_cmdSelect
 					.CommandText = CreateSelectQuery()
 					.Connection = Connection
 					.Transaction = Transaction		
 				End With
-				Dim g_Rdr As DbDataReader = g_cmdSelect.ExecuteReader()
+				g_Rdr = g_cmdSelect.ExecuteReader()
 				If g_Rdr.HasRows() Then
 					g_Rdr.Read()
 					MyBase.SetFieldValuesToFieldMembers(g_Rdr)
@@ -94,6 +96,9 @@ Namespace Data4Sql
 				Throw g_Ex
 			Catch g_Ex As Exception
 				Throw g_Ex
+			Finally
+				If g_Rdr IsNot Nothing Then g_Rdr.Close()
+				If g_cmdSelect IsNot Nothing Then g_cmdSelect.Dispose()
 			End Try
 		End Sub
 	#End Region 
@@ -113,6 +118,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					If SupplierType = "All" Then
 						.CommandText    = "ssp_GetAllSuppliers4WProduct"

@@ -194,7 +194,7 @@ Partial Public Class StockNSale
                 Catch ex As Exception
                     FreeSchemedate = Now
                 End Try
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('FreeSchemes','" & FreeSchemedate & "','" & FreeSchemedate & "')")
+                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('FreeSchemes','" & FormatDateParameter(FreeSchemedate) & "','" & FormatDateParameter(FreeSchemedate) & "')")
                 Trans.Commit()
                 Return "SUCCESS"
             Else

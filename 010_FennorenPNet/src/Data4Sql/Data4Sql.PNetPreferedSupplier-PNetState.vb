@@ -684,8 +684,8 @@ Namespace Data4Sql
         End Sub
 
         ''' <summary>
-        ''' Removes the entry for one customer and supplier pair. Unlike the call above, no
-        ''' transaction is attached.
+        ''' Removes the entry for one customer and supplier pair. As with the call above, the
+        ''' command is given the instance's Transaction.
         ''' </summary>
         Public Sub DeletePreferedSuppliers(ByVal CustomerCode As String, ByVal SupplierCode As String)
             Dim Command As DbCommand
@@ -693,6 +693,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_DeletePreferedSuppliers"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -717,6 +718,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetPreferedSuppliers4AList"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -745,6 +747,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetPrefSup4PNetPrefer"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -775,6 +778,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetPrefSup4WProduct"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -805,6 +809,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetCount4PrefSupplier"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))

@@ -175,6 +175,8 @@ Namespace Data4Sql
             Catch ovExcp As PNetOrderHeaderOverflowException
                 Throw ovExcp
             Catch sysExcp As Exception
+                If myDR IsNot Nothing Then myDR.Close()
+                If myCmd IsNot Nothing Then myCmd.Dispose()
                 Throw sysExcp
             End Try
 
@@ -192,6 +194,7 @@ Namespace Data4Sql
                 dataCmd = Me.CreateCommand()
                 With dataCmd
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetCustName4OrderCopies"
                     .Parameters.Add(Me.CreateParameter("SupplierCode", SupplierCode))
@@ -222,6 +225,7 @@ Namespace Data4Sql
                 dataCmd = Me.CreateCommand()
                 With dataCmd
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetSupName4OrderCopies"
                     .Parameters.Add(Me.CreateParameter("CustomerCode", CustomerCode))
@@ -255,6 +259,7 @@ Namespace Data4Sql
                 dataCmd = Me.CreateCommand()
                 With dataCmd
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandType = CommandType.StoredProcedure
                     ' Only the exact text "checked" selects the all-customers procedure.
                     If chkAll = "checked" Then
@@ -323,6 +328,7 @@ Namespace Data4Sql
                 dataCmd = Me.CreateCommand()
                 With dataCmd
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandType = CommandType.StoredProcedure
                     If chkAll = "checked" Then
                         .CommandText = "ssp_GetAllSupplier4OrdHead"

@@ -194,6 +194,7 @@ Namespace Data4Sql
                 dataCmd = Me.CreateCommand()
                 With dataCmd
                     .Connection = Me.Connection
+                    .Transaction = Me.Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetProduct4OrdDetail"
                     .Parameters.Add(Me.CreateParameter("SupplierCode", SupplierCode))

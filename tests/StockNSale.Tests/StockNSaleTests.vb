@@ -201,6 +201,30 @@ Public Class StockNSaleTests
     End Sub
 
     <Fact>
+    Public Sub UpdateMasters_RecordTheSyncOfEachUpload()
+        ' Each master upload leaves a DosStockNsaleImportDetail row stamped with the server's time,
+        ' which GetLastSyncDate then gives the shop.
+        Dim since = CDate(Databases.Rows(Distributor, "SELECT GETDATE()").Tables(0).Rows(0)(0))
+        Dim mfr = "M" & NewCode(), div = "D" & NewCode(), product = NewCode(), tax = NewCode(), scheme = NewCode()
+        Run(Shop, "INSERT INTO Manufacturers (Manufacturercode, Manufacturername, isActive) VALUES (@p0, 'Sync Pharma', 1)", mfr)
+        Run(Shop, "INSERT INTO Divisions (DivisionCode, DivisionName, Manufacturercode, isActive) VALUES (@p0, 'Sync care', @p1, 1)", div, mfr)
+        Run(Shop, "INSERT INTO Products (ProductCode, ProductName, DivisionCode, SaleUnit, PurchaseUnit, isActive) VALUES (@p0, 'Sync 10 mg', @p1, 1, 1, 1)", product, div)
+        Run(Shop, "INSERT INTO Tax (Taxcode, Description, Localsalestax) VALUES (@p0, 'VAT 12%', 12)", tax)
+        Run(Shop, "INSERT INTO FreeSchemes (Schemecode, Description, Productcode, Orderquantity, Freequantity, IsValid) VALUES (@p0, '5 + 1', @p1, 5, 1, 1)", scheme, product)
+
+        Assert.Equal("SUCCESS", Master("UpdateManufacturerMaster", Databases.Rows(Shop, "SELECT * FROM Manufacturers WHERE Manufacturercode = @p0", mfr)))
+        Assert.Equal("SUCCESS", Master("UpdateDivisionMaster", Databases.Rows(Shop, "SELECT * FROM Divisions WHERE DivisionCode = @p0", div)))
+        Assert.Equal("SUCCESS", Master("UpdateProductsMaster", Databases.Rows(Shop, "SELECT * FROM Products WHERE ProductCode = @p0", product)))
+        Assert.Equal("SUCCESS", Master("UpdateTaxMaster", Databases.Rows(Shop, "SELECT * FROM Tax WHERE Taxcode = @p0", tax)))
+        Assert.Equal("SUCCESS", Master("UpdateFreeSchemeMaster", Databases.Rows(Shop, "SELECT * FROM FreeSchemes WHERE Schemecode = @p0", scheme)))
+
+        For Each table In {"Manufacturers", "Divisions", "Products", "Tax", "FreeSchemes"}
+            Dim synced = Databases.Rows(Distributor, "SELECT COUNT(*) FROM DosStockNsaleImportDetail WHERE ImportedTable = @p0 AND SyncDate >= @p1 AND ImportDate = SyncDate", table, since).Tables(0)
+            Assert.True(CInt(synced.Rows(0)(0)) >= 1, table & " has no sync since " & since.ToString("s"))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub UpdateManufacturerMaster_AnswersDataThatIsNotDeflated()
         Dim notDeflated = Text.Encoding.ASCII.GetBytes("<NewDataSet><Table><Manufacturercode>X</Manufacturercode></Table></NewDataSet>")
         Assert.StartsWith("Value cannot be null", Soap.Call("UpdateManufacturerMaster", "ServerIp", "127.0.0.1", "Databasename", Distributor, "bytInput", notDeflated))

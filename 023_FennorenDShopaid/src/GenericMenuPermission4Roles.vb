@@ -15,7 +15,7 @@ Public MustInherit Class GenericMenuPermission4Roles
   Private m_MenuGroupID As Integer
   Private m_MenuLevel As Byte
   Private m_ModuleId As Integer
-  Private m_Menutype As Integer
+  Private m_Menutype As String
 
   Public Property [MenuID]() As Integer
 
@@ -302,8 +302,7 @@ Public MustInherit Class GenericMenuPermission4Roles
 
   End Property
   ''' <summary>
-  ''' Backed by an Integer but exposed as a String. The getter returns the stored number as text,
-  ''' for example 3 as "3".
+  ''' Text, as the Menutype column holds it: for example "Master".
   ''' </summary>
   Public Property [Menutype]() As String
     Get
@@ -320,12 +319,9 @@ Public MustInherit Class GenericMenuPermission4Roles
           Throw New ExpressionFoundException("Menutype")
         End If
 
-        ' CInt runs before anything is marked dirty, so a non-numeric string throws and leaves
-        ' the field and parameters unchanged. A value such as "3" is stored as 3.
-        Me.m_Menutype = CInt(Value)
+        Me.m_Menutype = Value
 
         DirtyFields("Menutype") = "Menutype"
-        ' The parameter receives the string exactly as passed, not the converted integer.
         AssignmentParams("@param_Menutype") = Value
       Else
         Throw New NoCurrentMenuPermission4RolesException
@@ -388,7 +384,7 @@ Public MustInherit Class GenericMenuPermission4Roles
 
 
       If Not Reader.IsDBNull(Reader.GetOrdinal("Menutype")) Then
-        Me.m_Menutype = CInt(Reader.GetValue(Reader.GetOrdinal("Menutype")))
+        Me.m_Menutype = CStr(Reader.GetValue(Reader.GetOrdinal("Menutype")))
       End If
     Catch E As IndexOutOfRangeException
       ' The reader is closed on both failure paths, so callers must not read from it after an

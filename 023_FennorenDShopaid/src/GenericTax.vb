@@ -627,10 +627,9 @@ Imports System.Reflection
                 ' Every key must be a String; any other key type makes CType throw
                 ' InvalidCastException.
                 key = CType(myEnumerator.Current, String)
-                DirtyFields.Item(key) = "" & key & ""
-                ' Only the parameter name has its spaces stripped. The DirtyFields key keeps the
-                ' key exactly as passed, so "Tax code" marks "Tax code" dirty but fills
-                ' "@param_Taxcode".
+                DirtyFields.Item(Replace(key, " ", "")) = "" & Replace(key, " ", "") & ""
+                ' The DirtyFields key and the parameter name both drop any spaces, so "Tax code"
+                ' marks "Taxcode" dirty and fills "@param_Taxcode".
                 AssignmentParams.Item("@param_" & Replace(key.ToString, " ", "")) = PropertyTable.Item(key)
             End While
         Catch ex As Exception

@@ -121,4 +121,22 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' SetProperties takes a key with spaces ("Tax code"), as GetProperties does, for the column.
+    <Fact>
+    Public Sub TaxIsSavedFromPropertiesWhoseKeysHaveSpaces()
+        Dim code = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                Dim t As New Tax(con)
+                t.SetProperties(New Hashtable From {{"Tax code", code}, {"Description", "VAT 5"}, {"Local sales tax", 5.0}})
+                Assert.Equal(1, t.Update())
+                Dim read As New Tax("Taxcode = " & code, con)
+                Assert.Equal("VAT 5", read.Description)
+                Assert.Equal(5.0, read.Localsalestax)
+            Finally
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", code)
+            End Try
+        End Using
+    End Sub
+
 End Class

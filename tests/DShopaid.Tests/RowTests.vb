@@ -139,4 +139,23 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' Menutype is text: the menus of db/dshopaid-dialogs.sql are of type 'Master'.
+    <Fact>
+    Public Sub MenuWithATextMenutypeIsLoadedAndSaved()
+        Dim id = ShopDb.NewCode()
+        Dim cond = "MenuID = " & id
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO MenuPermission4Roles (MenuID, Caption, ModuleId, Menutype) VALUES (@p0, @p1, 0, 'Master')", id, "Menu " & id)
+                Dim m As New MenuPermission4Roles(cond, con)
+                Assert.Equal("Master", m.Menutype)
+                m.Menutype = "Report"
+                Assert.Equal(1, m.Update())
+                Assert.Equal("Report", New MenuPermission4Roles(cond, con).Menutype)
+            Finally
+                ShopDb.Run(con, "DELETE FROM MenuPermission4Roles WHERE MenuID = @p0", id)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -24,7 +24,7 @@ Public Class Util1
             Qcmd.CommandText = "dsp_GetTblColNames"
             param = Qcmd.CreateParameter
             param.ParameterName = "@SourceTbl"
-            param.Value = IIf(InStr(UCase(SrcTbl), "DVW_") > 0, Mid(SrcTbl, 5), SrcTbl)
+            param.Value = IIf(InStr(UCase(SrcTbl), "DVW_") = 1, Mid(SrcTbl, 5), SrcTbl)
             Qcmd.Parameters.Add(param)
             param = Qcmd.CreateParameter
             param.ParameterName = "@DestTbl"
@@ -158,6 +158,7 @@ Public Class Util1
             Qcmd.CommandText = "if exists(Select * from sysobjects where type='U' and id=object_id('" & TableName & "')) drop table " & TableName
             Qcmd.ExecuteNonQuery()
         Catch ex As Exception
+            Throw ex
         End Try
     End Sub
     Public Shared Sub DropColumn(ByVal TableName As String, ByVal ColumnName As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
@@ -173,6 +174,7 @@ Public Class Util1
             Qcmd.CommandText = "if exists(Select name from sysColumns where id=object_id('" & TableName & "') and upper(name)='" & UCase(ColumnName) & "') alter Table " & TableName & " drop column " & ColumnName
             Qcmd.ExecuteNonQuery()
         Catch ex As Exception
+            Throw ex
         End Try
     End Sub
     Public Shared Function GetDataSet4Query(ByVal QueryString As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing) As DataSet

@@ -480,19 +480,28 @@ Imports Fennoren
     End Sub
 
     ''' <summary>
-    ''' Records pending updates by name without going through the property setters. Unlike the
-    ''' setters, it checks neither IsAffected nor ExpressionParams. It does not change the
-    ''' private fields, so the properties keep returning their earlier values.
+    ''' Records pending updates by name. A value of the type of the property of that name, spaces
+    ''' removed, goes through its setter, so the private field is changed as well. Any other
+    ''' entry is recorded directly, and is refused as a setter refuses it when its column already
+    ''' has an expression in ExpressionParams.
     ''' </summary>
     Public Overloads Sub SetProperties(ByVal PropertyTable As Hashtable)
         Dim n As String
         Try
             For Each n In PropertyTable.Keys
-                ' The DirtyFields key keeps the name as given, spaces included, while the
-                ' parameter key drops the spaces. For example, "Brand Name" gives
-                ' DirtyFields("Brand Name") and "@param_BrandName".
-                Me.DirtyFields.Item(n) = "" & n & ""
-                Me.AssignmentParams.Item("@param_" & Replace(n.ToString, " ", "")) = PropertyTable.Item(n)
+                Dim Property_Info As System.Reflection.PropertyInfo = Me.GetType().GetProperty(Replace(n, " ", ""))
+                If Not Property_Info Is Nothing AndAlso Property_Info.CanWrite AndAlso Property_Info.PropertyType.IsInstanceOfType(PropertyTable.Item(n)) Then
+                    Property_Info.SetValue(Me, PropertyTable.Item(n), Nothing)
+                Else
+                    If Me.ExpressionParams.ContainsKey("@param_" & Replace(n.ToString, " ", "")) Then
+                        Throw New Fennoren.ExpressionFoundException(Replace(n.ToString, " ", ""))
+                    End If
+                    ' The DirtyFields key keeps the name as given, spaces included, while the
+                    ' parameter key drops the spaces. For example, "Brand Name" gives
+                    ' DirtyFields("Brand Name") and "@param_BrandName".
+                    Me.DirtyFields.Item(n) = "" & n & ""
+                    Me.AssignmentParams.Item("@param_" & Replace(n.ToString, " ", "")) = PropertyTable.Item(n)
+                End If
             Next
         Catch ex As Exception
             Throw ex

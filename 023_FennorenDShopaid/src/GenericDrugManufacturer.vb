@@ -226,13 +226,15 @@ Imports System.Reflection
 
     ''' <summary>
     ''' Queues values by name without touching the backing fields, so the getters keep returning
-    ''' the loaded values after this call. No IsAffected or ExpressionParams check is made, and
-    ''' an empty table changes nothing.
+    ''' the loaded values after this call. Like the setters, it throws while IsAffected is set or
+    ''' when a column already has an expression. An empty table changes nothing.
     ''' </summary>
     Public Sub SetProperties(ByVal PropertyTable As Hashtable)
         Try
             Dim key As String
+            If IsAffected Then Throw New NoCurrentDrugManufacturerException
             For Each key In PropertyTable.Keys
+                If ExpressionParams.ContainsKey("@param_" & Replace(key.ToString, " ", "")) Then Throw New ExpressionFoundException(Replace(key.ToString, " ", ""))
                 DirtyFields(key) = "" & key & ""
                 ' Spaces are removed only from the parameter name. Key "Manufacturer Name" is
                 ' recorded in DirtyFields as "Manufacturer Name" but queued as

@@ -1261,15 +1261,23 @@ Public Sub SetProperties(ByVal PropertyTable As Hashtable)
    Try
       
       Dim key As String
-      ' Unlike the typed setters, this checks neither IsAffected nor ExpressionParams and does not
-      ' update the m_ members. After this call the getters still return the previously loaded
-      ' values. Keys are not checked against real properties either.
+      Dim fld As System.Reflection.FieldInfo
+      Dim fieldValue As Object
+      ' Unlike the typed setters, this checks neither IsAffected nor ExpressionParams. The m_
+      ' member of that name, when there is one and the value is of its type, is updated as well,
+      ' so the getters return the new value. Keys are not checked against real properties either.
       For Each key In PropertyTable.Keys
          DirtyFields(key) = key
          ' Only the parameter name has its spaces removed; DirtyFields keeps the key as given. For
          ' the key "Ledger Name" this records DirtyFields("Ledger Name") and
          ' AssignmentParams("@param_LedgerName").
          AssignmentParams("@param_" & Replace(key.ToString(), " ", "")) = PropertyTable.Item(key)
+         fld = GetType(GenericFALinkedLedger).GetField("m_" & Replace(key.ToString(), " ", ""), System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance)
+         If Not fld Is Nothing Then
+            fieldValue = PropertyTable.Item(key)
+            If IsDBNull(fieldValue) Then fieldValue = Nothing
+            If fieldValue Is Nothing OrElse fld.FieldType.IsInstanceOfType(fieldValue) Then fld.SetValue(Me, fieldValue)
+         End If
       Next key
    
    Catch ex As Exception

@@ -182,8 +182,8 @@ Public MustInherit Class GenericGroup
 
     ''' <summary>
     ''' Bulk assignment from a Hashtable of column names to values. It skips the IsAffected and
-    ''' ExpressionParams checks and never updates the backing fields, so the getters keep returning
-    ''' previously loaded values. An empty table changes nothing.
+    ''' ExpressionParams checks. A backing field whose name matches the key is updated when the
+    ''' value fits its type. An empty table changes nothing.
     ''' </summary>
     Public Sub SetProperties(ByVal PropertyTable As Hashtable)
         Dim PropertyName As String
@@ -201,6 +201,10 @@ Public MustInherit Class GenericGroup
                 ' Spaces are removed only from the parameter name. For example, key "Group name"
                 ' marks DirtyFields("Group name") but stores its value as "@param_Groupname".
                 AssignmentParams("@param_" + Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)
+                Dim memberField As FieldInfo = GetType(GenericGroup).GetField("m_" + Replace(PropertyName.ToString(), " ", ""), BindingFlags.NonPublic Or BindingFlags.Instance)
+                If Not memberField Is Nothing AndAlso (PropertyTable(PropertyName) Is Nothing OrElse memberField.FieldType.IsInstanceOfType(PropertyTable(PropertyName))) Then
+                    memberField.SetValue(Me, PropertyTable(PropertyName))
+                End If
 
             End While
         Catch ex As System.Exception

@@ -149,13 +149,20 @@ Public MustInherit Class GenericSTrans
     End Sub
 
     ''' <summary>
-    ''' Only the parameter key has its spaces removed. The backing fields and ExpressionParams are
-    ''' not touched.
+    ''' Only the parameter key has its spaces removed. The four columns go through their setters
+    ''' as well, so their backing fields change and the IsAffected and ExpressionParams checks
+    ''' are made.
     ''' </summary>
     Public Sub SetProperties(ByVal PropertyTable as Hashtable)
         Dim PropertyName as String
         Try
             For Each PropertyName In PropertyTable.Keys
+                Select Case Replace(PropertyName.ToString (), " ","")
+                    Case "Column1" : Column1 = ToColumnValue(PropertyTable (PropertyName))
+                    Case "Column2" : Column2 = ToColumnValue(PropertyTable (PropertyName))
+                    Case "Column3" : Column3 = ToColumnValue(PropertyTable (PropertyName))
+                    Case "Column4" : Column4 = ToColumnValue(PropertyTable (PropertyName))
+                End Select
                 DirtyFields (PropertyName) = PropertyName & ""
                 AssignmentParams ("@param_" & Replace(PropertyName.ToString (), " ","")) = PropertyTable (PropertyName)
             Next
@@ -163,6 +170,11 @@ Public MustInherit Class GenericSTrans
             Throw ex
         End Try
     End Sub
+
+    Private Shared Function ToColumnValue(ByVal Value as Object) as String
+        If Value Is Nothing OrElse TypeOf Value Is DBNull Then Return Nothing
+        Return CType(Value, String)
+    End Function
 
     Public Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim PropertyName as String

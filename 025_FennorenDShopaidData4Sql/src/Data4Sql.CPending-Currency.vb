@@ -81,12 +81,12 @@ Imports Fennoren.DShopaid.Data
 #Region "The static method for creating new transaction which creates a HistoricalData copy of the Data Transfer Object "
     Public Shared Function CreateTrans(ByVal MonthofStatistics As Date, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing) As Object
         Dim lstrCmd As String
-        Dim Tempcmd As SqlCommand
+        Dim Tempcmd As SqlCommand = Nothing
         Try
             'created command
             lstrCmd = "insert into H_CPendingPayments" & _
                       " select" & _
-                      " '" & Format(MonthofStatistics, "MM/dd/yy") & "'" & _
+                      " '" & MonthofStatistics.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
                       ",* from CPendingPayments"
             Tempcmd = New SqlCommand() 'Creating Command Object
             With Tempcmd 'Assigning the values to the Command Object
@@ -101,6 +101,8 @@ Imports Fennoren.DShopaid.Data
             Tempcmd.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Tempcmd IsNot Nothing Then Tempcmd.Dispose()
         End Try
     End Function
 

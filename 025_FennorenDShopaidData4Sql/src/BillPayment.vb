@@ -97,7 +97,7 @@ Public Class BillPayment
     End Sub
 
     Public Shared Sub DeleteAll(ByVal Tempcon As IdbConnection, ByVal TempTrans As IdbTransaction, ByVal Criteria As String)
-        Dim Cmd As System.Data.SqlClient.SqlCommand
+        Dim Cmd As System.Data.SqlClient.SqlCommand = Nothing
         Try
             Cmd = New System.Data.SqlClient.SqlCommand
             With Cmd
@@ -108,9 +108,10 @@ Public Class BillPayment
                 .CommandTimeout = 0
             End With
             Cmd.ExecuteNonQuery()
-            Cmd.Dispose()
         Catch E As Exception
             Throw E
+        Finally
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
 
     End Sub

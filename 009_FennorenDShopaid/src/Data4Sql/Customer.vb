@@ -104,7 +104,7 @@ Namespace Data4Sql
                 'Create Customer Trans 
                 Dim sql As String
                 sql = "Insert into CustomerTrans (MonthofStatistics,CustomerCode) "
-                sql = sql & "Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',CustomerCode from Customers"
+                sql = sql & "Select '" & MonthofStatistics.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "',CustomerCode from Customers"
                 cmd = New SqlCommand
                 With cmd
                     .Connection = CType(TempCon, SqlClient.SqlConnection)

@@ -12,7 +12,7 @@ Public Class Customer
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, Connection, Transaction, False)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
 
         Try
@@ -73,11 +73,11 @@ Public Class Customer
         End Try
     End Sub
     Public Overloads Shared Function CreateCustomerTrans(ByVal MonthofStatistics As Date, ByVal TempCon As System.Data.IDbConnection, Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing)
-        Dim cmd As SqlCommand
+        Dim cmd As SqlCommand = Nothing
         Dim str As String
         Try
             str = "Insert into CustomerTrans (MonthofStatistics,CustomerCode) "
-            str += "Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',CustomerCode from Customers"
+            str += "Select '" & MonthofStatistics.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "',CustomerCode from Customers"
             cmd = New SqlCommand
             With cmd
                 .Connection = TempCon
@@ -88,6 +88,8 @@ Public Class Customer
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Function
     Public Overloads Shared Function GetCustomerXML(ByVal CusCode As Integer, ByVal Con As SqlClient.SqlConnection) As String
@@ -113,11 +115,11 @@ Public Class Customer
                 For i = 0 To DRCount - 1
                     Dim child As XmlElement
                     child = CusXml.CreateElement("Customer")
-                    child.SetAttribute("Code", Ds.Tables(0).Rows(0)("CustomerCode").ToString)
-                    child.SetAttribute("Address1", Ds.Tables(0).Rows(0)("Address1").ToString)
-                    child.SetAttribute("Address2", Ds.Tables(0).Rows(0)("Address2").ToString)
-                    child.SetAttribute("Address3", Ds.Tables(0).Rows(0)("Address3").ToString)
-                    child.SetAttribute("Phone", Ds.Tables(0).Rows(0)("Phone").ToString)
+                    child.SetAttribute("Code", Ds.Tables(0).Rows(i)("CustomerCode").ToString)
+                    child.SetAttribute("Address1", Ds.Tables(0).Rows(i)("Address1").ToString)
+                    child.SetAttribute("Address2", Ds.Tables(0).Rows(i)("Address2").ToString)
+                    child.SetAttribute("Address3", Ds.Tables(0).Rows(i)("Address3").ToString)
+                    child.SetAttribute("Phone", Ds.Tables(0).Rows(i)("Phone").ToString)
                     child.SetAttribute("NOPending", Ds.Tables(1).Rows(0)("NOPending").ToString)
                     CusXml.DocumentElement.AppendChild(child)
                 Next

@@ -101,7 +101,13 @@ End Class
       Dim DrSel As SqlDataReader = DCmdSel.ExecuteReader
       If DrSel.HasRows Then
         DrSel.Read()
-        MyBase.SetFieldValuesToFieldMembers(DrSel)
+        Try
+          MyBase.SetFieldValuesToFieldMembers(DrSel)
+        Catch
+          DrSel.Close()
+          DCmdSel.Dispose()
+          Throw
+        End Try
         If DrSel.Read Then
           DrSel.Close()
           DCmdSel.Dispose()

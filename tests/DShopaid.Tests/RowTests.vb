@@ -92,6 +92,31 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' A customer loaded with a lock, as the customer import loads it, holds the row for its
+    ' transaction like any other row class.
+    <Fact>
+    Public Sub LockedCustomerLoadHoldsTheRowUntilTheTransactionEnds()
+        Dim code = ShopDb.NewCode()
+        Dim cond = "Customercode = " & code
+        Using con = ShopDb.Open(), other = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO Customers (Customercode, Customername) VALUES (@p0, @p1)", code, "Lock Test")
+                Using tran = con.BeginTransaction()
+                    Dim locked As New Customer(cond, con, tran, True)
+                    Assert.Equal("Lock Test", locked.Customername)
+                    Using probe As New SqlCommand("SELECT Customercode FROM Customers WITH (UPDLOCK) WHERE " & cond, other, other.BeginTransaction())
+                        probe.CommandTimeout = 1
+                        Assert.Throws(Of SqlException)(Function() probe.ExecuteScalar())
+                    End Using
+                    other.Close()
+                    tran.Rollback()
+                End Using
+            Finally
+                ShopDb.Run(con, "DELETE FROM Customers WHERE Customercode = @p0", code)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ConditionMatchingTwoRowsIsAnOverflow()
         Dim abbreviation = "T" & ShopDb.NewCode()

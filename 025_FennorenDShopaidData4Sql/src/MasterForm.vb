@@ -166,6 +166,7 @@ Public Class MasterForm
             GetFieldIDCommand = New SqlCommand()
             With GetFieldIDCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "SELECT FieldID AS FieldID FROM MasterSettings WHERE FormID=" + CStr(Me.FormID) + " and ModuleId=0 " + " order by FieldOrder"
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
@@ -195,6 +196,7 @@ Public Class MasterForm
             GetMasterSettingsCommand = New SqlCommand()
             With GetMasterSettingsCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "SELECT * FROM MasterSettings" + " WHERE FormID=" + CStr(FormID) + " order by Fieldorder asc"
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
@@ -221,6 +223,7 @@ Public Class MasterForm
             GetXMLCommand = New SqlCommand()
             With GetXMLCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "Select * from MasterSettings" & " where FormId=" & FormID & " and isvisible=1" & " order by FieldOrder "
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
@@ -313,6 +316,7 @@ Public Class MasterForm
             GetXMLCommand = New SqlCommand()
             With GetXMLCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "Select * from DashBoardTransactions"
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
@@ -456,6 +460,7 @@ Public Class MasterForm
             GetXMLCommand = New SqlCommand()
             With GetXMLCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "Select * from MasterAutolist where FormId=" & FormID & "  order by FieldOrder "
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
@@ -529,6 +534,7 @@ Public Class MasterForm
             GetMasterSettingsCommand = New SqlCommand()
             With GetMasterSettingsCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "SELECT * FROM MasterAutoList" + " WHERE FormID=" + CStr(FormID) + " order by Fieldorder asc"
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
@@ -555,6 +561,7 @@ Public Class MasterForm
             GetXMLCommand = New SqlCommand()
             With GetXMLCommand
                 .Connection = CType(Me.Connection, SqlConnection)
+                .Transaction = CType(Me.Transaction, SqlTransaction)
                 .CommandText = "Select * from MasterStatistics where FormId=" & FormId & " order by FieldId "
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0

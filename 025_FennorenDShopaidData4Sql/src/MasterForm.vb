@@ -302,6 +302,9 @@ Public Class MasterForm
             GetXMLCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If GetDataReader IsNot Nothing AndAlso GetDataReader.IsClosed = False Then GetDataReader.Close()
+            If GetXMLCommand IsNot Nothing Then GetXMLCommand.Dispose()
         End Try
         Return XMLIsland
     End Function
@@ -446,6 +449,9 @@ Public Class MasterForm
             GetXMLCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If GetDataReader IsNot Nothing AndAlso GetDataReader.IsClosed = False Then GetDataReader.Close()
+            If GetXMLCommand IsNot Nothing Then GetXMLCommand.Dispose()
         End Try
         Return XMLIsland
     End Function
@@ -522,6 +528,9 @@ Public Class MasterForm
             GetXMLCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If GetDataReader IsNot Nothing AndAlso GetDataReader.IsClosed = False Then GetDataReader.Close()
+            If GetXMLCommand IsNot Nothing Then GetXMLCommand.Dispose()
         End Try
         Return XMLIsland
     End Function
@@ -598,6 +607,9 @@ Public Class MasterForm
             GetXMLCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If GetDataReader IsNot Nothing AndAlso GetDataReader.IsClosed = False Then GetDataReader.Close()
+            If GetXMLCommand IsNot Nothing Then GetXMLCommand.Dispose()
         End Try
         Return XMLIsland
     End Function

@@ -182,6 +182,7 @@ Public Class OptionGroup
 
             With CmdOptParam
                 .Connection = Me.Connection
+                .Transaction = Me.Transaction
 
                 .CommandType = CommandType.Text
                 If IsRole = 0 Or IsRole = 1 Then
@@ -275,6 +276,7 @@ Public Class OptionGroup
 
             With CmdOptParam
                 .Connection = Me.Connection
+                .Transaction = Me.Transaction
 
                 Qstr = "select OptionParameter.* "
                 Qstr += ",(case when Option4Role.ParameterValue is null then isnull(OptionParameter.DefaultValue,'') "

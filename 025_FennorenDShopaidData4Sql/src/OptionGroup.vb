@@ -258,6 +258,9 @@ Public Class OptionGroup
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If DtrOptParam IsNot Nothing AndAlso DtrOptParam.IsClosed = False Then DtrOptParam.Close()
+            If CmdOptParam IsNot Nothing Then CmdOptParam.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -328,6 +331,9 @@ Public Class OptionGroup
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If DtrOptParam IsNot Nothing AndAlso DtrOptParam.IsClosed = False Then DtrOptParam.Close()
+            If CmdOptParam IsNot Nothing Then CmdOptParam.Dispose()
         End Try
     End Function
 #End Region

@@ -136,8 +136,10 @@ Public Class ProductSaleInformation
       da.Fill (ds)
       
       ht = new hashtable 
-      ht.add ("BNumber",ds.Tables(0).Rows(0).Item(0))
-      ht.add ("TransDate",ds.Tables(0).Rows(0).Item(1))
+      If ds.Tables(0).Rows.Count > 0 Then
+        ht.add ("BNumber",ds.Tables(0).Rows(0).Item(0))
+        ht.add ("TransDate",ds.Tables(0).Rows(0).Item(1))
+      End If
       exit Try
     Catch ex As Exception
       Throw ex

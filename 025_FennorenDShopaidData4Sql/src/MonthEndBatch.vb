@@ -360,6 +360,8 @@ Public Class MonthEndBatch
             End While
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not Cmd Is Nothing Then Cmd.Dispose()
         End Try
     End Function
 
@@ -391,6 +393,8 @@ Public Class MonthEndBatch
             End While
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not Cmd Is Nothing Then Cmd.Dispose()
         End Try
     End Function
     ''' <summary>

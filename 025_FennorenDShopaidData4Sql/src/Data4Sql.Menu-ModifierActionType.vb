@@ -239,8 +239,9 @@ Public Class Menu4Module
     '</summary>
 
     Public Overloads Shared Function GetLastCode(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
+        Dim TempCmd As New SqlClient.SqlCommand
+        Dim TempDr As SqlClient.SqlDataReader = Nothing
         Try
-            Dim TempCmd As New SqlClient.SqlCommand
             With TempCmd
                 .Connection = TempCon
                 .Transaction = TempTrans
@@ -248,7 +249,6 @@ Public Class Menu4Module
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With
-            Dim TempDr As SqlClient.SqlDataReader
             TempDr = TempCmd.ExecuteReader()
             Dim LastId As Integer
             If TempDr.Read Then
@@ -260,6 +260,9 @@ Public Class Menu4Module
             Return LastId
         Catch ex As System.Exception
             Throw ex
+        Finally
+            If TempDr IsNot Nothing AndAlso TempDr.IsClosed = False Then TempDr.Close()
+            TempCmd.Dispose()
         End Try
     End Function
 

@@ -87,7 +87,7 @@ Public Class PendingSalesOrderDetails
             SqlCmd = "insert into PendingSalesOrderDetails " _
                     & "SELECT OrderNumber,OrderDate,ProductCode,SUM(Qty),SUM(Qty),0,OrgCode " _
                     & "FROM SalesOrderDetail " _
-                    & "WHERE " & Criteria & " " _
+                    & If(String.IsNullOrEmpty(Criteria), "", "WHERE " & Criteria & " ") _
                     & "GROUP BY OrderNumber, OrderDate, ProductCode,Orgcode"
             Command.CommandText = SqlCmd
             Response = Command.ExecuteNonQuery

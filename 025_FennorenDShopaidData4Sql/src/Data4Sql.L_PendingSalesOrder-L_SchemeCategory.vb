@@ -69,7 +69,7 @@ Public Class L_pendingsalesorderdetail
             cmd.Transaction = TempTrans
             cmd.CommandTimeout = 0
             cmd.CommandType = CommandType.Text
-            Dim sql As String = "insert into L_PendingSalesOrderDetails SELECT OrderNumber,OrderDate,ProductCode,SUM(Qty),SUM(Qty),0,Orgcode FROM L_SalesOrderDetail WHERE " & Criteria & " GROUP BY OrderNumber, OrderDate, ProductCode,Orgcode"
+            Dim sql As String = "insert into L_PendingSalesOrderDetails SELECT OrderNumber,OrderDate,ProductCode,SUM(Qty),SUM(Qty),0,Orgcode FROM L_SalesOrderDetail" & If(String.IsNullOrEmpty(Criteria), "", " WHERE " & Criteria) & " GROUP BY OrderNumber, OrderDate, ProductCode,Orgcode"
             cmd.CommandText = sql
             UpdatePSOTabel = cmd.ExecuteNonQuery
         Catch ex As Exception

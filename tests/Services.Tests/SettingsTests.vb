@@ -94,6 +94,18 @@ Public Class SettingsTests
         End Using
     End Sub
 
+    ' A form read inside a transaction lists its fields inside it too.
+    <Fact>
+    Public Sub MasterFormListsItsFieldsInsideATransaction()
+        Using con = ShopDb.Open()
+            Using tr = con.BeginTransaction()
+                Dim fields = New MasterForm("FormName = 'Manufacturer'", con, tr).GetMasterSettings()
+                Assert.Equal("Manufacturercode", fields.Rows(0)("FieldName"))
+                tr.Commit()
+            End Using
+        End Using
+    End Sub
+
     ' The last number used by a series, over its terminals.
     <Fact>
     Public Sub NumberSeriesGivesItsLastNumber()

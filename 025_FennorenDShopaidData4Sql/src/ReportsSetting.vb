@@ -118,6 +118,7 @@ Public Class ReportsSetting
             Cmd = New SqlClient.SqlCommand
             With Cmd
                 .Connection = Connection
+                .Transaction = Transaction
                 .CommandText = "SELECT * FROM ReportAction WHERE ReportId=" & Me.ReportId & ""
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0

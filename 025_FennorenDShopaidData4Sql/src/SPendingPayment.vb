@@ -92,6 +92,8 @@ Imports Fennoren.Fennoren
             mySQLCmd.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If mySQLCmd IsNot Nothing Then mySQLCmd.Dispose()
         End Try
     End Function
     Public Overloads Shared Sub DeleteAll(ByVal Tempcon As IDbConnection, ByVal TempTrans As IDbTransaction, Optional ByVal Criteria As String = Nothing)

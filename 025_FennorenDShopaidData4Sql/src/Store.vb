@@ -93,9 +93,9 @@ Public Class Store
     ''' statement does not look for rows already present for that month.
     ''' </summary>
     Public Shared Function CreateStoreTrans(ByVal MonthofStatistics As DateTime, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
+        Dim objCmd As New SqlClient.SqlCommand
         Try
             Dim InsertStatement As String = "Insert into StoreTrans (MonthofStatistics,StoreCode) Select @MonthofStatistics,StoreCode from Stores "
-            Dim objCmd As New SqlClient.SqlCommand
             With objCmd
                 .Connection = TempCon
                 ' With no transaction given, the command runs on its own. If the connection
@@ -111,6 +111,8 @@ Public Class Store
             objCmd.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            objCmd.Dispose()
         End Try
     End Function
 

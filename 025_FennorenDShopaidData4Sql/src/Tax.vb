@@ -131,6 +131,7 @@ Public Class Tax
                     Next i
                 Else
                     returnstr = "--No Category--"
+                    Return returnstr
                 End If
                 returnstr = xdoc.OuterXml
                 Return returnstr

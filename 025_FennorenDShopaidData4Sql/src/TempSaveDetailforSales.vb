@@ -87,10 +87,11 @@ Imports Fennoren.Win.Shopaid4Sql
                 .CommandTimeout = 0
             End With
             cmd.ExecuteNonQuery()
-            cmd.Dispose()
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Sub
 End Class

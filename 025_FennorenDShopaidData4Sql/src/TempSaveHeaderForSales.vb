@@ -81,9 +81,10 @@ Public Class TempSaveHeaderforSales
                 .CommandTimeout = 0
             End With
             ActionCommand.ExecuteNonQuery()
-            ActionCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If ActionCommand IsNot Nothing Then ActionCommand.Dispose()
         End Try
     End Sub
 End Class

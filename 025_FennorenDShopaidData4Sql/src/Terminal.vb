@@ -83,6 +83,8 @@ Public Class Terminal
             ActionCommand.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If ActionCommand IsNot Nothing Then ActionCommand.Dispose()
         End Try
     End Function
 End Class

@@ -99,7 +99,7 @@ Public Class sysOrg
         Dim strSQL As String
         Dim val As Boolean
         Try
-            strSQL = "if Exists(select * from Master.dbo.sysobjects where type='u' and id=object_Id('sysOrg')) "
+            strSQL = "if Exists(select * from Master.dbo.sysobjects where type='u' and id=object_Id('Master.dbo.sysOrg')) "
             strSQL = strSQL & " if (select count(*) from Master.dbo.sysorg) >0"
             strSQL = strSQL & " " & vbTab & vbTab & "select 1 as status"
             strSQL = strSQL & " else "

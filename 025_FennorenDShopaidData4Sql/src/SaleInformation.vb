@@ -158,7 +158,9 @@ Public Class SaleInformation
             comm.CommandText = "SELECT MAX(BillDate) FROM SaleInformation WHERE SalesmanCode=" & Scode & " AND BillDate < CONVERT(DATETIME,CONVERT(VARCHAR, getdate(), 103),103)"
             comm.CommandType = CommandType.Text
 
-            Return comm.ExecuteScalar
+            Dim Result As Object = comm.ExecuteScalar
+            If Result Is Nothing OrElse IsDBNull(Result) Then Return ""
+            Return Result
         Catch ex As Exception
             Throw ex
         Finally

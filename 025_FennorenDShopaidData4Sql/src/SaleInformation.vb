@@ -220,8 +220,8 @@ Public Class SaleInformation
             With command
                 .Connection = CType(Tempcon, SqlClient.SqlConnection)
                 .Transaction = CType(TempTrans, SqlClient.SqlTransaction)
-                CommText = "update Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " + Criteria + " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber)" + vbCrLf
-                CommText = CommText + "update H_Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " + Criteria + " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber)"
+                CommText = "update Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " + Criteria + " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber) where Bnumber in (Select Bnumber from dvw_Productsaleinformation where " + Criteria + ")" + vbCrLf
+                CommText = CommText + "update H_Saleinformation set TotalItems = (Select Count(Distinct ProductCode) as TotItem from dvw_Productsaleinformation where " + Criteria + " and (AdjustmentMode is Null or AdjustmentMode = 'CO' or AdjustmentMode = 'RP') Group By Bnumber) where Bnumber in (Select Bnumber from dvw_Productsaleinformation where " + Criteria + ")"
 
                 .CommandText = CommText
                 .CommandTimeout = 0

@@ -230,8 +230,8 @@ Namespace Data4Sql
         End Function
 
         ''' <summary>
-        ''' Instance method. It runs on this object's Connection and, unlike the record load, sets
-        ''' no Transaction on the command.
+        ''' Instance method. It runs on this object's Connection and, like the record load, in its
+        ''' Transaction.
         ''' </summary>
         Public Function GetDistributor4VMS(ByVal EID As Integer, ByVal Dcode As String) As DataSet
             Dim Command As DbCommand
@@ -239,6 +239,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_ExecutiveReport4VMS"
                     .Parameters.Add(CreateParameter("EID", EID))
@@ -266,6 +267,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "pnSp_RejectExecutive"
                     .Parameters.Add(CreateParameter("ExecutiveID", EID))
@@ -289,6 +291,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "pnSp_AcceptExecutive"
                     .Parameters.Add(CreateParameter("DCode", Dcode))
@@ -697,6 +700,7 @@ Namespace Data4Sql
                 Command = CreateCommand()
                 With Command
                     .Connection = Connection
+                    .Transaction = Transaction
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_ExecutiveReport"
                     .Parameters.Add(CreateParameter("Eid", ExecutiveID))
@@ -888,7 +892,13 @@ Namespace Data4Sql
 
                 If ObjReader.HasRows Then
                     ObjReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(ObjReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(ObjReader)
+                    Catch
+                        ObjReader.Close()
+                        Command.Dispose()
+                        Throw
+                    End Try
                     ' A second PNetAdminUser row for the Condition raises the overflow exception,
                     ' so a loaded admin user always comes from exactly one row.
                     If ObjReader.Read() Then
@@ -1004,7 +1014,13 @@ Namespace Data4Sql
 
                 If ObjReader.HasRows Then
                     ObjReader.Read()
-                    MyBase.SetFieldValuesToFieldMembers(ObjReader)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(ObjReader)
+                    Catch
+                        ObjReader.Close()
+                        Command.Dispose()
+                        Throw
+                    End Try
                     ' A second PNetAdvtis row for the Condition raises the overflow exception.
                     If ObjReader.Read() Then
                         ObjReader.Close()

@@ -123,6 +123,8 @@ Namespace Data4Sql
             Catch oex As PNetStateOverflowException
                 Throw oex
             Catch ex As Exception
+                If Rdr IsNot Nothing Then Rdr.Close()
+                If Command IsNot Nothing Then Command.Dispose()
                 Throw ex
             End Try
         End Sub
@@ -264,6 +266,8 @@ Namespace Data4Sql
             Catch oex As PNetRegisterOverflowException
                 Throw oex
             Catch ex As Exception
+                If Rdr IsNot Nothing Then Rdr.Close()
+                If Command IsNot Nothing Then Command.Dispose()
                 Throw ex
             End Try
         End Sub
@@ -423,6 +427,8 @@ Namespace Data4Sql
             Catch oex As PNetRegisterTempOverflowException
                 Throw oex
             Catch ex As Exception
+                If Rdr IsNot Nothing Then Rdr.Close()
+                If Command IsNot Nothing Then Command.Dispose()
                 Throw ex
             End Try
         End Sub
@@ -551,6 +557,8 @@ Namespace Data4Sql
             Catch oex As PNetProductOverflowException
                 Throw oex
             Catch ex As Exception
+                If Rdr IsNot Nothing Then Rdr.Close()
+                If Command IsNot Nothing Then Command.Dispose()
                 Throw ex
             End Try
         End Sub
@@ -652,6 +660,8 @@ Namespace Data4Sql
             Catch oex As PNetPreferedSupplierOverflowException
                 Throw oex
             Catch ex As Exception
+                If Rdr IsNot Nothing Then Rdr.Close()
+                If Command IsNot Nothing Then Command.Dispose()
                 Throw ex
             End Try
         End Sub

@@ -85,7 +85,13 @@ Namespace Data4Sql
 				Dim g_Rdr As DbDataReader = g_cmdSelect.ExecuteReader()
 				If g_Rdr.HasRows() Then
 					g_Rdr.Read()
-					MyBase.SetFieldValuesToFieldMembers(g_Rdr)
+					Try
+						MyBase.SetFieldValuesToFieldMembers(g_Rdr)
+					Catch
+						g_Rdr.Close()
+						g_cmdSelect.Dispose()
+						Throw
+					End Try
 					' A second successful Read means the condition matched more than one row.
 					If g_Rdr.Read() Then
 						g_Rdr.Close()
@@ -122,6 +128,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					.CommandText    = "ssp_GetPNetWLProducts"
 					.Parameters.Add(CreateParameter("SupplierCode", SupplierCode))
@@ -149,6 +156,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					.CommandText    = "ssp_GetPreparedSuppliers4WLProduct"
 					.Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -179,6 +187,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					.CommandText    = "ssp_GetPreparedSuppliers4WLProduct"
 					.Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
@@ -216,7 +225,7 @@ Namespace Data4Sql
 				Throw g_ex
 			Finally
 				g_cmd.Dispose()
-				g_Rdr.Close()
+				If g_Rdr IsNot Nothing Then g_Rdr.Close()
 			End Try
 		End Function
 		
@@ -228,6 +237,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					.CommandText    = "ssp_GetReceivedCustomers4WLProduct"
 					.Parameters.Add(CreateParameter("SupplierCode", SupplierCode))
@@ -254,6 +264,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					.CommandText    = "ssp_GetPreProdSupName4WLProduct"
 					.Parameters.Add(CreateParameter("SupplierCode", SupplierCode))
@@ -285,6 +296,7 @@ Namespace Data4Sql
 				g_cmd = CreateCommand
 				With g_cmd
 					.Connection     = Connection
+					.Transaction    = Transaction
 					.CommandType    = CommandType.StoredProcedure
 					.CommandText    = "ssp_GetProductList4Order"
 					.Parameters.Add(CreateParameter("SupplierCode", SupplierCode))
@@ -328,7 +340,7 @@ Namespace Data4Sql
 				Throw g_ex
 			Finally
 				g_cmd.Dispose()
-				g_Rdr.Close()
+				If g_Rdr IsNot Nothing Then g_Rdr.Close()
 			End Try
 		End Function
 		

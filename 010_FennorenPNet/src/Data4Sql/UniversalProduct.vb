@@ -80,7 +80,13 @@ Namespace Data4Sql
                 Dim Reader1 As DbDataReader = Command.ExecuteReader()
                 If Reader1.HasRows Then
                     Reader1.Read()
-                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                    Try
+                        MyBase.SetFieldValuesToFieldMembers(Reader1)
+                    Catch
+                        Reader1.Close()
+                        Command.Dispose()
+                        Throw
+                    End Try
                     ' A successful second Read means the condition matched more than one row. That
                     ' is reported as overflow, not by picking the first row.
                     If Reader1.Read() Then
@@ -119,6 +125,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 If SupplierType = "All" Then
                     Command.CommandText = "ssp_GetAllSuppliers"
@@ -159,6 +166,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetSuppliers4UProduct"
                 Command.Parameters.Add(CreateParameter("upCode", Me.ProductCode))
@@ -186,6 +194,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetDrugs4UProduct"
                 Command.Parameters.Add(CreateParameter("upCode", ProdCode))
@@ -213,6 +222,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetDivision4OrderPOFile"
                 Command.Parameters.Add(CreateParameter("UniversalProductCode", UniversalProductCode))
@@ -229,7 +239,7 @@ Namespace Data4Sql
                 Throw ex
             Finally
                 Command.Dispose()
-                Reader.Close()
+                If Reader IsNot Nothing Then Reader.Close()
             End Try
         End Function
 
@@ -243,6 +253,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetSupplier4Order"
                 Command.Parameters.Add(CreateParameter("UniversalProductCode", UniversalProductCode))
@@ -269,6 +280,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetEquivalentProducts4Drugs"
                 Command.Parameters.Add(CreateParameter("DCode", DCode))
@@ -297,6 +309,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetEquivalentProducts"
                 Command.Parameters.Add(CreateParameter("PCode", PCode))
@@ -324,6 +337,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetEquivalenceProducts"
                 Command.Parameters.Add(CreateParameter("Count", DCount))
@@ -350,6 +364,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetPrefSupplier4Order"
                 Command.Parameters.Add(CreateParameter("UniversalProductCode", UniversalProductCode))
@@ -382,6 +397,7 @@ Namespace Data4Sql
             Try
                 Command = CreateCommand()
                 Command.Connection = Connection
+                Command.Transaction = Transaction
                 Command.CommandType = CommandType.StoredProcedure
                 Command.CommandText = "ssp_GetPriorityPrefSupplier4Order"
                 Command.Parameters.Add(CreateParameter("UniversalProductCode", UniversalProductCode))
@@ -432,7 +448,7 @@ Namespace Data4Sql
                 Throw ex
             Finally
                 Command.Dispose()
-                Reader.Close()
+                If Reader IsNot Nothing Then Reader.Close()
             End Try
         End Function
 

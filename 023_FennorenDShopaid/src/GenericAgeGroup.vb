@@ -263,10 +263,10 @@ Imports Fennoren
             ' ExpressionParams check. The m_ members are not updated, so the getters still
             ' return the loaded values.
             For Each key In PropertyTable.Keys
-                DirtyFields(key) = String.Concat("", key, "")
-                ' Spaces are stripped only from the parameter name. For example, key "Age
-                ' Group" gives DirtyFields("Age Group") but "@param_AgeGroup". Values pass
-                ' through with no type check.
+                DirtyFields(Replace(key.ToString, " ", "")) = String.Concat("", Replace(key.ToString, " ", ""), "")
+                ' Spaces are stripped from both the DirtyFields key and the parameter name. For
+                ' example, key "Age Group" gives DirtyFields("AgeGroup") and "@param_AgeGroup".
+                ' Values pass through with no type check.
                 AssignmentParams.Item("@param_" + Replace(key.ToString, " ", "")) = PropertyTable(key)
             Next
         Catch ex As Exception

@@ -129,9 +129,9 @@ Public MustInherit Class GenericArea
         Try
             Dim Propertyname As String
             For Each Propertyname In PropertyTable.Keys
-                ' The dirty-field key keeps the name exactly as given, spaces included.
-                Me.DirtyFields(Propertyname) = (Propertyname)
-                ' Only the parameter name has spaces removed: "Last Bill Ack Number" becomes
+                ' The dirty-field key drops the name's spaces, like the parameter name below.
+                Me.DirtyFields(Replace(Propertyname.ToString(), " ", "")) = (Replace(Propertyname.ToString(), " ", ""))
+                ' The parameter name has spaces removed as well: "Last Bill Ack Number" becomes
                 ' "@param_LastBillAckNumber". This matches the names the property setters use.
                 Me.AssignmentParams("@param_" + (Replace(Propertyname.ToString(), " ", ""))) = PropertyTable(Propertyname)
             Next

@@ -629,10 +629,9 @@ Public MustInherit Class GenericAreaManager
             ' InvalidCastException.
             For Each Key In PropertyTable.Keys
 
-                ' DirtyFields keeps the key with its spaces, while the parameter name has them
-                ' removed. For the key "Pin code" this gives DirtyFields("Pin code") and
-                ' "@param_Pincode".
-                Me.DirtyFields(Key) = "" & Key & ""
+                ' DirtyFields and the parameter name both drop the key's spaces. For the key "Pin
+                ' code" this gives DirtyFields("Pincode") and "@param_Pincode".
+                Me.DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
 
             Next

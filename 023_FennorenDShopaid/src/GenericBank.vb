@@ -647,9 +647,10 @@ Public MustInherit Class GenericBank
             ' Keys must be strings, or the For Each conversion throws. An empty table changes
             ' nothing.
             For Each Key As String In PropertyTable.Keys
-                DirtyFields(Key) = Key
-                ' Spaces are removed only from the parameter name. For example, key "Bank name"
-                ' gives DirtyFields("Bank name") but AssignmentParams("@param_Bankname").
+                DirtyFields(Replace(Key.ToString, " ", "")) = Replace(Key.ToString, " ", "")
+                ' Spaces are removed from both the DirtyFields key and the parameter name. For
+                ' example, key "Bank name" gives DirtyFields("Bankname") and
+                ' AssignmentParams("@param_Bankname").
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next
         Catch ex As System.Exception

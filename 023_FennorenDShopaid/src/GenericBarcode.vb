@@ -287,9 +287,10 @@ Public MustInherit Class GenericBarcode
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                ' Spaces are removed only from the parameter name: key "Created Date" gives
-                ' DirtyFields entry "Created Date" but parameter "@param_CreatedDate".
-                Me.DirtyFields(Key) = Key
+                ' Spaces are removed from both the DirtyFields key and the parameter name: key
+                ' "Created Date" gives DirtyFields entry "CreatedDate" and parameter
+                ' "@param_CreatedDate".
+                Me.DirtyFields(Replace(Key.ToString, " ", "")) = Replace(Key.ToString, " ", "")
 
                 ' Add/Set assignment
                 Me.AssignmentParams.Item("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)

@@ -330,7 +330,7 @@ Public MustInherit Class GenericBatchAttributeValue
 		Dim Key As String
 		Try
 			For Each Key In PropertyTable.Keys
-				Me.DirtyFields(Key) = "" & Key & ""
+				Me.DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
 				Me.AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)
 			Next
 		Catch e As Exception

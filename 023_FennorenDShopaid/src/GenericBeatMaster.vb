@@ -301,10 +301,10 @@ Imports Fennoren.DShopaid.ShopaidResources
 		Try
 			' Only the tracking tables change here. The members keep their old values, so the
 			' getters still return them, and no IsAffected or expression check runs. Spaces are
-			' dropped only from the parameter name: key "Beat Name" gives DirtyFields("Beat Name")
-			' and "@param_BeatName".
+			' dropped from both the DirtyFields key and the parameter name: key "Beat Name" gives
+			' DirtyFields("BeatName") and "@param_BeatName".
 			For Each PropertyName In PropertyTable.Keys
-				DirtyFields(PropertyName) = ""+PropertyName+""
+				DirtyFields(Replace(PropertyName.ToString(), " ", "")) = ""+Replace(PropertyName.ToString(), " ", "")+""
 				AssignmentParams("@param_" + Replace(PropertyName.ToString(), " ", "")) = PropertyTable.Item(PropertyName)
 			Next
 		Catch ex As Exception

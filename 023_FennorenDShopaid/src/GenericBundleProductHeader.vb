@@ -174,7 +174,7 @@ Imports Fennoren
         Dim strKey As String
         Try
             For Each strKey In PropertyTable.Keys
-                DirtyFields.Item(CStr(strKey)) = "" + CStr(strKey) + ""
+                DirtyFields.Item(Replace(CStr(strKey).ToString, " ", "")) = "" + Replace(CStr(strKey).ToString, " ", "") + ""
                 Me.AssignmentParams("@param_" + Replace(CStr(strKey).ToString, " ", "")) = PropertyTable.Item(strKey)
             Next
         Catch ex As Exception

@@ -540,10 +540,10 @@ Public MustInherit Class GenericCBank
 		Dim strKey As String
 		Try
 			For Each strKey In PropertyTable.Keys
-				' The dirty-field entry keeps the key exactly as given, spaces included, while
-				' the parameter name below drops the spaces. For a key "Bank name" this
-				' records DirtyFields("Bank name") and AssignmentParams("@param_Bankname").
-				Me.DirtyFields(strKey) = "" & strKey & ""
+				' The dirty-field entry and the parameter name below both drop the key's spaces. For
+				' a key "Bank name" this records DirtyFields("Bankname") and
+				' AssignmentParams("@param_Bankname").
+				Me.DirtyFields(Replace(strKey.ToString, " ", "")) = "" & Replace(strKey.ToString, " ", "") & ""
 				Me.AssignmentParams.Item("@param_" & Replace(strKey.ToString, " ", "")) = PropertyTable(strKey)
 			Next
 		Catch excp As System.Exception

@@ -973,11 +973,12 @@ Public MustInherit Class GenericCCreditDebitNote
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                ' The dirty entry keeps the key exactly as given, spaces included.
-                DirtyFields(Key) = Key
-                ' Spaces are removed only for the parameter name. For example, the key "Tax Code"
-                ' with value 5 queues "@param_TaxCode" = 5, while DirtyFields receives "Tax Code".
-                ' A key that already exists overwrites the earlier queued value.
+                ' The dirty entry drops the key's spaces, as the parameter name does.
+                DirtyFields(Replace(Key.ToString(), " ", "")) = Replace(Key.ToString(), " ", "")
+                ' Spaces are removed for both the DirtyFields key and the parameter name. For
+                ' example, the key "Tax Code" with value 5 queues "@param_TaxCode" = 5, while
+                ' DirtyFields receives "TaxCode". A key that already exists overwrites the earlier
+                ' queued value.
                 AssignmentParams("@param_" & Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
             Next
         Catch e As Exception

@@ -347,10 +347,10 @@ Public MustInherit Class GenericCLPCardType
         Dim key As String
         Try
             For Each key In PropertyTable.Keys
-                ' The dirty-field entry keeps any spaces in the key, but the parameter name has
-                ' them removed. For example, the key "Loyalty Type" gives the dirty field "Loyalty
-                ' Type" and the parameter "@param_LoyaltyType".
-                DirtyFields(key) = "" & key & ""
+                ' The dirty-field entry and the parameter name both have the key's spaces removed.
+                ' For example, the key "Loyalty Type" gives the dirty field "LoyaltyType" and the
+                ' parameter "@param_LoyaltyType".
+                DirtyFields(Replace(key.ToString(), " ", "")) = "" & Replace(key.ToString(), " ", "") & ""
                 AssignmentParams("@param_" & Replace(key.ToString(), " ", "")) = PropertyTable(key)
             Next
         Catch ex As Exception

@@ -367,7 +367,7 @@ Public MustInherit Class GenericCardType
 		Dim key As String
 		Try
 			For Each key In PropertyTable.Keys
-				Me.DirtyFields.Item(key) = "" & key & ""
+				Me.DirtyFields.Item(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
 				Me.AssignmentParams.Item("@param_" + Replace(key.ToString, " ", "")) = PropertyTable(key)
 			Next
 		Catch ERR As Exception

@@ -494,12 +494,13 @@ Public MustInherit Class GenericCategoryMaster
         Dim key As String
         Try
             For Each key In PropertyTable.Keys
-                ' The concatenation with empty strings leaves the key text unchanged, spaces
-                ' included.
-                Me.DirtyFields(key) = "" & key & ""
-                ' Spaces are removed only from the parameter name, so key "Category Code" marks
-                ' DirtyFields("Category Code") but sets AssignmentParams("@param_CategoryCode").
-                ' Keys are not checked against real property names.
+                ' The dirty entry is the key with its spaces removed; the concatenation with empty
+                ' strings changes nothing further.
+                Me.DirtyFields(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
+                ' Spaces are removed from both the DirtyFields key and the parameter name, so key
+                ' "Category Code" marks DirtyFields("CategoryCode") and sets
+                ' AssignmentParams("@param_CategoryCode"). Keys are not checked against real
+                ' property names.
                 Me.AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
             Next
         Catch ex As Exception

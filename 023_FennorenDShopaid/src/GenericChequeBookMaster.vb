@@ -387,10 +387,10 @@ Public MustInherit Class GenericChequeBookMaster
         Dim Key As String
         Try
             For Each Key In PropertyTable.Keys
-                ' DirtyFields keeps the key as given, spaces included, and only the parameter name
-                ' has spaces removed. For example, the key "Last Issue No" gives DirtyFields("Last
-                ' Issue No") and AssignmentParams("@param_LastIssueNo").
-                DirtyFields(Key) = "" & Key & ""
+                ' DirtyFields and the parameter name both have the key's spaces removed. For
+                ' example, the key "Last Issue No" gives DirtyFields("LastIssueNo") and
+                ' AssignmentParams("@param_LastIssueNo").
+                DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
                 ' Values are stored as given, with no conversion to the property's type.
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next

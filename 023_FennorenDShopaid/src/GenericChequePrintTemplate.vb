@@ -2440,9 +2440,9 @@ Imports System.Data.SqlTypes
             ' returns the old value even though the new one is queued for saving. Names are
             ' not checked against the properties of this class.
             For Each PropertyName In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces in the name, so "Font Size" is recorded
-                ' as "Font Size" while its parameter below becomes "@param_FontSize".
-                DirtyFields(PropertyName) = PropertyName
+                ' The DirtyFields key drops any spaces in the name, so "Font Size" is recorded as
+                ' "FontSize", like its parameter below, "@param_FontSize".
+                DirtyFields(Replace(PropertyName.ToString(), " ", "")) = Replace(PropertyName.ToString(), " ", "")
                 ' Spaces are stripped to form the parameter name, so it matches the "@param_"
                 ' + column form the setters use. Hashtable keys are Object. A key that is not
                 ' a String fails the conversion to PropertyName and throws

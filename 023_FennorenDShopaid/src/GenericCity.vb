@@ -352,11 +352,11 @@ Public MustInherit Class GenericCity
        Dim FieldName As String
        Try
            ' Each key is converted to String, so a key that cannot be converted throws. Spaces
-           ' are removed only from the parameter name: the key "City Name" records
-           ' DirtyFields("City Name") but "@param_CityName". An empty table changes nothing.
+           ' are removed from both the DirtyFields key and the parameter name: the key "City Name"
+           ' records DirtyFields("CityName") and "@param_CityName". An empty table changes nothing.
            For Each FieldName In PropertyTable.Keys
                'Set the fields to the dirty fields member so that update command gets generated correctly
-               DirtyFields(FieldName) = "" & FieldName & ""
+               DirtyFields(Replace(FieldName.ToString, " ", "")) = "" & Replace(FieldName.ToString, " ", "") & ""
                'Set the values to the assignment params thereby facilitating the command execution process
                AssignmentParams("@param_" & Replace(FieldName.ToString, " ", "")) = PropertyTable(FieldName)
            Next

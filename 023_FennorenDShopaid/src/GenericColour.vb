@@ -262,7 +262,7 @@ Try
 	For Each prop In PropertyTable.Keys
   ' DirtyFields gets the name wrapped in double quotes here, while the property setters store it
   ' bare; for example ColorName is stored as "ColorName" with the quote marks.
-  DirtyFields(Prop ) = chr(34) + "" + prop +  "" + chr(34)
+  DirtyFields(Replace(prop.ToString ," ","") ) = chr(34) + "" + Replace(prop.ToString ," ","") +  "" + chr(34)
 ' Spaces are removed, so "Color Name" becomes "@param_ColorName", the key the ColorName setter
 ' uses. The m_ fields are not updated, so getters keep returning the loaded values.
 AssignmentParams("@param_" + Replace(prop.ToString ," ","")) = PropertyTable(prop)

@@ -616,9 +616,9 @@ End If
                 ' Unlike the property setters, this marks the change directly. IsAffected,
                 ' ExpressionParams and the m_ member fields are left alone, so a getter still
                 ' returns the value it held before this call.
-                DirtyFields.Item(k) = k
-                ' Spaces are stripped only from the parameter name. DirtyFields keeps the key as
-                ' given. For example, "Company name" is recorded as "Company name" but sent as
+                DirtyFields.Item(Replace(k.ToString, " ", "")) = Replace(k.ToString, " ", "")
+                ' Spaces are stripped from both the DirtyFields key and the parameter name. For
+                ' example, "Company name" is recorded as "Companyname" and sent as
                 ' "@param_Companyname".
                 AssignmentParams.Item("@param_" & Replace(k.ToString, " ", "")) = PropertyTable.Item(k)
             End While

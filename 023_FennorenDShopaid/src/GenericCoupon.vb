@@ -279,7 +279,7 @@ Imports Fennoren
         try
 	    Dim Key as String
             for each key in propertytable.Keys
-				DirtyFields(key)=string.concat("",key,"")
+				DirtyFields(Replace(key.ToString," ","",1,-1,CompareMethod.Binary))=string.concat("",Replace(key.ToString," ","",1,-1,CompareMethod.Binary),"")
                 AssignmentParams("@param_" & Replace(key.ToString," ","",1,-1,CompareMethod.Binary)) = PropertyTable(key)
             next
         catch ex as Exception

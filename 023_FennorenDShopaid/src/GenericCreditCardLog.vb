@@ -509,7 +509,7 @@ Public MustInherit Class GenericCreditCardLog
 
       For Each PropertyName In PropertyTable.Keys
 
-        Me.DirtyFields(PropertyName) = "" & PropertyName & ""
+        Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
         Me.AssignmentParams("@param_" + Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
 
       Next

@@ -565,10 +565,10 @@ Public MustInherit Class GenericCreditDebitMaster
             ' An empty table changes nothing. A key that is already dirty simply has its value
             ' overwritten.
             For Each PropertyName In PropertyTable.Keys
-                ' The dirty entry keeps the name exactly as given, spaces included. Only the
-                ' parameter key has spaces removed. For example, "Charge Value" gives
-                ' DirtyFields("Charge Value") but AssignmentParams("@param_ChargeValue").
-                Me.DirtyFields(PropertyName) = String.Concat("", PropertyName, "")
+                ' Both the dirty entry and the parameter key have the name's spaces removed. For
+                ' example, "Charge Value" gives DirtyFields("ChargeValue") and
+                ' AssignmentParams("@param_ChargeValue").
+                Me.DirtyFields(Replace(PropertyName.ToString(), " ", "")) = String.Concat("", Replace(PropertyName.ToString(), " ", ""), "")
                 Me.AssignmentParams("@param_" & Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)
             Next
         Catch ex As Exception

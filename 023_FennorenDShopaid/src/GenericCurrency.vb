@@ -276,10 +276,10 @@ Public MustInherit Class GenericCurrency
         Try
             Dim key As String
             For Each key In PropertyTable.Keys
-                ' The dirty entry keeps the key exactly as given, spaces included. For example,
-                ' "Exchange Rate" is recorded as "Exchange Rate".
-                DirtyFields(key) = key
-                ' Only the parameter name loses its spaces. For example, "Exchange Rate" becomes
+                ' The dirty entry drops the key's spaces. For example, "Exchange Rate" is recorded
+                ' as "ExchangeRate".
+                DirtyFields(Replace(key.ToString, " ", "")) = Replace(key.ToString, " ", "")
+                ' The parameter name loses its spaces too. For example, "Exchange Rate" becomes
                 ' "@param_ExchangeRate". The value is stored as is, with no type check.
                 AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
             Next

@@ -123,7 +123,7 @@ Public MustInherit Class GenericCurrencyDenomination
 
             Dim PropertyName As String
             For Each PropertyName In PropertyTable.Keys
-                DirtyFields(CStr(PropertyName)) = "" & CStr(PropertyName) & ""
+                DirtyFields(Replace(PropertyName.ToString(), " ", "")) = "" & Replace(PropertyName.ToString(), " ", "") & ""
                 ' Only queues values for saving. The backing fields and the expression check are
                 ' left untouched. Example: "Currency Id" becomes "@param_CurrencyId".
                 AssignmentParams("@param_" & Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)

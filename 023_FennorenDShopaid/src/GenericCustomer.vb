@@ -3761,13 +3761,11 @@ Public MustInherit Class GenericCustomer
         Try
             Dim key As String
             For Each key In PropertyTable.Keys
-                ' DirtyFields receives the key exactly as given, spaces included, while the
-                ' parameter name below has its spaces removed. For example, "Credit limit"
-                ' produces DirtyFields("Credit limit") and
-                ' AssignmentParams("@param_Creditlimit"). A key written without spaces yields
-                ' matching names in both places, which is the form the property setters use.
-                ' Concatenating with empty strings leaves the key text unchanged.
-                DirtyFields(key) = "" & key & ""
+                ' DirtyFields and the parameter name below both have the key's spaces removed. For
+                ' example, "Credit limit" produces DirtyFields("Creditlimit") and
+                ' AssignmentParams("@param_Creditlimit"), the form the property setters use.
+                ' Concatenating with empty strings leaves the name text unchanged.
+                DirtyFields(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
                 ' The value is stored as supplied, with no conversion to the column's type.
                 ' Nothing is stored as Nothing, and a string where a number is expected stays
                 ' a string. Only spaces are removed from the parameter name; other characters

@@ -219,10 +219,9 @@
         Dim ThisProperty As String
         Try
             For Each ThisProperty In PropertyTable.Keys
-                ' The dirty entry keeps the key as given, spaces included, but the parameter name
-                ' drops them. For example, "Category Name" gives DirtyFields("Category Name") and
-                ' "@param_CategoryName".
-                Me.DirtyFields(ThisProperty) = "" & ThisProperty & ""
+                ' The dirty entry and the parameter name both drop the key's spaces. For example,
+                ' "Category Name" gives DirtyFields("CategoryName") and "@param_CategoryName".
+                Me.DirtyFields(Replace(ThisProperty.ToString(), " ", "")) = "" & Replace(ThisProperty.ToString(), " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(ThisProperty.ToString(), " ", "")) = _
                 PropertyTable(ThisProperty)
             Next

@@ -239,10 +239,10 @@
         Dim ThisProperty As String
         Try
             For Each ThisProperty In PropertyTable.Keys
-                ' The dirty key keeps any spaces, while the parameter name has them removed. For
-                ' example, "Date of purchase" gives DirtyFields("Date of purchase") and
+                ' The dirty key and the parameter name both have any spaces removed. For example,
+                ' "Date of purchase" gives DirtyFields("Dateofpurchase") and
                 ' "@param_Dateofpurchase".
-                Me.DirtyFields(ThisProperty) = "" & ThisProperty & ""
+                Me.DirtyFields(Replace(ThisProperty.ToString(), " ", "")) = "" & Replace(ThisProperty.ToString(), " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(ThisProperty.ToString(), " ", "")) = _
                 PropertyTable(ThisProperty)
             Next

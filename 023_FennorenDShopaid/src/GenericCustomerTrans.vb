@@ -1306,12 +1306,10 @@ Inherits Fennoren.GenericWrapper
 				' checks and never touches the m_ members. After SetProperties, a getter still
 				' returns the value loaded from the reader or set earlier, not the one queued
 				' here.
-				Me.DirtyFields(key) = "" & key & ""
-				' DirtyFields keeps the key exactly as given, while the parameter name drops the
-				' spaces. Key "Opening Balance" marks "Opening Balance" dirty and fills
-				' "@param_OpeningBalance", whereas the OpeningBalance setter marks
-				' "OpeningBalance". Only keys without spaces produce the same entries as the
-				' setters.
+				Me.DirtyFields(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
+				' DirtyFields and the parameter name both drop the key's spaces. Key "Opening
+				' Balance" marks "OpeningBalance" dirty and fills "@param_OpeningBalance", the same
+				' entries the OpeningBalance setter makes.
 				Me.AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
 			Next key
 		Catch Ex As Exception

@@ -393,9 +393,9 @@ Public MustInherit Class GenericDODetail
 		Dim KeyDetail As String 
 		Try 
 			For Each KeyDetail In PropertyTable.Keys()
-                DirtyFields(KeyDetail) = "" & KeyDetail & ""
-                ' Spaces are removed only from the parameter name. For example, the key "Do Qty"
-                ' yields "@param_DoQty", while DirtyFields gets the entry "Do Qty" unchanged.
+                DirtyFields(Replace(KeyDetail.ToString(), " ", "")) = "" & Replace(KeyDetail.ToString(), " ", "") & ""
+                ' Spaces are removed from both the parameter name and the DirtyFields key. For
+                ' example, the key "Do Qty" yields "@param_DoQty" and the DirtyFields entry "DoQty".
                 AssignmentParams("@param_" + Replace(KeyDetail.ToString(), " ", "")) = PropertyTable.Item(KeyDetail)
                     Next
 		Catch ex As Exception 

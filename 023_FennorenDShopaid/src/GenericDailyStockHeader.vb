@@ -213,7 +213,7 @@ Public MustInherit Class GenericDailyStockHeader
 
             For Each PropertyName In PropertyTable.Keys
 
-                DirtyFields(PropertyName) = String.Concat("", PropertyName, "")
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = String.Concat("", Replace(PropertyName.ToString, " ", ""), "")
                 AssignmentParams("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
             Next
         Catch ex As Exception

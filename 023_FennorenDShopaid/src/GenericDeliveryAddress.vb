@@ -583,9 +583,10 @@ Imports System.Math
 		Dim Key As String
 		Try
 			For Each Key In PropertyTable.Keys
-				DirtyFields.Item(Key) = "" & Key & ""
-				' Spaces are removed only from the parameter name. A key "Contact person" gives
-				' the DirtyFields key "Contact person" but the parameter "@param_Contactperson".
+				DirtyFields.Item(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
+				' Spaces are removed from both the DirtyFields key and the parameter name. A key
+				' "Contact person" gives the DirtyFields key "Contactperson" and the parameter
+				' "@param_Contactperson".
 				AssignmentParams.Item("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)
 			Next
 		Catch ex As Exception

@@ -692,10 +692,10 @@ Public MustInherit Class GenericDeliveryType
         Try
             Dim key As String
             For Each key In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces, but the parameter name drops them. For
-                ' example, key "Bill count" gives DirtyFields("Bill count") and
+                ' The DirtyFields key and the parameter name both drop any spaces. For example, key
+                ' "Bill count" gives DirtyFields("Billcount") and
                 ' AssignmentParams("@param_Billcount"). An empty table queues nothing.
-                Me.DirtyFields(key) = "" & key & ""
+                Me.DirtyFields(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
             Next
         Catch XcB As Exception

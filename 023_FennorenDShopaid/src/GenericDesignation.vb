@@ -271,10 +271,10 @@ Public MustInherit Class  GenericDesignation
             Dim PropertyEnumerator as IEnumerator = PropertyTable.Keys.GetEnumerator
             While PropertyEnumerator.MoveNext
                 PropertyName = PropertyEnumerator.Current
-                ' DirtyFields keeps the key exactly as given, while the parameter name drops
-                ' spaces. For the key "Designation Name" this records DirtyFields("Designation
-                ' Name") and "@param_DesignationName".
-                DirtyFields(PropertyName) = "" + PropertyName + ""
+                ' DirtyFields and the parameter name both drop the key's spaces. For the key
+                ' "Designation Name" this records DirtyFields("DesignationName") and
+                ' "@param_DesignationName".
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" + Replace(PropertyName.ToString, " ", "") + ""
                 AssignmentParams("@param_" + (Replace(PropertyName.ToString, " ", ""))) = PropertyTable(PropertyName)
             End While
         Catch Exgen as Exception

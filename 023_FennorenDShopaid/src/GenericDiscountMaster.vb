@@ -351,10 +351,10 @@ Public MustInherit Class  GenericDiscountMaster
             Dim PropertyEnumerator as IEnumerator = PropertyTable.Keys.GetEnumerator
             While PropertyEnumerator.MoveNext
                 PropertyName = PropertyEnumerator.Current
-                ' The DirtyFields entry keeps the key unchanged, while the parameter name has its
-                ' spaces removed. For the key "Discount Name" this gives DirtyFields("Discount
-                ' Name") and "@param_DiscountName".
-                DirtyFields(PropertyName) = "" + PropertyName + ""
+                ' The DirtyFields entry and the parameter name both have the key's spaces removed.
+                ' For the key "Discount Name" this gives DirtyFields("DiscountName") and
+                ' "@param_DiscountName".
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" + Replace(PropertyName.ToString, " ", "") + ""
                 AssignmentParams("@param_" + (Replace(PropertyName.ToString, " ", ""))) = PropertyTable(PropertyName)
             End While
         Catch Exgen as Exception

@@ -3362,10 +3362,9 @@ Public MustInherit Class GenericDivision
             ' Each key is converted to String by the loop variable, so a non-string key makes the
             ' loop throw. Entries queued before that key stay queued.
             For Each selectString In PropertyTable.Keys
-                ' The DirtyFields entry keeps the key exactly as given, spaces included, so
-                ' "Division Name" is marked as "Division Name". The property setters mark the same
-                ' column as "DivisionName".
-                DirtyFields(selectString) = "" + selectString + ""
+                ' The DirtyFields entry drops the key's spaces, so "Division Name" is marked as
+                ' "DivisionName", as the property setters mark the same column.
+                DirtyFields(Replace(selectString.ToString(), " ", "")) = "" + Replace(selectString.ToString(), " ", "") + ""
                 ' The parameter name drops every space. For example, "Division Name" with value
                 ' "North" becomes AssignmentParams("@param_DivisionName") = "North". A Nothing
                 ' value is queued as Nothing.

@@ -304,7 +304,7 @@ Public MustInherit Class GenericDivisionGroup
         Dim Keys As String
         Try
             For Each Keys In PropertyTable.Keys
-                DirtyFields(Keys) = "" & Keys & ""
+                DirtyFields(Replace(Keys.ToString(), " ", "")) = "" & Replace(Keys.ToString(), " ", "") & ""
                 AssignmentParams("@param_" + Replace(Keys.ToString(), " ", "")) = PropertyTable(Keys)
             Next
         Catch ex As Exception

@@ -532,9 +532,9 @@
 		Dim Column as String
 		Try
 			For Each Column In PropertyTable.keys
-				' Concatenating empty strings leaves the key unchanged; the dirty entry keeps any
-				' spaces the key had.
-				DirtyFields(Column)  = "" & Column & ""
+				' The dirty entry is the key with its spaces removed, as for the parameter name
+				' below; concatenating empty strings changes nothing further.
+				DirtyFields(Replace(Column.ToString," ",""))  = "" & Replace(Column.ToString," ","") & ""
 				' A later key that strips to the same name, such as "Costofsale" after "Cost of
 				' sale", overwrites the earlier parameter value.
 				AssignmentParams("@param_" & Replace(Column.ToString," ","")) = PropertyTable.Item(Column)

@@ -824,11 +824,10 @@ Imports System.Data.SqlClient
             ' InvalidCastException. An empty table does nothing. Keys are not checked against the
             ' fields of this class.
             For Each Key In PropertyTable.Keys
-                ' DirtyFields keeps the key as given, spaces included, while the parameter name
-                ' drops them. For example, "Doctor Name" gives the dirty entry "Doctor Name" and
-                ' the parameter "@param_DoctorName". Concatenating empty strings leaves Key
-                ' unchanged.
-                DirtyFields.Item(Key) = String.Concat("", Key, "")
+                ' DirtyFields and the parameter name both drop the key's spaces. For example,
+                ' "Doctor Name" gives the dirty entry "DoctorName" and the parameter
+                ' "@param_DoctorName". Concatenating empty strings leaves the name unchanged.
+                DirtyFields.Item(Replace(Key.ToString, " ", "")) = String.Concat("", Replace(Key.ToString, " ", ""), "")
 
                 ' Two keys that differ only by spaces map to the same parameter, and the one
                 ' enumerated later overwrites the other.

@@ -616,8 +616,8 @@ Public MustInherit Class GenericDrug
         Try
             Dim PropertyName As String
             For Each PropertyName In PropertyTable.Keys
-                ' The dirty entry keeps the key exactly as it was passed, spaces included.
-                DirtyFields(PropertyName) = "" & PropertyName & ""
+                ' The dirty entry drops the key's spaces, as the parameter name below does.
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
                 ' Spaces are removed from the parameter name, so "Drug Name" becomes
                 ' "@param_DrugName", the same parameter the DrugName setter writes. An empty
                 ' table changes nothing.

@@ -433,9 +433,10 @@ Public sub SetProperties(PropertyTable As Hashtable)
 			Dim propertyname As String
 
 			For Each propertyname In PropertyTable.Keys
-					DirtyFields(propertyname) = "" +   propertyname   + ""
-					' Only the parameter key has its spaces removed. For example, "Last Name" is
-					' marked dirty as "Last Name" but queued as "@param_LastName".
+					DirtyFields(Replace(propertyname.ToString()," ","")) = "" +   Replace(propertyname.ToString()," ","")   + ""
+					' The dirty key and the parameter key both have the spaces removed. For
+					' example, "Last Name" is marked dirty as "LastName" and queued as
+					' "@param_LastName".
 					AssignmentParams("@param_" + Replace(propertyname.ToString()," ","")) = PropertyTable(propertyname)
 			Next
 

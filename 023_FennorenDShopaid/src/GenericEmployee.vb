@@ -588,10 +588,10 @@ Imports System.Data
             ' Every key must be a String. Any other key type fails the conversion to Key with
             ' InvalidCastException, and keys handled before it stay recorded.
             For Each Key In PropertyTable.Keys
-                ' DirtyFields keeps the key exactly as given, spaces included, while the parameter
-                ' name has the spaces removed. For example, "Employee Code" gives
-                ' DirtyFields("Employee Code") and AssignmentParams("@param_EmployeeCode").
-                DirtyFields(Key) = "" + Key + ""
+                ' DirtyFields and the parameter name both have the key's spaces removed. For
+                ' example, "Employee Code" gives DirtyFields("EmployeeCode") and
+                ' AssignmentParams("@param_EmployeeCode").
+                DirtyFields(Replace(Key.ToString, " ", "")) = "" + Replace(Key.ToString, " ", "") + ""
                 AssignmentParams("@param_" + Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next
         Catch ex As Exception

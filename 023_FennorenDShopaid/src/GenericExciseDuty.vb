@@ -397,10 +397,10 @@ Public MustInherit Class GenericExciseDuty
         Try
             Dim PropertyKey As String
             For Each PropertyKey In PropertyTable.Keys
-                ' The dirty entry keeps the key as given, spaces included, while the parameter
-                ' name drops them. For example, "Created by User" gives the dirty key "Created by
-                ' User" and the parameter "@param_CreatedbyUser".
-                DirtyFields(PropertyKey) = "" + PropertyKey + ""
+                ' The dirty entry and the parameter name both drop the key's spaces. For example,
+                ' "Created by User" gives the dirty key "CreatedbyUser" and the parameter
+                ' "@param_CreatedbyUser".
+                DirtyFields(Replace(PropertyKey.ToString, " ", "")) = "" + Replace(PropertyKey.ToString, " ", "") + ""
                 AssignmentParams("@param_" + Replace(PropertyKey.ToString, " ", "")) = PropertyTable(PropertyKey)
             Next
         Catch ex As Exception

@@ -1207,12 +1207,12 @@
 			' Every key must be a String; a key of any other type makes the For Each
 			' conversion throw. Values, including Nothing, are passed on unchanged.
 			For Each FieldName As String In PropertyTable.Keys
-				DirtyFields(FieldName) = "" & FieldName & ""
+				DirtyFields(Replace(FieldName.ToString, " ", "")) = "" & Replace(FieldName.ToString, " ", "") & ""
 				' Writes the parameter directly instead of going through the property setters.
 				' The m_ fields are not updated, so getters keep returning the loaded values,
 				' and neither the IsAffected check nor the ExpressionParams check runs. Spaces
-				' are removed only from the parameter name: "Group Name" becomes
-				' "@param_GroupName", while DirtyFields stores "Group Name".
+				' are removed from both the parameter name and the DirtyFields key: "Group Name"
+				' becomes "@param_GroupName" and DirtyFields stores "GroupName".
 				AssignmentParams("@param_" & Replace(FieldName.ToString, " ", "")) = PropertyTable(FieldName)
 			Next
 		Catch ex As Exception

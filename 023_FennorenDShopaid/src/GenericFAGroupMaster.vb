@@ -432,10 +432,9 @@ Public MustInherit Class GenericFAGroupMaster
         Dim Key As String
         Try
             For Each Key In PropertyTable.Keys
-                ' The dirty-field entry keeps the key exactly as given, spaces included, while
-                ' the parameter name has spaces removed. For example, "Group Name" gives
-                ' DirtyFields("Group Name") and "@param_GroupName".
-                DirtyFields(Key) = String.Empty + Key + String.Empty
+                ' The dirty-field entry and the parameter name both have the key's spaces removed.
+                ' For example, "Group Name" gives DirtyFields("GroupName") and "@param_GroupName".
+                DirtyFields(Replace(Key.ToString(), " ", "")) = String.Empty + Replace(Key.ToString(), " ", "") + String.Empty
                 ' Only the save parameters are written here. The m_ members keep their old
                 ' values, and neither IsAffected nor ExpressionParams is checked as it is in
                 ' the property setters.

@@ -1015,11 +1015,11 @@ Public MustInherit Class GenericFALedger : Inherits GenericWrapper
 		Try
 			For Each LocalFieldKey In PropertyTable.Keys
 
-				Me.DirtyFields(LocalFieldKey) = "" & LocalFieldKey & ""
-				' Spaces are stripped only from the parameter name. The DirtyFields key keeps
-				' them. Example: key "Ledger Name" gives DirtyFields("Ledger Name") and
-				' AssignmentParams("@param_LedgerName"). A later typed set of LedgerName then
-				' writes the same parameter but adds a second dirty key, "LedgerName".
+				Me.DirtyFields(Replace(LocalFieldKey.ToString, " ", "")) = "" & Replace(LocalFieldKey.ToString, " ", "") & ""
+				' Spaces are stripped from both the parameter name and the DirtyFields key.
+				' Example: key "Ledger Name" gives DirtyFields("LedgerName") and
+				' AssignmentParams("@param_LedgerName"), the same entries a typed set of LedgerName
+				' writes.
 				Me.AssignmentParams("@param_" + Replace(LocalFieldKey.ToString, " ", "")) = PropertyTable.Item(LocalFieldKey)
 			Next
 

@@ -454,9 +454,9 @@ Imports Fennoren.Win.ShopaidExceptions
      ' There is no IsAffected or ExpressionParams check and no check that the name is a real
      ' property. The backing fields keep their old values. An empty table changes nothing.
      For Each PropertyName In PropertyTable.Keys
-       DirtyFields(PropertyName) = "" & PropertyName & ""
-       ' Spaces are removed only from the parameter key. "Ledger Name" gives
-       ' "@param_LedgerName", while DirtyFields gets "Ledger Name" as written.
+       DirtyFields(Replace(PropertyName.tostring, " ", "")) = "" & Replace(PropertyName.tostring, " ", "") & ""
+       ' Spaces are removed from both the parameter key and the DirtyFields key. "Ledger Name"
+       ' gives "@param_LedgerName" and DirtyFields gets "LedgerName".
        AssignmentParams("@param_" & Replace(PropertyName.tostring, " ", "")) = PropertyTable(PropertyName)
 
      Next

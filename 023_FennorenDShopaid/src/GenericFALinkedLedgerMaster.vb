@@ -410,10 +410,9 @@ Public MustInherit Class GenericFALinkedLedgerMaster
         Dim PropertyName As String
         Try
             For Each PropertyName In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces while the parameter key drops them:
-                ' "Ledger Name" gives DirtyFields("Ledger Name") but
-                ' AssignmentParams("@param_LedgerName").
-                Me.DirtyFields(PropertyName) = "" & PropertyName & ""
+                ' The DirtyFields key and the parameter key both drop any spaces: "Ledger Name"
+                ' gives DirtyFields("LedgerName") and AssignmentParams("@param_LedgerName").
+                Me.DirtyFields(Replace(PropertyName.ToString(), " ", "")) = "" & Replace(PropertyName.ToString(), " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)
             Next
         Catch e As Exception

@@ -321,7 +321,7 @@ Public MustInherit Class GenericFAVoucher
         Dim PropertyName As String
         Try
             For Each PropertyName In PropertyTable.Keys
-                Me.DirtyFields(PropertyName) = "" & PropertyName & ""
+                Me.DirtyFields(Replace(PropertyName.ToString(), " ", "")) = "" & Replace(PropertyName.ToString(), " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)
             Next
         Catch e As Exception

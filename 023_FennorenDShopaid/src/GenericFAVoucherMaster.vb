@@ -594,11 +594,11 @@ Public Sub SetProperties(ByVal PropertyTable As Hashtable)
     ' Every key must be a String, otherwise the loop variable conversion throws
     ' InvalidCastException. An empty table queues nothing.
     For Each ColumnName In PropertyTable.Keys
-      ' The DirtyFields entry keeps the key exactly as given, spaces included.
-      DirtyFields.Item(ColumnName) = "" & ColumnName & ""
-      ' Spaces are stripped only from the parameter name. For example, "Last Number" becomes
-      ' "@param_LastNumber" while DirtyFields keeps "Last Number". A key that matches no
-      ' column is still queued.
+      ' The DirtyFields entry drops the key's spaces, as the parameter name does.
+      DirtyFields.Item(Replace(ColumnName.ToString(), " ", "")) = "" & Replace(ColumnName.ToString(), " ", "") & ""
+      ' Spaces are stripped from the parameter name as well. For example, "Last Number" becomes
+      ' "@param_LastNumber" and DirtyFields gets "LastNumber". A key that matches no column is
+      ' still queued.
       AssignmentParams.Item("@param_" + Replace(ColumnName.ToString(), " ", "")) = PropertyTable(ColumnName)
     Next ColumnName
   Catch Ex As Exception

@@ -817,10 +817,10 @@ Public MustInherit Class GenericFreeScheme
 			' A key already in DirtyFields is overwritten rather than added twice, so calling this
 			' again with the same key keeps only the newest value.
 			For Each Key In PropertyTable.Keys
-				DirtyFields(Key) = "" & Key & ""
-				' Spaces are removed only from the parameter name, not from the DirtyFields key.
-				' For example, "Order quantity" stages "@param_Orderquantity" but marks
-				' DirtyFields("Order quantity").
+				DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
+				' Spaces are removed from both the parameter name and the DirtyFields key. For
+				' example, "Order quantity" stages "@param_Orderquantity" and marks
+				' DirtyFields("Orderquantity").
 				AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
 			Next
 		Catch ex As Exception

@@ -298,10 +298,10 @@ Public MustInherit Class GenericGarmentType
         Dim strProperty As String
         Try
             For Each strProperty In PropertyTable.Keys
-                Me.DirtyFields.Item(strProperty) = strProperty
-                ' Spaces are removed only from the parameter name; the DirtyFields key keeps them.
-                ' For the key "Garment Type Code" the entries are DirtyFields("Garment Type Code")
-                ' and AssignmentParams("@param_GarmentTypeCode").
+                Me.DirtyFields.Item(Replace(strProperty.ToString(), " ", "")) = Replace(strProperty.ToString(), " ", "")
+                ' Spaces are removed from both the parameter name and the DirtyFields key. For the
+                ' key "Garment Type Code" the entries are DirtyFields("GarmentTypeCode") and
+                ' AssignmentParams("@param_GarmentTypeCode").
                 Me.AssignmentParams.Item("@param_" + CType(Replace(strProperty.ToString(), " ", ""), String)) = PropertyTable.Item(strProperty)
             Next
         Catch ex As Exception

@@ -297,9 +297,9 @@ Public MustInherit Class GenericGender
         Dim strProperty As String
         Try
             For Each strProperty In PropertyTable.Keys
-                Me.DirtyFields.Item(strProperty) = strProperty
-                ' Only the parameter name has its spaces removed. "Gender Name" gives
-                ' DirtyFields("Gender Name") but AssignmentParams("@param_GenderName").
+                Me.DirtyFields.Item(Replace(strProperty.ToString(), " ", "")) = Replace(strProperty.ToString(), " ", "")
+                ' The DirtyFields key and the parameter name both have their spaces removed. "Gender
+                ' Name" gives DirtyFields("GenderName") and AssignmentParams("@param_GenderName").
                 Me.AssignmentParams.Item("@param_" + CType(Replace(strProperty.ToString(), " ", ""), String)) = PropertyTable.Item(strProperty)
             Next
         Catch ex As Exception

@@ -326,10 +326,9 @@ Public MustInherit Class GenericGiftCard
         Try
             Dim key As String
             For Each key In PropertyTable.Keys
-                ' The DirtyFields entry keeps the key as given, spaces included, while the
-                ' parameter name drops spaces. For example, "GC Name" is marked as "GC Name" but
-                ' bound to "@param_GCName".
-                Me.DirtyFields.Item(key) = key & ""
+                ' The DirtyFields entry and the parameter name both drop the key's spaces. For
+                ' example, "GC Name" is marked as "GCName" and bound to "@param_GCName".
+                Me.DirtyFields.Item(Replace(key.ToString, " ", "")) = Replace(key.ToString, " ", "") & ""
                 AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable.Item(key)
             Next
         Catch ex As Exception

@@ -71,10 +71,10 @@ Imports System.Reflection
             For Each Key In PropertyTable.Keys
                 ' Unlike the property setters, this skips the IsAffected and ExpressionParams
                 ' checks and leaves the m_ fields unchanged, so getters keep returning the
-                ' loaded values. DirtyFields keeps the key with its spaces, while the
-                ' parameter name drops them, for example "GC Type Name" becomes
+                ' loaded values. DirtyFields and the parameter name both drop the key's spaces,
+                ' for example "GC Type Name" becomes DirtyFields("GCTypeName") and
                 ' "@param_GCTypeName".
-                Me.DirtyFields(Key) = "" & Key & ""
+                Me.DirtyFields(Replace(Key.ToString(), " ", "")) = "" & Replace(Key.ToString(), " ", "") & ""
                 AssignmentParams("@param_" & Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
             Next
         Catch ex As Exception

@@ -619,10 +619,10 @@ Public MustInherit Class GenericGiftVoucher
         Try
             Dim tKey As String
             For Each tKey In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces. The parameter name below drops them. For
-                ' example, "Sold User Name" is marked dirty under that exact text and is bound as
+                ' The DirtyFields key and the parameter name below both drop any spaces. For
+                ' example, "Sold User Name" is marked dirty as "SoldUserName" and is bound as
                 ' "@param_SoldUserName".
-                Me.DirtyFields(tKey) = ("" + (tKey + ""))
+                Me.DirtyFields(Replace(tKey.ToString, " ", "")) = ("" + (Replace(tKey.ToString, " ", "") + ""))
                 Me.AssignmentParams(("@param_" + Replace(tKey.ToString, " ", ""))) = PropertyTable(tKey)
             Next
         Catch oException As Exception

@@ -426,15 +426,16 @@ End Sub
 ''' <param name="PropertyTable">The Hashtable that holds the property/value combination</param>
 ''' <remarks></remarks>
 Public Overloads Sub SetProperties(ByVal PropertyTable As Hashtable)
-' Keys are property names. Spaces are removed only from the parameter key: for example,
-' "GV Value" marks DirtyFields("GV Value") but sets AssignmentParams("@param_GVValue").
+' Keys are property names. Spaces are removed from both the DirtyFields key and the
+' parameter key: for example, "GV Value" marks DirtyFields("GVValue") and sets
+' AssignmentParams("@param_GVValue").
 ' Only these two tables are written, so the typed fields, and therefore the getters, keep
 ' their old values. Unlike the property setters, this method checks neither IsAffected nor
 ' ExpressionParams. An empty table changes nothing.
 Dim key As String
 Try
 	For Each key In PropertyTable.Keys
-		DirtyFields(key) = "" + key + ""
+		DirtyFields(Replace(key.ToString(), " ", "")) = "" + Replace(key.ToString(), " ", "") + ""
 		' change the spaces in the field key to blank before populating. This is done because
 		' the hashtable can contain property names with spaces. To avoid parsing errors these spaces
 		' need to be removed.

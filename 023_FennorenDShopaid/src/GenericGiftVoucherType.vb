@@ -331,12 +331,12 @@ End Sub
 ''' <remarks></remarks>
 Public Overloads Sub SetProperties(ByVal PropertyTable As Hashtable)
 ' Only DirtyFields and AssignmentParams are updated; the fields behind the getters are
-' not. IsAffected and ExpressionParams are not consulted. A key with spaces stays as it is
-' in DirtyFields but loses its spaces in the parameter name.
+' not. IsAffected and ExpressionParams are not consulted. A key with spaces loses them
+' in both DirtyFields and the parameter name.
 Dim key As String
 Try
 	For Each key In PropertyTable.Keys
-		DirtyFields(key) = "" + key + ""
+		DirtyFields(Replace(key.ToString(), " ", "")) = "" + Replace(key.ToString(), " ", "") + ""
 		' change the spaces in the field key to blank before populating. This is done because
 		' the hashtable can contain property names with spaces. To avoid parsing errors these spaces
 		' need to be removed.

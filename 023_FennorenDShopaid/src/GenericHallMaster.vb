@@ -258,7 +258,7 @@ Public MustInherit Class GenericHallMaster
 		Try
 			Dim lKey As String
 			For Each lKey In PropertyTable.Keys
-				DirtyFields(lKey) = "" & lKey & ""
+				DirtyFields(Replace(lKey.ToString, Chr(32), "")) = "" & Replace(lKey.ToString, Chr(32), "") & ""
 				AssignmentParams("@param_" & CType(Replace(lKey.ToString, Chr(32), ""), String)) = PropertyTable(lKey)
 			Next
 		Catch ex As Exception

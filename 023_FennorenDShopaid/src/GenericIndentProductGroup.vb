@@ -348,9 +348,8 @@
         Dim PropertyName As String
         Try
             For Each PropertyName In PropertyTable.Keys
-                ' The DirtyFields key keeps the name as given, spaces included, while the
-                ' parameter key below drops the spaces.
-                DirtyFields.Item(PropertyName) = PropertyName
+                ' The DirtyFields key and the parameter key below both drop the name's spaces.
+                DirtyFields.Item(Replace(CType(PropertyName, String), " ", "")) = Replace(CType(PropertyName, String), " ", "")
                 ' Spaces are removed to form the parameter key, so "Indent Product Name"
                 ' becomes "@param_IndentProductName". A key that is not a String throws
                 ' InvalidCastException in the loop.

@@ -635,7 +635,7 @@ Public MustInherit Class GenericInsuranceCompany
       Try
          Dim key As String
          For Each key In PropertyTable.Keys
-            DirtyFields(key) = "" + key + ""
+            DirtyFields(Replace(key.ToString(), " ", "")) = "" + Replace(key.ToString(), " ", "") + ""
             AssignmentParams("@param_" + Replace(key.ToString(), " ", "")) = PropertyTable(key)
          Next
       Catch Ex As Exception

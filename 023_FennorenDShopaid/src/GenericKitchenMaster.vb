@@ -323,10 +323,9 @@ Inherits GenericWrapper
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                DirtyFields(Key) = "" & Key & ""
-                ' DirtyFields keeps the key exactly as given, spaces included, while the parameter
-                ' name drops the spaces. "Kitchen name" becomes the dirty key "Kitchen name" and
-                ' the parameter "@param_Kitchenname".
+                DirtyFields(Replace(Key.ToString(), " ", "")) = "" & Replace(Key.ToString(), " ", "") & ""
+                ' DirtyFields and the parameter name both have the key's spaces removed. "Kitchen
+                ' name" becomes the dirty key "Kitchenname" and the parameter "@param_Kitchenname".
                 AssignmentParams("@param_" + Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
             Next
         Catch err As Exception

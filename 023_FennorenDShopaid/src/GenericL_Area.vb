@@ -471,9 +471,9 @@ Public MustInherit Class GenericL_Area
             ' and leaves the m_ members unchanged, so the getters keep returning the loaded
             ' values until the record is reloaded.
             For Each PropertyName In PropertyTable.Keys
-                Me.DirtyFields(PropertyName) = "" & PropertyName & ""
-                ' Spaces are stripped only from the parameter name, so a key "Old Code" is
-                ' stored in DirtyFields as "Old Code" but in AssignmentParams as
+                Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
+                ' Spaces are stripped from both the DirtyFields key and the parameter name, so a key
+                ' "Old Code" is stored in DirtyFields as "OldCode" and in AssignmentParams as
                 ' "@param_OldCode". Keys are not checked against the properties of this class.
                 Me.AssignmentParams("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
             Next

@@ -2398,11 +2398,11 @@ Public MustInherit Class GenericL_Batch
 				' Every key is marked as changed, whether or not its value differs and whether or
 				' not a property of that name exists; keys are not checked against this class.
 				' Keys must be strings, since each one is assigned to a String variable.
-				DirtyFields(KeyName) = KeyName
-				' Spaces are stripped only from the parameter name, while DirtyFields keeps the
-				' key exactly as given. For the key "Sale Price" this records DirtyFields("Sale
-				' Price") and AssignmentParams("@param_SalePrice"). The value goes in as it is,
-				' with no conversion to the type of the matching property.
+				DirtyFields(Replace(KeyName.ToString," ","")) = Replace(KeyName.ToString," ","")
+				' Spaces are stripped from both the parameter name and the DirtyFields key. For the
+				' key "Sale Price" this records DirtyFields("SalePrice") and
+				' AssignmentParams("@param_SalePrice"). The value goes in as it is, with no
+				' conversion to the type of the matching property.
 				AssignmentParams("@param_" & Replace(KeyName.ToString," ","")) = PropertyTable(KeyName)
 			Next
 				

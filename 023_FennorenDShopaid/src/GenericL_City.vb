@@ -360,9 +360,9 @@ Public MustInherit Class GenericL_City
 
         Try
             For Each prop_name In PropertyTable.Keys
-                DirtyFields.Item(prop_name) = ("" & prop_name & "")
-                ' The parameter name has its spaces removed, but the DirtyFields key above keeps
-                ' them. For example, "City Name" becomes dirty field "City Name" with parameter
+                DirtyFields.Item(Replace(prop_name.ToString, " ", "")) = ("" & Replace(prop_name.ToString, " ", "") & "")
+                ' The parameter name has its spaces removed, as does the DirtyFields key above. For
+                ' example, "City Name" becomes dirty field "CityName" with parameter
                 ' "@param_CityName".
                 AssignmentParams.Item("@param_" & Replace(prop_name.ToString, " ", "")) = PropertyTable.Item(prop_name)
             Next

@@ -2457,11 +2457,10 @@ Public MustInherit Class GenericL_Division
             ' through, after earlier keys have already been written to both maps. An empty table
             ' writes nothing. A table of Nothing throws NullReferenceException.
             For Each key In PropertyTable.Keys
-                ' The dirty entry keeps the key exactly as given, spaces included. For a key
-                ' "Division Name", DirtyFields gets "Division Name" while the parameter below
-                ' becomes "@param_DivisionName". The two maps only line up when keys carry no
-                ' spaces, as the property setters always use.
-                Me.DirtyFields.Item(key) = "" + key + ""
+                ' The dirty entry drops the key's spaces, as the parameter below does and as the
+                ' property setters do. For a key "Division Name", DirtyFields gets "DivisionName"
+                ' and the parameter becomes "@param_DivisionName".
+                Me.DirtyFields.Item(Replace(key.ToString, " ", "")) = "" + Replace(key.ToString, " ", "") + ""
                 ' Stores the raw Hashtable value with no type check and no conversion, so a String
                 ' given for Citycode goes into AssignmentParams as a String. Unlike the property
                 ' setters, this path does not update the m_ members, so the getters keep returning

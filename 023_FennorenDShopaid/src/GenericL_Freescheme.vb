@@ -795,10 +795,10 @@ Option Infer Off
         Dim PropertyName As String
         Try
             For Each PropertyName In PropertyTable.Keys
-                ' DirtyFields keeps the name exactly as given, spaces included, while the
-                ' parameter key drops the spaces. For example, the key "Order quantity" gives
-                ' DirtyFields("Order quantity") and "@param_Orderquantity".
-                Me.DirtyFields(PropertyName) = PropertyName & ""
+                ' DirtyFields and the parameter key both drop the name's spaces. For example, the
+                ' key "Order quantity" gives DirtyFields("Orderquantity") and
+                ' "@param_Orderquantity".
+                Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = Replace(PropertyName.ToString, " ", "") & ""
                 ' The value is queued as given, with no conversion to the property's type. The
                 ' string "12" for Orderquantity goes into AssignmentParams as a String, not a
                 ' Double.

@@ -177,9 +177,10 @@ Protected Sub New(ByVal Condition As String, ByVal Connection as IDbConnection, 
         
             For Each PropertyName In PropertyTable.Keys
                 
-                Me.DirtyFields(PropertyName) = "" & PropertyName & ""
-                ' Spaces are stripped only from the parameter name. A key "Last Bill No" is
-                ' recorded dirty as "Last Bill No" but queued as "@param_LastBillNo".
+                Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
+                ' Spaces are stripped from both the DirtyFields key and the parameter name. A key
+                ' "Last Bill No" is recorded dirty as "LastBillNo" and queued as
+                ' "@param_LastBillNo".
                 Me.AssignmentParams.Item("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
                 
             Next

@@ -4337,11 +4337,9 @@ Imports System.Reflection
 		Dim PropertyName As String
 		Try
 			For Each PropertyName In PropertyTable.Keys
-				' The concatenation with empty strings yields the key unchanged, spaces
-				' included. A key containing a space therefore lands in DirtyFields under a
-				' different name than the one the property setter would use, while its
-				' parameter name drops the spaces.
-				Me.DirtyFields(PropertyName) = "" & PropertyName & ""
+				' The dirty entry is the key with its spaces removed, the name the property setter
+				' would use; its parameter name drops the spaces the same way.
+				Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
 				' Indexer assignment replaces a value queued earlier for the same parameter,
 				' whether it came from a setter or an earlier call, so the last write wins.
 				Me.AssignmentParams("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)

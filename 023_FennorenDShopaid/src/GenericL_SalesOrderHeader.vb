@@ -1506,12 +1506,10 @@ Sub SetProperties(ByVal PropertyTable As Hashtable)
         Dim Key As String
         For Each Key In PropertyTable.Keys
 
-            ' DirtyFields gets the key exactly as passed, spaces included, while the parameter
-            ' name below has its spaces removed. With the key "Order Number" the entries are
-            ' DirtyFields("Order Number") and AssignmentParams("@param_OrderNumber"). The
-            ' property setters always use the space-free name, so the two routes use different
-            ' DirtyFields keys for the same column.
-            DirtyFields(Key) = Key
+            ' DirtyFields gets the key with its spaces removed, as does the parameter name below.
+            ' With the key "Order Number" the entries are DirtyFields("OrderNumber") and
+            ' AssignmentParams("@param_OrderNumber"), the same names the property setters use.
+            DirtyFields(Replace(Key.ToString, " ", "")) = Replace(Key.ToString, " ", "")
 
             ' Only spaces are stripped from the key. "Order Number" and "OrderNumber" both map
             ' to @param_OrderNumber, so such keys in one table address the same parameter. An

@@ -267,9 +267,9 @@ Protected Sub New(ByVal Condition As String, ByVal Connection as IDbConnection, 
         
             For Each PropertyName In PropertyTable.Keys
                 
-                Me.DirtyFields(PropertyName) = "" & PropertyName & ""
-                ' Spaces are removed from the parameter name but not from the dirty key.
-                ' "Order Qty" becomes dirty key "Order Qty" and parameter "@param_OrderQty".
+                Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
+                ' Spaces are removed from both the parameter name and the dirty key. "Order Qty"
+                ' becomes dirty key "OrderQty" and parameter "@param_OrderQty".
                 Me.AssignmentParams.Item("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
                 
             Next

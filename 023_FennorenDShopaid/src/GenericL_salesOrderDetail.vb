@@ -705,13 +705,13 @@ Imports Fennoren
             Dim Key As String
             For Each Key In PropertyTable.Keys
 
-                ' Concatenating with empty strings leaves the key text unchanged; the dirty
-                ' entry is keyed and valued by the name as passed in.
-                DirtyFields(Key) = "" & Key & ""
-                ' Spaces are removed only from the parameter name, not from the DirtyFields
-                ' key. For a key "Order Number", DirtyFields gets "Order Number" while
-                ' AssignmentParams gets "@param_OrderNumber". Keys are not checked against the
-                ' known properties, and a value of Nothing is stored as given.
+                ' The dirty entry is keyed and valued by the name with its spaces removed;
+                ' concatenating with empty strings changes nothing further.
+                DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
+                ' Spaces are removed from both the parameter name and the DirtyFields key. For a key
+                ' "Order Number", DirtyFields gets "OrderNumber" and AssignmentParams gets
+                ' "@param_OrderNumber". Keys are not checked against the known properties, and a
+                ' value of Nothing is stored as given.
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next
         Catch ex As Exception

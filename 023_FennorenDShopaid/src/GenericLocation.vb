@@ -399,10 +399,10 @@ Public MustInherit Class GenericLocation
         Try
             ' Keys are not checked against the columns, and an empty table changes nothing.
             For Each key In PropertyTable.Keys
-                DirtyFields.Item(key) = key.ToString
-                ' Spaces are removed only from the parameter name. A key of "Last PL Number"
-                ' is recorded in DirtyFields as "Last PL Number" but in AssignmentParams as
-                ' "@param_LastPLNumber".
+                DirtyFields.Item(Replace(key.ToString, " ", "")) = Replace(key.ToString, " ", "")
+                ' Spaces are removed from both the parameter name and the DirtyFields key. A key of
+                ' "Last PL Number" is recorded in DirtyFields as "LastPLNumber" and in
+                ' AssignmentParams as "@param_LastPLNumber".
                 AssignmentParams.Item("@param_" & Replace(key.ToString, " ", "")) = PropertyTable.Item(key)
             Next
         Catch ex As System.Exception

@@ -513,10 +513,9 @@ Public MustInherit Class GenericMPendingSupplierDCHeader
             ' conversion.
             For Each Key As String In PropertyTable.Keys
 
-                ' DirtyFields keeps the key as given, spaces included, while the parameter
-                ' name drops them, so "Net Amt" gives DirtyFields("Net Amt") and
-                ' "@param_NetAmt".
-                DirtyFields(Key) = String.Concat("", Key, "")
+                ' DirtyFields and the parameter name both drop the key's spaces, so "Net Amt" gives
+                ' DirtyFields("NetAmt") and "@param_NetAmt".
+                DirtyFields(Strings.Replace(Key.ToString, " ", "")) = String.Concat("", Strings.Replace(Key.ToString, " ", ""), "")
                 AssignmentParams("@param_" & Strings.Replace(Key.ToString, " ", "")) = PropertyTable(Key)
 
             Next

@@ -1509,12 +1509,12 @@ Public MustInherit Class GenericManufacturer
         Try
             Dim Key As String
             ' Each key is treated as a String, so a non-string key fails with
-            ' InvalidCastException. The dirty key keeps the key as given, but the parameter name
-            ' drops spaces. For example, key "Address 1" marks DirtyFields("Address 1") but sets
+            ' InvalidCastException. The dirty key and the parameter name both drop spaces. For
+            ' example, key "Address 1" marks DirtyFields("Address1") and sets
             ' AssignmentParams("@param_Address1").
             For Each Key In PropertyTable.Keys
                 'Mark the Field as Dirty
-                DirtyFields(Key) = "" & Key & ""
+                DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
                 'Add the Parameter
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next

@@ -269,9 +269,9 @@ Imports System.Reflection
     Dim propertyColumn As String
     Try
       For Each propertyColumn In PropertyTable.Keys
-        ' The dirty-field entry keeps the key as given, spaces included, while the parameter
-        ' name has them stripped. Concatenating empty strings leaves the key unchanged.
-        Me.DirtyFields(propertyColumn) = String.Concat("", propertyColumn, "")
+        ' The dirty-field entry and the parameter name both have the key's spaces stripped.
+        ' Concatenating empty strings leaves the name unchanged.
+        Me.DirtyFields(Replace(propertyColumn.ToString, " ", "")) = String.Concat("", Replace(propertyColumn.ToString, " ", ""), "")
         Me.AssignmentParams("@param_" & Replace(propertyColumn.ToString, " ", "")) = PropertyTable.Item(propertyColumn)
       Next
     Catch ex As Exception

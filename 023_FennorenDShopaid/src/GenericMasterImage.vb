@@ -108,7 +108,7 @@ Imports System.Reflection
         Dim CurrKey As String
         Try
             For Each CurrKey In PropertyTable.Keys
-                DirtyFields.Item(CurrKey) = "" & CurrKey & ""
+                DirtyFields.Item(Replace(CurrKey.ToString(), " ", "")) = "" & Replace(CurrKey.ToString(), " ", "") & ""
                 AssignmentParams.Item("@param_" & Replace(CurrKey.ToString(), " ", "")) = PropertyTable.Item(CurrKey)
             Next
         Catch ex As Exception

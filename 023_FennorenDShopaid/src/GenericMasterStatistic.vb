@@ -173,7 +173,7 @@ Public MustInherit Class GenericMasterStatistic
 		Dim Key As String
 		Try
 			For Each Key In PropertyTable.Keys
-				DirtyFields(Key) = "" & Key & ""
+				DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
 				AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
 			Next
 		Catch ex As Exception

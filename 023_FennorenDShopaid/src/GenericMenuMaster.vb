@@ -320,10 +320,10 @@ Public MustInherit Class GenericMenuMaster
         Try
             For Each key In PropertyTable.Keys
 
-                Me.DirtyFields(key) = "" + key + ""
-                ' Spaces are removed only from the parameter name. For example, key "Menu Code"
-                ' gives DirtyFields("Menu Code") but AssignmentParams("@param_MenuCode"). An empty
-                ' table changes nothing.
+                Me.DirtyFields(Replace(key.ToString, " ", "")) = "" + Replace(key.ToString, " ", "") + ""
+                ' Spaces are removed from both the DirtyFields key and the parameter name. For
+                ' example, key "Menu Code" gives DirtyFields("MenuCode") and
+                ' AssignmentParams("@param_MenuCode"). An empty table changes nothing.
                 AssignmentParams("@param_" + Replace(key.ToString, " ", "")) = PropertyTable(key)
 
             Next

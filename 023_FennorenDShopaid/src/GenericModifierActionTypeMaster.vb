@@ -283,7 +283,7 @@ Inherits Fennoren.GenericWrapper
 		Dim key As String
 		Try
 			For Each key In PropertyTable.Keys
-				DirtyFields(key) = "" & key & ""
+				DirtyFields(Replace(key.ToString(), " ", "")) = "" & Replace(key.ToString(), " ", "") & ""
 				AssignmentParams("@param_" & Replace(key.ToString(), " ", "")) = PropertyTable(key)
 			Next
 		Catch ex As Exception

@@ -223,9 +223,9 @@ Imports System.Data
 		Try
 			Dim Key As String
 			For Each Key In PropertyTable.Keys
-				DirtyFields(Key) = "" & Key & ""
-				' Spaces are dropped only from the parameter name. Key "Prefix Name" gives
-				' parameter "@param_PrefixName" but dirty entry "Prefix Name".
+				DirtyFields(Replace(Key.ToString(), " ", "")) = "" & Replace(Key.ToString(), " ", "") & ""
+				' Spaces are dropped from both the parameter name and the dirty entry. Key "Prefix
+				' Name" gives parameter "@param_PrefixName" and dirty entry "PrefixName".
 				AssignmentParams.Item("@param_" + Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
 			Next
 		Catch E As Exception

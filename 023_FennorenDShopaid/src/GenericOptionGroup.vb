@@ -81,7 +81,7 @@ Imports System.Data
          Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-               DirtyFields(Key) = "" & Key & ""
+               DirtyFields(Replace(Key.ToString(), Chr(32), "")) = "" & Replace(Key.ToString(), Chr(32), "") & ""
                ' Spaces are stripped from the key, so "Option Group ID" binds
                ' "@param_OptionGroupID". Backing members are not set and the IsAffected and
                ' ExpressionParams checks are not made, so the getters keep returning the loaded

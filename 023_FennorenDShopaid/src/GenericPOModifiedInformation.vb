@@ -374,10 +374,9 @@ Public MustInherit Class GenericPOModifiedInformation
         Try
 
             For Each Key In PropertyTable.Keys
-                ' DirtyFields keeps the key as given, spaces included, while the parameter
-                ' name drops them. For example, key "PO Number" gives DirtyFields "PO Number"
-                ' and "@param_PONumber".
-                DirtyFields.Item(Key) = "" & Key & ""
+                ' DirtyFields and the parameter name both drop the key's spaces. For example, key
+                ' "PO Number" gives DirtyFields "PONumber" and "@param_PONumber".
+                DirtyFields.Item(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)
             Next
         Catch ex As Exception

@@ -250,7 +250,7 @@ Public MustInherit Class GenericPacking : Inherits GenericWrapper
             ' Keys are converted to String; a key that cannot convert throws
             ' InvalidCastException.
             For Each Field In PropertyTable.Keys
-                DirtyFields(Field) = String.Concat("", Field, "")
+                DirtyFields(Replace(Field.ToString, " ", "")) = String.Concat("", Replace(Field.ToString, " ", ""), "")
                 AssignmentParams("@param_" + Replace(Field.ToString, " ", "")) = PropertyTable.Item(Field)
             Next
         Catch e As Exception

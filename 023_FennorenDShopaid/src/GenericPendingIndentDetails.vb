@@ -167,14 +167,13 @@
       With PropertyTable
         For Each k In .Keys
           ' Unlike the property setters, this path checks neither IsAffected nor ExpressionParams,
-          ' so it can mark a field that a setter would refuse. Concatenating empty strings leaves
-          ' k unchanged, so the key is stored as given, spaces included. Setting a key again
-          ' overwrites its entry, so repeated keys add no duplicates.
-          DirtyFields(k) = "" & k & ""
-          ' Spaces are removed only from the parameter name. For example, a key "Batch Id" becomes
-          ' "@param_BatchId", while DirtyFields keeps "Batch Id". The value goes to the save
-          ' parameters only, so the m_ member and its getter keep the old value until the record
-          ' is read again.
+          ' so it can mark a field that a setter would refuse. The key is stored with its spaces
+          ' removed. Setting a key again overwrites its entry, so repeated keys add no duplicates.
+          DirtyFields(Replace(k.ToString(), " ", "")) = "" & Replace(k.ToString(), " ", "") & ""
+          ' Spaces are removed from both the parameter name and the DirtyFields key. For example, a
+          ' key "Batch Id" becomes "@param_BatchId" and DirtyFields "BatchId". The value goes to the
+          ' save parameters only, so the m_ member and its getter keep the old value until the
+          ' record is read again.
           AssignmentParams("@param_" + Replace(k.ToString(), " ", "")) = .Item(k)
         Next
       End With

@@ -777,13 +777,13 @@ Public Sub SetProperties(ByVal PropertyTable As System.Collections.Hashtable)
         ' Keys come out in Hashtable order, which is unspecified. A Nothing PropertyTable
         ' throws on the .Keys access before anything is marked dirty.
         For Each sKey In PropertyTable.Keys
-            Me.DirtyFields.Item(sKey) = sKey
+            Me.DirtyFields.Item(Replace(sKey.ToString, " ", "")) = Replace(sKey.ToString, " ", "")
             ' Only the save bookkeeping changes here. The m_ members are not touched, so the
             ' getters keep returning the loaded values after this call. This path also skips
             ' the IsAffected and ExpressionParams checks that the property setters make, and
-            ' it does not check names against the class. DirtyFields keeps the key with its
-            ' spaces, while the parameter name drops them: "Net Gross" gives the dirty entry
-            ' "Net Gross" and the parameter "@param_NetGross". An empty table changes nothing.
+            ' it does not check names against the class. DirtyFields and the parameter name
+            ' both drop the key's spaces: "Net Gross" gives the dirty entry "NetGross" and the
+            ' parameter "@param_NetGross". An empty table changes nothing.
             Me.AssignmentParams.Item("@param_" & Replace(sKey.ToString, " ", "")) = PropertyTable.Item(sKey)
         Next
     Catch objException As Exception

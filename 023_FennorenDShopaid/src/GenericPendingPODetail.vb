@@ -1291,10 +1291,10 @@ Public MustInherit Class GenericPendingPODetail
             ' Keys are read as String. A key of another type throws InvalidCastException when the
             ' loop reaches it, and keys already processed stay applied.
             For Each key in PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces from the caller's key. Only the parameter
-                ' name below has them removed. For "Ordered Qty", the dirty entry is "Ordered Qty"
-                ' and the parameter is "@param_OrderedQty".
-                DirtyFields(key) = "" + key.ToString() + ""
+                ' The DirtyFields key and the parameter name below both have the caller's spaces
+                ' removed. For "Ordered Qty", the dirty entry is "OrderedQty" and the parameter is
+                ' "@param_OrderedQty".
+                DirtyFields(Replace(key.ToString(), " ", "")) = "" + Replace(key.ToString(), " ", "") + ""
                 ' The value is stored as given, including Nothing or a value of the wrong type.
                 ' Any mismatch only surfaces when the base class uses the parameter.
                 AssignmentParams("@param_" + Replace(key.ToString(), " ", "")) = PropertyTable(key)

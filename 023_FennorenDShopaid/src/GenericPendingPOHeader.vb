@@ -670,12 +670,11 @@ Public MustInherit Class GenericPendingPOHeader : Inherits GenericWrapper
                 ' Every key must be a String; any other key type throws InvalidCastException
                 ' when the loop converts it. An empty table changes nothing.
                 For Each Key As String In .Keys
-                    ' Spaces are removed only from the parameter name; the DirtyFields entry
-                    ' keeps the key as given. For example, key "Total Qty" with value 5 sets
-                    ' DirtyFields("Total Qty") = "Total Qty" and
-                    ' AssignmentParams("@param_TotalQty") = 5. The value is passed through
-                    ' unchecked, including Nothing.
-                    DirtyFields(Key) = String.Concat("", Key, "") : AssignmentParams(("@param_" + Replace(Key.ToString, " ", ""))) = PropertyTable(Key)
+                    ' Spaces are removed from both the parameter name and the DirtyFields entry. For
+                    ' example, key "Total Qty" with value 5 sets DirtyFields("TotalQty") =
+                    ' "TotalQty" and AssignmentParams("@param_TotalQty") = 5. The value is passed
+                    ' through unchecked, including Nothing.
+                    DirtyFields(Replace(Key.ToString, " ", "")) = String.Concat("", Replace(Key.ToString, " ", ""), "") : AssignmentParams(("@param_" + Replace(Key.ToString, " ", ""))) = PropertyTable(Key)
                 Next
             End With
         Catch ex As Exception : Throw ex : End Try

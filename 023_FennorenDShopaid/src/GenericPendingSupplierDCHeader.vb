@@ -603,10 +603,9 @@ Public MustInherit Class GenericPendingSupplierDCHeader
             Dim pName As String
             ' A PropertyTable of Nothing throws NullReferenceException here.
             For Each pName In PropertyTable.Keys
-                ' DirtyFields keeps the key exactly as given, spaces included, while the parameter
-                ' name has its spaces removed. For example, "Net Amt" gives DirtyFields("Net Amt")
-                ' and "@param_NetAmt".
-                DirtyFields(pName) = "" & pName & ""
+                ' DirtyFields and the parameter name both have the key's spaces removed. For
+                ' example, "Net Amt" gives DirtyFields("NetAmt") and "@param_NetAmt".
+                DirtyFields(Replace(pName.ToString(), " ", "")) = "" & Replace(pName.ToString(), " ", "") & ""
                 AssignmentParams("@param_" & Replace(pName.ToString(), " ", "")) = PropertyTable(pName)
             Next pName
         Catch ex As Exception

@@ -362,9 +362,9 @@ Imports System.Reflection
         Dim KeyName As String
         Try
             For Each KeyName In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces, but the parameter name does not. "Shift
-                ' No" becomes DirtyFields("Shift No") and "@param_ShiftNo".
-                DirtyFields(KeyName) = String.Concat("", KeyName, "")
+                ' The DirtyFields key and the parameter name both drop any spaces. "Shift No"
+                ' becomes DirtyFields("ShiftNo") and "@param_ShiftNo".
+                DirtyFields(Replace(KeyName.ToString, " ", "")) = String.Concat("", Replace(KeyName.ToString, " ", ""), "")
                 AssignmentParams("@param_" + Replace(KeyName.ToString, " ", "")) = PropertyTable(KeyName)
             Next
         Catch ex As Exception

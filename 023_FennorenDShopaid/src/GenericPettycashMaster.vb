@@ -343,9 +343,9 @@ Imports System.Reflection
             ' An empty table changes nothing. A key that is not a String throws
             ' InvalidCastException at the loop variable.
             For Each KeyName In PropertyTable.Keys
-                ' DirtyFields keeps the key as given, but spaces are removed from the parameter
-                ' name. "Account Head" gives DirtyFields("Account Head") and "@param_AccountHead".
-                DirtyFields(KeyName) = String.Concat("", KeyName, "")
+                ' Spaces are removed from both the DirtyFields key and the parameter name. "Account
+                ' Head" gives DirtyFields("AccountHead") and "@param_AccountHead".
+                DirtyFields(Replace(KeyName.ToString, " ", "")) = String.Concat("", Replace(KeyName.ToString, " ", ""), "")
                 AssignmentParams("@param_" + Replace(KeyName.ToString, " ", "")) = PropertyTable(KeyName)
             Next
         Catch ex As Exception

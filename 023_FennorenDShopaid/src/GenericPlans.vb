@@ -264,9 +264,9 @@ Public MustInherit Class GenericPlanDetails
 
         ' Unlike the property setters, this skips the IsAffected and ExpressionParams checks and
         ' leaves the m_ members alone, so getters keep returning the loaded values. Any key is
-        ' accepted. The DirtyFields entry keeps spaces while the parameter name drops them:
-        ' "Output Quantity" gives DirtyFields("Output Quantity") and "@param_OutputQuantity".
-        Me.DirtyFields(key) = key & ""
+        ' accepted. The DirtyFields entry and the parameter name both drop spaces: "Output
+        ' Quantity" gives DirtyFields("OutputQuantity") and "@param_OutputQuantity".
+        Me.DirtyFields(Replace(key.ToString, " ", "")) = Replace(key.ToString, " ", "") & ""
         Me.AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
 
 
@@ -675,9 +675,9 @@ Public MustInherit Class GenericPlanHeader
       For Each key In PropertyTable.Keys
 
         ' This bypasses the setters' IsAffected and ExpressionParams checks and leaves the m_
-        ' members unchanged. Any key is accepted, and "Plan Description" gives DirtyFields("Plan
-        ' Description") but "@param_PlanDescription".
-        Me.DirtyFields(key) = key & ""
+        ' members unchanged. Any key is accepted, and "Plan Description" gives
+        ' DirtyFields("PlanDescription") and "@param_PlanDescription".
+        Me.DirtyFields(Replace(key.ToString, " ", "")) = Replace(key.ToString, " ", "") & ""
         Me.AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
 
 

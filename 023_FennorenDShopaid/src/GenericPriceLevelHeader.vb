@@ -411,11 +411,11 @@ Imports Fennoren
             Dim sKey As String
             ' An empty table records nothing.
             For Each sKey In PropertyTable.Keys
-                ' DirtyFields keeps the key exactly as given, spaces included.
-                DirtyFields.Item(sKey) = "" & sKey & ""
-                ' Spaces are removed only from the parameter name. For example, the key "Price
-                ' Level Code" gives "@param_PriceLevelCode". Values are stored as passed, with no
-                ' type check.
+                ' DirtyFields drops the key's spaces, as the parameter name does.
+                DirtyFields.Item(Replace(sKey.ToString, " ", "")) = "" & Replace(sKey.ToString, " ", "") & ""
+                ' Spaces are removed from the parameter name too. For example, the key "Price Level
+                ' Code" gives "@param_PriceLevelCode". Values are stored as passed, with no type
+                ' check.
                 AssignmentParams("@param_" & Replace(sKey.ToString, " ", "")) = PropertyTable(sKey)
             Next
         Catch ex As Exception

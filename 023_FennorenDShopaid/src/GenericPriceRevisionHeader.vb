@@ -475,14 +475,14 @@ Public MustInherit Class GenericPriceRevisionHeader
         Dim EachProperty As String
 
         Try
-            ' Keys must be strings or the loop variable cast fails. Only the parameter name has
-            ' spaces removed, and the dirty-field key keeps them. For example, "Valid From" marks
-            ' DirtyFields("Valid From") but writes "@param_ValidFrom". No setter runs, so the
+            ' Keys must be strings or the loop variable cast fails. The parameter name and the
+            ' dirty-field key both have spaces removed. For example, "Valid From" marks
+            ' DirtyFields("ValidFrom") and writes "@param_ValidFrom". No setter runs, so the
             ' IsAffected and ExpressionParams checks are skipped and the m_ members keep their
             ' loaded values. An empty table marks nothing dirty.
             For Each EachProperty In PropertyTable.Keys
                 ' Let atleast 1 FIELD be DIRTY
-                Me.DirtyFields(EachProperty) = "" & EachProperty & ""
+                Me.DirtyFields(Replace(EachProperty.ToString, " ", "")) = "" & Replace(EachProperty.ToString, " ", "") & ""
                 ' Set the Assignment Parameters
                 Me.AssignmentParams("@param_" & Replace(EachProperty.ToString, " ", "")) = PropertyTable(EachProperty)
             Next

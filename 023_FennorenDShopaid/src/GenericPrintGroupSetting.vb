@@ -198,11 +198,11 @@ Imports System.Data
         Dim Key As String
         Try
             For Each Key In PropertyTable.Keys()
-                Me.DirtyFields(Key) = "" & Key & ""
+                Me.DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
                 ' Unlike the property setters, this does not update the m_ fields or check
-                ' IsAffected and ExpressionParams. DirtyFields keeps the key as given while the
-                ' parameter name drops spaces, e.g. "Print Mode" gives DirtyFields("Print Mode")
-                ' and "@param_PrintMode".
+                ' IsAffected and ExpressionParams. DirtyFields and the parameter name both drop the
+                ' key's spaces, e.g. "Print Mode" gives DirtyFields("PrintMode") and
+                ' "@param_PrintMode".
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)
             Next Key
         Catch ex As Exception

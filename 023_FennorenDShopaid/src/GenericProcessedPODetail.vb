@@ -1296,13 +1296,13 @@ Public MustInherit Class GenericProcessedPODetail
     Public Sub SetProperties(ByVal PropertyTable As Hashtable)
         Try
             For Each Key As String In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces in Key; only the parameter name below
-                ' has them removed. Joining empty strings on both sides leaves Key itself.
-                DirtyFields.Item(Key) = "" & Key & ""
-                ' Example: key "Ordered Qty" with value 5 gives DirtyFields entry "Ordered
-                ' Qty" and parameter "@param_OrderedQty" with value 5. Two keys that differ
-                ' only in spaces produce the same parameter name. A Nothing value is passed on
-                ' as the parameter value without any check.
+                ' The DirtyFields key drops any spaces in Key, as the parameter name below does.
+                ' Joining empty strings on both sides changes nothing further.
+                DirtyFields.Item(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
+                ' Example: key "Ordered Qty" with value 5 gives DirtyFields entry "OrderedQty" and
+                ' parameter "@param_OrderedQty" with value 5. Two keys that differ only in spaces
+                ' produce the same entries. A Nothing value is passed on as the parameter value
+                ' without any check.
                 AssignmentParams.Item("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)
             Next Key
         Catch ex As Exception

@@ -1087,11 +1087,10 @@ Public MustInherit Class GenericProcessedPOHeader
 		Try
 			Dim key As String
 			For Each key In PropertyTable.Keys
-				' DirtyFields gets the key exactly as passed, while AssignmentParams gets it
-				' with spaces removed. For a key "Total Qty" that gives DirtyFields("Total
-				' Qty") and AssignmentParams("@param_TotalQty"). Keys without spaces match the
-				' names the setters use.
-				DirtyFields(key) = String.Concat("", key, "")
+				' DirtyFields and AssignmentParams both get the key with spaces removed. For a key
+				' "Total Qty" that gives DirtyFields("TotalQty") and
+				' AssignmentParams("@param_TotalQty"), the names the setters use.
+				DirtyFields(Replace(key.ToString, " ", "")) = String.Concat("", Replace(key.ToString, " ", ""), "")
 				' The value is stored as given with no type conversion, so a String passed for
 				' TotalQty reaches AssignmentParams as a String. Key names are not checked
 				' against the properties either.

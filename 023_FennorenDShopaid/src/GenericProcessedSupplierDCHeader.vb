@@ -631,9 +631,9 @@
             ' return the old values. Every key must be a String, because Prop is typed String; a
             ' null PropertyTable throws NullReferenceException.
             For Each Prop In PropertyTable.Keys
-                dirtyFields(Prop) = "" & Prop & ""
-                ' The parameter name has spaces removed, but the dirtyFields key keeps the key
-                ' exactly as given. For example, "Gross Amt" becomes dirtyFields("Gross Amt") and
+                dirtyFields(Replace(Prop.ToString, " ", "")) = "" & Replace(Prop.ToString, " ", "") & ""
+                ' The parameter name and the dirtyFields key both have spaces removed. For example,
+                ' "Gross Amt" becomes dirtyFields("GrossAmt") and
                 ' assignmentParams("@param_GrossAmt").
                 assignmentParams("@param_" & Replace(Prop.ToString, " ", "")) = PropertyTable(Prop)
             Next

@@ -9227,11 +9227,10 @@ Inherits GenericWrapper
 			
 				' The name is stored as both key and value, the same shape the property setters
 				' write. A name that is already present is overwritten, not duplicated.
-				DirtyFields.Item(PropertyName) = "" & PropertyName & ""
-				' The parameter key drops spaces but the DirtyFields key at the line above keeps
-				' them. For the key "Sale Price" this gives DirtyFields("Sale Price") and
-				' AssignmentParams("@param_SalePrice"). Callers that need both entries to line up
-				' with the property setters should pass names without spaces.
+				DirtyFields.Item(Replace(PropertyName.ToString,	" ", "")) = "" & Replace(PropertyName.ToString,	" ", "") & ""
+				' The parameter key and the DirtyFields key at the line above both drop spaces. For
+				' the key "Sale Price" this gives DirtyFields("SalePrice") and
+				' AssignmentParams("@param_SalePrice"), the same entries the property setters make.
 				AssignmentParams.Item("@param_" & Replace(PropertyName.ToString,	" ", "")) = PropertyTable.Item(PropertyName)
 				
 			Next PropertyName

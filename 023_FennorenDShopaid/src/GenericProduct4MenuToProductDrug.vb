@@ -340,9 +340,9 @@ Public MustInherit Class GenericProductDrug
             ' Each key must be a String, since any other key type fails the conversion to ps.
             For Each ps In PropertyTable.Keys
                 'mark the property as dirty
-                DirtyFields(ps) = "" & ps & ""
-                ' Spaces are removed only for the parameter name, and DirtyFields keeps the
-                ' key as given. For example, "Old Code" gives DirtyFields("Old Code") and
+                DirtyFields(Replace(ps.ToString(), " ", "")) = "" & Replace(ps.ToString(), " ", "") & ""
+                ' Spaces are removed for both the parameter name and the DirtyFields key. For
+                ' example, "Old Code" gives DirtyFields("OldCode") and
                 ' AssignmentParams("@param_OldCode").
                 AssignmentParams("@param_" & Replace(ps.ToString(), " ", "")) = PropertyTable(ps)
             Next

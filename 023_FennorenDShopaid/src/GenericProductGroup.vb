@@ -272,9 +272,9 @@ Imports Fennoren
 
     Try
       For Each PropertyName In PropertyTable.Keys
-        ' DirtyFields keeps the key exactly as given, spaces included.
-        Me.DirtyFields(PropertyName) = "" & PropertyName & ""
-        ' Spaces are removed only for the parameter name. For example, "Product Group Name"
+        ' DirtyFields drops the key's spaces, as the parameter name does.
+        Me.DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
+        ' Spaces are removed for the parameter name too. For example, "Product Group Name"
         ' becomes "@param_ProductGroupName".
         Me.AssignmentParams("@param_" + Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
       Next

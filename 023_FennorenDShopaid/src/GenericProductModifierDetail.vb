@@ -271,10 +271,10 @@ Public MustInherit Class GenericProductModifierDetail
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                Me.DirtyFields(Key) = "" + Key + ""
-                ' The dirty entry keeps the key as given, while the parameter name drops spaces.
-                ' For example, the key "Is Default" gives DirtyFields("Is Default") and
-                ' "@param_IsDefault". An empty table changes nothing.
+                Me.DirtyFields(Replace(Key.ToString(), " ", "")) = "" + Replace(Key.ToString(), " ", "") + ""
+                ' The dirty entry and the parameter name both drop the key's spaces. For example,
+                ' the key "Is Default" gives DirtyFields("IsDefault") and "@param_IsDefault". An
+                ' empty table changes nothing.
                 Me.AssignmentParams("@param_" + Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
             Next
         Catch GenericException As Exception

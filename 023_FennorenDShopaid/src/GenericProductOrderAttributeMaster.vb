@@ -256,10 +256,10 @@
             ' Keys must be strings, because any other key type fails the conversion to
             ' propertyKey. An empty table changes nothing.
             For Each propertyKey In PropertyTable.Keys
-                Me.DirtyFields(propertyKey) = "" + propertyKey + ""
-                ' Spaces are stripped only from the parameter name. For example, the key
-                ' "Order Attribute Name" becomes "@param_OrderAttributeName", while
-                ' DirtyFields keeps "Order Attribute Name" with its spaces.
+                Me.DirtyFields(Replace(propertyKey.ToString, " ", "")) = "" + Replace(propertyKey.ToString, " ", "") + ""
+                ' Spaces are stripped from both the parameter name and the DirtyFields key. For
+                ' example, the key "Order Attribute Name" becomes "@param_OrderAttributeName" and
+                ' DirtyFields gets "OrderAttributeName".
                 Me.AssignmentParams("@param_" + Replace(propertyKey.ToString, " ", "")) = PropertyTable(propertyKey)
             Next
 

@@ -262,9 +262,9 @@ Public MustInherit Class GenericProductOrderAttributeValue
         Dim PropName As String
         Try
             For Each PropName In PropertyTable.Keys
-                Me.DirtyFields(PropName) = String.Concat("", PropName, "")
-                ' Spaces are removed only from the parameter key. For "Is Active", DirtyFields
-                ' gets "Is Active" and AssignmentParams gets "@param_IsActive".
+                Me.DirtyFields(Replace(PropName.ToString, " ", "")) = String.Concat("", Replace(PropName.ToString, " ", ""), "")
+                ' Spaces are removed from both the parameter key and the DirtyFields key. For "Is
+                ' Active", DirtyFields gets "IsActive" and AssignmentParams gets "@param_IsActive".
                 Me.AssignmentParams("@param_" + Replace(PropName.ToString, " ", "")) = PropertyTable(PropName)
             Next
         Catch Ex As Exception

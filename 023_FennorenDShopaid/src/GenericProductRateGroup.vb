@@ -569,11 +569,11 @@ Public MustInherit Class GenericProductRateGroup
         Dim Key As String
         Try
             For Each Key In PropertyTable.Keys
-                ' The DirtyFields key is the key as given, with spaces left in. Keys are not
-                ' checked against the table's columns.
-                DirtyFields(Key) = String.Concat("",Key,"")
-                ' Spaces are removed only from the parameter name. For example, the key "Rate 1
-                ' Percent" marks DirtyFields("Rate 1 Percent") but stages "@param_Rate1Percent". A
+                ' The DirtyFields key is the key with its spaces removed. Keys are not checked
+                ' against the table's columns.
+                DirtyFields(Replace(Key.ToString(), " ", "")) = String.Concat("",Replace(Key.ToString(), " ", ""),"")
+                ' Spaces are removed from the parameter name too. For example, the key "Rate 1
+                ' Percent" marks DirtyFields("Rate1Percent") and stages "@param_Rate1Percent". A
                 ' later key that maps to the same parameter replaces the earlier value.
                 AssignmentParams("" & "@param_" & Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
              Next

@@ -254,10 +254,10 @@
             Dim Key As String
             Try
                 For Each Key In PropertyTable.Keys
-                    DirtyFields(Key) = "" & Key & ""
-                    ' Spaces are removed only from the parameter name. The key "Product Strength
-                    ' Name" gives "@param_ProductStrengthName" but stays "Product Strength Name"
-                    ' in DirtyFields.
+                    DirtyFields(Replace(Key.ToString(), " ", "")) = "" & Replace(Key.ToString(), " ", "") & ""
+                    ' Spaces are removed from both the parameter name and the DirtyFields key. The
+                    ' key "Product Strength Name" gives "@param_ProductStrengthName" and
+                    ' "ProductStrengthName" in DirtyFields.
                     AssignmentParams("@param_" + Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
                 Next
             Catch oException As Exception

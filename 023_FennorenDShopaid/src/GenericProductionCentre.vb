@@ -223,10 +223,9 @@ Public MustInherit Class GenericProductionCentre
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                Me.DirtyFields(Key) = "" + Key + ""
-                ' The dirty entry keeps the key as given, while the parameter name drops spaces.
-                ' For example, the key "Is Active" gives DirtyFields("Is Active") and
-                ' "@param_IsActive".
+                Me.DirtyFields(Replace(Key.ToString(), " ", "")) = "" + Replace(Key.ToString(), " ", "") + ""
+                ' The dirty entry and the parameter name both drop the key's spaces. For example,
+                ' the key "Is Active" gives DirtyFields("IsActive") and "@param_IsActive".
                 Me.AssignmentParams("@param_" + Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
             Next
         Catch GenericException As Exception

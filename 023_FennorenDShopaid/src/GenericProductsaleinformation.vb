@@ -3774,10 +3774,10 @@ Public MustInherit Class GenericProductsaleinformation
             ' A Hashtable gives no key order. If an entry fails partway, which other entries
             ' were already applied cannot be predicted.
             For Each fldName In PropertyTable.Keys
-                ' The dirty key is the name exactly as given, spaces included, while the
-                ' parameter key below has its spaces removed. For example, "Bill Number" is
-                ' marked dirty as "Bill Number" but assigned as "@param_BillNumber".
-                Me.DirtyFields(fldName) = "" & fldName & ""
+                ' The dirty key and the parameter key below both have the name's spaces removed. For
+                ' example, "Bill Number" is marked dirty as "BillNumber" and assigned as
+                ' "@param_BillNumber".
+                Me.DirtyFields(Replace(fldName.ToString, " ", "")) = "" & Replace(fldName.ToString, " ", "") & ""
                 ' Only spaces are removed and case is kept. This key form matches the one the
                 ' setters use, so a value written here replaces one set earlier through the
                 ' matching property, and the reverse is also true.

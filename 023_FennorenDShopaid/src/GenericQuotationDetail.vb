@@ -637,10 +637,10 @@ Public MustInherit Class GenericQuotationDetail
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                ' The dirty-field name keeps any spaces in the key, while the parameter name on
-                ' the next line has them removed. For example, the key "Batch Code" is recorded in
-                ' DirtyFields as "Batch Code" but as "@param_BatchCode".
-                MyBase.DirtyFields(Key) = "" & Key & ""
+                ' The dirty-field name and the parameter name on the next line both have the key's
+                ' spaces removed. For example, the key "Batch Code" is recorded in DirtyFields as
+                ' "BatchCode" and as "@param_BatchCode".
+                MyBase.DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
                 ' Values are stored exactly as given, with no conversion to the property's type. A
                 ' key that matches no column is still queued.
                 MyBase.AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)

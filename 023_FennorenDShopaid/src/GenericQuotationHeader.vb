@@ -755,10 +755,9 @@ Public MustInherit Class GenericQuotationHeader
         Try
             Dim Key As String
             For Each Key In PropertyTable.Keys
-                ' DirtyFields keeps the key exactly as given, spaces included, while the parameter
-                ' name has spaces removed. Key "Total Qty" is marked dirty as "Total Qty" and
-                ' staged as "@param_TotalQty".
-                Me.DirtyFields(Key) = "" + Key + ""
+                ' DirtyFields and the parameter name both have the key's spaces removed. Key "Total
+                ' Qty" is marked dirty as "TotalQty" and staged as "@param_TotalQty".
+                Me.DirtyFields(Replace(Key.ToString, " ", "")) = "" + Replace(Key.ToString, " ", "") + ""
                 ' Replace removes only spaces, so any other character in a key passes into the
                 ' parameter name unchanged.
                 Me.AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)

@@ -259,7 +259,7 @@ Public MustInherit Class GenericRackMaster : Inherits Fennoren.GenericWrapper
 			Dim Key as String     
 			' Each key is converted to String; a key of another type throws InvalidCastException.
 			For Each Key In PropertyTable.Keys
-				MyBase.DirtyFields.Item(Key) = "" & Key & ""
+				MyBase.DirtyFields.Item(Replace(Key.ToString, " ", "" )) = "" & Replace(Key.ToString, " ", "" ) & ""
 				MyBase.AssignmentParams.Item("@param_" & Replace(Key.ToString, " ", "" )) = PropertyTable.Item(Key)
 			Next
 		Catch ex as Exception

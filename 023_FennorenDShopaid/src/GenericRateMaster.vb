@@ -340,7 +340,7 @@ Public MustInherit Class GenericRateMaster : Inherits Fennoren.GenericWrapper
 			Dim Key as String     
 			' Each key is converted to String; a key of another type throws InvalidCastException.
 			For Each Key In PropertyTable.Keys
-				MyBase.DirtyFields.Item(Key) = "" & Key & ""
+				MyBase.DirtyFields.Item(Replace(Key.ToString, " ", "" )) = "" & Replace(Key.ToString, " ", "" ) & ""
 				MyBase.AssignmentParams.Item("@param_" & Replace(Key.ToString, " ", "" )) = PropertyTable.Item(Key)
 			Next
 		Catch ex as Exception

@@ -319,10 +319,10 @@ Imports Fennoren
          Dim strKey As String
          ' With strKey typed as String, a non-string key throws InvalidCastException.
          For Each strKey In PropertyTable.Keys
-            ' The dirty-field entry keeps the key as given, but the parameter name drops
-            ' spaces. For example, key "Reason Name" gives dirty field "Reason Name" and
-            ' parameter "@param_ReasonName".
-            DirtyFields(strKey) = String.Concat("", strKey, "")
+            ' The dirty-field entry and the parameter name both drop the key's spaces. For
+            ' example, key "Reason Name" gives dirty field "ReasonName" and parameter
+            ' "@param_ReasonName".
+            DirtyFields(Replace(strKey.ToString(), " ", "")) = String.Concat("", Replace(strKey.ToString(), " ", ""), "")
             AssignmentParams("@param_" & Replace(strKey.ToString(), " ", "")) = PropertyTable(strKey)
          Next
       Catch ex As Exception

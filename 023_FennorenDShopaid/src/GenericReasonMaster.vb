@@ -243,9 +243,9 @@ Imports Fennoren
       Try
          Dim strKey As String
          For Each strKey In PropertyTable.Keys
-            ' Spaces are removed only from the parameter name. Key "Modified Date" gives dirty
-            ' field "Modified Date" and parameter "@param_ModifiedDate".
-            DirtyFields(strKey) = String.Concat("", strKey, "")
+            ' Spaces are removed from both the parameter name and the dirty field. Key "Modified
+            ' Date" gives dirty field "ModifiedDate" and parameter "@param_ModifiedDate".
+            DirtyFields(Replace(strKey.ToString(), " ", "")) = String.Concat("", Replace(strKey.ToString(), " ", ""), "")
             AssignmentParams("@param_" & Replace(strKey.ToString(), " ", "")) = PropertyTable(strKey)
          Next
       Catch ex As Exception

@@ -328,10 +328,10 @@ Public MustInherit Class GenericRecipeHeader
        Dim key As String
        Try
            For Each key In PropertyTable.Keys
-               ' Spaces are removed only from the parameter name. The key "Recipe Name" gives the
-               ' parameter "@param_RecipeName" but the DirtyFields entry "Recipe Name". Every key
-               ' must be a String, or the loop fails on the cast.
-               DirtyFields.Item(key) = "" & key & ""
+               ' Spaces are removed from both the parameter name and the DirtyFields entry. The key
+               ' "Recipe Name" gives the parameter "@param_RecipeName" and the DirtyFields entry
+               ' "RecipeName". Every key must be a String, or the loop fails on the cast.
+               DirtyFields.Item(Replace(key.ToString(), " ", "")) = "" & Replace(key.ToString(), " ", "") & ""
                AssignmentParams.Item("@param_" & Replace(key.ToString(), " ", "")) = PropertyTable(key)
            Next
        Catch e As Exception

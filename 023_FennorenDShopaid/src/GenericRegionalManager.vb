@@ -533,7 +533,7 @@ Public MustInherit Class GenericRegionalManager
         Try
             ' Keys must be strings, since each one is assigned to a String variable.
             For Each PropertyName In PropertyTable.Keys
-                Me.DirtyFields.Item(PropertyName) = "" & PropertyName & ""
+                Me.DirtyFields.Item(Replace(PropertyName.ToString(), " ", "")) = "" & Replace(PropertyName.ToString(), " ", "") & ""
                 Me.AssignmentParams.Item("@param_" & Replace(PropertyName.ToString(), " ", "")) = PropertyTable.Item(PropertyName)
             Next
 

@@ -468,10 +468,10 @@ Public MustInherit Class GenericRepackMaster
         Dim lStr As String
         Try
             For Each lStr In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces in the table key, but the parameter name
-                ' below has them removed. For example, "Sale Price" is marked as "Sale Price" but
-                ' queued as "@param_SalePrice".
-                Me.DirtyFields.Item(lStr) = "" & lStr & ""
+                ' The DirtyFields key and the parameter name below both drop any spaces in the table
+                ' key. For example, "Sale Price" is marked as "SalePrice" and queued as
+                ' "@param_SalePrice".
+                Me.DirtyFields.Item(Replace(lStr.ToString(), " ", "")) = "" & Replace(lStr.ToString(), " ", "") & ""
                 ' Each value is stored exactly as it appears in the table, with no type check
                 ' against the property. A Nothing value is queued as Nothing.
                 Me.AssignmentParams.Item("@param_" & Replace(lStr.ToString(), " ", "")) = PropertyTable.Item(lStr)

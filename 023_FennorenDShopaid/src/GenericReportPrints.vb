@@ -106,9 +106,9 @@ Try
 		' The IsAffected and ExpressionParams checks are skipped, and the m_ members keep
 		' their old values, so the getters return the loaded value rather than the one queued
 		' here.
-		DirtyFields(KeyField) = "" & KeyField & ""
-		' Spaces are dropped only from the parameter name, not from the DirtyFields key. For
-		' example, the key "Set ting No" gives DirtyFields("Set ting No") and
+		DirtyFields(Replace(KeyField.ToString(), " ", "")) = "" & Replace(KeyField.ToString(), " ", "") & ""
+		' Spaces are dropped from both the parameter name and the DirtyFields key. For
+		' example, the key "Set ting No" gives DirtyFields("SettingNo") and
 		' AssignmentParams("@param_SettingNo").
 		AssignmentParams("@param_" & Replace(KeyField.ToString(), " ", "")) = PropertyTable(KeyField)
 	Next
@@ -353,10 +353,10 @@ Try
 	For Each KeyField In PropertyTable.Keys()
 		' The setters are bypassed here, so a value queued this way is saved but not seen by
 		' the getters, and no IsAffected or ExpressionParams check runs.
-		DirtyFields(KeyField) = "" & KeyField & ""
+		DirtyFields(Replace(KeyField.ToString(), " ", "")) = "" & Replace(KeyField.ToString(), " ", "") & ""
 		' For example, the key "Result Tablenames" gives
-		' AssignmentParams("@param_ResultTablenames"), while DirtyFields keeps the key with
-		' its space.
+		' AssignmentParams("@param_ResultTablenames") and DirtyFields("ResultTablenames"),
+		' both without the space.
 		AssignmentParams("@param_" & Replace(KeyField.ToString(), " ", "")) = PropertyTable(KeyField)
 	Next
 Catch exp As Exception

@@ -428,8 +428,8 @@ End Sub
 ''' <remarks></remarks>
 Public Sub SetProperties(ByVal PropertyTable As Hashtable)
 
-' Each key is stored in DirtyFields exactly as given, but spaces are removed for the parameter
-' name. For example, "Menu Order" becomes DirtyFields("Menu Order") and
+' Each key is stored in DirtyFields and as the parameter name with its spaces removed.
+' For example, "Menu Order" becomes DirtyFields("MenuOrder") and
 ' AssignmentParams("@param_MenuOrder").
 Try
     ' Every key must be a String, or the loop throws an InvalidCastException. Keys already handled
@@ -439,7 +439,7 @@ Try
     ' ExpressionParams. A getter therefore still returns the loaded value after this call.
     For Each key In PropertyTable.Keys
         'add or assign dirty fields
-        DirtyFields.Item(key) = key & ""
+        DirtyFields.Item(Replace(key.ToString(), " ", "")) = Replace(key.ToString(), " ", "") & ""
         'add or assign assignment param
         AssignmentParams.Item("@param_" & Replace(key.ToString(), " ", "")) = PropertyTable.Item(key)
     Next key

@@ -1328,12 +1328,11 @@ Public MustInherit Class GenericSalesOrderHeader : Inherits Fennoren.GenericWrap
         Dim PropertyName As String
         Try
             For Each PropertyName In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces, while the parameter key drops them.
-                ' For example, the key "Order Number" gives DirtyFields("Order Number") and
-                ' AssignmentParams("@param_OrderNumber"), whereas the OrderNumber setter
-                ' records "OrderNumber" in both. Concatenating with "" leaves the name
-                ' unchanged.
-                DirtyFields(PropertyName) = "" & PropertyName & ""
+                ' The DirtyFields key and the parameter key both drop any spaces. For example, the
+                ' key "Order Number" gives DirtyFields("OrderNumber") and
+                ' AssignmentParams("@param_OrderNumber"), as the OrderNumber setter records.
+                ' Concatenating with "" leaves the name unchanged.
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
                 ' Only spaces are removed; every other character stays in the parameter name.
                 ' The value is recorded as given, with no conversion to the type of the
                 ' matching property.

@@ -1314,11 +1314,11 @@ Imports Fennoren.ErrorMessage
             ' Each key is read as a String, so a key of any other type throws
             ' InvalidCastException. Entries written for earlier keys remain in place.
             For Each pName In PropertyTable.Keys
-                ' The dirty-field entry keeps the key exactly as given, spaces included. For
-                ' example, "Salesman name" is stored here as "Salesman name", while the parameter
-                ' below becomes "@param_Salesmanname". Wrapping the key in empty strings leaves
-                ' its value unchanged.
-                DirtyFields(pName) = "" & pName & ""
+                ' The dirty-field entry drops the key's spaces, as the parameter below does. For
+                ' example, "Salesman name" is stored here as "Salesmanname" and the parameter
+                ' becomes "@param_Salesmanname". Wrapping the name in empty strings leaves its value
+                ' unchanged.
+                DirtyFields(Replace(pName.ToString, " ", "")) = "" & Replace(pName.ToString, " ", "") & ""
                 ' Repeating a key overwrites the earlier entry rather than adding a second one.
                 ' Each value is stored as given, with no conversion to the column's type.
                 AssignmentParams("@param_" & CStr(Replace(pName.ToString, " ", ""))) = PropertyTable(pName)

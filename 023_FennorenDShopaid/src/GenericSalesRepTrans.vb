@@ -711,8 +711,8 @@ Public MustInherit Class GenericSalesRepTrans
             ' InvalidCastException at this point, after earlier keys have already been queued.
             For Each FieldKey In PropertyTable.Keys
 
-                ' The DirtyFields key keeps any spaces exactly as given.
-                DirtyFields(FieldKey) = "" & FieldKey & ""
+                ' The DirtyFields key drops any spaces, as the parameter name does.
+                DirtyFields(Replace(FieldKey.ToString, " ", "")) = "" & Replace(FieldKey.ToString, " ", "") & ""
                 ' The parameter name has spaces removed. A key of "Opening Balance" queues
                 ' "@param_OpeningBalance", the same entry the OpeningBalance setter writes. A
                 ' key given both with and without spaces therefore ends up as one parameter

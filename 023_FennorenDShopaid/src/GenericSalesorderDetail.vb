@@ -734,9 +734,9 @@
             ' applied here. An empty table changes nothing. A key that is not a String makes the
             ' loop throw InvalidCastException.
             For Each PropertyName In PropertyTable.Keys
-                ' The dirty-field key keeps any spaces in the name. For example, "Order Number" is
-                ' stored as "Order Number".
-                DirtyFields(PropertyName) = "" & PropertyName & ""
+                ' The dirty-field key drops any spaces in the name. For example, "Order Number" is
+                ' stored as "OrderNumber".
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
                 ' The parameter name has spaces removed, so "Order Number" becomes
                 ' "@param_OrderNumber", the same parameter the OrderNumber setter writes.
                 AssignmentParams.Item("@param_" & Replace(PropertyName.ToString, " ", "")) = PropertyTable.Item(PropertyName)

@@ -254,11 +254,11 @@ Public MustInherit Class GenericScheduleType
         Dim key As String
         Try
             For Each key In PropertyTable.Keys
-                ' Keys keep their spaces in DirtyFields but lose them in the parameter name. For
-                ' example, the key "Is Active" gives DirtyFields("Is Active") and
-                ' AssignmentParams("@param_IsActive"). Keys must be strings, since the loop
-                ' variable is String. A Nothing value is stored as is.
-                DirtyFields.Item(key) = "" + key + ""
+                ' Keys lose their spaces in both DirtyFields and the parameter name. For example,
+                ' the key "Is Active" gives DirtyFields("IsActive") and
+                ' AssignmentParams("@param_IsActive"). Keys must be strings, since the loop variable
+                ' is String. A Nothing value is stored as is.
+                DirtyFields.Item(Replace(key.ToString, " ", "")) = "" + Replace(key.ToString, " ", "") + ""
                 AssignmentParams.Item("@param_" + Replace(key.ToString, " ", "")) = PropertyTable(key)
 
             Next

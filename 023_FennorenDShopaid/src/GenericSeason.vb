@@ -213,9 +213,9 @@ Public MustInherit Class GenericSeason
         Try
             Dim PropertyName As String
             For Each PropertyName In PropertyTable.Keys
-                DirtyFields.Item(PropertyName) = "" & PropertyName & ""
-                ' Spaces are removed only from the parameter name. "Season Description" gives
-                ' "@param_SeasonDescription", while DirtyFields keeps "Season Description".
+                DirtyFields.Item(Replace(PropertyName.ToString(), " ", "")) = "" & Replace(PropertyName.ToString(), " ", "") & ""
+                ' Spaces are removed from both the parameter name and the DirtyFields key. "Season
+                ' Description" gives "@param_SeasonDescription" and DirtyFields "SeasonDescription".
                 AssignmentParams.Item("@param_" + Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)
             Next
         Catch ex As Exception

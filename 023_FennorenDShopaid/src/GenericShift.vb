@@ -349,10 +349,10 @@ Imports System.Data
            Dim key As String
            Try
                For Each key In PropertyTable.Keys
-                   ' The DirtyFields key keeps any spaces, while the parameter name drops them.
-                   ' For example, key "Shift Name" gives DirtyFields entry "Shift Name" and
-                   ' parameter "@param_ShiftName".
-                   Me.DirtyFields.Item(key) = "" & key & ""
+                   ' The DirtyFields key and the parameter name both drop any spaces. For example,
+                   ' key "Shift Name" gives DirtyFields entry "ShiftName" and parameter
+                   ' "@param_ShiftName".
+                   Me.DirtyFields.Item(Replace(key.ToString(), " ","",1,-1,CompareMethod.Binary)) = "" & Replace(key.ToString(), " ","",1,-1,CompareMethod.Binary) & ""
                    ' Replace from position 1 with count -1 removes every space, matched by exact
                    ' character.
                    Me.AssignmentParams.Item("@param_" & Replace(key.ToString(), " ","",1,-1,CompareMethod.Binary)) = PropertyTable(key)

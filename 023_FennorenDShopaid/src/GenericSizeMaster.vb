@@ -279,7 +279,7 @@ Imports System.Data
            Dim key As String
            Try
                For Each key In PropertyTable.Keys
-                   Me.DirtyFields.Item(key) = "" & key & ""
+                   Me.DirtyFields.Item(Replace(key.ToString(), " ","",1,-1,CompareMethod.Binary)) = "" & Replace(key.ToString(), " ","",1,-1,CompareMethod.Binary) & ""
                    Me.AssignmentParams.Item("@param_" & Replace(key.ToString(), " ","",1,-1,CompareMethod.Binary)) = PropertyTable(key)
                Next
            Catch ex As Exception

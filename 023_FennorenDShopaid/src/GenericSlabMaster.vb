@@ -306,7 +306,7 @@ Public MustInherit Class GenericSlabMaster
 		Dim propertyName As String
 		Try
 			For Each propertyName In PropertyTable.Keys
-					Me.DirtyFields(propertyName) = "" & propertyName & ""
+					Me.DirtyFields(Replace(propertyName.ToString, " ", "")) = "" & Replace(propertyName.ToString, " ", "") & ""
 					Me.AssignmentParams("@param_" & Replace(propertyName.ToString, " ", "")) = PropertyTable(propertyName)
 			Next
 		Catch ex As Exception

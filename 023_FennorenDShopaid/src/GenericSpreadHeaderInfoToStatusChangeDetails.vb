@@ -561,9 +561,10 @@ Public MustInherit Class GenericState
 			Dim FieldName As String
 			' An empty PropertyTable changes nothing.
 			For Each FieldName In PropertyTable.Keys
-				' Only the parameter key has spaces removed. For the key "State Name" this
-				' stores DirtyFields("State Name") but AssignmentParams("@param_StateName").
-				DirtyFields(FieldName) = "" & FieldName & ""
+				' Both the DirtyFields key and the parameter key have spaces removed. For the key
+				' "State Name" this stores DirtyFields("StateName") and
+				' AssignmentParams("@param_StateName").
+				DirtyFields(Replace(FieldName.ToString(), " ", "")) = "" & Replace(FieldName.ToString(), " ", "") & ""
 				AssignmentParams("@param_" & Replace(FieldName.ToString(), " ", "")) = PropertyTable(FieldName)
 			Next
 		Catch ex As Exception

@@ -717,11 +717,10 @@ Imports Fennoren.ShopaidExceptions
             ' fails the cast as the loop reaches it, and the keys processed before it stay
             ' queued.
             For Each i In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces the caller supplied.
-                DirtyFields(i) = "" & i & ""
-                ' Spaces are removed only in the parameter name. For example, the key "Store
-                ' Name" gives DirtyFields("Store Name") and
-                ' AssignmentParams("@param_StoreName").
+                ' The DirtyFields key drops any spaces the caller supplied.
+                DirtyFields(Replace(i.ToString(), " ", "")) = "" & Replace(i.ToString(), " ", "") & ""
+                ' Spaces are removed in the parameter name too. For example, the key "Store Name"
+                ' gives DirtyFields("StoreName") and AssignmentParams("@param_StoreName").
                 AssignmentParams("@param_" & Replace(i.ToString(), " ", "")) = PropertyTable(i)
             Next
         Catch ex As Exception

@@ -417,9 +417,10 @@ Public MustInherit Class GenericStoreTrans
         Dim PropertyName as String
         Try
             For Each PropertyName In PropertyTable.Keys
-                ' Spaces are removed only from the parameter key. For example, "Store Code" gives
-                ' DirtyFields("Store Code") and AssignmentParams("@param_StoreCode").
-                DirtyFields (PropertyName) = PropertyName & ""
+                ' Spaces are removed from both the DirtyFields key and the parameter key. For
+                ' example, "Store Code" gives DirtyFields("StoreCode") and
+                ' AssignmentParams("@param_StoreCode").
+                DirtyFields (Replace(PropertyName.ToString (), " ","")) = Replace(PropertyName.ToString (), " ","") & ""
                 AssignmentParams ("@param_" & Replace(PropertyName.ToString (), " ","")) = PropertyTable (PropertyName)
             Next
         Catch ex As Exception

@@ -239,9 +239,9 @@ Public MustInherit Class GenericStrength
         Try
             Dim prop As String
             For Each prop In PropertyTable.Keys
-                DirtyFields.Item(prop) = "" & prop & ""
-                ' Spaces are removed only from the parameter name. For example, key "Strength
-                ' Code" with value 5 gives DirtyFields("Strength Code") and
+                DirtyFields.Item(Replace(prop.ToString(), " ", "")) = "" & Replace(prop.ToString(), " ", "") & ""
+                ' Spaces are removed from both the DirtyFields key and the parameter name. For
+                ' example, key "Strength Code" with value 5 gives DirtyFields("StrengthCode") and
                 ' AssignmentParams("@param_StrengthCode") = 5.
                 AssignmentParams.Item("@param_" & Replace(prop.ToString(), " ", "")) = PropertyTable.Item(prop)
             Next

@@ -362,10 +362,9 @@ Imports Fennoren
         Try
             Dim key As String
             For Each key In PropertyTable.Keys()
-                ' The dirty-field entry keeps the key as given, spaces included. The parameter
-                ' name below has spaces removed, so "Old Code" gives DirtyFields "Old Code"
-                ' and "@param_OldCode".
-                DirtyFields.Item(key) = key & ""
+                ' The dirty-field entry and the parameter name below both have the key's spaces
+                ' removed, so "Old Code" gives DirtyFields "OldCode" and "@param_OldCode".
+                DirtyFields.Item(Replace(key.ToString(), " ", "")) = Replace(key.ToString(), " ", "") & ""
                 AssignmentParams.Item("@param_" & Replace(key.ToString(), " ", "")) = PropertyTable.Item(key)
             Next
         Catch ex As Exception

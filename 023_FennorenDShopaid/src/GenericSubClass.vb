@@ -388,10 +388,10 @@ Public MustInherit Class GenericSubClass
         Dim PropertyName As String
         Try
             For Each PropertyName In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces from the name, while the parameter key
-                ' below has them removed. For example, "Old Code" is stored as
-                ' DirtyFields("Old Code") and AssignmentParams("@param_OldCode").
-                DirtyFields(PropertyName) = "" & PropertyName & ""
+                ' The DirtyFields key and the parameter key below both drop the name's spaces. For
+                ' example, "Old Code" is stored as DirtyFields("OldCode") and
+                ' AssignmentParams("@param_OldCode").
+                DirtyFields(Replace(PropertyName.ToString, " ", "")) = "" & Replace(PropertyName.ToString, " ", "") & ""
                 AssignmentParams("@param_" + Replace(PropertyName.ToString, " ", "")) = PropertyTable(PropertyName)
             Next
         Catch E As Exception

@@ -3596,10 +3596,10 @@ Public MustInherit Class GenericSupplier
                 ' the property setters. The IsAffected check and the ExpressionParams check are
                 ' both skipped, and the m_ members are not updated, so the getters keep returning
                 ' the old values after this call.
-                DirtyFields(PropertyName) = "" & PropertyName & ""
-                ' Spaces are removed only from the parameter name. "Supplier name" is recorded in
-                ' DirtyFields as "Supplier name", but its value goes to "@param_Suppliername".
-                ' Keys without spaces give the same pair of entries a property setter would.
+                DirtyFields(Replace(PropertyName.ToString(), " ", "")) = "" & Replace(PropertyName.ToString(), " ", "") & ""
+                ' Spaces are removed from both the DirtyFields key and the parameter name. "Supplier
+                ' name" is recorded in DirtyFields as "Suppliername" and its value goes to
+                ' "@param_Suppliername", the pair of entries a property setter would make.
                 AssignmentParams("@param_" & Replace(PropertyName.ToString(), " ", "")) = PropertyTable(PropertyName)
             Loop
         Catch ex As Exception

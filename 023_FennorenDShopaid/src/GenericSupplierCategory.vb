@@ -284,9 +284,10 @@ Public MustInherit Class GenericSupplierCategory
         ' does not update the members, so the getters keep returning the loaded values.
         Try
             For Each Key In PropertyTable.Keys
-                DirtyFields(Key) = "" & Key & ""
-                ' Spaces are removed only from the parameter name. Key "Category Name" yields
-                ' DirtyFields("Category Name") and AssignmentParams("@param_CategoryName").
+                DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
+                ' Spaces are removed from both the DirtyFields key and the parameter name. Key
+                ' "Category Name" yields DirtyFields("CategoryName") and
+                ' AssignmentParams("@param_CategoryName").
                 AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next
         Catch Ex As Exception

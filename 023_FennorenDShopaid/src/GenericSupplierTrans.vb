@@ -982,10 +982,10 @@ Public MustInherit Class GenericSupplierTrans
             While obEnum.MoveNext
                key = obEnum.Current
                ' Appending "" stores the key as a String value alongside the key itself.
-               DirtyFields(key) = key & ""
-               ' Spaces are removed only for the parameter name, while DirtyFields above keeps the
-               ' key exactly as given. Example: the key "Closing balance" sets
-               ' DirtyFields("Closing balance") and AssignmentParams("@param_Closingbalance").
+               DirtyFields(Replace(key.ToString, " ", "")) = Replace(key.ToString, " ", "") & ""
+               ' Spaces are removed for the parameter name as for the DirtyFields key above.
+               ' Example: the key "Closing balance" sets DirtyFields("Closingbalance") and
+               ' AssignmentParams("@param_Closingbalance").
                AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
             End While
 

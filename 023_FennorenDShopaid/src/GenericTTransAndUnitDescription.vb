@@ -409,9 +409,9 @@ Imports System.Reflection
     Dim strKey As String
     Try
       For Each strKey In PropertyTable.Keys
-        ' DirtyFields keeps the key as given, spaces included, while the parameter name drops
-        ' them. For example, "Ref 1" is marked dirty as "Ref 1" but queued as "@param_Ref1".
-        DirtyFields.Item(strKey) = "" & strKey & ""
+        ' DirtyFields and the parameter name both drop the key's spaces. For example, "Ref 1"
+        ' is marked dirty as "Ref1" and queued as "@param_Ref1".
+        DirtyFields.Item(Replace(strKey.ToString, " ", "")) = "" & Replace(strKey.ToString, " ", "") & ""
         AssignmentParams.Item("@param_" & Replace(strKey.ToString, " ", "")) = PropertyTable(strKey)
       Next
     Catch ex As Exception
@@ -786,12 +786,12 @@ End Class
   '''  <exception cref="ApplicationException">Thrown when the field does not exist in the table  </exception>
   Public Overloads Sub SetProperties(ByVal PropertyTable As Hashtable)
     ' Queues every key as changed, without updating the field members and without the IsAffected
-    ' or expression checks the setters make. The dirty key keeps its spaces, while the parameter
-    ' name drops them.
+    ' or expression checks the setters make. The dirty key and the parameter name both drop the
+    ' key's spaces.
     Dim strKey As String
     Try
       For Each strKey In PropertyTable.Keys
-        DirtyFields.Item(strKey) = "" & strKey & ""
+        DirtyFields.Item(Replace(strKey.ToString, " ", "")) = "" & Replace(strKey.ToString, " ", "") & ""
         AssignmentParams.Item("@param_" & Replace(strKey.ToString, " ", "")) = PropertyTable(strKey)
       Next
     Catch ex As Exception

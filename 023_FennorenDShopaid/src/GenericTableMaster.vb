@@ -308,10 +308,9 @@ Public MustInherit Class GenericTableMaster
         Dim strProperty As String
         Try
             For Each strProperty In PropertyTable.Keys
-                ' The dirty mark keeps the key as given, while the parameter name drops
-                ' spaces. For example, "Total Seats" is marked dirty as "Total Seats" but
-                ' queued as "@param_TotalSeats".
-                DirtyFields(strProperty) = "" + strProperty + ""
+                ' The dirty mark and the parameter name both drop the key's spaces. For example,
+                ' "Total Seats" is marked dirty as "TotalSeats" and queued as "@param_TotalSeats".
+                DirtyFields(Replace(strProperty.ToString(), " ", "")) = "" + Replace(strProperty.ToString(), " ", "") + ""
                 AssignmentParams("@param_" + Replace(strProperty.ToString(), " ", "")) = PropertyTable(strProperty)
             Next
         Catch ex As Exception

@@ -157,9 +157,9 @@ Public MustInherit Class GenericTallyLinkDetail
         Dim strProperty As String
         Try
             For Each strProperty In PropertyTable.Keys
-                DirtyFields(strProperty) = "" + strProperty + ""
-                ' Dirty mark keeps spaces, parameter drops them: "Ledger Name" is queued as
-                ' "@param_LedgerName".
+                DirtyFields(Replace(strProperty.ToString(), " ", "")) = "" + Replace(strProperty.ToString(), " ", "") + ""
+                ' Dirty mark and parameter both drop spaces: "Ledger Name" is marked "LedgerName"
+                ' and queued as "@param_LedgerName".
                 AssignmentParams("@param_" + Replace(strProperty.ToString(), " ", "")) = PropertyTable(strProperty)
             Next
         Catch ex As Exception

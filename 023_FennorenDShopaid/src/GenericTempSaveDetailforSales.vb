@@ -3122,12 +3122,10 @@ Imports Fennoren
                 ' as the Integer 5 becomes "5" and is recorded as the name "5".
                 value = EnumProperty.Current
 
-                ' The DirtyFields key keeps its spaces, but the AssignmentParams key on the
-                ' next line has them removed. With the key "Free Tag", DirtyFields gets "Free
-                ' Tag" while AssignmentParams gets "@param_FreeTag". A setter writes "FreeTag"
-                ' to both, so callers that need both keys to line up must pass names without
-                ' spaces.
-                DirtyFields.Item(value) = value & ""
+                ' The DirtyFields key and the AssignmentParams key on the next line both have the
+                ' spaces removed. With the key "Free Tag", DirtyFields gets "FreeTag" and
+                ' AssignmentParams gets "@param_FreeTag", the names a setter writes.
+                DirtyFields.Item(Replace(value.ToString, " ", "")) = Replace(value.ToString, " ", "") & ""
                 ' The key is built in the same "@param_" plus name form the setters use, so a
                 ' later setter call or SetProperties call for the same name targets the same
                 ' entry.

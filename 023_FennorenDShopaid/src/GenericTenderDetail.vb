@@ -594,12 +594,12 @@ Private m_TotalReceivedQty as Double
             For Each sKey In PropertyTable.Keys
                 ' Concatenating empty strings leaves sKey unchanged, so the entry's value
                 ' equals its key, as in the property setters.
-                DirtyFields.Item(sKey) = String.Concat("", sKey, "")
+                DirtyFields.Item(Replace(sKey.ToString, " ", "")) = String.Concat("", Replace(sKey.ToString, " ", ""), "")
                 ' Only the pending-save maps are written here. There is no IsAffected check,
                 ' no ExpressionParams check and no m_ field change, so after this call the
-                ' getters still return the previously loaded values. Spaces are removed only
-                ' from the parameter name: key "Tender Qty" gives DirtyFields entry "Tender
-                ' Qty" but parameter "@param_TenderQty".
+                ' getters still return the previously loaded values. Spaces are removed from both
+                ' the parameter name and the DirtyFields entry: key "Tender Qty" gives DirtyFields
+                ' entry "TenderQty" and parameter "@param_TenderQty".
                 AssignmentParams.Item("@param_" & Replace(sKey.ToString, " ", "")) = PropertyTable(sKey)
             Next sKey
         Catch ex As Exception

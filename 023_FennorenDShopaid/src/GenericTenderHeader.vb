@@ -500,10 +500,9 @@ Public MustInherit Class GenericTenderHeader
 
         Try
             For Each key In PropertyTable.Keys
-                ' DirtyFields keeps the key with its spaces, while the parameter name drops them.
-                ' For example, "Supplier Code" gives DirtyFields("Supplier Code") and
-                ' "@param_SupplierCode".
-                DirtyFields.Item(key) = "" & key & ""
+                ' DirtyFields and the parameter name both drop the key's spaces. For example,
+                ' "Supplier Code" gives DirtyFields("SupplierCode") and "@param_SupplierCode".
+                DirtyFields.Item(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
                 ' Keys are not checked against real properties here, so a misspelt key still adds
                 ' a parameter and a dirty entry.
                 AssignmentParams.Item("@param_" & Replace(key.ToString, " ", "")) = PropertyTable.Item(key)

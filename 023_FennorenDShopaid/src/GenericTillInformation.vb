@@ -1901,14 +1901,13 @@ Public MustInherit Class GenericTillInformation
             ' conversion to the property's type, so a String "10" queued for ShiftNumber stays a
             ' String in AssignmentParams.
             For Each Key In PropertyTable.Keys
-                ' As in the setters, the dirty entry holds the key itself. Setting the same key
-                ' again overwrites the entry instead of adding one, so a field is listed once
+                ' As in the setters, the dirty entry holds the name without spaces. Setting the same
+                ' key again overwrites the entry instead of adding one, so a field is listed once
                 ' however often it is set.
-                DirtyFields(Key) = Key
-                ' Spaces are stripped only from the parameter name. A key of "Cash Sales" is
-                ' stored as DirtyFields("Cash Sales") but as AssignmentParams("@param_CashSales"),
-                ' so the two collections then spell the same field differently. The property
-                ' setters never produce keys that contain spaces.
+                DirtyFields(Replace(Key.ToString, " ", "")) = Replace(Key.ToString, " ", "")
+                ' Spaces are stripped from the parameter name as well. A key of "Cash Sales" is
+                ' stored as DirtyFields("CashSales") and as AssignmentParams("@param_CashSales"), so
+                ' the two collections spell the field the same way the property setters do.
                 AssignmentParams("@param_" + Replace(Key.ToString, " ", "")) = PropertyTable(Key)
             Next
         Catch Ex As Exception

@@ -267,7 +267,7 @@ Public MustInherit Class GenericToonLabel
             ' The loop variable is a String, so a non-string key in the table throws
             ' InvalidCastException.
             For Each tKey In PropertyTable.Keys
-                DirtyFields(tKey) = "" & tKey & ""
+                DirtyFields(Replace(tKey.ToString, " ", "")) = "" & Replace(tKey.ToString, " ", "") & ""
                 AssignmentParams("@param_" & Replace(tKey.ToString, " ", "")) = PropertyTable(tKey)
             Next
         Catch Ex As Exception

@@ -530,10 +530,10 @@ Public MustInherit Class GenericTransport
         Dim Key As String
         Try
             For Each Key In PropertyTable.Keys
-                ' The DirtyFields key keeps any spaces, but the parameter name below drops
-                ' them. For example, "Transport Code" gives DirtyFields("Transport Code") and
+                ' The DirtyFields key and the parameter name below both drop any spaces. For
+                ' example, "Transport Code" gives DirtyFields("TransportCode") and
                 ' "@param_TransportCode".
-                DirtyFields(Key) = "" & Key & ""
+                DirtyFields(Replace(Key.ToString(), " ", "")) = "" & Replace(Key.ToString(), " ", "") & ""
                 ' PropertyTable values are queued as they are, with no type check against the
                 ' matching property. For example, a string placed under CityCode is passed on
                 ' unchanged.

@@ -644,11 +644,11 @@ Option Strict On
             ' Keys are enumerated as String. A non-string key fails the conversion, and
             ' entries queued before it stay queued.
             For Each name In PropertyTable.Keys
-                ' The dirty entry keeps the key exactly as given, spaces included.
-                DirtyFields(name) = "" & name & ""
-                ' Only the parameter key has its spaces removed. For example, the key "Pin
-                ' code" gives the dirty entry "Pin code" but the parameter "@param_Pincode". A
-                ' table value of Nothing is queued as Nothing.
+                ' The dirty entry drops the key's spaces, as the parameter key does.
+                DirtyFields(Replace(name.ToString(), " ", "")) = "" & Replace(name.ToString(), " ", "") & ""
+                ' The parameter key has its spaces removed too. For example, the key "Pin code"
+                ' gives the dirty entry "Pincode" and the parameter "@param_Pincode". A table value
+                ' of Nothing is queued as Nothing.
                 AssignmentParams("@param_" & Replace(name.ToString(), " ", "")) = PropertyTable.Item(name)
             Next
         Catch ex As System.Exception

@@ -786,11 +786,10 @@ End Class
                 ' The m_ fields and the getters keep their loaded values, and neither the
                 ' no-current-record check nor the ExpressionParams check runs here. Keys are
                 ' not checked against the real properties.
-                DirtyFields(a_String) = "" & a_String & ""
-                ' Spaces are stripped only from the parameter key. For example, the key
-                ' "Vehicle Name" is recorded as DirtyFields("Vehicle Name") but as
-                ' AssignmentParams("@param_VehicleName"). The property setters use the same
-                ' name without spaces for both tables.
+                DirtyFields(Replace(a_String.ToString, " ", "")) = "" & Replace(a_String.ToString, " ", "") & ""
+                ' Spaces are stripped from both the DirtyFields key and the parameter key. For
+                ' example, the key "Vehicle Name" is recorded as DirtyFields("VehicleName") and as
+                ' AssignmentParams("@param_VehicleName"), as the property setters do.
                 AssignmentParams("@param_" & Replace(a_String.ToString, " ", "")) = PropertyTable(a_String)
             Next
         Catch a_Exception As Exception

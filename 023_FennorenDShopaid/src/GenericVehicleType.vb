@@ -314,9 +314,9 @@ Imports Fennoren
         Try
             '       Mark each given property as changed and store its value as an assignment parameter
             For Each PropertyKey In PropertyTable.Keys
-                DirtyFields.Item(PropertyKey) = "" & PropertyKey & ""
-                ' Spaces are removed only from the parameter name. For key "Vehicle Type Name",
-                ' DirtyFields gets "Vehicle Type Name" while the parameter is
+                DirtyFields.Item(Replace(PropertyKey.ToString, " ", "")) = "" & Replace(PropertyKey.ToString, " ", "") & ""
+                ' Spaces are removed from both the DirtyFields key and the parameter name. For key
+                ' "Vehicle Type Name", DirtyFields gets "VehicleTypeName" and the parameter is
                 ' "@param_VehicleTypeName".
                 AssignmentParams("@param_" & Replace(PropertyKey.ToString, " ", "")) = PropertyTable(PropertyKey)
             Next 'PropertyKey

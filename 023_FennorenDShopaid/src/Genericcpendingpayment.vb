@@ -707,10 +707,9 @@ Public MustInherit Class Genericcpendingpayment
         Try
 
             For Each lKey In PropertyTable.Keys
-                ' The dirty-field entry keeps the key exactly as given, while the parameter name
-                ' below drops its spaces. A key of "Due Date" therefore gives DirtyFields("Due
-                ' Date") and "@param_DueDate".
-                DirtyFields(lKey) = String.Concat("", lKey, "")
+                ' The dirty-field entry and the parameter name below both drop the key's spaces. A
+                ' key of "Due Date" therefore gives DirtyFields("DueDate") and "@param_DueDate".
+                DirtyFields(Replace(lKey.ToString(), " ", "")) = String.Concat("", Replace(lKey.ToString(), " ", ""), "")
                 ' Only spaces are removed. A key that matches a setter's name produces the same
                 ' "@param_" name that setter uses, and overwrites any value the setter queued.
                 AssignmentParams("@param_" & _

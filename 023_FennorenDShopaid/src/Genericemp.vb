@@ -325,9 +325,10 @@ Public sub SetProperties(PropertyTable As Hashtable)
 			Dim propertyname As String
 
 			For Each propertyname In PropertyTable.Keys
-					DirtyFields(propertyname) = "" +   propertyname   + ""
-					' Spaces are stripped only from the parameter name. For example, key "Emp
-					' Name" gives DirtyFields("Emp Name") but AssignmentParams("@param_EmpName").
+					DirtyFields(Replace(propertyname.ToString()," ","")) = "" +   Replace(propertyname.ToString()," ","")   + ""
+					' Spaces are stripped from both the DirtyFields key and the parameter name. For
+					' example, key "Emp Name" gives DirtyFields("EmpName") and
+					' AssignmentParams("@param_EmpName").
 					AssignmentParams("@param_" + Replace(propertyname.ToString()," ","")) = PropertyTable(propertyname)
 			Next
 

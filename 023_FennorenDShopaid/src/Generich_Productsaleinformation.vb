@@ -4192,12 +4192,12 @@ Public MustInherit Class Generich_Productsaleinformation
     ' refuse it. An empty table changes nothing, and a table of Nothing throws
     ' NullReferenceException.
     Try
-      ' The DirtyFields key keeps spaces but the parameter name drops them. For example, key "Bill
-      ' Number" marks DirtyFields("Bill Number") and queues "@param_BillNumber". Values are queued
+      ' DirtyFields and the parameter name both drop the key's spaces. For example, key "Bill
+      ' Number" marks DirtyFields("BillNumber") and queues "@param_BillNumber". Values are queued
       ' with whatever type the table holds, so the string "5" stays a string.
       For Each Key As String In PropertyTable.Keys
         ' set the base dirty fields collection directly
-        DirtyFields(Key) = "" & Key & ""
+        DirtyFields(Replace(Key.ToString(), " ", "")) = "" & Replace(Key.ToString(), " ", "") & ""
         ' set the base assignment parameters directly
         AssignmentParams("@param_" & Replace(Key.ToString(), " ", "")) = PropertyTable(Key)
       Next

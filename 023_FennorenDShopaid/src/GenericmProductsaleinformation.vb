@@ -4849,10 +4849,10 @@ Imports Fennoren.Exceptions
    ' fieldname is declared As String, so each Hashtable key is converted to text as it is
    ' enumerated; a key such as the Integer 5 becomes "5".
    For Each fieldname In PropertyTable.Keys
-    ' The DirtyFields key keeps any spaces in the name, while the parameter key on the next line
-    ' has them removed. For a key "Bill number" this yields DirtyFields("Bill number") and
+    ' The DirtyFields key and the parameter key on the next line both have the name's spaces
+    ' removed. For a key "Bill number" this yields DirtyFields("Billnumber") and
     ' AssignmentParams("@param_Billnumber").
-    Me.DirtyFields(fieldname) = "" & fieldname & ""
+    Me.DirtyFields(Replace(fieldname.ToString, " ", "")) = "" & Replace(fieldname.ToString, " ", "") & ""
     ' Indexer assignment replaces any earlier value under the same parameter, so the last value
     ' queued for a field wins. The value is stored exactly as supplied, with no conversion to the
     ' property's type.

@@ -379,10 +379,10 @@ Public MustInherit Class Genericreportssprintsetting
             ' Keys must be strings to fit the loop variable. An empty table changes nothing,
             ' and values, Nothing included, are stored as given.
             For Each field In PropertyTable.Keys
-                ' The dirty entry keeps the key exactly as given, spaces included, while the
-                ' parameter name drops spaces. For example, key "header message1" gives dirty
-                ' key "header message1" but parameter "@param_headermessage1".
-                Me.DirtyFields(field) = String.Concat("", field, "")
+                ' The dirty entry and the parameter name both drop the key's spaces. For example,
+                ' key "header message1" gives dirty key "headermessage1" and parameter
+                ' "@param_headermessage1".
+                Me.DirtyFields(Replace(field.ToString, " ", "")) = String.Concat("", Replace(field.ToString, " ", ""), "")
                 Me.AssignmentParams(String.Concat("@param_", Replace(field.ToString, " ", ""))) = PropertyTable(field)
             Next
         Catch ex As System.Exception

@@ -225,7 +225,7 @@ Partial Public Class CustomerTrans
             Loop
             sqlstr = "Update CustomerTrans set LastBillDate=null,LastBillNumber=null"
             sqlstr &= " where CustomerCode=" & CustomerCode & " and MonthOfStatistics='" & Format(BillDate, "MM/01/yy") & "'"
-            sqlstr &= " and LastBillDate='" & Format(BillDate, "MM/01/yy") & "' and LastBillNumber=@LastBillNumber"
+            sqlstr &= " and LastBillDate='" & Format(BillDate, "MM/dd/yy") & "' and LastBillNumber=@LastBillNumber"
             ObjCommand = New SqlClient.SqlCommand
             With ObjCommand
                 .Connection = TransCon

@@ -91,4 +91,23 @@ Public Class MonthEndTests
             End Try
         End Using
     End Sub
+
+    ' A back-dated change to the customer's last bill of its month, made on the 20th, leaves the
+    ' month without a last bill, for the batch process to fill in again.
+    <Fact>
+    Public Sub ChangedLastBillIsNoLongerTheMonthsLastBill()
+        Dim cc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO CustomerTrans (Customercode, MonthOfStatistics, OpeningBalance, ClosingBalance, NoofPendingBill, LastBillDate, LastBillNumber) VALUES (@p0, @p1, 100, 100, 1, '03/20/26', 'SB9')", cc, New Date(2026, 3, 1))
+                Using tr = con.BeginTransaction()
+                    CustomerTrans.UpdateClosingBalance(cc, "SB9", New Date(2026, 3, 20), New Date(2026, 3, 1), 50, 0, con, tr)
+                    tr.Commit()
+                End Using
+                Assert.Equal(0L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM CustomerTrans WHERE Customercode = @p0 AND (LastBillDate IS NOT NULL OR LastBillNumber IS NOT NULL)", cc)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM CustomerTrans WHERE Customercode = @p0", cc)
+            End Try
+        End Using
+    End Sub
 End Class

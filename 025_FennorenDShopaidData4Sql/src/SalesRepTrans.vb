@@ -147,7 +147,7 @@ Imports System.Data.SqlClient
             'so that batch process will update this field
             SQLUpdLastBillNDate = "Update SalesRepTrans set LastBillDate=null,LastBillNumber=null"
             SQLUpdLastBillNDate = SQLUpdLastBillNDate & " where SalesManCode=" & SalesRepCode & " and MonthOfStatistics='" & Format(BillDate, "MM/01/yy") & "'"
-            SQLUpdLastBillNDate = SQLUpdLastBillNDate & " and LastBillDate='" & Format(BillDate, "MM/01/yy") & "' and LastBillNumber=@LastBillNumber"
+            SQLUpdLastBillNDate = SQLUpdLastBillNDate & " and LastBillDate='" & Format(BillDate, "MM/dd/yy") & "' and LastBillNumber=@LastBillNumber"
             CmdUpdLastBillNDate = New SqlCommand
             With CmdUpdLastBillNDate
                 .Connection = TransCon : .Transaction = Trans : .CommandType = CommandType.Text : .CommandTimeout = 0 : .CommandText = SQLUpdLastBillNDate

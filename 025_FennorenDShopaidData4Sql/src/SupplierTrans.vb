@@ -169,10 +169,10 @@ Public Class SupplierTrans
                 i = DateAdd(DateInterval.Month, 1, i)
             Loop
             ' Clears the last-bill markers in the bill's month only while they still point to
-            ' this bill and to the first of that month.
+            ' this bill and to its date.
             strGRN = "Update SupplierTrans set LastGRNDate=null,LastBill=null"
             strGRN = strGRN & " where SupplierCode=@SupplierCode and MonthOfStatistics='" & Format(BillDate, "MM/01/yy") & "'"
-            strGRN = strGRN & " and LastGRNDate='" & Format(BillDate, "MM/01/yy") & "' and LastBill=@BillNumber"
+            strGRN = strGRN & " and LastGRNDate='" & Format(BillDate, "MM/dd/yy") & "' and LastBill=@BillNumber"
             InvCmd = New SqlClient.SqlCommand
             InvCmd.Connection = TransCon
             InvCmd.Transaction = Trans

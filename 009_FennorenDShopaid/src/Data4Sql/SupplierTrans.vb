@@ -168,9 +168,9 @@ Public Class SupplierTrans
             'Justification for Getiing last GRN date from the Billdatemonth
             Query = "Update SupplierTrans set LastGRNDate=null,LastBill=null"
             ' Only the row for the bill's month changes, and only when LastBill equals BillNumber
-            ' and LastGRNDate is day 1 of that month.
+            ' and LastGRNDate is the bill's date.
             Query = Query & " where SupplierCode=@SupplierCode and MonthOfStatistics='" & Format(BillDate, "MM/01/yy") & "'"
-            Query = Query & " and LastGRNDate='" & Format(BillDate, "MM/01/yy") & "' and LastBill=@LastBill"
+            Query = Query & " and LastGRNDate='" & Format(BillDate, "MM/dd/yy") & "' and LastBill=@LastBill"
 
             Dim Command As New System.Data.SqlClient.SqlCommand
             Command.Connection = TransCon

@@ -183,9 +183,9 @@ Partial Public Class CustomerTrans
         Dim LMT As String
         Try
             If bStartDate = True Then
-                sqlstr = "select isnull(min(MonthofStatistics),'') from CustomerTrans"
+                sqlstr = "select min(MonthofStatistics) from CustomerTrans"
             Else
-                sqlstr = "select isnull(max(MonthofStatistics),'') from CustomerTrans"
+                sqlstr = "select max(MonthofStatistics) from CustomerTrans"
             End If
             ObjCommand = New SqlClient.SqlCommand
             ObjCommand.Connection = con
@@ -196,7 +196,8 @@ Partial Public Class CustomerTrans
                 ObjCommand.Transaction = Trans
             End If
 
-            LMT = ObjCommand.ExecuteScalar
+            Dim Result As Object = ObjCommand.ExecuteScalar
+            If IsDBNull(Result) Then LMT = "" Else LMT = Result
             Return LMT
         Catch ex As Exception
             Throw ex

@@ -98,11 +98,10 @@ Imports Fennoren.DShopaid.Exceptions
         Dim strSelect As String
         Try
             If bStartDate = True Then
-                ' isnull keeps ExecuteScalar from returning DBNull on an empty table, which CStr
-                ' cannot convert.
-                strSelect = "select isnull(min(MonthofStatistics),'') from ProductTrans"
+                ' An empty table gives DBNull, which CStr cannot convert; it is returned as "".
+                strSelect = "select min(MonthofStatistics) from ProductTrans"
             Else
-                strSelect = "select isnull(max(MonthofStatistics),'') from ProductTrans"
+                strSelect = "select max(MonthofStatistics) from ProductTrans"
             End If
             ActionCommand = New SqlClient.SqlCommand
 
@@ -119,7 +118,8 @@ Imports Fennoren.DShopaid.Exceptions
             End If
 
             Dim strresult As String
-            strresult = CStr(ActionCommand.ExecuteScalar)
+            Dim Result As Object = ActionCommand.ExecuteScalar
+            If IsDBNull(Result) Then strresult = "" Else strresult = CStr(Result)
 
             Return strresult
 

@@ -169,9 +169,9 @@ Public Class DivisionTrans
         Try
             Dim sql As String
             If bStartDate Then
-                sql = "select isnull(min(MonthofStatistics),'') from DivisionTrans"
+                sql = "select min(MonthofStatistics) from DivisionTrans"
             Else
-                sql = "select isnull(max(MonthofStatistics),'') from DivisionTrans"
+                sql = "select max(MonthofStatistics) from DivisionTrans"
             End If
             If Criteria IsNot Nothing Then
                 sql &= " where " & Criteria
@@ -184,7 +184,8 @@ Public Class DivisionTrans
             If Trans IsNot Nothing Then
                 Command.Transaction = CType(Trans, SqlTransaction)
             End If
-            BaseMonth = CStr(Command.ExecuteScalar())
+            Dim Result As Object = Command.ExecuteScalar()
+            If IsDBNull(Result) Then BaseMonth = "" Else BaseMonth = CStr(Result)
             GetLastMonthTrans = BaseMonth
         Catch ex As Exception
             Throw ex

@@ -52,11 +52,11 @@ Partial Public Class Util
                                 Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
                                 Dim LastMonthTrans As String = ProductTrans.GetLastMonthTrans(Transcon, trans)
                                 Dim ActualMonthtoEnd As Date
-                                ' A last month of 01/01/2000 means no month was closed yet, so
+                                ' No last month, or one of 01/01/2000, means no month was closed yet, so
                                 ' only the current month is processed. Otherwise the run starts
                                 ' one month after the last closed one: last 01/03 with current
                                 ' 01/06 gives three passes, for April, May and June.
-                                If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = "01/01/2000" Then
+                                If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = "01/01/2000" Then
                                     ActualMonthtoEnd = MonthToEnd
                                 Else
                                     ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
@@ -385,7 +385,7 @@ Prod:
                             Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
                             Dim LastMonthTrans As String = CustomerTrans.GetLastMonthTrans(Transcon, trans)
                             Dim ActualMonthtoEnd As Date
-                            If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = "01/01/2000" Then
+                            If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = "01/01/2000" Then
                                 ActualMonthtoEnd = MonthToEnd
                             Else
                                 ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
@@ -521,7 +521,7 @@ Prod:
                                 Dim LastMonthTrans As String = DivisionTrans.GetLastMonthTrans(Transcon, trans, False, " DivisionCode='" & Trim(DivCode).Replace("'", "''") & "'")
                                 Dim ActualMonthtoEnd As Date
                                 Dim MonthToEndDeclared As Date = MonthToEnd
-                                If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = "01/01/2000" Then
+                                If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = "01/01/2000" Then
                                     ActualMonthtoEnd = MonthToEnd
                                 Else
                                     ActualMonthtoEnd = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))

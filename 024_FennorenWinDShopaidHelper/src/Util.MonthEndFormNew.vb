@@ -82,7 +82,7 @@ Partial Public Class Util
                                 ' A last month of 01/01/2000 restarts at the current month.
                                 ' Otherwise the next month after the last closed one is
                                 ' processed: last March gives April.
-                                If Not IsDate(CDate(LastMonthDate)) Or CDate(LastMonthDate) = CDate("01/01/2000") Then
+                                If Not IsDate(LastMonthDate) OrElse CDate(LastMonthDate) = CDate("01/01/2000") Then
                                     MonthEndDate = IdDate
                                 Else
                                     MonthEndDate = DateAdd(DateInterval.Month, 1, CDate(LastMonthDate))
@@ -353,7 +353,7 @@ Partial Public Class Util
 
                         IdDate = CDate((Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")))
                         LastMonthDate = CustomerTrans.GetLastMonthTrans(cn, Trans, False)
-                        If Not IsDate(CDate(LastMonthDate)) Or CDate(LastMonthDate) = CDate("01/01/2000") Then
+                        If Not IsDate(LastMonthDate) OrElse CDate(LastMonthDate) = CDate("01/01/2000") Then
                             MonthEndDate = IdDate
                         Else
                             MonthEndDate = DateAdd(DateInterval.Month, 1, CDate(LastMonthDate))
@@ -461,7 +461,7 @@ Partial Public Class Util
                         If Not DivisionTrans.IsMonthTransExists(OperatingDate, cn, Trans, " DivisionCode='" & Replace(Trim(DiVCode), "'", "''") & "'") Then
                             IdDate = OperatingDate
                             LastMonthDate = DivisionTrans.GetLastMonthTrans(cn, Trans, False, " DivisionCode='" & Replace(Trim(DiVCode), "'", "''") & "'")
-                            If Not IsDate(CDate(LastMonthDate)) Or CDate(LastMonthDate) = CDate("01/01/2000") Then
+                            If Not IsDate(LastMonthDate) OrElse CDate(LastMonthDate) = CDate("01/01/2000") Then
                                 MonthEndDate = IdDate
                             Else
                                 MonthEndDate = DateAdd(DateInterval.Month, 1, CDate(LastMonthDate))

@@ -96,7 +96,7 @@ Partial Public Class Util
                                 ' the month after the last one stored. For example, last month
                                 ' January and current month April gives February, March and
                                 ' April in turn.
-                                If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = CDate("01/01/2000") Then
+                                If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = CDate("01/01/2000") Then
                                     dFrom = dTo
                                 Else
                                     dFrom = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
@@ -374,7 +374,7 @@ Partial Public Class Util
                         Dim LastMonthTrans As String
                         LastMonthTrans = CustomerTrans.GetLastMonthTrans(myCon, Trans, False)
 
-                        If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = CDate("01/01/2000") Then
+                        If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = CDate("01/01/2000") Then
                             dFrom = dTo
                         Else
                             dFrom = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))
@@ -486,7 +486,7 @@ Partial Public Class Util
                             Dim LastMonthTrans As String
                             LastMonthTrans = DivisionTrans.GetLastMonthTrans(myCon, Trans, False, " DivisionCode='" & Replace(Trim(Code), "'", "''") & "'")
 
-                            If Not IsDate(CDate(LastMonthTrans)) Or CDate(LastMonthTrans) = CDate("01/01/2000") Then
+                            If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = CDate("01/01/2000") Then
                                 dFrom = dTo
                             Else
                                 dFrom = DateAdd(DateInterval.Month, 1, CDate(LastMonthTrans))

@@ -52,6 +52,24 @@ Public Class MonthEndTests
         End Try
     End Sub
 
+    ' A shop that never closed a month: its first month end opens this month only.
+    <Fact>
+    Public Sub FirstMonthEndOpensThisMonth()
+        Dim db = _copy.Restore()
+        Try
+            Dim month = ThisMonth()
+            Shop.ExecIn(db, "INSERT INTO Products (ProductCode, ProductName, isActive, CreationDate) VALUES (1, 'Paracetamol 500', 1, @p0)", month)
+            Shop.ExecIn(db, "INSERT INTO Batches (BatchCode, ProductCode, Stock, FreeStock, BatchDescription, PurchasePrice) VALUES (1, 1, 40, 0, 'B1', 2)")
+            Assert.True(RunMonthEnd(db), String.Join(" | ", Shop.Messages()))
+            Assert.Equal(1L, Convert.ToInt64(Shop.ScalarIn(db, "SELECT COUNT(*) FROM ProductTrans WHERE ProductCode = 1 AND MonthofStatistics = @p0", month)))
+            Assert.Equal(0L, Convert.ToInt64(Shop.ScalarIn(db, "SELECT COUNT(*) FROM ProductTrans WHERE MonthofStatistics < @p0", month)))
+            Assert.Empty(Shop.Messages())
+        Finally
+            Shop.SignIn()
+            _copy.Drop(db)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MonthEndIsRefusedWhenALaterMonthExists()
         Dim db = ShopClosedLastMonth()

@@ -158,7 +158,7 @@ Public Class FreeScheme
 
             Sqlcmd = New SqlCommand
             ds = New DataSet
-            Dim Query As String = "select Description, OrderQuantity,FreeQuantity,DiscountType from FreeSchemes where Productcode=@PCode and isValid=1 order by orderquantity"
+            Dim Query As String = "select Description, OrderQuantity,FreeQuantity,DiscountType,DiscountValue from FreeSchemes where Productcode=@PCode and isValid=1 order by orderquantity"
             sda = New SqlDataAdapter
             Sqlcmd = New SqlCommand(Query, Con)
             Sqlcmd.Parameters.Add("@PCode", SqlDbType.Int).Value = PCode
@@ -171,9 +171,9 @@ Public Class FreeScheme
 
                     root = XMLDOC.CreateElement("FreeScheme")
                     If ds.Tables(0).Rows(intCount).Item(3) = 0 Then
-                        root.SetAttribute("DiscountAmount", ds.Tables(0).Rows(intCount).Item(3))
+                        root.SetAttribute("DiscountAmount", ds.Tables(0).Rows(intCount).Item(4))
                     Else
-                        root.SetAttribute("DiscountPercentage", ds.Tables(0).Rows(intCount).Item(3))
+                        root.SetAttribute("DiscountPercentage", ds.Tables(0).Rows(intCount).Item(4))
                     End If
                     root.SetAttribute("FreeProduct", ds.Tables(0).Rows(intCount).Item(0))
                     root.SetAttribute("Qty", ds.Tables(0).Rows(intCount).Item(1))

@@ -183,4 +183,26 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' A product's valid free schemes as XML: a discount of type 0 is an amount, any other type a
+    ' percentage, each giving the scheme's discount value.
+    <Fact>
+    Public Sub FreeSchemesXmlGivesTheDiscountValues()
+        Dim pc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO FreeSchemes (Schemecode, Description, Productcode, Orderquantity, Freequantity, Discounttype, Discountvalue, IsValid) VALUES (@p0, 'Ten plus one', @p1, 10, 1, 0, 5, 1)", pc, pc)
+                ShopDb.Run(con, "INSERT INTO FreeSchemes (Schemecode, Description, Productcode, Orderquantity, Freequantity, Discounttype, Discountvalue, IsValid) VALUES (@p0, 'Twenty plus three', @p1, 20, 3, 1, 12, 1)", pc + 1, pc)
+                Dim xml As New Xml.XmlDocument()
+                xml.LoadXml(FreeScheme.GetFreeSchemeXML(pc, con))
+                Dim schemes = xml.DocumentElement.ChildNodes
+                Assert.Equal(2, schemes.Count)
+                Assert.Equal("5", schemes(0).Attributes("DiscountAmount").Value)
+                Assert.Equal("12", schemes(1).Attributes("DiscountPercentage").Value)
+                Assert.Equal("Twenty plus three", schemes(1).Attributes("FreeProduct").Value)
+            Finally
+                ShopDb.Run(con, "DELETE FROM FreeSchemes WHERE Productcode = @p0", pc)
+            End Try
+        End Using
+    End Sub
+
 End Class

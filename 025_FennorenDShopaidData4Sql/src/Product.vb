@@ -125,7 +125,7 @@ Public Class Product
         Dim sqlstr As String
         Try
             sqlstr = "select sum(Stock) as Stock From MonthEndBatches where MonthofStatistics ='" & _
-                       Format(MonOfStatistics, "MM/01/yy") & "' Group by ProductCode having ProductCode = " & Pcode
+                       Format(MonOfStatistics, "yyyyMM01") & "' Group by ProductCode having ProductCode = " & Pcode
             TmpCmd = New SqlCommand
 
             With TmpCmd
@@ -189,7 +189,7 @@ Public Class Product
         Try
             sqlstr = sqlstr & ""
             sqlstr = sqlstr & " Insert into ProductTrans (MonthofStatistics,ProductCode)"
-            sqlstr = sqlstr & " Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',ProductCode from Products "
+            sqlstr = sqlstr & " Select '" & Format(MonthofStatistics, "yyyyMMdd") & "',ProductCode from Products "
             sqlstr = sqlstr & " inner Join"
             sqlstr = sqlstr & " ( "
             sqlstr = sqlstr & "   select Distinct ProductCode as PCode"
@@ -209,13 +209,13 @@ Public Class Product
             sqlstr = sqlstr & "       or isnull(PendingTransitQty,0) <> 0 "
             sqlstr = sqlstr & "       or isnull(FreeStockInHand,0) <> 0 "
             sqlstr = sqlstr & "       ) "
-            sqlstr = sqlstr & "       and MonthOfStatistics=dateadd(m,-1,'" & Format(MonthofStatistics, "MM/dd/yy") & "')"
+            sqlstr = sqlstr & "       and MonthOfStatistics=dateadd(m,-1,'" & Format(MonthofStatistics, "yyyyMMdd") & "')"
             sqlstr = sqlstr & " ) A "
             sqlstr = sqlstr & " ) B On Products.ProductCode = B.PCode"
             If Criteria IsNot Nothing Then sqlstr = sqlstr & " where " & Criteria
-            sqlstr = sqlstr & " If not exists (select * from Producttrans where MonthofStatistics='" & Format(MonthofStatistics, "MM/dd/yy") & "')"
+            sqlstr = sqlstr & " If not exists (select * from Producttrans where MonthofStatistics='" & Format(MonthofStatistics, "yyyyMMdd") & "')"
             sqlstr = sqlstr & "  Begin "
-            sqlstr = sqlstr & "     Insert into ProductTrans (MonthofStatistics,ProductCode) select '" & Format(MonthofStatistics, "MM/01/yy") & "',0 "
+            sqlstr = sqlstr & "     Insert into ProductTrans (MonthofStatistics,ProductCode) select '" & Format(MonthofStatistics, "yyyyMM01") & "',0 "
             sqlstr = sqlstr & "  End"
             TmpCmd = New SqlCommand
 
@@ -241,13 +241,13 @@ Public Class Product
         Try
 
             sqlstr = "Insert into ProductTrans (MonthofStatistics,ProductCode) "
-            sqlstr = sqlstr & " Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',"
+            sqlstr = sqlstr & " Select '" & Format(MonthofStatistics, "yyyyMMdd") & "',"
             sqlstr = sqlstr & " Products.ProductCode"
             sqlstr = sqlstr & " from Products"
             sqlstr = sqlstr & " left outer join ProductTrans"
             sqlstr = sqlstr & " on ProductTrans.ProductCode=Products .ProductCode"
-            sqlstr = sqlstr & " and ProductTrans.MonthofStatistics='" & Format(MonthofStatistics, "MM/dd/yy") & "'"
-            sqlstr = sqlstr & " where CreationDate<=DateAdd(m,1,'" & Format(MonthofStatistics, "MM/dd/yy") & "')"
+            sqlstr = sqlstr & " and ProductTrans.MonthofStatistics='" & Format(MonthofStatistics, "yyyyMMdd") & "'"
+            sqlstr = sqlstr & " where CreationDate<=DateAdd(m,1,'" & Format(MonthofStatistics, "yyyyMMdd") & "')"
             sqlstr = sqlstr & " and ProductTrans.ProductCode  is null"
 
             TmpCmd = New SqlCommand

@@ -510,7 +510,7 @@ Public Class Supplier
         Try
 
             sSQL = "Insert into SupplierTrans (MonthofStatistics,SupplierCode) "
-            sSQL &= "Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',SupplierCode from Suppliers"
+            sSQL &= "Select '" & Format(MonthofStatistics, "yyyyMMdd") & "',SupplierCode from Suppliers"
 
             ccc = New SqlClient.SqlCommand()
 

@@ -567,6 +567,10 @@ Namespace Data4Sql
             Catch ex As Exception
                 Throw ex
 
+            Finally
+                If Not Command Is Nothing Then
+                    Command.Dispose()
+                End If
             End Try
             ' DS is created before any database call, so a normal return never gives Nothing. When
             ' the procedure returns no rows, the caller gets empty tables.

@@ -75,7 +75,13 @@ Namespace Data4Sql
 				Dim g_Rdr As DbDataReader = g_cmdSelect.ExecuteReader()
 				If g_Rdr.HasRows() Then
 					g_Rdr.Read()
-					MyBase.SetFieldValuesToFieldMembers(g_Rdr)
+					Try
+						MyBase.SetFieldValuesToFieldMembers(g_Rdr)
+					Catch
+						g_Rdr.Close()
+						g_cmdSelect.Dispose()
+						Throw
+					End Try
 					' When this Read succeeds, the first row's values are already set, yet the
 					' object is rejected with Overflow.
 					If g_Rdr.Read() Then

@@ -70,11 +70,21 @@ Public MustInherit Class GenericPNetAdvtis
 	''' <exception cref="ExpressionFoundException" />
 	''' <exception cref="NoCurrentPNetAdvtisException" />
 	Public Overloads Sub SetProperties(ByVal PropertyTable As Hashtable)
-		' This only records the keys in DirtyFields and the values in AssignmentParams. The m_
-		' fields are not changed, and there is no IsAffected or ExpressionParams check, so the
-		' getters go on returning the loaded values.
+		' A value of the type of the property its key names goes through that property's setter,
+		' so the m_ field, the IsAffected check and the ExpressionParams check match direct
+		' assignment. Other entries are recorded in DirtyFields and AssignmentParams unless the
+		' field is already set by an expression.
 		Try
+			Dim CurrentType As Type = Me.GetType
 			For Each Key As String In PropertyTable.Keys
+				Dim PropInfo As Reflection.PropertyInfo = CurrentType.GetProperty(Replace(Key, " ", ""))
+				If Not PropInfo Is Nothing AndAlso PropInfo.CanWrite AndAlso PropInfo.PropertyType.IsInstanceOfType(PropertyTable.Item(Key)) Then
+					PropInfo.SetValue(Me, PropertyTable.Item(Key), Nothing)
+					Continue For
+				End If
+				If ExpressionParams.ContainsKey("p_" + Replace(Key.ToString, " ", "")) Then
+					Throw New ExpressionFoundException(Replace(Key.ToString, " ", ""))
+				End If
 				' The DirtyFields key keeps the caller's spelling, spaces included. Keys are
 				' not checked against real fields here.
 				DirtyFields.Item(Key) = String.Concat("", Key, "")

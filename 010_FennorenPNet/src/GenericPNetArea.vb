@@ -71,15 +71,30 @@ Public MustInherit Class GenericPNetArea
 	''' <exception cref="ExpressionFoundException" />
 	''' <exception cref="NoCurrentPNetAreaException" />
 	Public Overloads Sub SetProperties(ByVal PropertyTable As Hashtable)
-		' Only DirtyFields and AssignmentParams are written here. The m_ fields, IsAffected
-		' and ExpressionParams are not touched, so a later getter still returns the loaded
-		' value.
+		' Each value goes through the property setter, which checks IsAffected and
+		' ExpressionParams and updates the m_ field, DirtyFields and AssignmentParams.
 		Try
+			Dim CurrentType As Type = Me.GetType
 			For Each Key As String In PropertyTable.Keys
-				DirtyFields.Item(Key) = String.Concat("", Key, "")
-				' Spaces are stripped only from the parameter name. For example, "Area Name"
-				' becomes DirtyFields("Area Name") and AssignmentParams("p_AreaName").
-				AssignmentParams.Item("p_" + Replace(Key.ToString, " ", "")) = PropertyTable.Item(Key)
+				' Spaces are stripped from the key. For example, "Area Name" sets AreaName.
+				Dim PropInfo As Reflection.PropertyInfo = CurrentType.GetProperty(Replace(Key, " ", ""))
+				If PropInfo Is Nothing OrElse Not PropInfo.CanWrite Then
+					Throw New PropertyNotFoundException("Property Not Found : " & Replace(Key, " ", "") & " in type PNetArea", Replace(Key, " ", ""), "PNetArea")
+				End If
+				If Not PropInfo.PropertyType.IsInstanceOfType(PropertyTable.Item(Key)) Then
+					' A value of another type, such as DBNull, is queued as given, after the
+					' setter's checks.
+					If IsAffected Then Throw New NoCurrentPNetAreaException
+					If ExpressionParams.ContainsKey("p_" & PropInfo.Name) Then Throw New ExpressionFoundException(PropInfo.Name)
+					DirtyFields.Item(PropInfo.Name) = PropInfo.Name
+					AssignmentParams.Item("p_" & PropInfo.Name) = PropertyTable.Item(Key)
+					Continue For
+				End If
+				Try
+					PropInfo.SetValue(Me, PropertyTable.Item(Key), Nothing)
+				Catch ex As Reflection.TargetInvocationException
+					Throw ex.InnerException
+				End Try
 			Next
 		Catch e As Exception
 			Throw e

@@ -104,7 +104,9 @@ Public Class Order4NonMembers
             If Session("NonMemberProducts") IsNot Nothing Then
                 dt = CType(Session("NonMemberProducts"), DataTable)
                 ' Single quotes are doubled so the code forms a valid DataTable filter literal.
-                Dim dr As DataRow = dt.Select("ProductCode='" & Replace(Key, "'", "''") & "'")(0)
+                Dim drs() As DataRow = dt.Select("ProductCode='" & Replace(Key, "'", "''") & "'")
+                Dim dr As DataRow = Nothing
+                If drs.Length > 0 Then dr = drs(0)
                 If dr IsNot Nothing Then
                     dr.Delete()
                 End If
@@ -126,7 +128,9 @@ Public Class Order4NonMembers
             Dim Qty As Integer = CInt(e.NewValues("Quantity"))
             If Session("NonMemberProducts") IsNot Nothing Then
                 dt = CType(Session("NonMemberProducts"), DataTable)
-                Dim dr As DataRow = dt.Select("ProductCode='" & Replace(Key, "'", "''") & "'")(0)
+                Dim drs() As DataRow = dt.Select("ProductCode='" & Replace(Key, "'", "''") & "'")
+                Dim dr As DataRow = Nothing
+                If drs.Length > 0 Then dr = drs(0)
                 If dr IsNot Nothing Then
                     dr("Quantity") = Qty
                     ' The value is recomputed from MRP rather than added to, e.g. MRP 12.50 and

@@ -19,7 +19,7 @@ Partial Public Class MembershipApproval
     Inherits System.Web.UI.Page
     ''' <summary>
     ''' Con and Trans are shared by all handlers and each method reassigns them, so the catch in
-    ''' GrdMembers_RowCommand rolls back whichever transaction was opened last.
+    ''' GrdMembers_RowCommand rolls back whichever transaction was opened last, if still open.
     ''' </summary>
     Private Con As DbConnection
     Private Trans As DbTransaction
@@ -55,6 +55,7 @@ Partial Public Class MembershipApproval
             End If
             Trans.Commit()
             Trans.Dispose()
+            Trans = Nothing
         Catch ex As Exception
             If Trans IsNot Nothing Then
                 Trans.Rollback()
@@ -94,7 +95,7 @@ Partial Public Class MembershipApproval
     ''' <summary>
     ''' Copies one pending application into PNetRegister and PNetMember and deletes it, all under
     ''' one transaction. If a member with the same UniversalCustomerCode already exists, it rolls
-    ''' back, sets a notice and returns without throwing.
+    ''' back, sets a notice and throws so the caller sends no mail.
     ''' </summary>
     Private Sub Approve(ByVal s As String)
         Try
@@ -111,7 +112,9 @@ Partial Public Class MembershipApproval
                 Me.lblResult.Text = "This UniversalCustomerCode allready in PNetMember"
                 If Trans IsNot Nothing Then
                     Trans.Rollback()
+                    Trans = Nothing
                 End If
+                Throw New InvalidOperationException(Me.lblResult.Text)
             Catch ex As PNetMemberNotFoundException
                 Register = New PNetRegister(Con, Trans)
                 If RegTemp.Address1 IsNot Nothing Then
@@ -252,6 +255,7 @@ Partial Public Class MembershipApproval
                 RegTemp.Delete()
                 Trans.Commit()
                 Trans.Dispose()
+                Trans = Nothing
                 ' Rebinds so the approved row drops out of the list.
                 Me.FillGrid()
             Catch ex2 As Exception
@@ -375,7 +379,12 @@ Partial Public Class MembershipApproval
                 Me.Msg.Subject = "Fennoren-PharmaNetwork Approval Confirmation"
                 Me.Msg.IsBodyHtml = True
                 Me.Msg.Body = Me.MailBody
-                Me.SmtpMail.Send(Me.Msg)
+                Try
+                    Me.SmtpMail.Send(Me.Msg)
+                Finally
+                    Me.Msg.Dispose()
+                    Me.SmtpMail.Dispose()
+                End Try
             End If
 
         Catch ex As PNetRegisterNotFoundException

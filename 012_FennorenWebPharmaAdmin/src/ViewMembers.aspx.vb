@@ -26,7 +26,8 @@ Partial Class ViewMembers
             Trans.Commit()
             Trans.Dispose()
         Catch ex As Exception
-            Trans.Rollback()
+            If Trans IsNot Nothing Then Trans.Rollback()
+            Throw
         End Try
 
     End Sub

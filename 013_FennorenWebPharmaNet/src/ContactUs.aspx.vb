@@ -22,12 +22,13 @@ Partial Public Class ContactUs
         Try
             lblResult.Text = ""
 
-            Dim SmtpClient As New System.Net.Mail.SmtpClient()
+            Using SmtpClient As New System.Net.Mail.SmtpClient()
             SmtpClient.Host = "127.0.0.1"
 
             ' Send takes from, to, subject and body: the visitor's address is the sender, their
             ' name the subject, the comments the body.
             SmtpClient.Send(txtMailid.Text, "info@pharmacontact.example", txtName.Text, txtComments.Text)
+            End Using
 
             lblResult.Text = "Your Message has been sent successfully"
 

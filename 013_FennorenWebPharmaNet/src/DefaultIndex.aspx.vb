@@ -9,7 +9,7 @@ Public Class DefaultIndex
         Dim myWebResponse As System.Net.WebResponse
         orderType = "2"
         Dim connectionKeys() As String
-        connectionKeys = Session("ConnectionKey").ToString.Split(".")
+        connectionKeys = Convert.ToString(Session("ConnectionKey")).Split(".")
         Dim ConnectionKey As String = connectionKeys(0)
         Dim dbConnection As System.Data.Common.DbConnection = Nothing
         Try
@@ -19,6 +19,7 @@ Public Class DefaultIndex
             SourcePath = Server.MapPath("../IndexPages/" & connectionKeys(0) & "/Index.htm")
             myWebRequest = System.Net.WebRequest.Create(SourcePath)
             myWebResponse = myWebRequest.GetResponse()
+            myWebResponse.Close()
             If Not (ConnectionKey = Nothing) OrElse Not (ConnectionKey = "") Then
                 Response.Write("<Script>window.open('../IndexPages/" & connectionKeys(0) & "/Index.htm" & "?q=" & orderType & "', '_parent');</Script>")
             Else

@@ -32,6 +32,7 @@ Public Class ExecutiveLogDetails
                 End If
             End If
         Catch ex As Exception
+            Throw
         Finally
             If Not Con Is Nothing Then
                 Con.Close()

@@ -326,6 +326,7 @@ Public Class Helper
                     End If
 
                 Next
+                ReDim Preserve Return_Array(k - 1)
                 objTable = Nothing
                 oDt = Nothing
                 oDa = Nothing

@@ -32,6 +32,7 @@ Partial Public Class Home
             ASPxGridView1.DataSource = Ds
             ASPxGridView1.DataBind()
         Catch ex As Exception
+            Throw
         Finally
             ' On a cache hit Con is never assigned, so this check keeps Finally from failing.
             If Con IsNot Nothing Then

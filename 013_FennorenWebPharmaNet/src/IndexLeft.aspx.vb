@@ -55,7 +55,7 @@ Partial Class IndexLeft
                 End Try
             End If
         End If
-        If Session("") <> 1 Then
+        If Session("Type") <> 1 Then
             hlinkChangePassword.Visible = True
         Else
             hlinkChangePassword.Visible = False

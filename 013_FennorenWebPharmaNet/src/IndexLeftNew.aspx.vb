@@ -194,11 +194,17 @@ Public Class IndexLeftNew
         Catch ex As Exception
             Throw ex
         Finally
-            Cmd.Dispose()
-            Da.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
+            End If
+            If Not Da Is Nothing Then
+                Da.Dispose()
+            End If
             ' Finally runs after the return value is taken, so the caller receives a DataSet on
             ' which Dispose has been called. The callers here only read its row count.
-            DS.Dispose()
+            If Not DS Is Nothing Then
+                DS.Dispose()
+            End If
         End Try
     End Function
 
@@ -226,9 +232,15 @@ Public Class IndexLeftNew
         Catch ex As Exception
             Throw ex
         Finally
-            Cmd.Dispose()
-            Da.Dispose()
-            DS.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
+            End If
+            If Not Da Is Nothing Then
+                Da.Dispose()
+            End If
+            If Not DS Is Nothing Then
+                DS.Dispose()
+            End If
         End Try
     End Function
 End Class

@@ -21,14 +21,14 @@ Partial Public Class IndexNew
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
 
-        If Request.QueryString("DistCode") <> "" Then
-            Session.Item("DistCode") = Request.QueryString("DistCode")
-            Session.Item("DistAbbr") = Request.QueryString("DistAbbr")
-        End If
-
         If Not Page.IsPostBack Then
             Session("DistCode") = ""
             Session("DistAbbr") = ""
+        End If
+
+        If Request.QueryString("DistCode") <> "" Then
+            Session.Item("DistCode") = Request.QueryString("DistCode")
+            Session.Item("DistAbbr") = Request.QueryString("DistAbbr")
         End If
 
         If Not Page.IsPostBack Then

@@ -20,10 +20,11 @@ Partial Class Login4StockNSales
     Dim HomePage As String
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
+        Dim wsCon As DbConnection = Nothing
         Try
 
             ErrorCheck = "1"
-            Dim wsCon As DbConnection = Helper.GetWSalConnection(Session("ConnectionKey"))
+            wsCon = Helper.GetWSalConnection(Session("ConnectionKey"))
             ErrorCheck = "2"
             wsCon.Open()
             ErrorCheck = "3"
@@ -50,7 +51,7 @@ Partial Class Login4StockNSales
         Catch ex As Exception
             hdnMessage.Value = "Login Failed:" & Helper.FormatErrorMessage(ex, ErrorMsgFormat.Html) & "ErrorCheck : " & ErrorCheck
         Finally
-
+            If Not wsCon Is Nothing Then wsCon.Close()
         End Try
 
 
@@ -70,15 +71,15 @@ Partial Class Login4StockNSales
 
             If opt = 0 Then
                 If Str Then
-                    PNetUser = New PNetRegister("UserName='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text) & "''", Con)
+                    PNetUser = New PNetRegister("UserName='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
                 Else
-                    PNetUser = New PNetRegister("UserName='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text) & "'", Con)
+                    PNetUser = New PNetRegister("UserName='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
                 End If
 
                 Session("UniversalCustomerCode") = PNetUser.UniversalCustomerCode
 
                 ErrorCheck = "4"
-                If Session("UniversalCustomerCode").ToString().Trim().ToLower() <> Session("DistCode").ToString.Trim().ToLower() And Session("DistCode") <> "" Then
+                If Session("UniversalCustomerCode").ToString().Trim().ToLower() <> Convert.ToString(Session("DistCode")).Trim().ToLower() And Session("DistCode") <> "" Then
                     hdnMessage.Value = "Access Denied !...."
                     Exit Sub
                 ElseIf Session("DistCode") = "" And Session("UniversalCustomerCode").ToString.ToLower = "w0016" Then
@@ -101,7 +102,7 @@ Partial Class Login4StockNSales
             Else
                 If opt = 1 Then
                     If Str Then
-                        ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text) & "''", Con)
+                        ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
                         Try
                             ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND ISNULL(IsActive,1) = 1", Con)
                         Catch nfex As ExecutiveRegisterNotFoundException
@@ -110,7 +111,7 @@ Partial Class Login4StockNSales
                             Throw New ApplicationException("Duplicate UserName Exist! Please Check")
                         End Try
                     Else
-                        ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text) & "'", Con)
+                        ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
                         Try
                             ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND ISNULL(IsActive,1) = 1", Con)
                         Catch nfex As ExecutiveRegisterNotFoundException

@@ -51,7 +51,7 @@ Public Class News
             'create string with messages
             For Each row In dsNews.Tables(0).Rows
                 newsHtml = newsHtml + "<p name='pTextBlink' style=COLOR:red>"
-                newsHtml = newsHtml + row("Message")
+                newsHtml = newsHtml + Server.HtmlEncode(Convert.ToString(row("Message")))
                 newsHtml = newsHtml + "</p>"
             Next
 
@@ -61,6 +61,8 @@ Public Class News
 
         Catch ex As Exception
             Response.Write(Helper.FormatErrorMessage(ex, ErrorMsgFormat.Html))
+        Finally
+            If Not oCon Is Nothing Then oCon.Close()
         End Try
         
     End Sub

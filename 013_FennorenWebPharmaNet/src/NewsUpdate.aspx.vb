@@ -47,19 +47,19 @@ Public Class NewsUpdate
         Try
             strXML = "<CompanyNews><News><Content>"
             If chkFlash1.Checked = True Then
-                strXML = strXML + txtNews1.Value + "</Content>"
+                strXML = strXML + System.Security.SecurityElement.Escape(txtNews1.Value) + "</Content>"
                 strXML = strXML + "<Flash>True</Flash></News>"
             Else
-                strXML = strXML + txtNews1.Value + "</Content>"
+                strXML = strXML + System.Security.SecurityElement.Escape(txtNews1.Value) + "</Content>"
                 strXML = strXML + "<Flash>False</Flash></News>"
             End If
-            strXML = strXML + "<News><Content>" + txtNews2.Value + "</Content>"
+            strXML = strXML + "<News><Content>" + System.Security.SecurityElement.Escape(txtNews2.Value) + "</Content>"
             strXML = strXML + "<Flash>False</Flash></News>"
-            strXML = strXML + "<News><Content>" + txtNews3.Value + "</Content>"
+            strXML = strXML + "<News><Content>" + System.Security.SecurityElement.Escape(txtNews3.Value) + "</Content>"
             strXML = strXML + "<Flash>False</Flash></News>"
-            strXML = strXML + "<News><Content>" + txtNews4.Value + "</Content>"
+            strXML = strXML + "<News><Content>" + System.Security.SecurityElement.Escape(txtNews4.Value) + "</Content>"
             strXML = strXML + "<Flash>False</Flash></News>"
-            strXML = strXML + "<News><Content>" + txtNews5.Value + "</Content>"
+            strXML = strXML + "<News><Content>" + System.Security.SecurityElement.Escape(txtNews5.Value) + "</Content>"
             strXML = strXML + "<Flash>False</Flash></News></CompanyNews>"
             SW = New System.IO.StreamWriter(Server.MapPath("..\xmlfiles\News.xml"))
             SW.WriteLine(strXML)
@@ -88,7 +88,7 @@ Public Class NewsUpdate
                 Nodes = XMLIsland.DocumentElement.SelectNodes("//CompanyNews/News")
 
                 For Each Node In Nodes
-                    msg = msg + Node.ChildNodes(0).InnerXml
+                    msg = msg + Node.ChildNodes(0).InnerText
                     msg = msg + "|"
                 Next
 

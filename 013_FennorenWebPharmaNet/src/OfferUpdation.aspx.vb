@@ -15,7 +15,7 @@ Public Class OfferUpdation
            
             If Not (fileBrowser.PostedFile Is Nothing) Then
                 If Not (fileBrowser.PostedFile.ContentLength = 0) Then
-                    FilePath = fileBrowser.FileName
+                    FilePath = Path.GetFileName(fileBrowser.FileName) & ".txt"
                     fileBrowser.PostedFile.SaveAs(Server.MapPath("") + "\" + Session("UniversalCustomerCode") + "_" + FilePath)
                     FilePath = Server.MapPath("") + "\" + Session("UniversalCustomerCode") + "_" + FilePath
                     If System.IO.File.Exists(FilePath) Then
@@ -23,12 +23,13 @@ Public Class OfferUpdation
                         Dim Data As String
                         Dim Datas() As String       
 
+                        Dim Failed As Boolean = False
                         Do While (SR.Peek() <> -1)
                             Data = SR.ReadLine()
                             Datas = Data.Split("|")
                             Dim UPC As Integer
-                            UPC = CInt(Datas(0))
                             Try
+                                UPC = CInt(Datas(0))
                                 Con = Helper.GetConnection
                                 Con.ConnectionString = System.Configuration.ConfigurationManager.AppSettings("ConnectionString4SS")
                                 Con.Open()
@@ -40,14 +41,22 @@ Public Class OfferUpdation
                                 PW.OfferText = Datas(5)
                                 PW.Remarks = Datas(6)
                                 PW.Update()
-                                lblMsg.ForeColor = Drawing.Color.Green
-                                lblMsg.Text = "Updation Successfully"
+                                If Not Failed Then
+                                    lblMsg.ForeColor = Drawing.Color.Green
+                                    lblMsg.Text = "Updation Successfully"
+                                End If
                             Catch ex As PNetWProductNotFoundException
-
-                            Catch ex As Exception
-
+                                Failed = True
+                                lblMsg.ForeColor = Drawing.Color.Red
                                 lblMsg.Text = ex.Message
-
+                            Catch ex As Exception
+                                Failed = True
+                                lblMsg.ForeColor = Drawing.Color.Red
+                                lblMsg.Text = ex.Message
+                            Finally
+                                If Not (Con Is Nothing) Then
+                                    Con.Close()
+                                End If
                             End Try
 
                         Loop

@@ -70,16 +70,19 @@ Partial Class QA
             selc.CommandText = txtQueryBox.Text
             selc.Connection.Open()
             If (rbtSelect.Checked) Then
+                If Not rbtAction.Enabled Then selc.Transaction = sqlc.BeginTransaction()
                 sda.Fill(ds)
+                If selc.Transaction IsNot Nothing Then selc.Transaction.Rollback()
+                Session("QAResult") = ds
                 grvQueryResult.DataSource = ds
                 grvQueryResult.DataBind()
-            ElseIf LTrim(txtQueryBox.Text.Substring(0, 1).ToLower) = "u" Then
+            ElseIf LTrim(txtQueryBox.Text).Substring(0, 1).ToLower = "u" Then
                 lblQueryMessage.Text = "No of Rows Updated=" & selc.ExecuteNonQuery.ToString
                 selc.Connection.Close()
-            ElseIf LTrim(txtQueryBox.Text.Substring(0, 1).ToLower) = "i" Then
+            ElseIf LTrim(txtQueryBox.Text).Substring(0, 1).ToLower = "i" Then
                 lblQueryMessage.Text = "No of Rows Inserted=" & selc.ExecuteNonQuery.ToString
                 selc.Connection.Close()
-            ElseIf LTrim(txtQueryBox.Text.Substring(0, 2).ToLower) = "de" Then
+            ElseIf LTrim(txtQueryBox.Text).Substring(0, 2).ToLower = "de" Then
                 lblQueryMessage.Text = "No of Rows Deleted=" & selc.ExecuteNonQuery.ToString
             Else
                 If selc.ExecuteNonQuery = -1 Then
@@ -103,9 +106,7 @@ Partial Class QA
 
     Protected Sub grvQueryResult_PageIndexChanging(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewPageEventArgs) Handles grvQueryResult.PageIndexChanging
         grvQueryResult.PageIndex = e.NewPageIndex
-        selc.CommandText = txtQueryBox.Text
-        sda.Fill(ds)
-        grvQueryResult.DataSource = ds
+        grvQueryResult.DataSource = Session("QAResult")
         grvQueryResult.DataBind()
     End Sub
 

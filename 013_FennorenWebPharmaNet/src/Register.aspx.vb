@@ -203,6 +203,12 @@ Partial Public Class Register
                         Me.lblAvail.Text = "User Name Already Exist"
                         Exit Sub
                     Catch e1 As PNetRegisterTempNotFoundException
+                        Try
+                            RegMain = New PNetRegister("UserName='" & SqlText(Me.txtUserName.Text) & "'", Con, Nothing, False)
+                            Me.lblAvail.Text = "User Name Already Exist"
+                            Exit Sub
+                        Catch e2 As PNetRegisterNotFoundException
+                        End Try
                         RegTemp = New PNetRegisterTemp(Con, Nothing)
                         DBUpdate(RegTemp)
                         If Me.txtEmail.Text <> "" Then
@@ -253,6 +259,13 @@ Partial Public Class Register
             SmtpMail.Send(Msg)
         Catch ex As Exception
             Throw ex
+        Finally
+            If Msg IsNot Nothing Then
+                Msg.Dispose()
+            End If
+            If SmtpMail IsNot Nothing Then
+                SmtpMail.Dispose()
+            End If
         End Try
     End Sub
 

@@ -37,8 +37,8 @@ Public Class RepresentativeLogin
                 Exit Sub
             End If
             Session("RepMfrCode") = txtUserName.Value
-            RedirectPage(Mode)
             GetRepMfrName()
+            RedirectPage(Mode)
         Catch ex As Fennoren.PNet.PNetManufacturerwiseStockAndSaleOverflowException
             If txtPassword.Value <> "password" Then
                 lblErrorMsg.InnerText = "Invalid Password"
@@ -46,8 +46,8 @@ Public Class RepresentativeLogin
                 Exit Sub
             End If
             Session("RepMfrCode") = txtUserName.Value
-            RedirectPage(Mode)
             GetRepMfrName()
+            RedirectPage(Mode)
         Catch ex As Fennoren.PNet.PNetManufacturerwiseStockAndSaleNotFoundException
             lblErrorMsg.InnerText = "Invalid UserName - Manufacturer Not Found"
             txtUserName.Focus()
@@ -80,6 +80,7 @@ Public Class RepresentativeLogin
     End Sub
 
     Private Sub GetRepMfrName()
+        Session.Remove("RepMfrName")
         Try
             Mfr4SS = New PNetMfr4SS(Cdn, Con)
             Session("RepMfrName") = Mfr4SS.ManufacturerName

@@ -51,6 +51,7 @@ Partial Public Class ResetPassword
             objSQLConnection = Helper.GetConnection
             objSQLConnection.ConnectionString = System.Configuration.ConfigurationManager.AppSettings("ConnectionString4SS")
             objSQLConnection.Open()
+            Try
             Dim cmdDistExec As System.Data.Common.DbCommand
             cmdDistExec = Helper.GetCommand
             cmdDistExec.Connection = objSQLConnection
@@ -73,7 +74,9 @@ Partial Public Class ResetPassword
 
 
             cmdDistExec.ExecuteNonQuery()
-            objSQLConnection.Close()
+            Finally
+                objSQLConnection.Close()
+            End Try
             Response.Write("<script>alert('Update Sucessfully');</script>")
 
         End If

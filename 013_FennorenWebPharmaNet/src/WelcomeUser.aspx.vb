@@ -7,7 +7,7 @@ Partial Class WelcomeUser
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Try
-            Dim conn As DbConnection = Helper.GetWSalConnection(CStr(Session("ConnectionKey")))
+            Using conn As DbConnection = Helper.GetWSalConnection(CStr(Session("ConnectionKey")))
             conn.Open()
             Dim MesType As String = Helper.GetOptionParamValue("Website", conn, Nothing)
             If Session("DistCode") = Nothing Then
@@ -15,6 +15,7 @@ Partial Class WelcomeUser
             Else
                 hdnDistributor.Value = Request.QueryString("DistCode") & "|" & Request.QueryString("DistAbbr")
             End If
+            End Using
         Catch ex As Exception
             'do nothing
         End Try

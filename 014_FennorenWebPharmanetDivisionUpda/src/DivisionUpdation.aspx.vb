@@ -17,6 +17,7 @@ Partial Public Class DivisionUpdation
             cnr = New SqlConnection
             cnr.ConnectionString = Helper.GetConnectionString()
             cnr.Open()
+            Try
 
             Dim dataAdaptor1 As SqlDataAdapter
             Dim cmdBuilder As SqlCommandBuilder
@@ -48,7 +49,9 @@ Partial Public Class DivisionUpdation
                 dataAdaptor1.Update(dataSet1, "Division")
             Next
 
-            cnr.Close()
+            Finally
+                cnr.Close()
+            End Try
         Catch x As Exception
             Response.Write(x.Message)
         End Try

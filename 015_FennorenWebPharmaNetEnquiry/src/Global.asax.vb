@@ -17,8 +17,6 @@ Public Class Global_asax
         Con = GetConnection()
         Con.Open()
         Session("Connection") = Con
-        Session("UserName") = "Jordan"  'Temporary change
-        Session("UniversalCustomerCode") = "W0024"  'Temporary change
         Try
             Session("TimeDiff") = GetTimeDiff()
         Catch ex As Exception

@@ -46,7 +46,7 @@ Public Class ShowProductEnquiryBrief
         Catch ex As Exception
             ' On any failure, including a non-numeric ProdCode, only the exception message is
             ' written, with no "||" separators.
-            Result = ex.Message
+            Result = Server.HtmlEncode(ex.Message)
         End Try
 
         Response.Write(Result)

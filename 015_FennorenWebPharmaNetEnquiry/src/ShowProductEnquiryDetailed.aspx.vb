@@ -15,7 +15,7 @@ Public Class ShowProductEnquiryDetailed
     Dim StateCode As Object
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Any exception is swallowed, so the grid stays unbound and the page shows no error.
+        ' Any exception is passed on, so the page shows the error instead of an empty grid.
         Try
             Con = Helper.GetConnectionFromSession
             SupplierType = Request.QueryString("SupplierType")
@@ -35,7 +35,7 @@ Public Class ShowProductEnquiryDetailed
             grdSuppliers.DataSource = UP.GetSuppliersType(Districtcode, SupplierType, CustomerCode, StateCode)
             grdSuppliers.DataBind()
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub

@@ -60,7 +60,7 @@ Partial Public Class GetOrderFromPOFile
                         Catch pno As Fennoren.PNet.PNetDivisionNotFoundException
                             DivisionName = ""
                         Catch ex As Exception
-
+                            DivisionName = ""
                         End Try
                         'Get Suppliers
                         Dim GetPriorityPrefSupplier4Order As String
@@ -79,6 +79,7 @@ Partial Public Class GetOrderFromPOFile
                         Else
                             SupName = ""
                             SupCode = ""
+                            Offer = ""
                             MRP = 0.0
                             RetPrice = 0.0
                         End If
@@ -189,7 +190,7 @@ Partial Public Class GetOrderFromPOFile
                             MemAddress = ""
 
                         Catch ex As Exception
-
+                            Throw
                         End Try
                         DestAddress = PM.Address1 + "," + MemAddress
                         PM = New Fennoren.PNet.Data4Sql.PNetMember("UserCode='" & Session("UniversalCustomerCode") & "'", Con, Trans)
@@ -221,6 +222,7 @@ Partial Public Class GetOrderFromPOFile
                         Dim ttw As HtmlTextWriter
                         mm = New StringWriter()
                         ttw = New HtmlTextWriter(mm)
+                        Try
                         ttw.RenderBeginTag("html")
 
                         ttw.RenderBeginTag("head")
@@ -286,16 +288,16 @@ Partial Public Class GetOrderFromPOFile
                                 OrderFileWriter.WriteLine(OrderString)
                                 ttw.RenderBeginTag("tr")
                                 ttw.RenderBeginTag("td")
-                                ttw.Write(OrderNode.Attributes("ProductName").Value)
+                                ttw.WriteEncodedText(OrderNode.Attributes("ProductName").Value)
                                 ttw.RenderEndTag()
                                 ttw.RenderBeginTag("td")
-                                ttw.Write(OrderNode.Attributes("Quantity").Value)
+                                ttw.WriteEncodedText(OrderNode.Attributes("Quantity").Value)
                                 ttw.RenderEndTag()
                                 ttw.RenderBeginTag("td")
-                                ttw.Write(OrderNode.Attributes("MRP").Value)
+                                ttw.WriteEncodedText(OrderNode.Attributes("MRP").Value)
                                 ttw.RenderEndTag()
                                 ttw.RenderBeginTag("td")
-                                ttw.Write(OrderNode.Attributes("ApproxValue").Value)
+                                ttw.WriteEncodedText(OrderNode.Attributes("ApproxValue").Value)
                                 ttw.RenderEndTag()
                                 ttw.RenderEndTag()
 
@@ -315,6 +317,12 @@ Partial Public Class GetOrderFromPOFile
                         PM.Update()
                         OrderFileWriter.Close()
                         OrderFile.Close()
+                        Trans.Commit()
+                        Catch
+                            OrderFile.Close()
+                            File.Delete(FilePath)
+                            Throw
+                        End Try
                         Dim mymessage As MailMessage = New MailMessage
                         Dim mysmptClient As SmtpClient = New SmtpClient
                         mysmptClient.Host = "127.0.0.1"
@@ -329,7 +337,6 @@ Partial Public Class GetOrderFromPOFile
                         End If
 
 
-                        Trans.Commit()
                     Next
                     Result = "All Product Ordered Succesfully"
                     Dim ar As String() = POFileName.Split(".")
@@ -353,10 +360,8 @@ Partial Public Class GetOrderFromPOFile
                             OrderFileWriter.WriteLine(OrderString)
                         End If
                     Next
-                    If Not OrderString = "" Then
-                        OrderFileWriter.Close()
-                        OrderFile.Close()
-                    End If
+                    OrderFileWriter.Close()
+                    OrderFile.Close()
 
                 Else
                     Dim LastOrderNo As Integer
@@ -428,7 +433,7 @@ Partial Public Class GetOrderFromPOFile
             If Not (strmSRFile Is Nothing) Then
                 strmSRFile.Close()
             End If
-            If Not Trans Is Nothing Then
+            If Not Trans Is Nothing AndAlso Not Trans.Connection Is Nothing Then
                 Trans.Rollback()
             End If
             Result = ex.Message
@@ -501,6 +506,7 @@ Partial Public Class GetOrderFromPOFile
         Dim NameOfMonth As String = namemonth()
         Dim FilePath As String = Helper.GetDataPath & "/" & SupplierCode & "/Recv/Orders/" & Session("UniversalCustomerCode") & Microsoft.VisualBasic.Right("00" & CStr(Helper.GetDateTime.Day), 2) & NameOfMonth & "." & Microsoft.VisualBasic.Right("000" & CStr(LastOrderNo), 3) & ".txt"
         OrderFile = New FileStream(FilePath, FileMode.CreateNew, FileAccess.Write)
+        Try
         OrderFileWriter = New StreamWriter(OrderFile)
         OrderFileWriter.WriteLine(Session("UniversalCustomerCode"))
         OrderFileWriter.WriteLine(SupplierCode)
@@ -513,21 +519,25 @@ Partial Public Class GetOrderFromPOFile
                 OrderFileWriter.WriteLine(OrderString)
                 ttw.RenderBeginTag("tr")
                 ttw.RenderBeginTag("td")
-                ttw.Write(OrderNode.Attributes("ProductName").Value)
+                ttw.WriteEncodedText(OrderNode.Attributes("ProductName").Value)
                 ttw.RenderEndTag()
                 ttw.RenderBeginTag("td")
-                ttw.Write(OrderNode.Attributes("Quantity").Value)
+                ttw.WriteEncodedText(OrderNode.Attributes("Quantity").Value)
                 ttw.RenderEndTag()
                 ttw.RenderBeginTag("td")
-                ttw.Write(OrderNode.Attributes("MRP").Value)
+                ttw.WriteEncodedText(OrderNode.Attributes("MRP").Value)
                 ttw.RenderEndTag()
                 ttw.RenderBeginTag("td")
-                ttw.Write(OrderNode.Attributes("ApproxValue").Value)
+                ttw.WriteEncodedText(OrderNode.Attributes("ApproxValue").Value)
                 ttw.RenderEndTag()
                 ttw.RenderEndTag()
             End If
         Next
         ttw.WriteEndTag("table")
+        Catch
+            OrderFile.Close()
+            Throw
+        End Try
         OrderFileWriter.Close()
         OrderFile.Close()
         Dim mymessage As MailMessage = New MailMessage

@@ -28,6 +28,24 @@ Public Class Global_asax
 
     End Sub
 
+    Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
+        ' Opens the session connection for the duration of the request
+        If Context.Session Is Nothing Then Return
+        Dim conn As IDbConnection = TryCast(Context.Session("Connection"), IDbConnection)
+        If Not conn Is Nothing AndAlso conn.State = ConnectionState.Closed Then
+            conn.Open()
+        End If
+    End Sub
+
+    Sub Application_PostRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
+        ' Returns the session connection to the pool after the request
+        If Context.Session Is Nothing Then Return
+        Dim conn As IDbConnection = TryCast(Context.Session("Connection"), IDbConnection)
+        If Not conn Is Nothing AndAlso conn.State <> ConnectionState.Closed Then
+            conn.Close()
+        End If
+    End Sub
+
     Sub Application_AuthenticateRequest(ByVal sender As Object, ByVal e As EventArgs)
         ' Fires upon attempting to authenticate the user
 

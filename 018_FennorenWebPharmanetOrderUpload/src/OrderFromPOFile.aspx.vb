@@ -7,7 +7,7 @@ Partial Public Class OrderFromPOFile
     Protected Sub btnUpload_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpload.Click
         Try
             If filebrowser.PostedFile IsNot Nothing Then
-                If filebrowser.PostedFile.ContentLength <> 0 Then
+                If filebrowser.PostedFile.ContentLength <> 0 AndAlso Not IsServerExecutable(filebrowser.FileName) Then
                     Dim strFileName As String = filebrowser.FileName
                     hdnFileName.Value = strFileName
 
@@ -30,6 +30,12 @@ Partial Public Class OrderFromPOFile
             lblUploadErr.ForeColor = Drawing.Color.Red
         End Try
     End Sub
+
+    Private Function IsServerExecutable(ByVal fileName As String) As Boolean
+        Dim blocked As String() = {".aspx", ".asp", ".asa", ".ascx", ".ashx", ".asmx", ".asax", ".axd", ".cdx", ".cer", ".config", ".cshtml", ".vbhtml", ".master", ".svc", ".soap", ".rem", ".shtml", ".shtm", ".stm", ".idc", ".php", ".exe", ".dll", ".bat", ".cmd"}
+        Dim ext As String = Path.GetExtension(fileName.TrimEnd("."c, " "c)).ToLowerInvariant()
+        Return Array.IndexOf(blocked, ext) >= 0
+    End Function
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try

@@ -59,6 +59,7 @@ Public Class PreferedSuppliers
             Label1.Text = "Updation Successfully"
 
         Catch exPPS As PNetPreferedSupplierNotFoundException
+            Try
 
             ' There were no existing entries to remove, so the selection is stored directly.
             Dim j As Integer
@@ -71,7 +72,13 @@ Public Class PreferedSuppliers
             Next
             Label1.Visible = True
             Label1.Text = "Updation Successfully"
+            Catch exInner As Exception
+                Label1.Visible = True
+                Label1.ForeColor = Drawing.Color.Red
+                Label1.Text = exInner.Message
+            End Try
         Catch exPPSOverflow As PNetPreferedSupplierOverflowException
+            Try
             Dim pps As New PNetPreferedSupplier(cnn, Nothing)
 
             ' Existing entries are cleared by customer code instead, and then the selection is
@@ -87,11 +94,16 @@ Public Class PreferedSuppliers
             Next
             Label1.Visible = True
             Label1.Text = "Updation Successfully"
+            Catch exInner As Exception
+                Label1.Visible = True
+                Label1.ForeColor = Drawing.Color.Red
+                Label1.Text = exInner.Message
+            End Try
 
 
         Catch UpdException As UpdationFailedException
-            ' Exceptions raised inside the Catch blocks above are not handled by these clauses and
-            ' leave the method.
+            ' Exceptions raised inside the Catch blocks above are not handled by these clauses;
+            ' those blocks handle them themselves.
             Label1.Visible = True
             Label1.ForeColor = Drawing.Color.Red
             Label1.Text = UpdException.Message

@@ -74,6 +74,7 @@ Partial Public Class GetPreferedSuppliers
                 PS.Update()
                 Result = "Added Successfully"
             Catch ex As Exception
+                Throw
             End Try
 
         ElseIf flag = 3 Then
@@ -83,7 +84,7 @@ Partial Public Class GetPreferedSuppliers
             Result = "Deleted Successfully"
         End If
         Catch ex As Exception
-            Result = ex.Message
+            Result = Server.HtmlEncode(ex.Message)
         End Try
         Response.Write(Result)
         Response.End()

@@ -47,6 +47,7 @@ Partial Public Class PreferedSuppliersPriority
       ByVal e As System.EventArgs) Handles btnUpdate.Click
         Dim I As Integer
         Dim SupCode() As String
+        Dim Failed As Boolean = False
         Try
             If ddlSupplier.Items.Count = 0 Then
                 lblUpdate.Text = "Nothing to Update"
@@ -63,17 +64,20 @@ Partial Public Class PreferedSuppliersPriority
                     Catch ex As PNetPreferedSupplierNotFoundException
                         PS = New PNetPreferedSupplier(Con)
                         PS.CustomerCode = Session("UniversalCustomerCode")
-                        PS.SupplierCode = ddlSupplier.Items(I).Value
+                        PS.SupplierCode = SupCode(I)
                         PS.OrderPriority = I + 1
                         PS.Update()
                     Catch ex As Exception
+                        Failed = True
                         lblUpdate.ForeColor = Drawing.Color.Red
                         lblUpdate.Text = ex.Message
                     End Try
                 Next I
                 BindList()
-                lblUpdate.ForeColor = Drawing.Color.Green
-                lblUpdate.Text = "Updation Successfully"
+                If Not Failed Then
+                    lblUpdate.ForeColor = Drawing.Color.Green
+                    lblUpdate.Text = "Updation Successfully"
+                End If
             End If
         Catch ex As Exception
             lblUpdate.ForeColor = Drawing.Color.Red

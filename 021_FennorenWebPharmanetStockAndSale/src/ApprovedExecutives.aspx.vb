@@ -103,16 +103,28 @@ Partial Class ApprovedExecutives
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub Bind()
+        Dim openedWCon As Boolean = False
         Try
             Con = Helper.GetConnection()
             Con.ConnectionString = ConfigurationManager.AppSettings("ConnectionString4SS")
             Con.Open()
+            If WCon.State <> ConnectionState.Open Then
+                WCon.Open()
+                openedWCon = True
+            End If
             If WCon.State = ConnectionState.Open AndAlso Con.State = ConnectionState.Open Then
                 Me.ASPxGridView1.DataSource = GetApprovedExecutives(Con, WCode, WCon)
                 Me.ASPxGridView1.DataBind()
             End If
         Catch ex As Exception
             Throw New ApplicationException("Bind" & ex.Message)
+        Finally
+            If Not Con Is Nothing Then
+                Con.Close()
+            End If
+            If openedWCon Then
+                WCon.Close()
+            End If
         End Try
     End Sub
 #End Region
@@ -296,8 +308,11 @@ Partial Class ApprovedExecutives
                 ED.Delete()
                 For i = 0 To DivisionTable.Tables(0).Rows.Count - 1
                     DivisionCode = DivisionTable.Tables(0).Rows(i).Item(1)
-                    Me.EDA = New ExecutiveDistributorLinkApproved("DistributorCode='" & WCode & "' And ExecutiveID=" & Id & " AND DivisionCode='" & DivisionCode & "'", Con, Trans)
-                    EDA.Delete()
+                    Try
+                        Me.EDA = New ExecutiveDistributorLinkApproved("DistributorCode='" & WCode & "' And ExecutiveID=" & Id & " AND DivisionCode='" & DivisionCode & "'", Con, Trans)
+                        EDA.Delete()
+                    Catch notFound As Fennoren.PNet.ExecutiveDistributorLinkApprovedNotFoundException
+                    End Try
                 Next
             Else
                 ED = New ExecutiveDistributorLink("DistributorCode='" & WCode & "' And ExecutiveID=" & Id, Con, Trans)
@@ -407,6 +422,16 @@ Partial Class ApprovedExecutives
             End If
         Catch ex As Exception
             Throw New ApplicationException("GetGridViewValues" & ex.Message)
+        Finally
+            If Not Adp Is Nothing Then
+                Adp.Dispose()
+            End If
+            If Not Me.Cmd Is Nothing Then
+                Me.Cmd.Dispose()
+            End If
+            If Not Con Is Nothing Then
+                Con.Close()
+            End If
         End Try
     End Sub
 #End Region
@@ -450,12 +475,17 @@ Partial Class ApprovedExecutives
 
                     Me.EDA = New ExecutiveDistributorLinkApproved("DistributorCode='" & WCode & "' And ExecutiveID=" & CInt(Eid) & " AND DivisionCode='" & Replace(DivisionCode, "'", "''") & "'", Con)
                     EDA.Delete()
+                    Con.Close()
                     Call Bind()
                 Catch ApprovedExecutivesNotFoundException As Fennoren.PNet.ExecutiveDistributorLinkApprovedNotFoundException
                 End Try
             End If
         Catch ex As Exception
             Throw New ApplicationException("grvDivisionName_RowDeleting" & ex.Message)
+        Finally
+            If Not Con Is Nothing Then
+                Con.Close()
+            End If
         End Try
     End Sub
 #End Region

@@ -115,6 +115,10 @@ Public Class ApprovedExecutivesNew
 
         End Try
     End Sub
+    Private Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        If Not WCon Is Nothing Then WCon.Close()
+        If Not Con Is Nothing Then Con.Close()
+    End Sub
     Private Sub Bind()
         Try
             Con = Helper.GetConnection
@@ -282,8 +286,11 @@ Public Class ApprovedExecutivesNew
 
                 For i = 0 To DivisionTable.Tables(0).Rows.Count - 1
                     divcode1 = DivisionTable.Tables(0).Rows(i).Item(1)
-                    EDA = New ExecutiveDistributorLinkApproved("DistributorCode='" & WCode & "' And ExecutiveID=" & exid & " AND DivisionCode='" & divcode1 & "'", Con, Trans)
-                    EDA.Delete()
+                    Try
+                        EDA = New ExecutiveDistributorLinkApproved("DistributorCode='" & WCode & "' And ExecutiveID=" & exid & " AND DivisionCode='" & divcode1 & "'", Con, Trans)
+                        EDA.Delete()
+                    Catch ex As PNet.ExecutiveDistributorLinkApprovedNotFoundException
+                    End Try
                 Next
             Else
                 ED = New ExecutiveDistributorLink("DistributorCode='" & WCode & "' And ExecutiveID=" & exid, Con, Trans)
@@ -410,6 +417,7 @@ Public Class ApprovedExecutivesNew
                 Try
                     EDA = New ExecutiveDistributorLinkApproved("DistributorCode='" & WCode & "' And ExecutiveID=" & Val(ExId) & " AND DivisionCode='" & DvCode & "'", Con)
                     EDA.Delete()
+                    Con.Close()
                     Bind()
 
                 Catch ex As PNet.ExecutiveDistributorLinkApprovedNotFoundException
@@ -431,6 +439,11 @@ Public Class ApprovedExecutivesNew
 
         Try
 
+            Name = txtName.Text
+            Company = txtCompany.Text
+            Designation = txtDesignation.Text
+            Division = txtDivision.Text
+            UserId = lblUserID.Text
             DivName = ASBDivision.Text
             DivCode = ASBDivision.SelectedValue
             RowDate = System.DateTime.Now
@@ -465,6 +478,7 @@ Public Class ApprovedExecutivesNew
             End If
 
         Catch ex As Exception
+            hdnMessage.Value = Helper.FormatErrorMessage(ex, ErrorMsgFormat.JavaScript)
         End Try
     End Sub
 
@@ -481,7 +495,7 @@ Public Class ApprovedExecutivesNew
         Dim n As Integer
         n = Ds.Tables(0).Rows.Count()
         Dim n2 As Integer
-        n2 = n / 8
+        n2 = CInt(Math.Ceiling(n / 8))
 
 
         If ASPxGridView1.PageCount > 7 Then
@@ -542,7 +556,7 @@ Public Class ApprovedExecutivesNew
 
     Private Sub ASPxGridView1_DataBound(ByVal sender As Object, ByVal e As System.EventArgs) Handles ASPxGridView1.DataBound
 
-        Pagesettings(Dsgrid, 1)
+        Pagesettings(Dsgrid, ASPxGridView1.PageIndex + 1)
 
     End Sub
 

@@ -65,6 +65,8 @@ Partial Public Class BarChart
 
         Catch ex As Exception
             Response.Write(ex.Message)
+        Finally
+            If Con IsNot Nothing Then Con.Close()
         End Try
     End Sub
 

@@ -66,6 +66,10 @@ Partial Public Class Chart
 
         Catch ex As Exception
             Response.Write(ex.Message)
+        Finally
+            If Con IsNot Nothing Then
+                Con.Dispose()
+            End If
         End Try
     End Sub
 

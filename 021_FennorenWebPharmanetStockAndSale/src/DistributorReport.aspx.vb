@@ -46,6 +46,7 @@ Partial Public Class DistributorReport
             ctm4 = Date.Today
             ' Financial years start in April. On 15 Feb 2024 the list is "2023-2024" (04/01/2023)
             ' then "2022-2023"; on 10 May 2024 it is "2024-2025" then "2023-2024".
+            If Not Page.IsPostBack Then
             If ctm4.Month >= 4 Then
                 Years.Items.Add(ctm4.Year & "-" & ctm4.AddYears(1).Year)
                 ' The value is 1 April in month/day/year order.
@@ -83,6 +84,7 @@ Partial Public Class DistributorReport
             Next
 
             SumMonth.SelectedIndex = 0
+            End If
         Catch ex As Exception
             hdnMessage.Value = Helper.FormatErrorMessage(ex, ErrorMsgFormat.JavaScript)
         Finally

@@ -34,6 +34,7 @@ Partial Class DivisionPopUpMessage
         Catch ex As ApplicationException
             Trans.Rollback()
         Finally
+            If Con IsNot Nothing Then Con.Close()
 
 
         End Try
@@ -119,8 +120,9 @@ Partial Class DivisionPopUpMessage
             Clear()
         Catch gEx As ApplicationException
             Trans.Rollback()
+            hdnErrorMessage.Value = "Message could not be saved"
         Finally
-
+            Con.Close()
         End Try
     End Sub
 

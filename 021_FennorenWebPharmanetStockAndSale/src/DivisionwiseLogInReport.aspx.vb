@@ -27,6 +27,7 @@ Partial Public Class DivisionwiseLogInReport
 
                 Dim oConnection As Data.Common.DbConnection
                 oConnection = Fennoren.Web.PharmaNet.Helper.GetWSalConnection(Session("ConnectionKey"))
+                condel = oConnection
                 oConnection.Open()
                 Dim strConnection As String = Helper.GetOptionParamValue("ConnectionKey", oConnection, Nothing)
 
@@ -43,6 +44,7 @@ Partial Public Class DivisionwiseLogInReport
 
             hdnSupplierCode.Value = Session("UniversalCustomercode")
 
+            If Not Page.IsPostBack Then
             iMonths = 0
             ' Offsets 0, -1, -2 list the current month and the two before it, newest first.
             While iMonths >= -2
@@ -54,6 +56,7 @@ Partial Public Class DivisionwiseLogInReport
                 iMonths += -1
             End While
             SumMonth.SelectedIndex = 0
+            End If
 
         Catch ex As Exception
 

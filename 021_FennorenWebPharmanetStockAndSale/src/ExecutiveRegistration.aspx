@@ -37,7 +37,16 @@
 <asp:TextBox ID="txtPassword" runat="server" TextMode="Password" />
 <asp:Button ID="btnSubmit" runat="server" Text="Submit" />
 <asp:Button ID="btnCancel" runat="server" Text="Cancel" />
-<dxwgv:ASPxGridView ID="ASPxGridView1" runat="server" />
+<dxwgv:ASPxGridView ID="ASPxGridView1" runat="server" KeyFieldName="DistributorCode">
+<Columns>
+<dxwgv:GridViewCommandColumn ShowSelectButton="True" />
+<dxwgv:GridViewDataTextColumn FieldName="DistributorCode" Caption="Code" />
+<dxwgv:GridViewDataTextColumn FieldName="DistributorName" Caption="Wholesaler" />
+<dxwgv:GridViewDataTextColumn FieldName="City" Caption="City" />
+<dxwgv:GridViewDataTextColumn FieldName="PhoneNo" Caption="Phone" />
+<dxwgv:GridViewDataTextColumn FieldName="EmailId" Caption="E-mail" />
+</Columns>
+</dxwgv:ASPxGridView>
 <input type="hidden" id="hdnMessage" runat="server" />
 <input type="hidden" id="hdnDisctCode" runat="server" />
 </form>

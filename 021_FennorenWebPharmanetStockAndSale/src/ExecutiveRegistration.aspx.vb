@@ -134,7 +134,12 @@ Partial Public Class ExecutiveRegistration
             ED = New ExecutiveDistributorLink(Con, Trans)
 
             ED.ExecutiveID = EID
-            ED.DistributorCode = Session("DistCode")
+            If Session("DistCode") <> "" Then
+                ED.DistributorCode = Session("DistCode")
+            Else
+                Dim SelDist As System.Collections.Generic.List(Of Object) = ASPxGridView1.GetSelectedFieldValues(ASPxGridView1.KeyFieldName)
+                If SelDist.Count > 0 Then ED.DistributorCode = SelDist(0)
+            End If
             ED.RequestedOn = DateTime.Now
             ED.IsApproved = False
             ED.Update()

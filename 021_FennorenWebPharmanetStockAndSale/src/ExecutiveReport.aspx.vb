@@ -25,8 +25,11 @@ Public Class ExecutiveReport
                 Dim oCn As DbConnection = Helper.GetWSalConnection(Session("ConnectionKey"))
                 Dim sWS As String
                 oCn.Open()
-                sWS = Helper.GetOptionParamValue("Website", oCn)
-                oCn.Close()
+                Try
+                    sWS = Helper.GetOptionParamValue("Website", oCn)
+                Finally
+                    oCn.Close()
+                End Try
                 Me.hdnPopUpMessage.Value = Me.Session("PopUpMessage")
                 If sWS = "Pharmanet" Then
                     If Session("UserName") = "" Then Response.Redirect("../htmlpages/LoginRequest.htm")
@@ -50,6 +53,7 @@ Public Class ExecutiveReport
             End If
             ExecutiveGrid.DataBind()
 
+            If Not Page.IsPostBack Then
             Dim dt As Date = Date.Today
             ' The financial year starts on 1 April, so from April onward the current year heads
             ' the list. In May 2024 the items are "2024-2025" (04/01/2024) and "2023-2024". In
@@ -87,6 +91,7 @@ Public Class ExecutiveReport
                 Me.SumMonth.Items(i * -1).Value = MyDate.Month & "/01/" & MyDate.Year
             Next
             SumMonth.SelectedIndex = 0
+            End If
         Catch ex As Exception
             Me.divMsg.Visible = True
             divMsg.InnerText = Helper.FormatErrorMessage(ex)

@@ -33,6 +33,7 @@ Partial Public Class Message
                 cn.Open()
 
                 Dim webSite As String = Helper.GetOptionParamValue("Website", cn, Nothing)
+                cn.Close()
                 If (webSite = "Pharmanet") Then
                     If Session("UserName") = "" Then
                         Response.Redirect("../htmlpages/LoginRequest.htm")
@@ -95,11 +96,15 @@ Partial Public Class Message
         Con = Helper.GetConnection
         Con.ConnectionString = System.Configuration.ConfigurationManager.AppSettings("ConnectionString4SS")
         Con.Open()
-        ASPxGridView1.DataSource = GetMessages(Con, Type, UserID)
-        If Type = 1 Then
-            ASPxGridView1.Columns("DivisionName").Visible = False
-        End If
-        ASPxGridView1.DataBind()
+        Try
+            ASPxGridView1.DataSource = GetMessages(Con, Type, UserID)
+            If Type = 1 Then
+                ASPxGridView1.Columns("DivisionName").Visible = False
+            End If
+            ASPxGridView1.DataBind()
+        Finally
+            Con.Close()
+        End Try
     End Sub
 
     Public Shared Function GetMessages(ByVal Con As Common.DbConnection, ByVal Type As Integer, ByVal UserID As String) As DataSet
@@ -372,6 +377,7 @@ Partial Public Class Message
             Dim Message As String = txtMessage.Text
             If hdnMessageId.Value = "" Then
                 hdnMessage.Value = "You Should Select The Mail And Then Give Reply"
+                Exit Sub
             End If
             Dim MessageIdParent As Integer = hdnMessageId.Value
             Dim cmd As Common.DbCommand

@@ -51,18 +51,18 @@ Partial Public Class PendingApproval
             Session.Abandon()
             Response.Redirect("../aspxpages/SessionExpire.aspx")
         End If
+        Dim WConn As DbConnection = Nothing
         Try
             If Session("UniversalCustomerCode") <> "" Then
                 WCode = CType(Session("UniversalCustomerCode"), String)
                 hdnSupplierCode.Value = WCode
             End If
-            Dim Con As DbConnection
-            Con = CType(Helper.GetWSalConnection((Session("ConnectionKey"))), DbConnection)
-            Con.Open()
-            isOldCustomer = CType(Helper.GetOptionParamValue("isOldCustomer", Con, Nothing), Integer)
+            WConn = CType(Helper.GetWSalConnection((Session("ConnectionKey"))), DbConnection)
+            WConn.Open()
+            isOldCustomer = CType(Helper.GetOptionParamValue("isOldCustomer", WConn, Nothing), Integer)
             hdnIsOldCustomer.Value = CType(isOldCustomer, String)
             If Not Page.IsPostBack Then
-                Dim _Result As String = Helper.GetOptionParamValue("Website", Con, Nothing)
+                Dim _Result As String = Helper.GetOptionParamValue("Website", WConn, Nothing)
                 If _Result = "Pharmanet" Then
                     If Session("UserName") = "" Then
                         Response.Redirect("../htmlpages/LoginRequest.htm")
@@ -81,6 +81,9 @@ Partial Public Class PendingApproval
         Catch ex As Exception
             hdnMessage.Value = ex.Message + "Errchk=" & Errchk
         Finally
+            If Not WConn Is Nothing Then
+                WConn.Close()
+            End If
             If Not Con Is Nothing Then
                 Con.Close()
             End If
@@ -125,9 +128,9 @@ Partial Public Class PendingApproval
                     Exit Sub
                 Else
                     Trans = Con.BeginTransaction
+                    Dim ED1 As New ExecutiveDistributorLink("ExecutiveID=" & EID & " and DistributorCode='" & WCode & "'", Con, Trans)
                     For i = 0 To DivisionTable.Rows.Count - 1
                         EDA = New ExecutiveDistributorLinkApproved(Con, Trans)
-                        Dim ED1 As New ExecutiveDistributorLink("ExecutiveID=" & EID & "", Con, Trans)
                         EDA.RequestedOn = ED1.RequestedOn
                         EDA.ExecutiveID = CType(txtEID.Value, Int32)
                         EDA.DistributorCode = WCode
@@ -165,7 +168,7 @@ Partial Public Class PendingApproval
                 Else
                     Trans = Con.BeginTransaction
                     EDA = New ExecutiveDistributorLinkApproved(Con, Trans)
-                    Dim ED1 As New ExecutiveDistributorLink("ExecutiveID=" & EID & "", Con, Trans)
+                    Dim ED1 As New ExecutiveDistributorLink("ExecutiveID=" & EID & " and DistributorCode='" & WCode & "'", Con, Trans)
                     EDA.RequestedOn = ED1.RequestedOn
                     EDA.ExecutiveID = CType(txtEID.Value, Int32)
                     EDA.DistributorCode = WCode
@@ -207,7 +210,7 @@ Partial Public Class PendingApproval
             PR = New PNetRegister("UniversalCustomerCode='" & WCode & "'", Con)
             WName = PR.SubscriberName
         Catch ex As Exception
-            If Not Trans Is Nothing Then
+            If Not Trans Is Nothing AndAlso Not Trans.Connection Is Nothing Then
                 Trans.Rollback()
             End If
             hdnMessage.Value = Helper.FormatErrorMessage(ex, ErrorMsgFormat.SingleLine)
@@ -275,12 +278,15 @@ Partial Public Class PendingApproval
 
     Private Sub Bind()
         Try
-            Con = CType(Helper.GetConnection, DbConnection)
-            Con.ConnectionString = ConfigurationManager.AppSettings("ConnectionString4SS")
-            Con.Open()
+            If Con Is Nothing OrElse Con.State <> ConnectionState.Open Then
+                Con = CType(Helper.GetConnection, DbConnection)
+                Con.ConnectionString = ConfigurationManager.AppSettings("ConnectionString4SS")
+                Con.Open()
+            End If
             ASPxGridView1.DataSource = GetExecutives(Con, WCode)
             ASPxGridView1.DataBind()
         Catch ex As Exception
+            hdnMessage.Value = Helper.FormatErrorMessage(ex, ErrorMsgFormat.SingleLine)
         End Try
     End Sub
 
@@ -322,10 +328,11 @@ Partial Public Class PendingApproval
             Return Ds
 
         Catch ex As Exception
+            Throw
         Finally
-            Cmd.Dispose()
-            Adp.Dispose()
-            Ds.Dispose()
+            If Not Cmd Is Nothing Then Cmd.Dispose()
+            If Not Adp Is Nothing Then Adp.Dispose()
+            If Not Ds Is Nothing Then Ds.Dispose()
 
         End Try
     End Function

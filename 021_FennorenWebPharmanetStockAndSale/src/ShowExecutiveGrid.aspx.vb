@@ -292,7 +292,6 @@ Partial Class ShowExecutiveGrid
                     Case 2
                         contentType = "text/enriched"
                         ASPxGridViewExporter1.WriteRtfToResponse(fileName, saveAs)
-                        ASPxGridViewExporter1.WriteXlsToResponse()
                 End Select
             End Using
         Catch ex As Exception

@@ -90,7 +90,16 @@ Public Class ShowExecutiveLoggedGrid
             Call BindGridView()
 
         Catch ex As Exception
+            divNo.Visible = True
+            divNo.InnerText = ex.Message
+            grvExecutiveLogged.Visible = False
+            ASPxRoundPanel2.Visible = False
         End Try
+    End Sub
+
+    Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        If Con IsNot Nothing Then Con.Dispose()
+        If Con1 IsNot Nothing Then Con1.Dispose()
     End Sub
 
 

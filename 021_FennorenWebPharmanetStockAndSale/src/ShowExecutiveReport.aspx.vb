@@ -124,7 +124,7 @@ Partial Public Class ShowExecutiveReport
             DS.Tables(1).TableName = "Summary"
 
             If DS.Tables(0).Rows.Count > 0 And DS.Tables(1).Rows.Count > 0 Then
-                DS.Tables(0).Merge(DS.Tables(1))
+                DS.Tables(0).Merge(DS.Tables(1).Clone())
             End If
 
         Catch exp As Exception

@@ -135,7 +135,7 @@ Partial Class ShowExecutiveSummary
                     ASPxPivotGridExporter1.ExportToMht(exportStream, "utf-8", "ASPxPivotGrid Printing Sample", True)
                     Exit Select
                 Case 3
-                    contentType = "text/enriched"
+                    contentType = "application/rtf"
                     fileExt = "ExecutiveSummaryPivotGrid.rtf"
                     ASPxPivotGridExporter1.ExportToRtf(exportStream)
                     Exit Select

@@ -163,7 +163,7 @@ Partial Class ShowExecutiveSummaryPivot
                     Me.ASPxPivotGridExporter1.ExportToHtml(ms, "utf-8", "Stock and Sales Summary Pivot Table", True)
                     Exit Select
             End Select
-            Dim bytes() As Byte = ms.GetBuffer()
+            Dim bytes() As Byte = ms.ToArray()
             Dim disposition As String
             If saveAs Then
                 disposition = "attachment"
@@ -200,6 +200,7 @@ Partial Class ShowExecutiveSummaryPivot
             RS.Settings = LayoutData
             RS.Update()
         Catch ex As Exception
+            Me.lblErrorMsg.Visible = True
             Me.lblErrorMsg.InnerText = ex.Message
             Me.pivotGrid.Visible = False
         End Try
@@ -212,12 +213,13 @@ Partial Class ShowExecutiveSummaryPivot
                 RS = New PNet.Data4Sql.ReportSetting(Cdn, Con)
 
                 RS.Delete()
-                Dim layoutData1 As String = CStr(Me.ViewState("InitialLayout"))
-                Me.pivotGrid.LoadLayout(layoutData1)
-                Me.pivotGrid.DataBind()
             Catch ex As PNet.ReportSettingNotFoundException
             End Try
+            Dim layoutData1 As String = CStr(Me.ViewState("InitialLayout"))
+            Me.pivotGrid.LoadLayout(layoutData1)
+            Me.pivotGrid.DataBind()
         Catch ex As Exception
+            Me.lblErrorMsg.Visible = True
             Me.lblErrorMsg.InnerText = ex.Message
             Me.pivotGrid.Visible = False
         End Try

@@ -91,15 +91,15 @@ Partial Public Class ShowYearlyPivot
                 Cmd = DirectCast(Helper.GetCommand(), System.Data.Common.DbCommand)
                 Cmd.Connection = Con
                 Cmd.CommandText = "SELECT CONVERT(VARCHAR,MAX(SyncDate),106) AS SyncDate FROM DosStockNsaleImportDetail WHERE ImportedTable='ProductTrans'"
-                Cmd.Dispose()
                 ReportDate = Convert.ToString(Cmd.ExecuteScalar())
+                Cmd.Dispose()
 
             ElseIf CompCode = "W0077" Then
                 Cmd = DirectCast(Helper.GetCommand(), System.Data.Common.DbCommand)
                 Cmd.Connection = Con
                 Cmd.CommandText = "SELECT CONVERT(VARCHAR,MAX(LastBillDate),103) FROM ProductTrans"
-                Cmd.Dispose()
                 LastUploadedDate = Convert.ToString(Cmd.ExecuteScalar())
+                Cmd.Dispose()
             End If
             If ds.Tables(0).Rows.Count > 0 Then
                 PR = New PNetRegister("UniversalCustomerCode='" & Replace(CompCode, "'", "''") & "'", ECon)
@@ -269,6 +269,7 @@ Partial Public Class ShowYearlyPivot
             RS.Update()
 
         Catch ex2 As Exception
+            lblErrorMsg.Visible = True
             lblErrorMsg.InnerText = ex2.Message
             pivotGrid.Visible = False
         End Try
@@ -280,16 +281,17 @@ Partial Public Class ShowYearlyPivot
                 Cdn = "ReportName='StockandSales.YearlyStatementPivotGrid' AND UserName = '" & Replace(UserName, "'", "''") & "'"
                 RS = New ReportSetting(Cdn, Con)
                 RS.Delete()
-                Dim InitialLayoutData As String = CStr(Me.ViewState("InitialLayout"))
-                ' Load the initial layout.
-                Me.pivotGrid.LoadLayout(InitialLayoutData)
-                Me.pivotGrid.DataBind()
 
             Catch e1 As ReportSettingNotFoundException
 
             End Try
+            Dim InitialLayoutData As String = CStr(Me.ViewState("InitialLayout"))
+            ' Load the initial layout.
+            Me.pivotGrid.LoadLayout(InitialLayoutData)
+            Me.pivotGrid.DataBind()
 
         Catch ex2 As Exception
+            lblErrorMsg.Visible = True
             lblErrorMsg.InnerText = ex2.Message
             pivotGrid.Visible = False
         End Try

@@ -23,6 +23,7 @@ Public Class h_DivisionPopUpMessage
                 ASPxGridView1.DataBind()
             End If
         Catch Ex As Exception
+            Throw
         Finally
             ' Con is Nothing if obtaining the connection failed.
             If Not Con Is Nothing Then Con.Close()

@@ -14,8 +14,6 @@ Public Class Global_asax
         Con = Helper.GetConnection
         Con.Open()
         Session("Connection") = Con
-        Session("UniversalCustomerCode") = "W0056"
-        Session("UserName") = "demo_user"
         Try
             Session("TimeDiff") = Helper.GetTimeDiff
         Catch ex

@@ -36,6 +36,7 @@ Public Class ProcessWishList
                     End With
                 Catch ex As Exception
                     Me.hdnMsg.Value = ex.Message
+                    WL = New PNet.Data4Sql.PNetWishListProduct(Con)
                 End Try
 
                 BindGrid()

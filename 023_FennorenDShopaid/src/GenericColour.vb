@@ -260,6 +260,9 @@ Public Sub SetProperties(ByVal PropertyTable As Hashtable)
 Dim prop As String 
 Try
 	For Each prop In PropertyTable.Keys
+  If ExpressionParams.ContainsKey("@param_" + Replace(prop.ToString ," ","")) Then
+	Throw New ExpressionFoundException(Replace(prop.ToString ," ",""))
+  End If
   ' DirtyFields gets the name wrapped in double quotes here, while the property setters store it
   ' bare; for example ColorName is stored as "ColorName" with the quote marks.
   DirtyFields(Replace(prop.ToString ," ","") ) = chr(34) + "" + Replace(prop.ToString ," ","") +  "" + chr(34)

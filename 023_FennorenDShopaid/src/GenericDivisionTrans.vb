@@ -538,12 +538,19 @@
 				' A later key that strips to the same name, such as "Costofsale" after "Cost of
 				' sale", overwrites the earlier parameter value.
 				AssignmentParams("@param_" & Replace(Column.ToString," ","")) = PropertyTable.Item(Column)
+				SetFieldMember(Replace(Column.ToString," ",""), PropertyTable.Item(Column))
 			Next
 		Catch ex As Exception
 			Throw ex
 		End Try
 	End Sub
 	
+	Private Sub SetFieldMember(ByVal Name As String, ByVal Value As Object)
+		Dim Field As System.Reflection.FieldInfo = GetType(GenericDivisionTrans).GetField("m_" & Name, System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance)
+		If Field Is Nothing OrElse Not Field.FieldType.IsInstanceOfType(Value) Then Return
+		Field.SetValue(Me, Value)
+	End Sub
+
 	''' <summary>
 	''' Replaces each value in PropertyTable with the matching property of this object, looked up by
 	''' key with spaces removed. Keys are read, never added or removed.

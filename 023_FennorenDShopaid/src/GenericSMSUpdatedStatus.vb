@@ -81,13 +81,17 @@ Imports Fennoren
         Protected Overridable Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
             Try
 
-                ' A DBNull column leaves the member as it was: DateTime.MinValue or 0 on a fresh
-                ' object, or the earlier row's value when the object is filled again.
+                ' A DBNull column sets the member to DateTime.MinValue or 0, so an object filled
+                ' again never keeps the earlier row's value.
                 If Not Reader.IsDBNull(Reader.GetOrdinal("EntryDate")) Then
                     m_EntryDate = CDate(Reader.GetValue(Reader.GetOrdinal("EntryDate")))
+                Else
+                    m_EntryDate = DateTime.MinValue
                 End If
                 If Not Reader.IsDBNull(Reader.GetOrdinal("EventCode")) Then
                     m_EventCode = CInt(Reader.GetValue(Reader.GetOrdinal("EventCode")))
+                Else
+                    m_EventCode = 0
                 End If
 
             Catch ex As IndexOutOfRangeException

@@ -47,37 +47,51 @@ Public MustInherit Class Genericemp
   'Fills the field members from the datareader
   Protected Overridable Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
 
-    ' A NULL column leaves its field untouched. The field keeps its value from an earlier load, or
-    ' its default: 0 for EmpId, Nothing for the strings and EmpImg.
+    ' A NULL column resets its field to its default: 0 for EmpId, Nothing for the strings and
+    ' EmpImg.
     Try
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpId"))) Then
         m_EmpId = CInt(Reader.GetValue(Reader.GetOrdinal("EmpId")))
+      Else
+        m_EmpId = 0
 			End If
 
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpName"))) Then
         m_EmpName = CStr(Reader.GetValue(Reader.GetOrdinal("EmpName")))
+      Else
+        m_EmpName = Nothing
 			End If
 
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpAddress"))) Then
         m_EmpAddress = CStr(Reader.GetValue(Reader.GetOrdinal("EmpAddress")))
+      Else
+        m_EmpAddress = Nothing
 			End If
 
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpContact"))) Then
         m_EmpContact = CStr(Reader.GetValue(Reader.GetOrdinal("EmpContact")))
+      Else
+        m_EmpContact = Nothing
 			End If
 
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpDesignation"))) Then
         m_EmpDesignation = CStr(Reader.GetValue(Reader.GetOrdinal("EmpDesignation")))
+      Else
+        m_EmpDesignation = Nothing
 			End If
 
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpMailid"))) Then
         m_EmpMailid = CStr(Reader.GetValue(Reader.GetOrdinal("EmpMailid")))
+      Else
+        m_EmpMailid = Nothing
 			End If
 
       ' CType needs the value to already be a Byte array. Any other column type throws
       ' InvalidCastException, which the second Catch handles.
       If Not (Reader.IsDBNull(Reader.GetOrdinal("EmpImg"))) Then
         m_EmpImg = CType(Reader.GetValue(Reader.GetOrdinal("EmpImg")), Byte())
+      Else
+        m_EmpImg = Nothing
 			End If
 
     Catch Ex As IndexOutOfRangeException

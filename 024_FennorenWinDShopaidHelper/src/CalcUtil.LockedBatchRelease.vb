@@ -43,15 +43,15 @@ Partial Public Class CalcUtil
                 Return 2
             End If
         Catch ex As Exception
-            Transaction.Rollback()
+            If Not Transaction Is Nothing Then Transaction.Rollback()
             XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed))
             Return 0
         Finally
             If Not Connection Is Nothing Then
                 If Connection.State = ConnectionState.Open Then
                     Connection.Close()
-                    Connection.Dispose()
                 End If
+                Connection.Dispose()
             End If
         End Try
     End Function

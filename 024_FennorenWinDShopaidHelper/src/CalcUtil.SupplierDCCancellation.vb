@@ -224,8 +224,8 @@ Partial Public Class CalcUtil
                                     Up1 = "StockInHand=IsNull(StockInHand,0) - " & CancelAmt & ", FreeStockInHand=(Case When IsNull(FreeStockInHand,0)- " & FreeQty & ">0 Then IsNull(FreeStockInHand,0)- " & FreeQty & " Else 0 End)" & _
                                         ", DiscountStock=(Case When IsNull(DiscountStock,0)- " & RemDis & ">0 Then IsNull(DiscountStock,0)- " & RemDis & " Else 0 End)" & _
                                         ", TemporaryStock=(Case When IsNull(TemporaryStock,0)- " & CancelAmt & ">0 Then IsNull(TemporaryStock,0)- " & CancelAmt & " Else 0 End)" & _
-                                         ", DCTemporaryStock=(Case When IsNull(DCTemporaryStock,0)- " & CancelAmt + TaxablePurTotal & ">0 Then IsNull(DCTemporaryStock,0)- " & Ds1.Tables(0).Rows(0).Item(0) & " Else 0 End)" & _
-                                           ", DCIssuedQuantity=(Case When IsNull(DCIssuedQuantity,0)- " & CancelAmt + TaxablePurTotal & ">0 Then IsNull(DCIssuedQuantity,0)- " & Ds1.Tables(0).Rows(0).Item(0) & " Else 0 End)"
+                                         ", DCTemporaryStock=(Case When IsNull(DCTemporaryStock,0)- " & CancelAmt + TaxablePurTotal & ">0 Then IsNull(DCTemporaryStock,0)- " & CancelAmt & " Else 0 End)" & _
+                                           ", DCIssuedQuantity=(Case When IsNull(DCIssuedQuantity,0)- " & CancelAmt + TaxablePurTotal & ">0 Then IsNull(DCIssuedQuantity,0)- " & CancelAmt & " Else 0 End)"
 
                                     Where1 = "ProductCode=" & Dt.Rows(i).Item("ProductCode")
                                     Where1 = Where1 & " And MonthOfStatistics>='" & Format(.DCDate, "MM/01/yy") & "'"
@@ -258,13 +258,12 @@ Partial Public Class CalcUtil
                                     sdcdetail.Update()
                                     ProductTrans.Update()
 
-                                    ' Startdate is built as day/month/year text, and the
-                                    ' conversion to Date follows the current culture.
-                                    Dim Startdate As Date = "01/" & Month(.DCDate) & "/" & Year(.DCDate)
+                                    ' Startdate is the first day of the DC month.
+                                    Dim Startdate As Date = DateSerial(Year(.DCDate), Month(.DCDate), 1)
                                     ' Stock values are recomputed month by month from the DC month
                                     ' up to, but not including, the current month. Missing
                                     ' month-end batch rows are created first.
-                                    While Startdate < Format(Util.GetDate(Nothing, Nothing, ""), "01/MM/yy")
+                                    While Startdate < DateSerial(Year(Util.GetDate(Nothing, Nothing, "")), Month(Util.GetDate(Nothing, Nothing, "")), 1)
                                         Dim MonthEndBatch As Fennoren.DShopaid.Data4Sql.MonthEndBatch
                                         Try
 
@@ -289,7 +288,7 @@ Partial Public Class CalcUtil
 
                                         ' Moves to the first day of the next month.
                                         Startdate = DateAdd(DateInterval.Month, 1, Startdate)
-                                        Startdate = "01/" & Month(Startdate) & "/" & Year(Startdate)
+                                        Startdate = DateSerial(Year(Startdate), Month(Startdate), 1)
 
                                     End While
                                     Dim Batches As New Fennoren.DShopaid.Data4Sql.Batch("BatchCode=" & batchcode, con, trans, False, False)
@@ -321,12 +320,15 @@ Partial Public Class CalcUtil
                                 End If
                                 Return True
                             Else
+                                If TempCon Is Nothing Then trans.Rollback()
                                 Return False
                             End If
                         End If
                     End With
                 End If
+                If TempCon Is Nothing Then trans.Rollback()
             Else
+                If TempCon Is Nothing Then trans.Rollback()
                 Return False
             End If
 
@@ -338,8 +340,10 @@ Partial Public Class CalcUtil
         Catch ex As Exception
             ' Rolls back while the transaction still has a connection, then rethrows to the
             ' caller.
-            If trans.Connection Is Nothing = False Then trans.Rollback()
+            If Not trans Is Nothing AndAlso trans.Connection Is Nothing = False Then trans.Rollback()
             Throw ex
+        Finally
+            If TempCon Is Nothing AndAlso Not con Is Nothing Then con.Close()
         End Try
     End Function
 

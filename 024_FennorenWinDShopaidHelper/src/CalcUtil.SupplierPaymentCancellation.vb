@@ -133,6 +133,12 @@ Partial Public Class CalcUtil
 
             dsData = Util.GetDataSet4SP("dsp_Payment_Pendings", ParamCol, cn, Nothing)
             dvPaymentPendings = dsData.Tables(0)
+            If dvPayDetails.Rows(0).Item("Paymentmode") = PaymentMode.CHEQUE Then
+                sc = New SCheque("TransNo = '" & SqlLiteral(sTransNo) & "' And VoucherDate = '" & Format(dTransDate, "MM/dd/yy") & "'", Con, Trans, False)
+                If sc.CollectionStatus <> "U" Then
+                    Throw New Exception("Unable To Cancel Payment" & vbCrLf & "Cheque Already Cleared!")
+                End If
+            End If
             ' FA statistics are reversed before the payment row changes. A failure throws
             ' before any cancellation record is written.
             If Not FAUtil.UpdateFAStatistics(FAUPDATIONTYPE.CANCELLATION, FAVOUCHERTYPE.PAYMENT, sTransNo, dTransDate, Con, Trans) Then
@@ -173,8 +179,8 @@ Partial Public Class CalcUtil
             spi.CancelledUser = Util.UserName
             spi.Update()
 
-            ' spi.Update has already run, so a cleared cheque throws after the payment row was
-            ' marked cancelled within Con and Trans. Only an uncleared ("U") cheque is voided.
+            ' A cleared cheque is refused above, before any cancellation record is written.
+            ' Only an uncleared ("U") cheque is voided.
             If vtype = PaymentMode.CHEQUE Then
                 Try
                     sc = New SCheque("TransNo = '" & SqlLiteral(sTransNo) & "' And VoucherDate = '" & Format(dTransDate, "MM/dd/yy") & "'", Con, Trans, False)
@@ -208,10 +214,10 @@ Partial Public Class CalcUtil
                 sGRNNo = dvPaymentDetails.Rows(i).Item("GRNNo")
                 AXactSeries = dvPaymentDetails.Rows(i).Item("PaymentNo")
 
-                dueDate = dvPaymentDetails.Rows(i).Item("GRNDate")
-                If IsDBNull(dueDate) Then
+                If IsDBNull(dvPaymentDetails.Rows(i).Item("GRNDate")) Then
                     Throw New Exception("Could not cancel Payment" & vbCrLf & "GRN Date required to recreate the invoice")
                 End If
+                dueDate = dvPaymentDetails.Rows(i).Item("GRNDate")
                 Axactamount = dvPaymentDetails.Rows(i).Item("InvoiceAmt")
                 AdjustedAmt = dvPaymentDetails.Rows(i).Item("AdjAmount")
                 ' This is the amount the payment settled on this row: AdjAmount + Discount +
@@ -338,7 +344,7 @@ Partial Public Class CalcUtil
 
                         pp = New SPendingPayment(Con, Trans)
                         pp.TransactionNumber = lastbillnumber
-                        pp.TransactionDate = dueDate
+                        pp.TransactionDate = dTransDate
                         pp.SeriesTransId = SeriesTransId.CREDITNOTE
                         pp.SeriesName = "SCN"
                         pp.TransNo = pp.SeriesName & "01" & Format(lastbillnumber, "000000")
@@ -348,10 +354,10 @@ Partial Public Class CalcUtil
                         pp.SupplierCode = Master
                         pp.Update()
 
-                        ' Not binds only to the month comparison. History is written when the
-                        ' cancellation month differs from the current month and the year is
+                        ' Not binds to the month and year comparison. History is written when the
+                        ' cancellation month or year differs from the current one and the year is
                         ' not later.
-                        If Not (Month(dTransDate) = Month(Util.GetDate(Nothing, Nothing, ""))) And Year(dTransDate) <= Year(Util.GetDate(Nothing, Nothing, "")) Then
+                        If Not (Month(dTransDate) = Month(Util.GetDate(Nothing, Nothing, "")) And Year(dTransDate) = Year(Util.GetDate(Nothing, Nothing, ""))) And Year(dTransDate) <= Year(Util.GetDate(Nothing, Nothing, "")) Then
                             UpdateSPendingsHistory(Con, Trans, vnumber, dTransDate, dTransDate, Axactamount)
                         End If
 
@@ -401,7 +407,7 @@ Partial Public Class CalcUtil
             If dvPayDetails.Rows(0).Item("AdvPaymentMode") = 1 Then
                 Try
                     If dvPayDetails.Rows(0).Item("Paymentmode") = 3 Then
-                        advchequeinfo = New AdvanceChequeInfo4Supplier(Con, Nothing)
+                        advchequeinfo = New AdvanceChequeInfo4Supplier(Con, Trans)
                         advchequeinfo.SupplierCode = Master
                         advchequeinfo.TransactionValidity = False
                         advchequeinfo.Status = PendingChequeStatus.NEW_ADVANCE_CHEQUE

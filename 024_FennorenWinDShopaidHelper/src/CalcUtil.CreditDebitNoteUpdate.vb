@@ -108,9 +108,9 @@ Partial Public Class CalcUtil
                     GrossAmt = Amt
                 End If
             Else
-                ' If the tax code has no row, both tax and gross are saved as zero, not as Amt.
+                ' If the tax code has no row, tax is saved as zero and gross as Amt.
                 TaxAmt = 0
-                GrossAmt = 0
+                GrossAmt = Amt
             End If
 
             ' "Fixed" formats to two decimals, and assigning the result back to a Double keeps
@@ -266,11 +266,10 @@ Partial Public Class CalcUtil
                             .Update()
                         End With
 
-                        ' Pending history is written only when the transaction month differs from
-                        ' the current month and the year is not later than the current year. A
-                        ' date in the same month of an earlier year does not pass the month test.
+                        ' Pending history is written when the transaction falls in an earlier year, or in
+                        ' another month of the current year.
                         If Year(TransDate) <= Year(GetDate) Then
-                            If Month(TransDate) <> Month(GetDate) Then
+                            If Month(TransDate) <> Month(GetDate) Or Year(TransDate) < Year(GetDate) Then
                                 UpdateCPendingsHistory(TCon, TTrans, sTransNo, TransDate, TransDate, IIf(Master = 5, 0 - Amt, Amt))
                             End If
                         End If
@@ -332,10 +331,16 @@ Partial Public Class CalcUtil
                             CTran.Update()
                         Catch cfne As CustomerTransNotFoundException
                             ' When the transaction month has no statistics row, a new row is
-                            ' created for the first of that month. It is keyed to CCode as passed
-                            ' and starts from the new object's balance.
-                            Dim lCusTrans As New CustomerTrans(Util.UserCon)
-                            lCusTrans.Customercode = CCode
+                            ' created for the first of that month. It is keyed to the same customer
+                            ' code as the lookup and starts from the new object's balance.
+                            Dim lCusTrans As New CustomerTrans(TCon, TTrans)
+                            If Customer.Customertype = 7 AndAlso Val(SalesRep.CustomerCode) Then
+                                lCusTrans.Customercode = SalesRep.CustomerCode
+                            ElseIf Customer.Customertype = 9 AndAlso Val(Company.Customer) Then
+                                lCusTrans.Customercode = Company.Customer
+                            Else
+                                lCusTrans.Customercode = CCode
+                            End If
                             lCusTrans.MonthOfStatistics = DateSerial(Year(TransDate), Month(TransDate), 1)
                             If Master = 5 Then
                                 lCusTrans.ClosingBalance = lCusTrans.ClosingBalance + Amt
@@ -352,7 +357,7 @@ Partial Public Class CalcUtil
                         ' entered on 10 Mar updates the 1 Feb and 1 Mar rows. Only the transaction
                         ' month above has not-found handling. A missing later-month row ends the
                         ' method with that exception.
-                        If Month(TransDate) <> Month(GetDate) And Year(TransDate) <= Year(GetDate) Then
+                        If Year(TransDate) < Year(GetDate) Or (Month(TransDate) <> Month(GetDate) And Year(TransDate) = Year(GetDate)) Then
                             CMonth = TransDate
                             CMonth = DateAdd(DateInterval.Month, 1, CMonth)
                             ' This resets the date to the first of the next month. For example, 31
@@ -401,7 +406,7 @@ Partial Public Class CalcUtil
                             CTran.PendingCreditDebitNoteValue = CTran.PendingCreditDebitNoteValue + Amt
                         End If
                         CTran.Update()
-                        If Month(TransDate) <> Month(GetDate) And Year(TransDate) <= Year(GetDate) Then
+                        If Year(TransDate) < Year(GetDate) Or (Month(TransDate) <> Month(GetDate) And Year(TransDate) = Year(GetDate)) Then
                             CMonth = TransDate
                             CMonth = DateAdd(DateInterval.Month, 1, CMonth)
                             CMonth = DateSerial(Year(CMonth), Month(CMonth), 1)
@@ -432,11 +437,11 @@ Partial Public Class CalcUtil
             ElseIf Master = 27 Or Master = 26 Then
 
                 SDNote = New SCreditDebitNote(TCon, TTrans)
-                If Terno = 1 Then
+                If UBound(CommonDb) > 1 Then
+                ElseIf Terno = 1 Then
                     ' This rebuilds the number made above from the terminal number, or "01", and
                     ' the same note number. When CommonDb has more than two entries, the org-code
-                    ' prefix used in the number series is therefore replaced here for supplier
-                    ' notes. Customer notes keep the org-code prefix.
+                    ' number made above is kept, as for customer notes.
                     sTransNo = CDType & Format(NTerminalno, "00") & Format(nCrDbNoteNo, "000000")
                 Else
                     sTransNo = CDType & "01" & Format(nCrDbNoteNo, "000000")
@@ -508,7 +513,7 @@ Partial Public Class CalcUtil
                             .SupplierCode = CCode
                             .Update()
                         End With
-                        If Month(TransDate) <> Month(GetDate) And Year(TransDate) <= Year(GetDate) Then
+                        If Year(TransDate) < Year(GetDate) Or (Month(TransDate) <> Month(GetDate) And Year(TransDate) = Year(GetDate)) Then
                             ' The supplier history amount is negative for a debit note (27),
                             ' matching the payable written above.
                             UpdateSPendingsHistory(TCon, TTrans, sTransNo, TransDate, TransDate, IIf(Master = 27, 0 - Amt, Amt))
@@ -547,7 +552,7 @@ Partial Public Class CalcUtil
                             End If
                             STran.Update()
                         Catch stnf As SupplierTransNotFoundException
-                            Dim lSupTrans As New SupplierTrans(Util.UserCon)
+                            Dim lSupTrans As New SupplierTrans(TCon, TTrans)
                             lSupTrans.Suppliercode = CCode
                             lSupTrans.MonthOfStatistics = DateSerial(Year(TransDate), Month(TransDate), 1)
                             If Master = 26 Then
@@ -559,7 +564,7 @@ Partial Public Class CalcUtil
                             Exit Try
                         End Try
 
-                        If Month(TransDate) <> Month(GetDate) And Year(TransDate) <= Year(GetDate) Then
+                        If Year(TransDate) < Year(GetDate) Or (Month(TransDate) <> Month(GetDate) And Year(TransDate) = Year(GetDate)) Then
                             CMonth = TransDate
                             CMonth = DateAdd(DateInterval.Month, 1, CMonth)
                             CMonth = DateSerial(Year(CMonth), Month(CMonth), 1)
@@ -595,7 +600,7 @@ Partial Public Class CalcUtil
                         End If
                         STran.Update()
 
-                        If Month(TransDate) <> Month(GetDate) And Year(TransDate) <= Year(GetDate) Then
+                        If Year(TransDate) < Year(GetDate) Or (Month(TransDate) <> Month(GetDate) And Year(TransDate) = Year(GetDate)) Then
                             CMonth = TransDate
                             CMonth = DateAdd(DateInterval.Month, 1, CMonth)
                             CMonth = DateSerial(Year(CMonth), Month(CMonth), 1)

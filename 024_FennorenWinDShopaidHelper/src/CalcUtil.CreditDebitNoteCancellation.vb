@@ -420,7 +420,7 @@ Partial Public Class CalcUtil
                 ' Blank name parts are skipped and not counted, so the address starts after the
                 ' non-blank ones.
                 If Trim(dArray(iLoop)) <> "" Then
-                    FinalBillAddress(iLoop) = dArray(iLoop)
+                    FinalBillAddress(iAddCHPos) = dArray(iLoop)
                     iAddCHPos = iAddCHPos + 1
                 End If
             Next

@@ -351,7 +351,7 @@ Optional ByVal FreeVAT4LocalTax As Boolean = False) As NetAmount
                         End If
                         If Tax4FreeQuantity AndAlso FreeQuantity <> 0 Then
                             SubTotal = (SalePrice * (Quantity + FreeQuantity) / SaleUnit)
-                            ComputeNetSales.FreeVATAmout = TPURP * FreeQuantity / SaleUnit * PTT.Taxonmrp / 100
+                            FVAT = TPURP * FreeQuantity / SaleUnit * PTT.Taxonmrp / 100
                             ComputeNetSales.FreeVATAmout = FVAT
                             ' Tax on MRP is charged on the pre-tax MRP for the paid and free units
                             ' together, plus CST.
@@ -465,7 +465,7 @@ Optional ByVal FreeVAT4LocalTax As Boolean = False) As NetAmount
                         SubTotal += ExciseV
                         ComputeNetSales.GrossAmount = SubTotal
                     End If
-                    If PTT.Centralsalestax > 0 Then
+                    If CTT.Centralsalestax > 0 Then
                         ' With TaxAfterDiscount the tax base is the discounted SalePrice. Without
                         ' it the undiscounted PSP is used, as below.
                         If PSP <> 0 And TaxAfterDiscount Then
@@ -487,7 +487,7 @@ Optional ByVal FreeVAT4LocalTax As Boolean = False) As NetAmount
                             End If
                             SubTotal += ExciseV
                             'Apply Free Vat Separately
-                            ComputeNetSales.FreeVATAmout = SalePrice * FreeQuantity / SaleUnit * _
+                            FVAT = SalePrice * FreeQuantity / SaleUnit * _
                                 CTT.Localsalestax / 100
                             ComputeNetSales.FreeVATAmout = FVAT
                             VATV = (SubTotal + CSTV) * CTT.Localsalestax / 100
@@ -499,7 +499,7 @@ Optional ByVal FreeVAT4LocalTax As Boolean = False) As NetAmount
                             End If
                             SubTotal += ExciseV
                             'Apply Free Vat Separately
-                            ComputeNetSales.FreeVATAmout = PSP * FreeQuantity / SaleUnit * _
+                            FVAT = PSP * FreeQuantity / SaleUnit * _
                                 CTT.Localsalestax / 100
                             ComputeNetSales.FreeVATAmout = FVAT
                             VATV = (SubTotal + CSTV) * CTT.Localsalestax / 100
@@ -665,8 +665,8 @@ Optional ByVal FreeVAT4LocalTax As Boolean = False) As NetAmount
                             TMRP = MRP * (Quantity + FreeQuantity) / SaleUnit * CTT.Taxonmrp / 100
                             ComputeNetSales.TaxonMRPAmount = TMRP
                             ComputeNetSales.ReworkedMRP = TPURP
-                            SubTotal = TPURP * (Quantity + FreeQuantity) / SaleUnit
-                            ComputeNetSales.FreeVATAmout = TPURP * FreeQuantity / SaleUnit * CTT.Taxonmrp / 100
+                            SubTotal = TPURP * (Quantity + FreeQuantity)
+                            FVAT = TPURP * FreeQuantity * CTT.Taxonmrp / 100
                             ComputeNetSales.FreeVATAmout = FVAT
                             VATV = SubTotal * CTT.Taxonmrp / 100
                         Else

@@ -103,7 +103,7 @@ Partial Public Class CalcUtil
                     ' row still exists to copy.
                     Util.Update("Batches", "StockExist = 0", Con, Trans, "BatchCode = " & TDs.Tables(0).Rows(j)("BatchCode"), Nothing)
                     ' MonthOfStatistics is stamped as the first of the current month.
-                    Util1.InsertTable(Con, Trans, "Batches", "H_Batches", "BatchCode=" & TDs.Tables(0).Rows(j)("BatchCode"), Nothing, "MonthOfStatistics='" & Format(Util.GetDate(Nothing, Nothing, ""), "MM/01/yy"), Nothing, Nothing)
+                    Util1.InsertTable(Con, Trans, "Batches", "H_Batches", "BatchCode=" & TDs.Tables(0).Rows(j)("BatchCode"), Nothing, "MonthOfStatistics='" & Format(Util.GetDate(Nothing, Nothing, ""), "MM/01/yy") & "'", Nothing, Nothing)
                     Util.Delete("Batches", Con, Trans, "BatchCode=" & TDs.Tables(0).Rows(j)("BatchCode"))
                 Next
                 ' The target gets one positive entry equal to the total removed: batches
@@ -138,8 +138,8 @@ Partial Public Class CalcUtil
                 Pr = New Product("ProductCode=" & D.ProductCode, Con, Trans, False)
                 Nt = ComputeNetSales(StkAdj, D.MRP, D.SalePrice, D.SaleUnit, D.PurchaseUnit, D.PurchaseTaxCode, D.SalesTaxCode, True, 0, 0, 0, False, 0, 0, 0, False, 0, False)
             Else
-                Dim M As MonthEndBatch = New Data4Sql.MonthEndBatch("MonthOfStatistics='" & Format(TranDate, "MM/dd/yy") & "' BatchCode=" & BatchCode, Con, Trans, False)
-                Dim MonthEndBatchWhrClause As String = "MonthOfStatistics='" & Format(TranDate, "MM/dd/yy") & "' BatchCode=" & BatchCode
+                Dim M As MonthEndBatch
+                Dim MonthEndBatchWhrClause As String = "MonthOfStatistics='" & Format(TranDate, "MM/dd/yy") & "' And BatchCode=" & BatchCode
                 ' If the snapshot for that month does not exist yet, it is created and then
                 ' loaded again.
                 Try
@@ -148,6 +148,7 @@ Partial Public Class CalcUtil
                     Util.CreateMonthEndBatches(TranDate, BatchCode, Con, Trans, Nothing)
                     M = New Data4Sql.MonthEndBatch(MonthEndBatchWhrClause, Con, Trans, True)
                 End Try
+                D = New Data4Sql.Batch("BatchCode=" & BatchCode, Con, Trans, False, True)
                 Pr = New Product("ProductCode=" & M.ProductCode, Con, Trans, False)
                 Nt = ComputeNetSales(StkAdj, M.MRP, M.SalePrice, M.SaleUnit, M.PurchaseUnit, M.PurchaseTaxCode, M.SalesTaxCode, True, 0, 0, 0, False, 0, 0, 0, False, 0, False)
             End If

@@ -75,28 +75,27 @@ Partial Public Class CalcUtil
                     .OfferDescription = HistBatch.OfferDescription
                 End If
                 If HistBatch.LastReceivedDate <> #12:00:00 AM# Then
-                    ' Format turns the date into day/month/two-digit-year text before it is
-                    ' assigned. The time of day and the century are not carried over. The
+                    ' The date is copied as a Date, keeping its time of day and century. The
                     ' other received, sold and manufacturing dates are handled the same way,
-                    ' but ExpiryDate is copied as a Date.
-                    .LastReceivedDate = Format(HistBatch.LastReceivedDate, "dd/MM/yy")
+                    ' as is ExpiryDate.
+                    .LastReceivedDate = HistBatch.LastReceivedDate
                 End If
                 If HistBatch.LastSaleDate <> #12:00:00 AM# Then
-                    .LastSaleDate = Format(HistBatch.LastSaleDate, "dd/MM/yy")
+                    .LastSaleDate = HistBatch.LastSaleDate
 
                 End If
                 If HistBatch.FirstRecivedDate <> #12:00:00 AM# Then
-                    .FirstRecivedDate = Format(HistBatch.FirstRecivedDate, "dd/MM/yy")
+                    .FirstRecivedDate = HistBatch.FirstRecivedDate
                 End If
                 If HistBatch.FirstSoldDate <> #12:00:00 AM# Then
-                    .FirstSoldDate = Format(HistBatch.FirstSoldDate, "dd/MM/yy")
+                    .FirstSoldDate = HistBatch.FirstSoldDate
                 End If
                 .ExciseDuty = HistBatch.ExciseDuty
                 .RetailPrice = HistBatch.RetailPrice
                 .RetailMargin = HistBatch.RetailMargin
 
                 If HistBatch.ManufacturingDate <> #12:00:00 AM# Then
-                    .ManufacturingDate = Format(HistBatch.ManufacturingDate, "dd/MM/yy")
+                    .ManufacturingDate = HistBatch.ManufacturingDate
                 End If
                 .LocationId = HistBatch.LocationId
                 If HistBatch.SubLocation IsNot Nothing Then

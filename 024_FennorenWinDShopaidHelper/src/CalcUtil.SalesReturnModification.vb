@@ -122,9 +122,9 @@ Partial Public Class CalcUtil
                 Billnumber = objsaleinfo.Billnumber
             End If
             ' A non-zero Transactionvalidity means the bill is already cancelled. That always
-            ' returns False, but the message appears only for BillMode 2.
+            ' returns False, and the message appears for BillMode 48.
             If objsaleinfo.Transactionvalidity <> 0 Then
-                If BillMode = 2 Then DevExpress.XtraEditors.XtraMessageBox.Show("Return Bill Already Cancelled", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If BillMode = 48 Then DevExpress.XtraEditors.XtraMessageBox.Show("Return Bill Already Cancelled", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If
             Return True

@@ -442,6 +442,7 @@ DoSameAgain10:
 
                   StoreTrans.Update()
                Catch ex As Exception
+                  Trans.Rollback()
                   Return False
                End Try
             Else
@@ -547,7 +548,7 @@ DoSameAgain10:
 
                   End Try
                   TransDate = DateAdd(DateInterval.Month, 1, TransDate)
-                  TransDate = Format(TransDate, "01/MM/yy")
+                  TransDate = DateSerial(Year(TransDate), Month(TransDate), 1)
                Loop
             End If
          End If
@@ -559,7 +560,7 @@ DoSameAgain10:
                   SalesRepTrans = New Data4Sql.SalesRepTrans(Str, Con, Trans, True)
                   SalesRepTrans.ClosingBalance = SalesRepTrans.ClosingBalance - SaleInfo.Billamount
                   If Not Month(TransDate) = Month(SaleInfo.BillDate) Then SalesRepTrans.OpeningBalance = SalesRepTrans.OpeningBalance - SaleInfo.Billamount
-                  If SaleInfo.DebitNoteAmount <> 0 Or SaleInfo.CreditNoteAmount <> 0 And BillMode = 1 Then
+                  If (SaleInfo.DebitNoteAmount <> 0 Or SaleInfo.CreditNoteAmount <> 0) And BillMode = 1 Then
                      SalesRepTrans.ClosingBalance = SalesRepTrans.ClosingBalance - SaleInfo.DebitNoteAmount
                      SalesRepTrans.ClosingBalance = SalesRepTrans.ClosingBalance + SaleInfo.CreditNoteAmount
                   End If
@@ -588,7 +589,7 @@ DoSameAgain10:
 
                End Try
                TransDate = DateAdd(DateInterval.Month, 1, TransDate)
-               TransDate = Format(TransDate, "01/MM/yy")
+               TransDate = DateSerial(Year(TransDate), Month(TransDate), 1)
             Loop
          End If
 
@@ -750,12 +751,14 @@ DoSameAgain10:
                   End If
 
                   If Trim(ProductSaleInfo.AdjustmentMode) = "R" Then
+                     InnerDC = False
                      For ReplaceId = 1 To DCNumber.Count
                         If DCNumber.Item(ReplaceId) = "BNumber='" & ProductSaleInfo.ReferenceNumber & "' and TransactionDate = '" & Format(ProductSaleInfo.ReferenceDate, "MM/dd/yy") & "'" Then
                            Util.Update("CustomerTrans", "UnAdjustedReturnValue= UnAdjustedReturnValue + " & (ProductSaleInfo.Transactionamount + ProductSaleInfo.Taxamount) * -1, Con, Trans, CustPendingPaymentQuery)
                            Util.Update("ProductSaleInformation", "AdjustmentMode=NULL,ReferenceNumber=NULL,ReferenceDate=NULL", Con, Trans, DCNumber(ReplaceId) & " and id =" & ProductSaleInfo.TempID)
                            Util.Update("H_ProductSaleInformation", "AdjustmentMode=NULL,ReferenceNumber=NULL,ReferenceDate=NULL", Con, Trans, DCNumber(ReplaceId) & " and id =" & ProductSaleInfo.TempID)
                            InnerDC = True
+                           Exit For
                         Else
                            InnerDC = False
 
@@ -866,9 +869,11 @@ DoSameAgain10:
                               If ProductSaleInfo.AdjustmentMode = "DC" Then
                                  'Check for the reference BILL Number
                                  ReferenceBNumber = True
+                                 ReferenceTransdate = False
                                  For i As Integer = 1 To CreditDbtReferenceBNumber.Count
                                     If CreditDbtReferenceBNumber.Item(i) = "BNumber='" & ProductSaleInfo.ReferenceNumber & "' and TransactionDate = '" & Format(ProductSaleInfo.ReferenceDate, "MM/dd/yy") & "'" Then
                                        ReferenceTransdate = True
+                                       Exit For
                                     Else
                                        ReferenceTransdate = False
                                     End If
@@ -995,6 +1000,10 @@ DoSameAgain10:
                            Return False
                         End Try
                      Else
+                        If Not BillModification Then
+                           ProductSaleInfo.Transactionvalidity = 1
+                           ProductSaleInfo.Update()
+                        End If
                         Continue For
                      End If
                   End If
@@ -1062,6 +1071,7 @@ DoSameAgain10:
                   Util.Delete("H_CPendingPayments", Con, Trans, Replace(PendingPaymentQuery, "Bill_Voucher_DateTime", "TransactionDate"))
                End If
             Catch ex As Exception
+               Trans.Rollback()
                Return False
             End Try
             If (Util.PackageId = 1 Or Util.PackageId = 6) And Not inSOrderNumber = "" And IsDate(inSOrderDate) Then

@@ -171,6 +171,7 @@ Partial Public Class CalcUtil
 
             Catch ex As Exception
                 XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return False
             End Try
 
             Modifyinformation.Lastmodifieddate = Util.GetDate(Nothing, Nothing, "")

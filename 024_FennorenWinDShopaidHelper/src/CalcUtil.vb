@@ -229,7 +229,7 @@ Partial Public Class CalcUtil
                 ElseIf ProdDiscAffectCost = False And OverallDiscAffectCost = True Then
                     ICost = ((GAmt - OverallDiscount) * Qty) / IIf(FreeAffectCost = True, Qty + FreeUnit, Qty)
                 ElseIf ProdDiscAffectCost = False And OverallDiscAffectCost = False Then
-                    ICost = GAmt / IIf(FreeAffectCost = True, Qty + FreeUnit, Qty)
+                    ICost = (GAmt * Qty) / IIf(FreeAffectCost = True, Qty + FreeUnit, Qty)
                 End If
             End If
             Return ICost

@@ -266,11 +266,11 @@ Partial Public Class CalcUtil
             For i As Integer = 0 To dtInvoiceDetails.Rows.Count - 1
                 Dim sBillNo As String = dtInvoiceDetails.Rows(i)("BillNo")
                 Dim sReceiptNo As String = dtInvoiceDetails.Rows(i)("ReceiptNo")
-                dtOrgReceiptDate = dtInvoiceDetails.Rows(i)("BillDate")
-                If IsDBNull(dtOrgReceiptDate) Then
+                If IsDBNull(dtInvoiceDetails.Rows(i)("BillDate")) Then
                     Dim oEx As New Exception("Could not cancel receipt" & vbCrLf & "Bill Date required to recreate the Bill")
                     Throw oEx
                 End If
+                dtOrgReceiptDate = dtInvoiceDetails.Rows(i)("BillDate")
                 Dim dbInvoiceAmount As Double = dtInvoiceDetails.Rows(i)("BillAmount")
                 Dim dbAdjustedAmount As Double = dtInvoiceDetails.Rows(i)("AdjAmount")
                 dbAdjustedAmount += dtInvoiceDetails.Rows(i)("Discount")
@@ -393,7 +393,7 @@ Partial Public Class CalcUtil
                         oCDN.Description = "For Receipt Cancellation: " & sTransNo & " dated " & dTransDate & " and Unadjusted Amount (" & Format(dbInvoiceAmount, "Fixed") & ") of " & sBillNo
                         oCDN.TransactionValidity = 0
                         oCDN.CustomerCode = lCustomercode
-                        If Not String.IsNullOrEmpty(iCollectionSalesmancode.ToString()) Then
+                        If Not iCollectionSalesmancode = 0 Then
                             oCDN.SalesManCode = iCollectionSalesmancode
                         ElseIf Not oCustomer.Salesmancode = 0 Then
                             oCDN.SalesManCode = oCustomer.Salesmancode
@@ -413,7 +413,7 @@ Partial Public Class CalcUtil
                         oPending.TransNo = oPending.SeriesName & "01" & Format(iNoteNo, "000000")
                         oPending.AmountPayable = dbInvoiceAmount
                         oPending.CustomerCode = lCustomercode
-                        If Not String.IsNullOrEmpty(iCollectionSalesmancode.ToString()) Then
+                        If Not iCollectionSalesmancode = 0 Then
                             oPending.SalesManCode = iCollectionSalesmancode
                             oPending.CollectionSalesManCode = iCollectionSalesmancode
                         ElseIf Not oCustomer.Salesmancode = 0 Then
@@ -434,7 +434,7 @@ Partial Public Class CalcUtil
                         oPaymentInfo.Bill_Voucher_DateTime = dtOrgReceiptDate
                         oPaymentInfo.Bill_Receipt_Amt = dbInvoiceAmount
                         oPaymentInfo.CustomerCode = lCustomercode
-                        If Not String.IsNullOrEmpty(iCollectionSalesmancode.ToString()) Then
+                        If Not iCollectionSalesmancode = 0 Then
                             oPaymentInfo.SalesManCode = iCollectionSalesmancode
                             oPaymentInfo.CollectionSalesManCode = iCollectionSalesmancode
                         ElseIf Not oCustomer.Salesmancode = 0 Then

@@ -148,6 +148,8 @@ Public Class MyMenuItem
             ' Measuring errors are shown to the user and are not rethrown, so the menu keeps the
             ' sizes already set.
             DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+        Finally
+            shortcutstringformat.Dispose()
         End Try
     End Sub
 
@@ -166,16 +168,16 @@ Public Class MyMenuItem
             Dim MnuTextFocus As Brush = New Drawing2D.LinearGradientBrush(AreaRect, m_MenuTextFocusColor.FirstColor, m_MenuTextFocusColor.SecondColor, 0.0F, True)
             Dim MenuBG As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(AreaRect, m_MenuBackgroundColor.FirstColor, m_MenuBackgroundColor.SecondColor, 0.0F, True)
             Dim MnuText As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(AreaRect, m_MenuTextColor.FirstColor, m_MenuTextColor.SecondColor, 0.0F, True)
+            MnuTextFocus.Dispose()
             MnuTextFocus = New System.Drawing.Drawing2D.LinearGradientBrush(AreaRect, m_MenuTextFocusColor.FirstColor, m_MenuTextFocusColor.SecondColor, 0.0F, True)
             Dim brushSeparatorBackground As Brush = New System.Drawing.Drawing2D.LinearGradientBrush(separatorRect, m_MenuSeparatorColor.FirstColor, m_MenuSeparatorColor.SecondColor, 30.0F)
 
             shortcutstringformat.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
             shortcutstringformat.SetTabStops(50.0F, New Single() {0.0F})
 
-            ' The comparison is exact equality on a flags value, so any state other than plain
-            ' None or plain NoAccelerator takes the highlighted branch, including NoAccelerator
-            ' combined with Selected.
-            If (e.State <> DrawItemState.NoAccelerator) And (e.State <> DrawItemState.None) Then
+            ' Items whose state includes the Selected flag take the highlighted branch, and
+            ' separators always go there so they are drawn as ellipses.
+            If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Or Me.Text = "-" Then
                 If Me.Text <> "-" Then
                     e.Graphics.FillRectangle(MenuBGFocus, e.Bounds)
                     ' Highlighted text is drawn 2 pixels higher than normal text.
@@ -190,14 +192,21 @@ Public Class MyMenuItem
                 End If
 
             Else
-                ' A separator that is not highlighted also lands here and has its "-" drawn as
-                ' text.
+                ' Items that are not selected are drawn with the normal background and text.
                 e.Graphics.FillRectangle(MenuBG, e.Bounds)
                 e.Graphics.DrawString(Me.Text, Me.Font, MnuText, CType(e.Bounds.Left + 10, [Single]), CType(e.Bounds.Top, [Single]), shortcutstringformat)
             End If
 
+            MenuBGFocus.Dispose()
+            MnuTextFocus.Dispose()
+            MenuBG.Dispose()
+            MnuText.Dispose()
+            brushSeparatorBackground.Dispose()
+
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+        Finally
+            shortcutstringformat.Dispose()
         End Try
     End Sub
 

@@ -115,7 +115,7 @@ Public Class CreditCardUtil
             objCreditCardLog.BillTime = Billtime
             objCreditCardLog.BillSeries = Billseries
             objCreditCardLog.BillNumber = BillNumber
-            objCreditCardLog.CardBankName = ""
+            objCreditCardLog.CardBankName = Swipeinfo.CardBankName
             objCreditCardLog.CardType = Swipeinfo.CardType
             objCreditCardLog.CustomerCode = Customercode
             objCreditCardLog.LogDate = Billdate

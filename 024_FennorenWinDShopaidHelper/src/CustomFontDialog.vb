@@ -18,6 +18,7 @@ Public Class CustomFontDialog
     Public AppFontsize As String
     Public AppFont As Font
     Public MenuFont As Font
+    Private previewFonts As New System.Collections.Generic.Dictionary(Of Control, Font)
 
     Private Sub FontDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim xmlDOC As New XmlDocument
@@ -29,7 +30,9 @@ Public Class CustomFontDialog
             xmlDOC.XmlResolver = Nothing
             ' The relative path resolves against the process's current directory. Any exception
             ' skips everything after this point in Load.
-            xmlDOC.Load("Theme.xml")
+            If IO.File.Exists("Theme.xml") Then
+                xmlDOC.Load("Theme.xml")
+            End If
             nl = xmlDOC.SelectNodes("//Theme/Settings")
             MnuFontName = ""
             AppFontName = ""
@@ -154,6 +157,11 @@ Public Class CustomFontDialog
             ' preview cannot be edited.
             txtcntrl.Text = "---------Preview Text----------"
             txtcntrl.Font = ApplyFont
+            Dim oldFont As Font = Nothing
+            If previewFonts.TryGetValue(txtcntrl, oldFont) AndAlso oldFont IsNot Nothing AndAlso oldFont IsNot ApplyFont Then
+                oldFont.Dispose()
+            End If
+            previewFonts(txtcntrl) = ApplyFont
             txtcntrl.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
             txtcntrl.Properties.ReadOnly = True
         Catch ex As Exception
@@ -197,6 +205,10 @@ Public Class CustomFontDialog
 
 
         Try
+            If cboAppFontStyle.SelectedIndex < 0 Or cbofontStyle.SelectedIndex < 0 Then
+                DevExpress.XtraEditors.XtraMessageBox.Show("Select a font style.", MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
 
             MnuFontName = cboFontName.Text
             AppFontName = cboappFont.Text

@@ -106,7 +106,7 @@ Partial Public Class Util
                 If findresult <> -1 Then
                     SetFocusIndicator(SprCtrl)
                     SprCtrl.ActiveSheet.SetActiveCell(findresult, PNameColumnIndex)
-                    SprCtrl.SetViewportTopRow(findresult, SprCtrl.GetViewportTopRow(findresult))
+                    SprCtrl.SetViewportTopRow(0, findresult)
                     ' Scrolls the first viewport so that the found row is centred.
                     SprCtrl.ShowCell(0, 0, findresult, PNameColumnIndex, VerticalPosition.Center, HorizontalPosition.Center)
 
@@ -155,7 +155,7 @@ Partial Public Class Util
                     SetFocusIndicator(SprCtrl)
                     ' The found row gets focus on focuscol, not on the name column.
                     SprCtrl.ActiveSheet.SetActiveCell(findresult, focuscol)
-                    SprCtrl.SetViewportTopRow(findresult, SprCtrl.GetViewportTopRow(findresult))
+                    SprCtrl.SetViewportTopRow(0, findresult)
                     SprCtrl.ShowCell(0, 0, findresult, focuscol, VerticalPosition.Center, HorizontalPosition.Center)
 
 
@@ -202,7 +202,7 @@ Partial Public Class Util
                 If findresult <> -1 Then
                     SetFocusIndicator(SprCtrl)
                     SprCtrl.ActiveSheet.SetActiveCell(findresult, focuscol)
-                    SprCtrl.SetViewportTopRow(findresult, SprCtrl.GetViewportTopRow(findresult))
+                    SprCtrl.SetViewportTopRow(0, findresult)
                     SprCtrl.ShowCell(0, 0, findresult, focuscol, VerticalPosition.Center, HorizontalPosition.Center)
 
 
@@ -250,7 +250,7 @@ Partial Public Class Util
                 If findresult <> -1 Then
                     SetFocusIndicator(SprCtrl)
                     SprCtrl.ActiveSheet.SetActiveCell(findresult, focuscol)
-                    SprCtrl.SetViewportTopRow(findresult, SprCtrl.GetViewportTopRow(findresult))
+                    SprCtrl.SetViewportTopRow(0, findresult)
                     SprCtrl.ShowCell(0, 0, findresult, focuscol, VerticalPosition.Center, HorizontalPosition.Center)
 
 
@@ -308,9 +308,12 @@ Partial Public Class Util
             ' Only the rows read from the file are new, so Update only inserts them.
             da.Update(lDs)
             XtraMessageBox.Show("Settings Name :" & Setname & " File Imported Successfully", MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return True
         Catch ex As Exception
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Full), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Function
+        Finally
+            cnSrc.Dispose()
         End Try
     End Function
     Public Shared Function Breakline(ByVal s As String, ByVal nLen As Long) As String()
@@ -340,9 +343,8 @@ Partial Public Class Util
                 I = I + J
             Loop
             ' The pipe only separates lines, so text that contains a pipe gets split there as
-            ' well. For an empty string, Lines stays empty and Left is given a length of -1, which
-            ' throws.
-            Lines = Left(Lines, Len(Lines) - 1)
+            ' well. For an empty string, Lines stays empty and no trailing separator is removed.
+            If Len(Lines) > 0 Then Lines = Left(Lines, Len(Lines) - 1)
             Return Split(Lines, "|")
         Catch ex As Exception
             Throw ex
@@ -381,6 +383,8 @@ Partial Public Class Util
             ' as a product with no batches.
             Exit Function
 
+        Finally
+            cn.Dispose()
         End Try
     End Function
 

@@ -53,7 +53,7 @@ Public Class FindSpreadWithEANCode
                 ' With no rows to search there is nothing to show, so the form hides itself
                 ' straight away.
                 If Dt.Rows.Count = 0 Then
-                    Me.Hide()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
                     Exit Sub
                 End If
                 Lookup.Properties.DisplayMember = CodeColName
@@ -64,7 +64,7 @@ Public Class FindSpreadWithEANCode
                 EscPressed = False
                 OptName.Checked = True
                 If Dt.Rows.Count = 0 Then
-                    Me.Hide()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
                     Exit Sub
                 End If
                 Lookup.Properties.DisplayMember = NameColName
@@ -75,10 +75,10 @@ Public Class FindSpreadWithEANCode
                 EscPressed = False
                 OptEAN.Checked = True
                 If Dt.Rows.Count = 0 Then
-                    Me.Hide()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
                     Exit Sub
                 End If
-                Lookup.Properties.DisplayMember = EANcolName
+                Lookup.Properties.DisplayMember = CodeColName
                 Lookup.Properties.ValueMember = "Id"
                 Lookup.Focus()
                 Lookup.EditValue = ""
@@ -135,6 +135,8 @@ Public Class FindSpreadWithEANCode
                     End If
 
                 Next
+            Else
+                Dt = New DataTable
             End If
             Lookup.Properties.DataSource = Dt
             Lookup.EditValue = ""
@@ -255,6 +257,7 @@ Public Class FindSpreadWithEANCode
     Dim Param As MyParameterCollection
     Private Sub BtnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFind.Click
         Try
+            SearchIndex = -1
             ' A visible scan box means barcode mode. The stored procedure turns the barcode into a
             ' product code.
             If txtscaneancode.Visible = True Then

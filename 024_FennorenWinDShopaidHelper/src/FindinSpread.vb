@@ -66,7 +66,8 @@ Public Class FindinSpread
     Public Function GetValuesFromSpread(ByVal Spr As FarPoint.Win.Spread.FpSpread, ByVal CodeColIndex As Integer, ByVal NameColIndex As Integer)
         Try
             OptEAN.Visible = False
-            ' With no rows, Dt is not rebuilt, so the earlier table is bound again.
+            ' With no rows, an empty table is bound.
+            Dt = New DataTable
             If Spr.ActiveSheet.RowCount > 0 Then
 
                 ' Column labels become DataTable column names. Equal labels, or a label of "Id",

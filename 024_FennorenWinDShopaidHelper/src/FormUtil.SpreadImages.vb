@@ -96,9 +96,9 @@ Partial Public Class FormUtil
 					If result Then
 						Directory.CreateDirectory(di2dir.ToString)
 					End If
-					' Matches every .jpg whose name starts with the product code. The count sets
+					' Matches every .jpg whose name starts with the product code and "_". The count sets
 					' the button numbering.
-					Dim fi2() As FileInfo = di2dir.GetFiles(Productcode & "*.jpg")
+					Dim fi2() As FileInfo = di2dir.GetFiles(Productcode & "_*.jpg")
 
 					' Hides buttons left over from a previously shown product before renumbering.
 					For i = 0 To pnlimage.Controls.Count - 1
@@ -145,10 +145,9 @@ Partial Public Class FormUtil
 						Dim dirinfo2 As FileInfo
 						Dim di2() As FileInfo
 						Dim cnt As Integer = 0
-						' Picks the files for the selected button. With lblnumber 1 the pattern
-						' also matches names like P_12.jpg. Each valid match overwrites cell
-						' (0,0), so the last one enumerated is what stays shown.
-						di2 = di2dir.GetFiles(Productcode & "_" & lblnumber & "*.jpg")
+						' Picks the file for the selected button, e.g. P_1.jpg for lblnumber 1,
+						' and shows it in cell (0,0).
+						di2 = di2dir.GetFiles(Productcode & "_" & lblnumber & ".jpg")
 						Dim res As Boolean
 						For Each dirinfo2 In di2
 							' Skips files Image.FromFile cannot decode. Any other exception goes
@@ -157,7 +156,9 @@ Partial Public Class FormUtil
 							If res Then
 								Dim imgstr As New System.IO.FileStream(dirinfo2.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 								Dim msr2 As Image
-								msr2 = System.Drawing.Image.FromStream(imgstr)
+								Using srcimg As Image = System.Drawing.Image.FromStream(imgstr)
+									msr2 = New System.Drawing.Bitmap(srcimg)
+								End Using
 								Dim ict As New FarPoint.Win.Spread.CellType.ImageCellType
 								ict.Style = FarPoint.Win.RenderStyle.Stretch
 								spctrl.ActiveSheet.Cells(0, 0).CellType = ict
@@ -318,7 +319,7 @@ Partial Public Class FormUtil
 						Dim dinfo2 As DirectoryInfo
 						Dim di2() As DirectoryInfo
 						Dim cnt2 As Integer
-						fi2 = dirinfo2.GetFiles(Productcode & "*.jpg")
+						fi2 = dirinfo2.GetFiles(Productcode & "_*.jpg")
 
 						For i = 0 To pnlimage.Controls.Count - 1
 							pnlimage.Controls(i).Visible = False
@@ -363,14 +364,16 @@ Partial Public Class FormUtil
 						Dim fi66() As FileInfo
 						Dim cnt10 As Integer = 0
 						' Same selection and display as the share branch.
-						fi66 = dirinfo2.GetFiles(Productcode & "_" & lblnumber & "*.jpg")
+						fi66 = dirinfo2.GetFiles(Productcode & "_" & lblnumber & ".jpg")
 						Dim res As Boolean
 						For Each dirinfo In fi66
 							res = IsValidImage(dirinfo.FullName)
 							If res Then
 								Dim imgstr As New System.IO.FileStream(dirinfo.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 								Dim msr As Image
-								msr = System.Drawing.Image.FromStream(imgstr)
+								Using srcimg As Image = System.Drawing.Image.FromStream(imgstr)
+									msr = New System.Drawing.Bitmap(srcimg)
+								End Using
 								Dim ict As New FarPoint.Win.Spread.CellType.ImageCellType
 								ict.Style = FarPoint.Win.RenderStyle.Stretch
 								spctrl.ActiveSheet.Cells(0, 0).CellType = ict
@@ -480,7 +483,8 @@ Partial Public Class FormUtil
 	''' </summary>
 	Public Shared Function IsValidImage(ByVal filename As String) As Boolean
 		Try
-			Dim i As Image = Image.FromFile(filename)
+			Using i As Image = Image.FromFile(filename)
+			End Using
 		Catch ex As OutOfMemoryException
 
 			Return False

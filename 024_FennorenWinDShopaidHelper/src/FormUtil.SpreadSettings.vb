@@ -202,6 +202,7 @@ Partial Public Class FormUtil
                     Case OptParaType.AlphaNumeric
                         ' No stored value is loaded for this type.
                         Dim CText1 As New FarPoint.Win.Spread.CellType.TextCellType
+                        CText1.CharacterSet = CharacterSet.AlphaNumeric
                         If IsDBNull(Node.getAttribute("MinLength")) = False Then
                             CText1.MaxLength = Val(Node.getAttribute("MinLength"))
                         End If

@@ -31,6 +31,7 @@ Namespace FarPoint.Win.Spread.CellType
     Public Enum CharacterSet
         Ascii
         Numeric
+        AlphaNumeric
     End Enum
     Public Enum BackStyle
         [Default]
@@ -124,7 +125,7 @@ Namespace FarPoint.Win.Spread.CellType
         End Function
     End Class
 
-    ''' <summary>Text: length limit, letter case, password character, digits-only.</summary>
+    ''' <summary>Text: length limit, letter case, password character, digits-only or letters and digits only.</summary>
     Public Class TextCellType
         Inherits BaseCellType
         Public Property MaxLength As Integer = 32767
@@ -152,6 +153,7 @@ Namespace FarPoint.Win.Spread.CellType
             tb.PasswordChar = PasswordChar
         End Sub
         Friend Overrides Function AcceptsChar(c As Char) As Boolean
+            If CharacterSet = CharacterSet.AlphaNumeric Then Return Char.IsLetterOrDigit(c) OrElse Char.IsControl(c)
             Return CharacterSet <> CharacterSet.Numeric OrElse Char.IsDigit(c) OrElse Char.IsControl(c)
         End Function
     End Class

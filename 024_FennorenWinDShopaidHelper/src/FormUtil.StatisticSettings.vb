@@ -115,7 +115,7 @@ Partial Public Class FormUtil
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(.RowCount - 1, 2).CellType = ctlInfo
                         .Cells(.RowCount - 1, 2).HorizontalAlignment = CellHorizontalAlignment.Right
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.PosFloatfor2dec
                         Dim ctlInfo = New NumberCellType()
@@ -125,7 +125,7 @@ Partial Public Class FormUtil
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(.RowCount - 1, 2).CellType = ctlInfo
                         .Cells(.RowCount - 1, 2).HorizontalAlignment = CellHorizontalAlignment.Right
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.PosFloatfor3dec
                         Dim ctlInfo = New NumberCellType()
@@ -135,16 +135,16 @@ Partial Public Class FormUtil
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(.RowCount - 1, 2).CellType = ctlInfo
                         .Cells(.RowCount - 1, 2).HorizontalAlignment = CellHorizontalAlignment.Right
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.Datetyp
                         Dim ctlInfo = New DateTimeCellType()
                         ctlInfo.DateSeparator = "/"
                         ctlInfo.DateTimeFormat = DateTimeFormat.ShortDate
                         .Cells(.RowCount - 1, 2).CellType = ctlInfo
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("DefaultValue")
                     Case OptParaType.Text
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("DefaultValue")
                     ' Only marked by colour. No cell type or default is set, so the value comes
                     ' from elsewhere.
                     Case OptParaType.Autosugestbox
@@ -163,7 +163,7 @@ Partial Public Class FormUtil
                         ctlInfo.MaximumValue = 100
 
                         .Cells(.RowCount - 1, 2).CellType = ctlInfo
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(.RowCount - 1, 2).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.Floatfor4dec
                         Dim ctlInfo = New NumberCellType()
@@ -217,7 +217,7 @@ Partial Public Class FormUtil
                         ctlInfo.MaximumValue = 99999999999999.0
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
                         If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
 
@@ -227,7 +227,7 @@ Partial Public Class FormUtil
                         ctlInfo.DecimalPlaces = 2
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
                         If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
 
@@ -237,7 +237,7 @@ Partial Public Class FormUtil
                         ctlInfo.DecimalPlaces = 3
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
                         If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
 
@@ -249,8 +249,8 @@ Partial Public Class FormUtil
                         ctlInfo.MaximumValue = 99999999999999.0
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("Defaultvalue")
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.PosFloatfor2dec
                         Dim ctlInfo = New NumberCellType()
@@ -259,8 +259,8 @@ Partial Public Class FormUtil
                         ctlInfo.MaximumValue = 99999999999999.0
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("Defaultvalue")
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.PosFloatfor3dec
                         Dim ctlInfo = New NumberCellType()
@@ -269,24 +269,24 @@ Partial Public Class FormUtil
                         ctlInfo.MaximumValue = 99999999999999.0
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("Defaultvalue")
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.Datetyp
                         Dim ctlInfo = New DateTimeCellType()
                         ctlInfo.DateSeparator = "/"
                         ctlInfo.DateTimeFormat = DateTimeFormat.ShortDate
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
                     Case OptParaType.Text
-                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("Defaultvalue")
+                        If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
                     Case OptParaType.Floatfor4dec
                         Dim ctlInfo = New NumberCellType()
                         ctlInfo.DecimalPlaces = 4
                         ctlInfo.LeadingZero = LeadingZero.No
                         .Cells(RowNO, ColNo + 1).CellType = ctlInfo
-                        .Cells(RowNO, 2).HorizontalAlignment = CellHorizontalAlignment.Right
+                        .Cells(RowNO, ColNo + 1).HorizontalAlignment = CellHorizontalAlignment.Right
                         If Not IsDBNull(Node.getAttribute("DefaultValue")) Then .Cells(RowNO, ColNo + 1).Value = Node.getAttribute("DefaultValue")
 
                 End Select

@@ -44,7 +44,7 @@ Partial Public Class FormUtil
                                             ' HUpd.Add throws if the key is already present, so
                                             ' HUpd must arrive without these keys and no key may
                                             ' appear in both grids. The exception ends the scan,
-                                            ' and the flag is returned as it stood with HUpd
+                                            ' and False is returned with HUpd
                                             ' partly filled.
                                             HUpd.Add(key, .Cells(CntRows, 2).Value)
                                         End If
@@ -90,7 +90,7 @@ Partial Public Class FormUtil
                                             Else
                                                 Type = 0
                                             End If
-                                            If .Cells(CntRows, 2).Value = Nothing Then 'Spread value is Nothing
+                                            If .Cells(CntRows, 2).Value Is Nothing Then 'Spread value is Nothing
                                                 IfExistsFlg = True
                                                 HUpd.Add(key, "") 'Fill the value to avoid error while saving
                                             ElseIf Type <> .Cells(CntRows, 2).Value Then
@@ -175,7 +175,7 @@ Partial Public Class FormUtil
                                         Else
                                             IfExistsFlg = True
                                             If .Cells(CntRows, 2).Text.Trim <> "" Then
-                                                HUpd.Add(key, .Cells(CntRows, 2).Value)
+                                                HUpd.Add(key, .Cells(CntRows, 2).Text)
                                             Else
                                                 HUpd.Add(key, "")
                                             End If
@@ -189,7 +189,7 @@ Partial Public Class FormUtil
                                                     Else
                                                         Type = 0
                                                     End If
-                                                    If .Cells(CntRows, 2).Value = Nothing Then 'Spread value is Nothing
+                                                    If .Cells(CntRows, 2).Value Is Nothing Then 'Spread value is Nothing
                                                         IfExistsFlg = True
                                                         HUpd.Add(key, "") 'Fill the value to avoid error while saving
                                                     ElseIf Type <> .Cells(CntRows, 2).Value Then
@@ -237,6 +237,7 @@ Partial Public Class FormUtil
                 End If
             End If
         Catch ex As Exception
+            IfExistsFlg = False
             XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Length250), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         Return IfExistsFlg
@@ -247,10 +248,9 @@ Partial Public Class FormUtil
             With SpCtrl1.ActiveSheet
                 For CntRows As Integer = 0 To .RowCount - 1
                     If UCase(.Cells(CntRows, 0).Text) = UCase("CreationDate") Then
-                        ' The date is formatted as dd/MM/yy and converted back to Date, which
-                        ' drops the time of day. The conversion reads the string in the current
-                        ' culture's date order. Example: 5 March 2024 becomes "05/03/24".
-                        .Cells(CntRows, 2).Value = CType(Format(Util.GetDate(Nothing, Nothing, ""), "dd/MM/yy"), Date)
+                        ' Only the date part is kept, which drops the time of day. Example: 5
+                        ' March 2024 10:30 becomes 5 March 2024 00:00.
+                        .Cells(CntRows, 2).Value = CDate(Util.GetDate(Nothing, Nothing, "")).Date
                     End If
                     If UCase(.Cells(CntRows, 0).Text) = UCase("CreatedbyUser") Then
                         ' This reads Util.LoginName, not this class's own LoginName field.
@@ -375,6 +375,7 @@ Partial Public Class FormUtil
             Next
         Catch ex As Exception
             XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Length250), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return -1
         End Try
     End Function
 

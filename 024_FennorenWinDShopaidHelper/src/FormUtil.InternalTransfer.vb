@@ -85,8 +85,8 @@ Partial Public Class FormUtil
                     Supplier = Util.GetOptionParameter(5, "Supplier Differs", False, False, Nothing, Nothing, Nothing)
                     ' If the column is absent, Divisioncode and ManufacturerCode stay Nothing for
                     ' every row.
-                    If ds.Tables(0).Columns.Contains("Divisioncode") Then Divisioncode = ds.Tables(0).Rows(i)("Divisioncode")
-                    If ds.Tables(0).Columns.Contains("ManufacturerCode") Then ManufacturerCode = ds.Tables(0).Rows(i)("ManufacturerCode")
+                    If ds.Tables(0).Columns.Contains("Divisioncode") Then Divisioncode = If(IsDBNull(ds.Tables(0).Rows(i)("Divisioncode")), "", ds.Tables(0).Rows(i)("Divisioncode").ToString())
+                    If ds.Tables(0).Columns.Contains("ManufacturerCode") Then ManufacturerCode = If(IsDBNull(ds.Tables(0).Rows(i)("ManufacturerCode")), "", ds.Tables(0).Rows(i)("ManufacturerCode").ToString())
                     ' Disposes the previous row's match result before it is replaced.
                     If Not matchdt Is Nothing Then matchdt.Dispose()
                     matchdt = New DataSet

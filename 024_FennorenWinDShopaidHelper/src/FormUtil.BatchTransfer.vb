@@ -105,6 +105,7 @@ Partial Public Class FormUtil
 						If Not ReferenceNumber = "" Then
 							FreeQty = 0
 						Else
+							FreeQty = obBatch.FreeStock
 						End If
 					End If
 				End If
@@ -294,6 +295,7 @@ Partial Public Class FormUtil
 			Else
 #Region "known batch trans"
 				obBatch = New Batch("BatchCode=" & FromBatch & "", TempCon, TempTrans, False, False)
+				Id = obBatch.ProductCode
 				If SQty > 0 Then
 					Qty = SQty
 				Else
@@ -368,7 +370,7 @@ Partial Public Class FormUtil
 				Dim obProductSaleInformationIn As New ProductSaleInformation(TempCon, TempTrans)
 				With obProductSaleInformationIn
 					.SeriesTransID = ProductTransactionTypes.TransferOut
-					.Terminalnumber = 1
+					.Terminalnumber = TerminalNo
 					.Productcode = obBatch.ProductCode
 
 					'Changed to with TerminalNumber to Cancel or Remove Item from Transfer Collect
@@ -441,7 +443,7 @@ Partial Public Class FormUtil
 								.FreeStock = SFreeQty
 								.Stock = Qty
 							Else
-								.Stock = Qty + FreeQty
+								.Stock = Qty + SFreeQty
 								.FreeStock = SFreeQty
 							End If
 						Else
@@ -558,8 +560,8 @@ Partial Public Class FormUtil
 
 					End With
 
-					' Without an explicit quantity only Stock is cleared here, and FreeStock
-					' keeps its value.
+					' Without an explicit quantity the whole batch moved, so both Stock and
+					' FreeStock are cleared here.
 					If SQty > 0 Then
 
 						If (PackageId = 1) Or (PackageId = 6) Then
@@ -571,6 +573,7 @@ Partial Public Class FormUtil
 						End If
 					Else
 						obBatch.Stock = 0
+						obBatch.FreeStock = 0
 					End If
 
 					nNewBatchCode = obBatch.BatchCode

@@ -42,6 +42,8 @@ Partial Public Class FormUtil
                 ' A single surround colour is used for every corner of the rectangle path.
                 myPathGradBrush.SurroundColors = colors
                 g.FillRectangle(myPathGradBrush, x, y, width, height)
+                myPathGradBrush.Dispose()
+                myGpath.Dispose()
             End If
         End Sub
     End Class
@@ -337,7 +339,7 @@ Partial Public Class FormUtil
                     DateCell.DateSeparator = "/"
                     DateCell.DateTimeFormat = FarPoint.Win.Spread.CellType.DateTimeFormat.UserDefined
                     ' Shows month and year only. For example a March 2024 date reads "03 2024".
-                    DateCell.UserDefinedFormat = "mm yyyy"
+                    DateCell.UserDefinedFormat = "MM yyyy"
                     sheet.Cells(0, Col - 1, sheet.RowCount - 1, Col - 1).CellType = DateCell
 
                 Case 22
@@ -399,6 +401,8 @@ Partial Public Class FormUtil
             If ds.Tables(0).Rows.Count > 0 Then
                 If Not IsDBNull(ds.Tables(0).Rows(0)(0)) Then
                     MasterFields = Split(ds.Tables(0).Rows(0)(0), "|")
+                Else
+                    MasterFields = New String() {}
                 End If
             Else
                 Exit Sub

@@ -95,6 +95,7 @@ Partial Public Class FormUtil
         ' negative handle counts as failure.
         If hFile < 0 Then ' Can't open the file.
             DevExMessageBox.Show("Unable to unlock database.", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Function
         End If
         ' FILE_BEGIN as the move method makes the offset absolute, so the write starts at byte 4
         ' whatever the handle's position was.
@@ -123,6 +124,7 @@ Err_:
         hFile = CreateFile(szPath, GENERIC_READ Or GENERIC_WRITE, FILE_SHARE_READ Or FILE_SHARE_WRITE, SECURITY, OPEN_EXISTING, FILE_BEGIN, FILE_BEGIN)
         If hFile < 0 Then ' Can't open the file.
             DevExMessageBox.Show("Unable to lock database.", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Function
         End If
 
         c = SetFilePointer(hFile, 4, FILE_BEGIN, FILE_BEGIN)

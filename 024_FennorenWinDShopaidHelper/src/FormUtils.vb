@@ -89,7 +89,7 @@ Partial Public Class FormUtil
                     .RowHeader.Visible = False
 
                 End With
-                If SprCtrl2.ActiveSheet.RowCount < 0 Then
+                If SprCtrl2.ActiveSheet.RowCount > 0 Then
                     If SprCtrl2.Height > SprCtrl2.ActiveSheet.RowCount * SprCtrl2.ActiveSheet.Rows(0).Height Then
 
 
@@ -252,7 +252,7 @@ Partial Public Class FormUtil
 
             For CntRows = 0 To s1.RowCount - 1
                 If s1.Cells(CntRows, 4).Value = 1 Then
-                    If s1.Cells(CntRows, 2).Value Is Nothing Or Trim(s1.Cells(CntRows, 2).Value) = "" Then
+                    If IsDBNull(s1.Cells(CntRows, 2).Value) OrElse s1.Cells(CntRows, 2).Value Is Nothing OrElse Trim(s1.Cells(CntRows, 2).Value) = "" Then
                         Lblctrl.Text = "Enter a valid input in " & s1.Cells(CntRows, 1).Text
                         Spctrl1.Focus()
                         Spctrl1.ActiveSheet.SetActiveCell(CntRows, 2)

@@ -60,7 +60,7 @@ Partial Public Class FormUtil
                             Else
                                 SpreadActvSht.Cells(CntRows, 2).Value = HMod(codeentr)
                             End If
-                        ElseIf (Not CStr(HMod(codeentr)) = "0") And (Not Trim(CStr(HMod(codeentr))) = "") Then
+                        ElseIf (Not IsDBNull(HMod(codeentr))) AndAlso (Not CStr(HMod(codeentr)) = "0") AndAlso (Not Trim(CStr(HMod(codeentr))) = "") Then
 
                             ' The raw code goes in Tag, so it stays available after Value is
                             ' replaced with display text. A code of "0" or blank is skipped.
@@ -109,7 +109,7 @@ Partial Public Class FormUtil
                                         If (Not CStr(HMod(codeentr)) = "0") And (Not CStr(HMod(codeentr)) = "") Then
                                             SpreadActvSht2.Cells(CntRows, 2).Tag = HMod(codeentr)
                                             If Not GetASBText(con, HMod(codeentr), SpreadActvSht2.Cells(CntRows, 7).Value, Trim(SpreadActvSht2.Cells(CntRows, 8).Value), Trim(SpreadActvSht2.Cells(CntRows, 9).Value)) = "" Then
-                                                SpreadActvSht2.Cells(CntRows, 2).Value = GetASBText(con, HMod(codeentr), SpreadActvSht2.Cells(CntRows, 7).Value, SpreadActvSht2.Cells(CntRows, 8).Value, SpreadActvSht2.Cells(CntRows, 9).Value)
+                                                SpreadActvSht2.Cells(CntRows, 2).Value = GetASBText(con, HMod(codeentr), SpreadActvSht2.Cells(CntRows, 7).Value, Trim(SpreadActvSht2.Cells(CntRows, 8).Value), Trim(SpreadActvSht2.Cells(CntRows, 9).Value))
                                             End If
                                         End If
                                     End If
@@ -203,7 +203,7 @@ Partial Public Class FormUtil
         End If
         ' The second result row names column labels of the third grid. It is used only when
         ' exactly two rows come back.
-        If ds.Tables(0).Rows.Count = 2 Then
+        If ds.Tables(0).Rows.Count = 2 AndAlso Not SpCtrl3 Is Nothing Then
             arr2 = Split(ds.Tables(0).Rows(1).Item(1), "|")
             For CntRows = 0 To arr2.Length - 1
                 For CntRows3 = 0 To SpCtrl3.ActiveSheet.Columns.Count - 1

@@ -132,7 +132,7 @@ Public Class FrmColPopUp
                 DirectCast(Me.ACtr, FarPoint.Win.Spread.FpSpread).ActiveSheet.Columns(DirectCast(Me.ACtr, FarPoint.Win.Spread.FpSpread).ActiveSheet.ActiveColumnIndex).Tag = e.Item.Id
             Else
                 ' Paint reads Parent.Tag back as the stored choice for non-grid controls.
-                Me.ACtr.Parent.Tag = Me.ACtr.Tag
+                Me.ACtr.Parent.Tag = e.Item.Id
             End If
             ClearChecks(e.Item)
             Me.Close()

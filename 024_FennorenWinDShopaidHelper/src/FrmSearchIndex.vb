@@ -69,6 +69,7 @@ Public Class FrmSearchIndex
                 FpAutoList.DataSource = tbl
                 FMDIForm = New MDIForm
                 ACctrl = Activectrl
+                Util.ACctrl = TryCast(Activectrl, DevExpress.XtraEditors.TextEdit)
                 FpAutoList.Width = 0
                 FpAutoList.ActiveSheet.RowHeader.Columns(0).Width = 25
                 Dim i, row, rowcount As Integer
@@ -125,6 +126,7 @@ Public Class FrmSearchIndex
                 FpAutoList.DataSource = tbl
                 FMDIForm = New MDIForm
                 AcSpCtrl = Activectrl
+                Util.AcSpCtrl = Activectrl
                 FpAutoList.Width = 0
                 Dim i, row, rowcount As Integer
                 For i = 0 To ColWidth.Count - 1
@@ -803,7 +805,7 @@ Public Class FrmSearchIndex
                     ' The caller's column Tag is used as the search mode on the next
                     ' AutoSuggestBox4Spread call, so this choice persists per column.
                     If Ctrl = 1 Then
-                        Util.AcSpCtrl.ActiveSheet.Columns(Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Tag = SearchMode + 1
+                        Util.AcSpCtrl.ActiveSheet.Columns(Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Tag = row + 1
                     End If
                     FpAutoList.ActiveSheet.Columns(row).ForeColor = Color.Red
                     SearchModeChanged = True

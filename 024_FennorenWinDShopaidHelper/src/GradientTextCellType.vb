@@ -59,12 +59,12 @@ Friend Class GradientTextCellType
             ' Non-string values get only the gradient and no text.
             If TypeOf value Is String Then
                 g.DrawString(CType(value, String), appearance.Font, foreBrush, New RectangleF(r.X, r.Y, r.Width, r.Height))
-
-                myBrush.Dispose()
-                foreBrush.Dispose()
             End If
         Catch ex As Exception
             DevExMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), "DShopiad", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            myBrush.Dispose()
+            foreBrush.Dispose()
         End Try
     End Sub
 End Class

@@ -140,43 +140,43 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(i).Item("CreationDate")) Then SchemeHeader.CreationDate = dt.Rows(i).Item("CreationDate")
+                    If Not IsDBNull(dt.Rows(i).Item("CreationDate")) Then SchemeHeader.CreationDate = dt.Rows(i).Item("CreationDate")
                 Else
                     If i = 0 Then errdesc.Append("CreationDate,")
                 End If
 
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(i).Item("ModifiedDate")) Then SchemeHeader.ModifiedDate = dt.Rows(i).Item("ModifiedDate")
+                    If Not IsDBNull(dt.Rows(i).Item("ModifiedDate")) Then SchemeHeader.ModifiedDate = dt.Rows(i).Item("ModifiedDate")
                 Else
                     If i = 0 Then errdesc.Append("ModifiedDate,")
                 End If
 
                 If dt.Columns.Contains("CreatedbyUser") Then
-                    If Not IsNothing(dt.Rows(i).Item("CreatedbyUser")) Then SchemeHeader.CreatedbyUser = dt.Rows(i).Item("CreatedbyUser")
+                    If Not IsDBNull(dt.Rows(i).Item("CreatedbyUser")) Then SchemeHeader.CreatedbyUser = dt.Rows(i).Item("CreatedbyUser")
                 Else
                     If i = 0 Then errdesc.Append("CreatedbyUser,")
                 End If
 
                 If dt.Columns.Contains("ModifiedbyUser") Then
-                    If Not IsNothing(dt.Rows(i).Item("ModifiedbyUser")) Then SchemeHeader.ModifiedbyUser = dt.Rows(i).Item("ModifiedbyUser")
+                    If Not IsDBNull(dt.Rows(i).Item("ModifiedbyUser")) Then SchemeHeader.ModifiedbyUser = dt.Rows(i).Item("ModifiedbyUser")
                 Else
                     If i = 0 Then errdesc.Append("ModifiedbyUser,")
                 End If
 
                 If dt.Columns.Contains("IsDeleted") Then
-                    If Not IsNothing(dt.Rows(i).Item("IsDeleted")) Then SchemeHeader.IsDeleted = dt.Rows(i).Item("IsDeleted")
+                    If Not IsDBNull(dt.Rows(i).Item("IsDeleted")) Then SchemeHeader.IsDeleted = dt.Rows(i).Item("IsDeleted")
                 Else
                     If i = 0 Then errdesc.Append("IsDeleted,")
                 End If
 
                 If dt.Columns.Contains("DepartmentCode") Then
-                    If Not IsNothing(dt.Rows(i).Item("DepartmentCode")) Then SchemeHeader.DepartmentCode = dt.Rows(i).Item("DepartmentCode")
+                    If Not IsDBNull(dt.Rows(i).Item("DepartmentCode")) Then SchemeHeader.DepartmentCode = dt.Rows(i).Item("DepartmentCode")
                 Else
                     If i = 0 Then errdesc.Append("DepartmentCode,")
                 End If
 
                 If dt.Columns.Contains("ClassCode") Then
-                    If Not IsNothing(dt.Rows(i).Item("ClassCode")) Then SchemeHeader.ClassCode = dt.Rows(i).Item("ClassCode")
+                    If Not IsDBNull(dt.Rows(i).Item("ClassCode")) Then SchemeHeader.ClassCode = dt.Rows(i).Item("ClassCode")
                 Else
                     If i = 0 Then errdesc.Append("ClassCode,")
                 End If
@@ -267,55 +267,55 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("ValueOff") Then
-                    If Not IsNothing(dt.Rows(i).Item("ValueOff")) Then SchemeDetail.ValueOff = dt.Rows(i).Item("ValueOff")
+                    If Not IsDBNull(dt.Rows(i).Item("ValueOff")) Then SchemeDetail.ValueOff = dt.Rows(i).Item("ValueOff")
                 Else
                     If i = 0 Then errdesc.Append("ValueOff,")
                 End If
 
                 If dt.Columns.Contains("FreeMRPMode") Then
-                    If Not IsNothing(dt.Rows(i).Item("FreeMRPMode")) Then SchemeDetail.FreeMRPMode = dt.Rows(i).Item("FreeMRPMode")
+                    If Not IsDBNull(dt.Rows(i).Item("FreeMRPMode")) Then SchemeDetail.FreeMRPMode = dt.Rows(i).Item("FreeMRPMode")
                 Else
                     If i = 0 Then errdesc.Append("FreeMRPMode,")
                 End If
 
                 If dt.Columns.Contains("FromMRP") Then
-                    If Not IsNothing(dt.Rows(i).Item("FromMRP")) Then SchemeDetail.FromMRP = dt.Rows(i).Item("FromMRP")
+                    If Not IsDBNull(dt.Rows(i).Item("FromMRP")) Then SchemeDetail.FromMRP = dt.Rows(i).Item("FromMRP")
                 Else
                     If i = 0 Then errdesc.Append("FromMRP,")
                 End If
 
                 If dt.Columns.Contains("TOMRP") Then
-                    If Not IsNothing(dt.Rows(i).Item("TOMRP")) Then SchemeDetail.TOMRP = dt.Rows(i).Item("TOMRP")
+                    If Not IsDBNull(dt.Rows(i).Item("TOMRP")) Then SchemeDetail.TOMRP = dt.Rows(i).Item("TOMRP")
                 Else
                     If i = 0 Then errdesc.Append("TOMRP,")
                 End If
 
                 If dt.Columns.Contains("SchemeValidity") Then
-                    If Not IsNothing(dt.Rows(i).Item("SchemeValidity")) Then SchemeDetail.SchemeValidity = dt.Rows(i).Item("SchemeValidity")
+                    If Not IsDBNull(dt.Rows(i).Item("SchemeValidity")) Then SchemeDetail.SchemeValidity = dt.Rows(i).Item("SchemeValidity")
                 Else
                     If i = 0 Then errdesc.Append("SchemeValidity,")
                 End If
 
                 If dt.Columns.Contains("IsDeleted") Then
-                    If Not IsNothing(dt.Rows(i).Item("IsDeleted")) Then SchemeDetail.IsDeleted = dt.Rows(i).Item("IsDeleted")
+                    If Not IsDBNull(dt.Rows(i).Item("IsDeleted")) Then SchemeDetail.IsDeleted = dt.Rows(i).Item("IsDeleted")
                 Else
                     If i = 0 Then errdesc.Append("IsDeleted,")
                 End If
 
                 If dt.Columns.Contains("FreeQuantity") Then
-                    If Not IsNothing(dt.Rows(i).Item("FreeQuantity")) Then SchemeDetail.FreeQuantity = dt.Rows(i).Item("FreeQuantity")
+                    If Not IsDBNull(dt.Rows(i).Item("FreeQuantity")) Then SchemeDetail.FreeQuantity = dt.Rows(i).Item("FreeQuantity")
                 Else
                     If i = 0 Then errdesc.Append("FreeQuantity,")
                 End If
 
                 If dt.Columns.Contains("DepartmentCode") Then
-                    If Not IsNothing(dt.Rows(i).Item("DepartmentCode")) Then SchemeDetail.DepartmentCode = dt.Rows(i).Item("DepartmentCode")
+                    If Not IsDBNull(dt.Rows(i).Item("DepartmentCode")) Then SchemeDetail.DepartmentCode = dt.Rows(i).Item("DepartmentCode")
                 Else
                     If i = 0 Then errdesc.Append("DepartmentCode,")
                 End If
 
                 If dt.Columns.Contains("ClassCode") Then
-                    If Not IsNothing(dt.Rows(i).Item("ClassCode")) Then SchemeDetail.ClassCode = dt.Rows(i).Item("ClassCode")
+                    If Not IsDBNull(dt.Rows(i).Item("ClassCode")) Then SchemeDetail.ClassCode = dt.Rows(i).Item("ClassCode")
                 Else
                     If i = 0 Then errdesc.Append("ClassCode,")
                 End If

@@ -118,7 +118,7 @@ Partial Public Class ImportExportUtil
 
                 If dt.Columns.Contains("InActive") Then
                     If Not IsDBNull(dt.Rows(i)("InActive")) Then
-                        If Not CBool(dt.Rows(i)("InActive")) Then
+                        If CBool(dt.Rows(i)("InActive")) Then
                             tax.InActive = True
 
                         Else
@@ -149,7 +149,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(i)("CreationDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("CreationDate")) Then
                         tax.CreationDate = dt.Rows(i)("CreationDate")
 
                     End If
@@ -162,7 +162,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(i)("ModifiedDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("ModifiedDate")) Then
                         tax.ModifiedDate = dt.Rows(i)("ModifiedDate")
 
                     End If
@@ -174,7 +174,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("CreatedbyUser") Then
-                    If Not IsNothing(dt.Rows(i)("CreatedbyUser")) Then
+                    If Not IsDBNull(dt.Rows(i)("CreatedbyUser")) Then
                         tax.CreatedbyUser = dt.Rows(i)("CreatedbyUser")
 
                     End If
@@ -187,7 +187,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("ModifiedbyUser") Then
-                    If Not IsNothing(dt.Rows(i)("ModifiedbyUser")) Then
+                    If Not IsDBNull(dt.Rows(i)("ModifiedbyUser")) Then
                         tax.ModifiedbyUser = dt.Rows(i)("ModifiedbyUser")
 
                     End If
@@ -200,7 +200,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("Taxmode") Then
-                    If Not IsNothing(dt.Rows(i)("Taxmode")) Then
+                    If Not IsDBNull(dt.Rows(i)("Taxmode")) Then
                         tax.Taxmode = dt.Rows(i)("Taxmode")
 
                     End If
@@ -213,7 +213,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("OldCode") Then
-                    If Not IsNothing(dt.Rows(i)("OldCode")) Then
+                    If Not IsDBNull(dt.Rows(i)("OldCode")) Then
                         tax.OldCode = dt.Rows(i)("OldCode")
 
                     End If
@@ -225,7 +225,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("TaxApplicable") Then
-                    If Not IsNothing(dt.Rows(i)("TaxApplicable")) Then
+                    If Not IsDBNull(dt.Rows(i)("TaxApplicable")) Then
                         tax.TaxApplicable = dt.Rows(i)("TaxApplicable")
 
                     End If
@@ -238,7 +238,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("CommodityCode") Then
-                    If Not IsNothing(dt.Rows(i)("CommodityCode")) Then
+                    If Not IsDBNull(dt.Rows(i)("CommodityCode")) Then
                         tax.CommodityCode = dt.Rows(i)("CommodityCode")
 
                     End If
@@ -251,7 +251,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("CESS") Then
-                    If Not IsNothing(dt.Rows(i)("CESS")) Then
+                    If Not IsDBNull(dt.Rows(i)("CESS")) Then
                         tax.CESS = dt.Rows(i)("CESS")
 
                     End If
@@ -264,7 +264,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("SurchargeOnTCS") Then
-                    If Not IsNothing(dt.Rows(i)("SurchargeOnTCS")) Then
+                    If Not IsDBNull(dt.Rows(i)("SurchargeOnTCS")) Then
                         tax.SurchargeOnTCS = dt.Rows(i)("SurchargeOnTCS")
 
                     End If
@@ -276,7 +276,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("ServiceTax") Then
-                    If Not IsNothing(dt.Rows(i)("ServiceTax")) Then
+                    If Not IsDBNull(dt.Rows(i)("ServiceTax")) Then
                         tax.ServiceTax = dt.Rows(i)("ServiceTax")
 
                     End If
@@ -288,7 +288,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("EffectiveTaxPercentage") Then
-                    If Not IsNothing(dt.Rows(i)("EffectiveTaxPercentage")) Then
+                    If Not IsDBNull(dt.Rows(i)("EffectiveTaxPercentage")) Then
                         tax.EffectiveTaxPercentage = dt.Rows(i)("EffectiveTaxPercentage")
 
                     End If

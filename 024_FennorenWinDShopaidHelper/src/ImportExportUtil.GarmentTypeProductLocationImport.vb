@@ -368,6 +368,7 @@ Partial Public Class ImportExportUtil
                     trans = Nothing
                 Next
             End If
+            Return True
 
 
 

@@ -63,12 +63,10 @@ Partial Public Class ImportExportUtil
                     ' whole import, even though the lookup above accepts any text.
                     cust.Customercode = CType(dt.Rows(reccount)("CustomerCode"), Integer)
                     custtrans.Customercode = CType(dt.Rows(reccount)("CustomerCode"), Integer)
-                    ' Yields the first day of the month of Transdate. Transdate is parsed, and
-                    ' the formatted result parsed again, with the current culture, so this
-                    ' gives day one only where that culture reads dates as day/month/year.
-                    ' There, 15 March 2024 formats as 01/03/24 and reads back as 1 March 2024.
-                    ' The two-digit year is expanded by the culture's calendar.
-                    custtrans.MonthOfStatistics = CDate(Format(CType(Transdate, Date), "01/MM/yy"))
+                    ' Yields the first day of the month of Transdate. Transdate is parsed with
+                    ' the current culture, and the date is built from its year and month, so
+                    ' 15 March 2024 gives 1 March 2024 whatever the culture's date order.
+                    custtrans.MonthOfStatistics = New Date(CType(Transdate, Date).Year, CType(Transdate, Date).Month, 1)
                     ' Written inside the row's transaction before the customer itself is
                     ' saved. If this row fails later, the rollback removes the CustomerTrans
                     ' row as well.

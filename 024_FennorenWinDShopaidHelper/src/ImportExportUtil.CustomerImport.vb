@@ -455,7 +455,7 @@ Partial Public Class ImportExportUtil
 
                             If dt.Columns.Contains("CreditDays") = True Then
                                 If Not IsDBNull(dt.Rows(intRowCnt).Item("CreditDays")) Then
-                                    customer.Creditdays = dt.Rows(intRowCnt).Item("CreditDays")
+                                    customer.Creditdays = Val(dt.Rows(intRowCnt).Item("CreditDays"))
                                 End If
                             Else
                                 If intRowCnt = 0 Then sb.Append("CreditDays,")

@@ -59,7 +59,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(i)("CreationDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("CreationDate")) Then
                         objcatmaster.CreationDate = dt.Rows(i)("CreationDate")
                     End If
                 ElseIf i = 0 Then
@@ -90,7 +90,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(i)("ModifiedDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("ModifiedDate")) Then
                         objcatmaster.ModifiedDate = dt.Rows(i)("ModifiedDate")
                     End If
                 ElseIf i = 0 Then
@@ -98,7 +98,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("IsActive") Then
-                    If Not IsNothing(dt.Rows(i)("IsActive")) Then
+                    If Not IsDBNull(dt.Rows(i)("IsActive")) Then
                         objcatmaster.IsActive = dt.Rows(i)("IsActive")
                     End If
                 ElseIf i = 0 Then
@@ -106,7 +106,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("CommissionPercentage") Then
-                    If Not IsNothing(dt.Rows(i)("CommissionPercentage")) Then
+                    If Not IsDBNull(dt.Rows(i)("CommissionPercentage")) Then
                         objcatmaster.CommissionPercentage = dt.Rows(i)("CommissionPercentage")
                     End If
                 ElseIf i = 0 Then
@@ -115,7 +115,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("Classification") Then
-                    If Not IsNothing(dt.Rows(i)("Classification")) Then
+                    If Not IsDBNull(dt.Rows(i)("Classification")) Then
                         objcatmaster.Classification = dt.Rows(i)("Classification")
                     End If
                 ElseIf i = 0 Then
@@ -123,11 +123,23 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("maintainsingleqty") Then
-                    If Not IsNothing(dt.Rows(i)("maintainsingleqty")) Then
+                    If Not IsDBNull(dt.Rows(i)("maintainsingleqty")) Then
                         objcatmaster.MaintainSingleQty = CInt(dt.Rows(i)("maintainsingleqty"))
                     End If
                 ElseIf i = 0 Then
                     colheaders.Append("maintainsingleqty" & ",")
+                End If
+
+                ' With no AllowStockAdj column, every category is saved with AllowAdjustment
+                ' 1.
+                allowAdjustment = 1
+
+                If dt.Columns.Contains("AllowStockAdj") Then
+                    If Not IsDBNull(dt.Rows(i)("AllowStockAdj")) Then
+                        allowAdjustment = Val(dt.Rows(i)("AllowStockAdj"))
+                    End If
+                ElseIf i = 0 Then
+                    colheaders.Append("AllowStockAdj" & ",")
                 End If
 
                 ' The missing-column list is written once, inside the first row's transaction,
@@ -146,17 +158,6 @@ Partial Public Class ImportExportUtil
                 ' transaction.
                 objcatmaster.Update()
 
-                ' With no AllowStockAdj column, every category is saved with AllowAdjustment
-                ' 1.
-                allowAdjustment = 1
-
-                If dt.Columns.Contains("AllowStockAdj") Then
-                    If Not IsNothing(dt.Rows(i)("AllowStockAdj")) Then
-                        allowAdjustment = Val(dt.Rows(i)("AllowStockAdj"))
-                    End If
-                ElseIf i = 0 Then
-                    colheaders.Append("AllowStockAdj" & ",")
-                End If
                 ' Val keeps leading digits and gives 0 for text that is not numeric: "2"
                 ' writes '2', "1x" writes '1', "abc" writes '0'. Quotes in the code are
                 ' doubled, so O'Neil is sent as O''Neil.
@@ -360,14 +361,14 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(i)("CreationDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("CreationDate")) Then
                         objbank.CreationDate = dt.Rows(i)("CreationDate")
                     End If
                 ElseIf i = 0 Then
                     colheaders.Append("CreationDate" & ",")
                 End If
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(i)("ModifiedDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("ModifiedDate")) Then
                         objbank.ModifiedDate = dt.Rows(i)("ModifiedDate")
                     End If
                 ElseIf i = 0 Then

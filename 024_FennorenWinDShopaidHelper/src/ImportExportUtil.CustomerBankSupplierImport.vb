@@ -137,7 +137,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(intCount)("CreationDate")) Then
+                    If Not IsDBNull(dt.Rows(intCount)("CreationDate")) Then
                         CBank.CreationDate = dt.Rows(intCount)("CreationDate")
                     End If
                 Else
@@ -147,7 +147,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(intCount)("ModifiedDate")) Then
+                    If Not IsDBNull(dt.Rows(intCount)("ModifiedDate")) Then
                         CBank.ModifiedDate = dt.Rows(intCount)("ModifiedDate")
                     End If
                 Else
@@ -274,7 +274,7 @@ Partial Public Class ImportExportUtil
                 If Not IsDBNull(dt.Rows(i)("SupplierName")) Then oSupp.Suppliername = dt.Rows(i)("SupplierName")
 
                 If dt.Columns.Contains("Creationdate") Then
-                    If Not IsNothing(dt.Rows(i)("Creationdate")) Then
+                    If Not IsDBNull(dt.Rows(i)("Creationdate")) Then
                         oSupp.Creationdate = dt.Rows(i)("Creationdate")
                     End If
                 Else
@@ -442,7 +442,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(i)("ModifiedDate")) Then
+                    If Not IsDBNull(dt.Rows(i)("ModifiedDate")) Then
                         oSupp.ModifiedDate = dt.Rows(i)("ModifiedDate")
                     End If
                 Else
@@ -452,7 +452,7 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("isactive") Then
-                    If Not IsNothing(dt.Rows(i)("isactive")) Then
+                    If Not IsDBNull(dt.Rows(i)("isactive")) Then
                         oSupp.isActive = dt.Rows(i)("isactive")
                     End If
                 Else
@@ -461,20 +461,20 @@ Partial Public Class ImportExportUtil
                     End If
                 End If
 
-                ' This block runs after the first Citycode block, and its value wins, including
-                ' zero. Val reads only leading digits, so "12A" gives 12.
+                ' This block runs after the first Citycode block, and its nonzero value wins;
+                ' zero keeps the current city. Val reads only leading digits, so "12A" gives 12.
                 If dt.Columns.Contains("Citycode") Then
-                    If Not IsNothing(dt.Rows(i)("Citycode")) Then
+                    If Not IsDBNull(dt.Rows(i)("Citycode")) AndAlso Val(dt.Rows(i)("Citycode")) <> 0 Then
                         oSupp.Citycode = Val(dt.Rows(i)("Citycode"))
                     End If
                 Else
-                    If i = 0 Then
+                    If i = 0 AndAlso Not strBadFieldNames.ToString().Contains("Citycode,") Then
                         strBadFieldNames.Append("Citycode" & ",")
                     End If
                 End If
 
                 If dt.Columns.Contains("Mobilenumber") Then
-                    If Not IsNothing(dt.Rows(i)("Mobilenumber")) Then
+                    If Not IsDBNull(dt.Rows(i)("Mobilenumber")) Then
                         oSupp.Mobilenumber = dt.Rows(i)("Mobilenumber")
                     End If
                 Else
@@ -485,7 +485,7 @@ Partial Public Class ImportExportUtil
 
 
                 If dt.Columns.Contains("email") Then
-                    If Not IsNothing(dt.Rows(i)("email")) Then
+                    If Not IsDBNull(dt.Rows(i)("email")) Then
                         oSupp.Email = dt.Rows(i)("email")
                     End If
                 Else

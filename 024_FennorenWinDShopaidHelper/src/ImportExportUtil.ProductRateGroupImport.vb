@@ -156,7 +156,7 @@ Partial Public Class ImportExportUtil
                     End If
 
                     If dt.Columns.Contains("isactive") Then
-                        If Not IsNothing(dt.Rows(i)("isactive")) Then
+                        If Not IsDBNull(dt.Rows(i)("isactive")) Then
                             pPrdRateGroup.Isactive = CBool(dt.Rows(i)("isactive"))
                         End If
                     Else
@@ -170,6 +170,7 @@ Partial Public Class ImportExportUtil
                     pPrdRateGroup.Update()
                 Catch ex As ProductRateGroupNotFoundException
                     RatgrpNotFoundEx = ex
+                    pPrd = Nothing
                     pPrdRateGroup = New Data4Sql.ProductRateGroup(con, trans)
                     If dt.Columns.Contains("RateGroupCode") Then
                         If Not IsDBNull(dt.Rows(i)("RateGroupCode")) Then
@@ -200,7 +201,7 @@ Partial Public Class ImportExportUtil
                     End If
 
                     ' A new group takes its description from the linked product's name.
-                    pPrdRateGroup.Description = pPrd.ProductName
+                    If pPrd IsNot Nothing Then pPrdRateGroup.Description = pPrd.ProductName
 
                     ' These fields repeat the update branch so a newly created group gets the
                     ' same values an existing one would.
@@ -327,7 +328,7 @@ Partial Public Class ImportExportUtil
                     End If
 
                     If dt.Columns.Contains("isactive") Then
-                        If Not IsNothing(dt.Rows(i)("isactive")) Then
+                        If Not IsDBNull(dt.Rows(i)("isactive")) Then
                             pPrdRateGroup.Isactive = CBool(dt.Rows(i)("isactive"))
                         End If
                     Else
@@ -340,7 +341,7 @@ Partial Public Class ImportExportUtil
 
                     ' The product and the new group are saved in the same row transaction and
                     ' commit together at the end of the row.
-                    pPrd.Update()
+                    If pPrd IsNot Nothing Then pPrd.Update()
                     pPrdRateGroup.Update()
 
                 End Try

@@ -58,9 +58,8 @@ Partial Public Class ImportExportUtil
 
                     If dt.Columns.Contains("Abbreviation") Then
                         If Not IsDBNull(dt.Rows(i)("Abbreviation")) Then
-                            ' Val keeps only the leading number. "12AB" becomes 12 and "AB"
-                            ' becomes 0.
-                            vehicleObj.Abbreviation = Val(dt.Rows(i)("Abbreviation"))
+                            ' The cell is copied as it is, so "12AB" and "AB" keep their text.
+                            vehicleObj.Abbreviation = dt.Rows(i)("Abbreviation")
                         End If
                     Else
                         If i = 0 Then
@@ -204,7 +203,7 @@ Partial Public Class ImportExportUtil
 
                     If dt.Columns.Contains("Abbreviation") Then
                         If Not IsDBNull(dt.Rows(i)("Abbreviation")) Then
-                            vehicleObj.Abbreviation = Val(dt.Rows(i)("Abbreviation"))
+                            vehicleObj.Abbreviation = dt.Rows(i)("Abbreviation")
                         End If
                     Else
                         If i = 0 Then
@@ -363,9 +362,8 @@ Partial Public Class ImportExportUtil
 
                     If dt.Columns.Contains("Abbreviation") Then
                         If Not IsDBNull(dt.Rows(i)("Abbreviation")) Then
-                            ' Abbreviation goes through Val, so only a leading number is kept.
-                            ' "5X" becomes 5.
-                            vehicletypeObj.Abbreviation = Val(dt.Rows(i)("Abbreviation"))
+                            ' Abbreviation is copied as it is, so "5X" keeps its text.
+                            vehicletypeObj.Abbreviation = dt.Rows(i)("Abbreviation")
                         End If
                     Else
                         If i = 0 Then
@@ -462,7 +460,7 @@ Partial Public Class ImportExportUtil
 
                     If dt.Columns.Contains("Abbreviation") Then
                         If Not IsDBNull(dt.Rows(i)("Abbreviation")) Then
-                            vehicletypeObj.Abbreviation = Val(dt.Rows(i)("Abbreviation"))
+                            vehicletypeObj.Abbreviation = dt.Rows(i)("Abbreviation")
                         End If
                     Else
                         If i = 0 Then

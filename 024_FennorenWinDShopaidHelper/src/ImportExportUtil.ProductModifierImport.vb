@@ -286,7 +286,13 @@ Partial Public Class ImportExportUtil
             ' A single transaction opens before the delete, so the removal and the reloaded
             ' rows are never seen half done.
             trans = con.BeginTransaction
-            Util.ExecuteQryNSP(con, CmdType.Text, ExecuteMode.ExecuteNonQuery, trans, "Delete From ProductModifierDetail where ModifierID=" & Val(dt.Columns.Contains("ModifierId")), Nothing, Nothing)
+            If dt.Columns.Contains("ModifierId") Then
+                For Each idRow As DataRow In dt.DefaultView.ToTable(True, "ModifierId").Rows
+                    If Not IsDBNull(idRow("ModifierId")) Then Util.ExecuteQryNSP(con, CmdType.Text, ExecuteMode.ExecuteNonQuery, trans, "Delete From ProductModifierDetail where ModifierID=" & Val(idRow("ModifierId")), Nothing, Nothing)
+                Next
+            Else
+                Util.ExecuteQryNSP(con, CmdType.Text, ExecuteMode.ExecuteNonQuery, trans, "Delete From ProductModifierDetail where ModifierID=" & Val(dt.Columns.Contains("ModifierId")), Nothing, Nothing)
+            End If
 
             For Record = 0 To dt.Rows.Count - 1
 

@@ -229,6 +229,7 @@ Partial Public Class ImportExportUtil
                     Else
                         If i = 0 Then fld.Append("ValueComputation,")
                     End If
+                    If i = 0 Then WriteErrorDescription(fld, tblname, con, trans, TransDateTime)
                     ' Inserts the new record within the row's transaction.
                     cdm.Update()
                 End Try

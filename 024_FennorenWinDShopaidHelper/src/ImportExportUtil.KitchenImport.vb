@@ -173,6 +173,10 @@ Partial Public Class ImportExportUtil
                     kitchenmstr.Update()
                 End Try
 
+                ' Called once, after the first row has checked every column, so sb already
+                ' holds every missing column name.
+                If i = 0 Then WriteErrorDescription(sb, s, con, trans, TransDateTime)
+
                 ' Cleared after commit so the outer handler does not roll back a transaction
                 ' that has already been committed.
                 trans.Commit()

@@ -373,6 +373,17 @@ Namespace DevExpress.Web.ASPxGridView
             End Get
         End Property
 
+        ''' <summary>The named fields of the selected row of this request's bound rows: a value for one
+        ''' name, an array for several; empty when no row is selected.</summary>
+        Public Function GetSelectedFieldValues(ParamArray fieldNames As String()) As List(Of Object)
+            Dim values As New List(Of Object)
+            Dim index = grid.PageIndex * grid.PageSize + grid.SelectedIndex
+            If grid.SelectedIndex < 0 OrElse BoundItems Is Nothing OrElse index >= BoundItems.Count Then Return values
+            Dim row = BoundItems(index)
+            values.Add(If(fieldNames.Length = 1, StandIn.Rows.Value(row, fieldNames(0)), fieldNames.Select(Function(f) StandIn.Rows.Value(row, f)).ToArray()))
+            Return values
+        End Function
+
         ' The grid renders once, at Render: there is nothing to hold back between these two calls.
         Public Sub BeginUpdate()
         End Sub

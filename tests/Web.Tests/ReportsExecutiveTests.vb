@@ -20,6 +20,10 @@ Public Class ReportsExecutiveTests
         Dim w = Sessions.Other
         w.Get("DistributorPages/Login4StockNSales.aspx")
         w.Get("DistributorPages/ExecutiveRegistration.aspx")
+        Return Register(w, user)
+    End Function
+
+    Private Shared Function Register(w As WebSession, user As String) As WebSession
         w.Post("txtName", "Exec " & user, "txtCName", "Test Pharma", "txtAddress1", "1 Road", "txtAddress2", "", "txtAddress3", "",
                "txtCity", "Chennai", "txtPincode", "600001", "txtEmail", user & "@mailhost.example", "txtPNo", "9000000001",
                "txtDivision", "Cardio", "txtDesignation", "Rep", "txtUserID", user, "txtPassword", "pw1", "btnSubmit", "Submit")
@@ -95,6 +99,23 @@ Public Class ReportsExecutiveTests
             Assert.Equal("1", ReportsDb.Scalar("PharmaNet", "SELECT COUNT(*) FROM ExecutiveRegister WHERE UserID = @p0", user & "@DEMO").ToString())
         Finally
             ' the request would wait in the distributor's pending list
+            ReportsDb.Exec("PharmaNet", "DELETE FROM ExecutiveDistributorLink WHERE ExecutiveID IN (SELECT ExecutiveID FROM ExecutiveRegister WHERE UserID = @p0)", user & "@DEMO")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExecutiveWithoutADistributorIsLinkedToTheWholesalerPickedInTheGrid()
+        Dim user = ReportsDb.NewName("g")
+        Dim w = Sessions.Other
+        w.Get("aspxpages/IndexNew.aspx")
+        w.Get("DistributorPages/ExecutiveRegistration.aspx")
+        Dim row = ReportsDb.GridRows(w.Html, "ASPxGridView1").FindIndex(Function(r) r.Contains("|W0001|")) - 1
+        w.Post("__EVENTTARGET", "ASPxGridView1$grid", "__EVENTARGUMENT", "Select$" & row)
+        Try
+            Register(w, user)
+            Assert.Equal("Successfully Updated", ReportsDb.Field(w.Html, "hdnMessage"))
+            Assert.Equal("W0001", ReportsDb.Scalar("PharmaNet", "SELECT l.DistributorCode FROM ExecutiveDistributorLink l JOIN ExecutiveRegister r ON r.ExecutiveID = l.ExecutiveID WHERE r.UserID = @p0", user & "@DEMO"))
+        Finally
             ReportsDb.Exec("PharmaNet", "DELETE FROM ExecutiveDistributorLink WHERE ExecutiveID IN (SELECT ExecutiveID FROM ExecutiveRegister WHERE UserID = @p0)", user & "@DEMO")
         End Try
     End Sub

@@ -135,6 +135,21 @@ Public Class ReportsExecutiveTests
     End Sub
 
     <Fact>
+    Public Sub ExecutiveWithADivisionAddedButNotSavedIsDeletedAndLeavesTheList()
+        Dim user = ReportsDb.NewName("d")
+        Dim id = ReportsDb.NewApprovedExecutive(user, CStr(ReportsDb.NewNumber()), "Ortho")
+        Dim d = Sessions.Distributor()
+        d.Get("DistributorPages/ApprovedExecutives.aspx")
+        d.Post("txtEID", CStr(id), "hdnEmployeeDetails", id & "|Exec " & user & "|Test Pharma|Ortho||" & user & "@DEMO",
+               "__EVENTTARGET", "grvDivisionName", "__EVENTARGUMENT", CStr(id))
+        d.Post("ASBDivision", "Neuro", "ASBDivision$value", CStr(ReportsDb.NewNumber()), "btnAdd", "Add")
+        d.Post("btnDelete", "Delete")
+        Assert.Equal("Successfully Deleted..", ReportsDb.Field(d.Html, "hdnMessage"))
+        Assert.Equal("0", ReportsDb.Scalar("PharmaNet", "SELECT COUNT(*) FROM ExecutiveDistributorLinkApproved WHERE ExecutiveID = @p0", id).ToString())
+        Assert.DoesNotContain(ReportsDb.GridRows(d.Html, "ASPxGridView1"), Function(r) r.Contains("Exec " & user))
+    End Sub
+
+    <Fact>
     Public Sub ApprovedExecutivesAreExportedAsAWorkbook()
         Dim user = ReportsDb.NewName("x")
         ReportsDb.NewApprovedExecutive(user, CStr(ReportsDb.NewNumber()), "Derma")

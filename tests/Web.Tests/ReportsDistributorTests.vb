@@ -79,6 +79,17 @@ Public Class ReportsDistributorTests
     End Sub
 
     <Fact>
+    Public Sub SummaryPivotIsSavedAsTextWithNothingAfterIt()
+        Dim first = "", second = ""
+        Dim division = NewDivision(first, second)
+        Dim d = Sessions.Distributor()
+        d.Get("DistributorPages/ShowExecutiveSummaryPivot.aspx" & Query(division, "SMonth", "6/01/2025"))
+        d.Post("listExportFormat", "txt", "btnSave", "Save")
+        Assert.Contains(first, d.Html)
+        Assert.DoesNotContain(CStr(ChrW(0)), d.Html)
+    End Sub
+
+    <Fact>
     Public Sub YearlyFiguresArePivotedByMonth()
         Dim first = "", second = ""
         Dim division = NewDivision(first, second)

@@ -92,6 +92,7 @@ Partial Public Class SpreadList
                 FpAutoList.DataSource = DtTemp
                 FMDIForm = New MDIForm
                 ACctrl = Activectrl
+                Util.ACctrl = TryCast(Activectrl, DevExpress.XtraEditors.TextEdit)
                 FpAutoList.Width = 0
 
                 FpAutoList.ActiveSheet.RowHeader.Columns(0).Width = 25
@@ -155,6 +156,7 @@ Partial Public Class SpreadList
                 FpAutoList.DataSource = DtTemp
                 FMDIForm = New MDIForm
                 AcSpCtrl = Activectrl
+                Util.AcSpCtrl = Activectrl
                 FpAutoList.Width = 0
 
                 For i = 0 To ColWidth.Count - 1

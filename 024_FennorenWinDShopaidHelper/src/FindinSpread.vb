@@ -44,7 +44,7 @@ Public Class FindinSpread
             OptName.Checked = True
             ' One of the GetValuesFromSpread methods must have set Dt before Load. An empty table
             ' closes the box at once.
-            If Dt.Rows.Count = 0 Then Me.Hide() : Exit Sub
+            If Dt.Rows.Count = 0 Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide)) : Exit Sub
             Lookup.Properties.DisplayMember = NameColName
             ' Value is always the row index, whichever column is displayed.
             Lookup.Properties.ValueMember = "Id"

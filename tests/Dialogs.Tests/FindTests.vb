@@ -58,4 +58,30 @@ Public Class FindTests
         Assert.Equal(2, row)
         Assert.Empty(Shop.Messages())
     End Sub
+
+    ' With the shop's default find option on the barcode (2), the dialog opens in scan mode and a
+    ' scanned EAN code still finds its row.
+    <Fact>
+    Public Sub ScannedEANCodeFindsItsProductWhenScanIsTheDefault()
+        Shop.SignIn()
+        Dim code = Shop.NewCode()
+        Shop.Exec("INSERT INTO Products (ProductCode, ProductName, isActive) VALUES (@p0, 'Dolo 650', 1)", code)
+        Shop.Exec("INSERT INTO Barcode (ID, Barcode, Productcode) VALUES (@p0, @p1, @p0)", code, "890" & code)
+        Shop.Exec("INSERT INTO Optionparameter (Optiongroupid, Parameterid, Parameterkey, Parametertype, Parametervalue, IsRoleSpecific, ClientSpecific) " &
+                  "VALUES (7, 701, 'Default Find Product Option In Stock Correction', 1, '2', 0, 0)")
+        Try
+            Shop.WhenShown(Of FindSpreadWithEANCode)(Sub(f)
+                                                         Shop.Find(Of Control)(f, "txtscaneancode").Text = "890" & code
+                                                         Shop.Click(f, "BtnFind")
+                                                     End Sub)
+            Dim row = Shop.OnUi(Function()
+                                    Dim g = BillGrid({code - 2, code - 1, code})
+                                    Util.FindProductInSpreadDistinctwithEAN(g, 0, 1, New Hashtable, 1, 2)
+                                    Return g.ActiveSheet.ActiveRowIndex
+                                End Function)
+            Assert.Equal(2, row)
+        Finally
+            Shop.Exec("DELETE FROM Optionparameter WHERE Parameterkey = 'Default Find Product Option In Stock Correction'")
+        End Try
+    End Sub
 End Class

@@ -75,4 +75,28 @@ Public Class FontDialogTests
         Assert.Equal(8.0F, menu.Size)
         Assert.Equal(Drawing.FontStyle.Regular, menu.Style)
     End Sub
+
+    ' A first run, before any Theme.xml is written: the dialog still lists the fonts and gives
+    ' the chosen ones back.
+    <Fact>
+    Public Sub CustomFontDialogWorksWithoutATheme()
+        Shop.SignIn()
+        Shop.WhenShown(Of CustomFontDialog)(Sub(f)
+                                                Shop.Click(f, "Btnok")
+                                                If f.Visible Then Shop.Click(f, "btnCancel")
+                                            End Sub)
+        Dim chosen = Shop.OnUi(Function()
+                                   Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "shop" & Shop.NewCode())).FullName
+                                   Try
+                                       Dim f As New CustomFontDialog
+                                       f.ShowDialog()
+                                       Return New Object() {f.Tag, f.AppFont}
+                                   Finally
+                                       Environment.CurrentDirectory = Util.AppPath
+                                   End Try
+                               End Function)
+        Assert.Equal(1, CInt(chosen(0)))
+        Assert.NotNull(chosen(1))
+        Assert.Empty(Shop.Messages())
+    End Sub
 End Class

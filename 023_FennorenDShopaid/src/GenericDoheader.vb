@@ -478,6 +478,7 @@ Public MustInherit Class GenericDoheader
             ' Keys are taken as String, so a key of any other type fails with an invalid cast
             ' before anything is recorded for it.
             For Each PropertyKey In PropertyTable.Keys
+                If Me.ExpressionParams.ContainsKey("@param_" & Replace(PropertyKey.ToString(), " ", "")) Then Throw New ExpressionFoundException(Replace(PropertyKey.ToString(), " ", ""))
                 DirtyFields.Item(Replace(PropertyKey.ToString(), " ", "")) = "" & Replace(PropertyKey.ToString(), " ", "") & ""
                 AssignmentParams.Item("@param_" & Replace(PropertyKey.ToString(), " ", "")) = PropertyTable.Item(PropertyKey)
             Next

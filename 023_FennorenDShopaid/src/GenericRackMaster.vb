@@ -257,8 +257,14 @@ Public MustInherit Class GenericRackMaster : Inherits Fennoren.GenericWrapper
 	Public Sub SetProperties(ByVal PropertyTable as System.Collections.Hashtable)
 		Try
 			Dim Key as String     
+			If MyBase.IsAffected Then
+				Throw New NoCurrentRackMasterException()
+			End If
 			' Each key is converted to String; a key of another type throws InvalidCastException.
 			For Each Key In PropertyTable.Keys
+				If MyBase.ExpressionParams.ContainsKey("@param_" & Replace(Key.ToString, " ", "" )) Then
+					Throw New Fennoren.ExpressionFoundException(Replace(Key.ToString, " ", "" ))
+				End If
 				MyBase.DirtyFields.Item(Replace(Key.ToString, " ", "" )) = "" & Replace(Key.ToString, " ", "" ) & ""
 				MyBase.AssignmentParams.Item("@param_" & Replace(Key.ToString, " ", "" )) = PropertyTable.Item(Key)
 			Next

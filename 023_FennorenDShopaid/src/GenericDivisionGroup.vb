@@ -302,10 +302,21 @@ Public MustInherit Class GenericDivisionGroup
 
     Public Sub [SetProperties](ByVal PropertyTable As Collections.Hashtable)
         Dim Keys As String
+        Dim Field As PropertyInfo
         Try
             For Each Keys In PropertyTable.Keys
-                DirtyFields(Replace(Keys.ToString(), " ", "")) = "" & Replace(Keys.ToString(), " ", "") & ""
-                AssignmentParams("@param_" + Replace(Keys.ToString(), " ", "")) = PropertyTable(Keys)
+                If (ExpressionParams.ContainsKey("@param_" + Replace(Keys.ToString(), " ", ""))) Then
+                    Throw (New ExpressionFoundException(Replace(Keys.ToString(), " ", "")))
+                End If
+                ' A value of the property's type goes through its setter, which also updates the
+                ' member; any other value is only queued.
+                Field = Me.GetType().GetProperty(Replace(Keys.ToString(), " ", ""))
+                If (Field IsNot Nothing) AndAlso Field.CanWrite AndAlso Field.PropertyType.IsInstanceOfType(PropertyTable(Keys)) Then
+                    Field.SetValue(Me, PropertyTable(Keys), Nothing)
+                Else
+                    DirtyFields(Replace(Keys.ToString(), " ", "")) = "" & Replace(Keys.ToString(), " ", "") & ""
+                    AssignmentParams("@param_" + Replace(Keys.ToString(), " ", "")) = PropertyTable(Keys)
+                End If
             Next
         Catch ex As Exception
             Throw (ex)

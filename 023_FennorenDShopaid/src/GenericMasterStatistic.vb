@@ -171,10 +171,24 @@ Public MustInherit Class GenericMasterStatistic
 	Public Sub SetProperties(ByVal PropertyTable As Hashtable)
 
 		Dim Key As String
+		Dim Info As PropertyInfo
 		Try
+			If IsAffected Then
+				Throw New NoCurrentMasterStatisticException
+			End If
 			For Each Key In PropertyTable.Keys
-				DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
-				AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
+				If ExpressionParams.ContainsKey("@param_" & Replace(Key.ToString, " ", "")) Then
+					Throw New ExpressionFoundException(Replace(Key.ToString, " ", ""))
+				End If
+				' A value of the property's type goes through its setter, which also updates the
+				' member; any other value is only queued.
+				Info = Me.GetType.GetProperty(Replace(Key.ToString, " ", ""))
+				If Not Info Is Nothing AndAlso Info.CanWrite AndAlso Info.PropertyType.IsInstanceOfType(PropertyTable(Key)) Then
+					Info.SetValue(Me, PropertyTable(Key), Nothing)
+				Else
+					DirtyFields(Replace(Key.ToString, " ", "")) = "" & Replace(Key.ToString, " ", "") & ""
+					AssignmentParams("@param_" & Replace(Key.ToString, " ", "")) = PropertyTable(Key)
+				End If
 			Next
 		Catch ex As Exception
 			Throw ex

@@ -246,12 +246,26 @@ Public MustInherit Class GenericPacking : Inherits GenericWrapper
 
     Public Sub SetProperties(ByVal PropertyTable As Hashtable)
         Dim Field As String
+        Dim PropertyToSet As PropertyInfo
         Try
+            If IsAffected Then
+                Throw New NoCurrentPackingException
+            End If
             ' Keys are converted to String; a key that cannot convert throws
             ' InvalidCastException.
             For Each Field In PropertyTable.Keys
-                DirtyFields(Replace(Field.ToString, " ", "")) = String.Concat("", Replace(Field.ToString, " ", ""), "")
-                AssignmentParams("@param_" + Replace(Field.ToString, " ", "")) = PropertyTable.Item(Field)
+                If ExpressionParams.ContainsKey("@param_" + Replace(Field.ToString, " ", "")) Then
+                    Throw New ExpressionFoundException(Replace(Field.ToString, " ", ""))
+                End If
+                ' A value of the property's type goes through its setter, which also updates the
+                ' member; any other value is only queued.
+                PropertyToSet = Me.GetType.GetProperty(Replace(Field.ToString, " ", ""))
+                If Not PropertyToSet Is Nothing AndAlso PropertyToSet.CanWrite AndAlso PropertyToSet.PropertyType.IsInstanceOfType(PropertyTable.Item(Field)) Then
+                    PropertyToSet.SetValue(Me, PropertyTable.Item(Field), Nothing)
+                Else
+                    DirtyFields(Replace(Field.ToString, " ", "")) = String.Concat("", Replace(Field.ToString, " ", ""), "")
+                    AssignmentParams("@param_" + Replace(Field.ToString, " ", "")) = PropertyTable.Item(Field)
+                End If
             Next
         Catch e As Exception
             Throw (e)

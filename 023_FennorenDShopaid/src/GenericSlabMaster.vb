@@ -304,10 +304,18 @@ Public MustInherit Class GenericSlabMaster
 	
 	Public Sub SetProperties(ByVal PropertyTable As Hashtable)
 		Dim propertyName As String
+		Dim propertyInfo As System.Reflection.PropertyInfo
 		Try
 			For Each propertyName In PropertyTable.Keys
-					Me.DirtyFields(Replace(propertyName.ToString, " ", "")) = "" & Replace(propertyName.ToString, " ", "") & ""
-					Me.AssignmentParams("@param_" & Replace(propertyName.ToString, " ", "")) = PropertyTable(propertyName)
+					' A value of the property's type goes through its setter, which also updates the
+					' member; any other value is only queued.
+					propertyInfo = Me.GetType().GetProperty(Replace(propertyName.ToString, " ", ""))
+					If Not propertyInfo Is Nothing AndAlso propertyInfo.CanWrite AndAlso propertyInfo.PropertyType.IsInstanceOfType(PropertyTable(propertyName)) Then
+						propertyInfo.SetValue(Me, PropertyTable(propertyName), Nothing)
+					Else
+						Me.DirtyFields(Replace(propertyName.ToString, " ", "")) = "" & Replace(propertyName.ToString, " ", "") & ""
+						Me.AssignmentParams("@param_" & Replace(propertyName.ToString, " ", "")) = PropertyTable(propertyName)
+					End If
 			Next
 		Catch ex As Exception
 			Throw ex

@@ -91,6 +91,8 @@ Public Class Util1
             Updatecmd.ExecuteNonQuery()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Updatecmd Is Nothing = False Then Updatecmd.Dispose()
         End Try
     End Function
     Public Shared Sub CreateXmlTable(ByVal FileName As String, ByVal TableName As String, ByVal SourceTable As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing)
@@ -143,6 +145,10 @@ Public Class Util1
             Adp.Update(Ds)
         Catch ex As Exception
             Throw ex
+        Finally
+            If cmdBuld Is Nothing = False Then cmdBuld.Dispose()
+            If Adp Is Nothing = False Then Adp.Dispose()
+            If Qcmd Is Nothing = False Then Qcmd.Dispose()
         End Try
     End Sub
     Private Shared Function QuoteColumnName(ByVal Name As String) As String

@@ -141,9 +141,8 @@ Namespace Data4Sql
 			Catch g_Ex As Exception
 				Throw g_Ex
 			Finally
-				g_cmd.Dispose()
-				g_adp.Dispose()
-				g_DataSet.Dispose()
+				If g_cmd IsNot Nothing Then g_cmd.Dispose()
+				If g_adp IsNot Nothing Then g_adp.Dispose()
 			End Try
 			
 		End Function
@@ -168,9 +167,8 @@ Namespace Data4Sql
 			Catch g_Ex As Exception
 				Throw g_Ex
 			Finally
-				g_cmd.Dispose()
-				g_adp.Dispose()
-				g_DataSet.Dispose()
+				If g_cmd IsNot Nothing Then g_cmd.Dispose()
+				If g_adp IsNot Nothing Then g_adp.Dispose()
 			End Try
 			
 		End Function
@@ -249,9 +247,8 @@ Namespace Data4Sql
 			Catch g_Ex As Exception
 				Throw g_Ex
 			Finally
-				g_cmd.Dispose()
-				g_adp.Dispose()
-				g_DataSet.Dispose()
+				If g_cmd IsNot Nothing Then g_cmd.Dispose()
+				If g_adp IsNot Nothing Then g_adp.Dispose()
 			End Try
 			
 		End Function
@@ -277,9 +274,8 @@ Namespace Data4Sql
 			Catch g_Ex As Exception
 				Throw g_Ex
 			Finally
-				g_cmd.Dispose()
-				g_adp.Dispose()
-				g_DataSet.Dispose()
+				If g_cmd IsNot Nothing Then g_cmd.Dispose()
+				If g_adp IsNot Nothing Then g_adp.Dispose()
 			End Try
 			
 		End Function

@@ -164,6 +164,24 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' A value set through SetProperties, as the import sets a packing's, reads back through its
+    ' property before the save.
+    <Fact>
+    Public Sub PackingSetThroughPropertiesReadsBackAndIsSaved()
+        Dim code = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                Dim p As New Packing(con)
+                p.SetProperties(New Hashtable From {{"PackingCode", code}, {"PackingName", "Strip of 10"}})
+                Assert.Equal("Strip of 10", p.PackingName)
+                Assert.Equal(1, p.Update())
+                Assert.Equal("Strip of 10", New Packing("PackingCode = " & code, con).PackingName)
+            Finally
+                ShopDb.Run(con, "DELETE FROM Packing WHERE PackingCode = @p0", code)
+            End Try
+        End Using
+    End Sub
+
     ' Menutype is text: the menus of db/dshopaid-dialogs.sql are of type 'Master'.
     <Fact>
     Public Sub MenuWithATextMenutypeIsLoadedAndSaved()

@@ -43,4 +43,22 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' SetProperties takes a key with spaces ("Area Name"), as GetProperties does; the value reads
+    ' back through its property and is saved to its column.
+    <Fact>
+    Public Sub AreaSetThroughPropertiesReadsBackAndIsSaved()
+        Dim code = PNetDb.NewNumber()
+        Using con = PNetDb.Open()
+            Try
+                Dim a As New PNetArea(con)
+                a.SetProperties(New Hashtable From {{"Area Code", code}, {"Area Name", "Old Town"}})
+                Assert.Equal("Old Town", a.AreaName)
+                Assert.Equal(1, a.Update())
+                Assert.Equal("Old Town", New PNetArea("AreaCode = " & code, con).AreaName)
+            Finally
+                PNetDb.Remove(con, "PNetArea", "AreaCode", code)
+            End Try
+        End Using
+    End Sub
+
 End Class

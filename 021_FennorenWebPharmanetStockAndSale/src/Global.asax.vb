@@ -26,6 +26,13 @@ Public Class Global_asax
         ' Fires at the beginning of each request
     End Sub
 
+    Sub Application_PostRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
+        ' Returns the session connection to the pool after the request; UtilPage.GetConnectionFromSession reopens it
+        If Context.Session Is Nothing Then Return
+        Dim Conx As IDbConnection = TryCast(Context.Session("Connection"), IDbConnection)
+        If Conx IsNot Nothing AndAlso Conx.State <> ConnectionState.Closed Then Conx.Close()
+    End Sub
+
     Sub Application_AuthenticateRequest(ByVal sender As Object, ByVal e As EventArgs)
         ' Fires upon attempting to authenticate the use
     End Sub

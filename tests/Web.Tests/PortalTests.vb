@@ -207,6 +207,23 @@ Public Class PortalTests
         Assert.Equal(0, CInt(PortalDb.Scalar("SELECT COUNT(*) FROM PNetRegister WHERE UserName = @p0", user)))
     End Sub
 
+    ' An application with the customer code of a member is not approved.
+    <Fact>
+    Public Sub ApplicationOfAMembersCodeIsNotApproved()
+        Dim code = PortalDb.NewName("c").ToUpperInvariant()
+        NewMember(code)
+        Dim user = PortalDb.NewName("a")
+        PortalDb.Exec("INSERT INTO PNetRegisterTemp (UserName, Password, ApplicationDate, SubscriberName, PlanType, OperatingSystem, CustomerType, UniversalCustomerCode) VALUES (@p0, @p1, @p2, 'Second Shop', 1, 1, 1, @p3)",
+                      user, Pw1Stored, Date.Today, code)
+        Dim w = AdminLogin()
+        w.Get("adminpages/MembershipApproval.aspx")
+        Assert.True(FindOnGridPages(w, "GrdMembers", "Check(&#39;" & user & "&#39;)"))
+        Dim approve = Regex.Match(w.Html, "Check\(&#39;" & user & "&#39;\);"" href=""javascript:__doPostBack\(&#39;([^&]+)&#39;").Groups(1).Value
+        w.Post("__EVENTTARGET", approve, "__EVENTARGUMENT", "")
+        Assert.Contains("This UniversalCustomerCode allready in PNetMember", w.Html)
+        Assert.DoesNotContain(user & " has been Approved Successfully", w.Html)
+    End Sub
+
     ' The admin logs in to the admin menu and adds an admin user, once.
     <Fact>
     Public Sub AdminLogsInAndAddsAUser()

@@ -181,6 +181,23 @@ Public Class OrdersTests
         Assert.DoesNotContain(CStr(unknown), products)
     End Sub
 
+    ' A line with no preferred supplier has no offer, whatever the line before it had.
+    <Fact>
+    Public Sub PoFileLineWithoutSupplierHasNoOffer()
+        Dim r = OrdersDb.NewCode("R"), w = OrdersDb.NewCode("W"), stocked = OrdersDb.NewNumber(), other = OrdersDb.NewNumber()
+        OrdersDb.AddMember(r, "Retail " & r, 1, "")
+        OrdersDb.AddMember(w, "Wholesale " & w, 2, "")
+        OrdersDb.AddProduct(stocked, "Po" & stocked, 12.5, w, OrdersDb.NewNumber(), 10)
+        OrdersDb.AddProduct(other, "Po" & other, 20)
+        OrdersDb.Exec("UPDATE PNetProducts SET OfferType = '10+1' WHERE UserCode = @p0", w)
+        OrdersDb.Exec("INSERT INTO PNetPreferedSuppliers (CustomerCode, SupplierCode, OrderPriority) VALUES (@p0, @p1, 1)", r, w)
+
+        Dim products = UploadPoFile(OrdersDb.LoggedIn(r), "po" & r & ".txt", stocked & "|6|2|5|10" & vbCrLf & other & "|3|0|1|1" & vbCrLf)
+
+        Assert.Contains("SupplierCode=""" & w & """ Offer=""10+1""", products)
+        Assert.Contains("SupplierCode="""" Offer=""""", products)
+    End Sub
+
     ' A non-member's cart keeps one line a product; a product added again adds to its line.
     <Fact>
     Public Sub NonMemberCartAddsToTheLineOfAProduct()

@@ -134,7 +134,7 @@ Partial Public Class IndexNew
 
             Select Case opt
                 Case 0
-                    TblUser = New PNetRegister("UserName='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Value) & "'", Con)
+                    TblUser = New PNetRegister("UserName='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Replace(Helper.Encrypt(txtPassword.Value), "'", "''") & "'", Con)
                     Session("UniversalCustomerCode") = TblUser.UniversalCustomerCode
 
                     If Session.Item("UniversalCustomerCode").ToString.Trim.ToLower <> Session.Item("DistCode").ToString.Trim.ToLower And _
@@ -169,7 +169,7 @@ Partial Public Class IndexNew
                     End If
 
                 Case 1 'Executive
-                    Tbluser1 = New ExecutiveRegister("UserId='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Value) & "'", Con)
+                    Tbluser1 = New ExecutiveRegister("UserId='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Replace(Helper.Encrypt(txtPassword.Value), "'", "''") & "'", Con)
                     Session("UserId") = Tbluser1.UserID
                     Session("Executiveid") = Tbluser1.ExecutiveID
 

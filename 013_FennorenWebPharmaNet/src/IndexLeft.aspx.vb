@@ -100,7 +100,7 @@ Partial Class IndexLeft
             Session("Type") = opt
             Session("UserName") = txtUserName.Value.ToLower
             If opt = 0 Then
-                TblUser = New PNetRegister("UserName='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Value) & "'", Con)
+                TblUser = New PNetRegister("UserName='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Replace(Helper.Encrypt(txtPassword.Value), "'", "''") & "'", Con)
                 Session("UniversalCustomerCode") = TblUser.UniversalCustomerCode
                 If Session("UniversalCustomerCode").ToString.Trim.ToLower <> CStr(Session("DistCode") & "").Trim.ToLower And Session("DistCode") <> "" Then
                     Page.ClientScript.RegisterStartupScript(Me.GetType(), "redir", "<script>window.open('../Distributorpages/Message.aspx','main');</script>")
@@ -131,7 +131,7 @@ Partial Class IndexLeft
                     Session("DistAbbr") = Request.QueryString("DistAbbr")
                 End If
             ElseIf opt = 1 Then
-                Tbluser1 = New ExecutiveRegister("UserId='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Value) & "'", Con)
+                Tbluser1 = New ExecutiveRegister("UserId='" & txtUserName.Value.Replace("'", "''") & "' AND Password='" & Replace(Helper.Encrypt(txtPassword.Value), "'", "''") & "'", Con)
                 Session("UserId") = Tbluser1.UserID
                 Session("Executiveid") = Tbluser1.ExecutiveID
                 If IsVms Then

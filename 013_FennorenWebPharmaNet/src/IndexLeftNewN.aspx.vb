@@ -144,9 +144,9 @@ Partial Public Class IndexLeftNewN
         Catch ex As Exception
             Throw ex
         Finally
-            Cmd.Dispose()
-            Adp.Dispose()
-            Ds.Dispose()
+            If Not Cmd Is Nothing Then Cmd.Dispose()
+            If Not Adp Is Nothing Then Adp.Dispose()
+            If Not Ds Is Nothing Then Ds.Dispose()
         End Try
     End Function
 End Class

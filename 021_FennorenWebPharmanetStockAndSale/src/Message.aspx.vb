@@ -129,9 +129,9 @@ Partial Public Class Message
         Catch ex As Exception
             Throw ex
         Finally
-            cmd.Dispose()
-            da.Dispose()
-            ds.Dispose()
+            If Not cmd Is Nothing Then cmd.Dispose()
+            If Not da Is Nothing Then da.Dispose()
+            If Not ds Is Nothing Then ds.Dispose()
         End Try
     End Function
 

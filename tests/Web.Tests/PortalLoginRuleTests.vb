@@ -41,4 +41,14 @@ Public Class PortalLoginRuleTests
         Assert.DoesNotContain("id=""hdnValues""", w.Html)
         Assert.Equal(0, LogCount(id))
     End Sub
+
+    ' A password whose stored (encrypted) form holds a quote logs in like any other.
+    <Fact>
+    Public Sub ExecutiveWithAQuoteInTheStoredPasswordLogsIn()
+        Dim user = PortalDb.NewName("p") & "@demo"
+        Dim id = PortalDb.NewExecutive(user, True)
+        PortalDb.Exec("UPDATE ExecutiveRegister SET Password = @p0 WHERE ExecutiveID = @p1", Fennoren.Web.PharmaNet.Helper.Encrypt("pa#1word"), id)
+        Dim w = Login(user, "pa#1word", "1")
+        Assert.Equal("1|W0001|DEMO|" & user.ToUpperInvariant(), PortalDb.FieldValue(w.Html, "hdnValues"))
+    End Sub
 End Class

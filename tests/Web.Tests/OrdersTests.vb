@@ -401,4 +401,20 @@ Public Class OrdersTests
 
         Assert.Equal("Cardio " & code, OrdersDb.Scalar("SELECT DivisionName FROM PNetDivisions WHERE DivisionCode = @p0 AND ManufacturerCode = 'M1'", code))
     End Sub
+
+    ' A line of a product the wholesaler does not sell, and a blank line, neither stop the lines
+    ' after them nor pass for success.
+    <Fact>
+    Public Sub OfferUploadGoesOnPastABadLineAndReportsIt()
+        Dim w = OrdersDb.NewCode("W"), code = OrdersDb.NewNumber()
+        OrdersDb.AddMember(w, "Wholesale " & w, 2, "")
+        OrdersDb.Exec("INSERT INTO PNetWProducts (SupplierCode, Productcode, UniversalProductCode, ProductName) VALUES (@p0, 1, @p1, 'Offered')", w, code)
+        Dim web = OrdersDb.LoggedIn(w)
+        web.Get("aspxpages/OfferUpdation.aspx")
+
+        web.UploadFile("fileBrowser", "offers.txt", (code + 1) & "|5|0|0|0|Other|none" & vbCrLf & vbCrLf & code & "|10|1|5|0|Buy 10 get 1|till stock lasts" & vbCrLf, "btnUpdateProduct", "Update Product")
+
+        Assert.Equal(10, CInt(OrdersDb.Scalar("SELECT OrderQuantity FROM PNetWProducts WHERE SupplierCode = @p0", w)))
+        Assert.DoesNotContain("Updation Successfully", web.Html)
+    End Sub
 End Class

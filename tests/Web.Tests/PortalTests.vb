@@ -330,4 +330,33 @@ Public Class PortalTests
         Assert.Equal("No of Rows Updated=1", PortalDb.LabelText(w.Html, "lblQueryMessage"))
         Assert.Equal(2, CInt(PortalDb.Scalar("SELECT AuthorityLevel FROM PNetAdminUsers WHERE UserName = @p0", user)))
     End Sub
+
+    ' News with an ampersand is written to the news file and read back as typed.
+    <Fact>
+    Public Sub NewsWithAnAmpersandIsReadBack()
+        Dim w As New WebSession
+        w.Get("aspxpages/NewsUpdate.aspx")
+        Dim fields = Enumerable.Range(1, 5).SelectMany(Function(i) {"txtNews" & i, WebUtility.HtmlDecode(Regex.Match(w.Html, "<textarea name=""txtNews" & i & """[^>]*>([^<]*)</textarea>").Groups(1).Value.TrimStart(ControlChars.Cr, ControlChars.Lf))}).ToArray()
+        If Regex.IsMatch(w.Html, "<input[^>]*id=""chkFlash1""[^>]*checked") Then fields = fields.Concat({"chkFlash1", "on"}).ToArray()
+        Dim news = PortalDb.NewName("Buy 2 & get 1 ")
+        Try
+            w.Post("txtNews1", news, "txtNews2", fields(3), "txtNews3", fields(5), "txtNews4", fields(7), "txtNews5", fields(9), "btnSubmit", "Submit")
+            w.Get("aspxpages/NewsUpdate.aspx")
+            Assert.Matches("<textarea name=""txtNews1""[^>]*>\s*" & WebUtility.HtmlEncode(news) & "</textarea>", w.Html)
+        Finally
+            w.Post(fields.Concat({"btnSubmit", "Submit"}).ToArray())
+        End Try
+    End Sub
+
+    ' With the day's password only, a statement run as a select changes no rows.
+    <Fact>
+    Public Sub QaConsoleWithoutActionsChangesNothing()
+        Dim user = PortalDb.NewName("q")
+        PortalDb.Exec("INSERT INTO PNetAdminUsers (UserName, Password, AuthorityLevel) VALUES (@p0, 'x', 1)", user)
+        Dim w As New WebSession
+        w.Get("aspxpages/QA.aspx")
+        w.Post("txtUsername", "admin", "txtPassword", Date.Today.ToString("ddMMM", Globalization.CultureInfo.InvariantCulture).ToLower(), "btnLogin", "Login")
+        w.Post("QueryType", "rbtSelect", "txtQueryBox", "UPDATE PNetAdminUsers SET AuthorityLevel = 2 WHERE UserName = '" & user & "'", "btnExecute", "Execute")
+        Assert.Equal(1, CInt(PortalDb.Scalar("SELECT AuthorityLevel FROM PNetAdminUsers WHERE UserName = @p0", user)))
+    End Sub
 End Class

@@ -87,4 +87,17 @@ Public Class ReportsStatementTests
         Assert.Contains("No Records Found", report)
         Assert.DoesNotContain("Amlo 5", report)
     End Sub
+
+    ' The statement names the manufacturer that the representative logged in for.
+    <Fact>
+    Public Sub StatementNamesTheManufacturer()
+        Dim mfr = ReportsDb.NewName("M")
+        ReportsDb.Exec("PharmaNet", "INSERT INTO PNetMfr4SS (ManufacturerCode, ManufacturerName) VALUES (@p0, @p1)", mfr, "Pharma " & mfr)
+        Upload(mfr, 1, "Amlo 5", New Date(2025, 6, 1), 1, 1, 1, 1)
+        Dim w As New WebSession
+        w.Get("DistributorPages/RepresentativeLogin.aspx?Mode=Month")
+        w.Post("txtUserName", mfr, "txtPassword", "password", "btnLogin", "Login")
+        w.Get("DistributorPages/ShowStockAndSalesStatementReport.aspx?Month=2025-06-01")
+        Assert.Contains("Pharma " & mfr, ReportsDb.Text(w.Html, "rptViewer"))
+    End Sub
 End Class

@@ -88,7 +88,7 @@ Partial Public Class Util
             Dim k As Integer = 0
             For i = 0 To UBound(OrgName)
                 If Trim(OrgName(i)) <> "" Then
-                    OrgNameAndBillAddress(i) = OrgName(i)
+                    OrgNameAndBillAddress(k) = OrgName(i)
                     OrgNameAndReportAddress(k) = OrgName(i)
                     k = k + 1
 

@@ -71,6 +71,14 @@ Public Class CalcTests
         Assert.Equal(0.0, none.VATAmount, 6)
     End Sub
 
+    ' Free units taxed with the local tax (FreeVAT4LocalTax) report their VAT apart.
+    <Fact>
+    Public Sub NetSalesReportsTheVATOfTaxedFreeUnits()
+        Dim n = CalcUtil.ComputeNetSales(3, 120, 100, 1, 1, T.Local5, T.Local5, True, 0, 0, 2, True, 0, 0, 0, False, 0, True)
+        Assert.Equal(25.0, n.VATAmount, 6)
+        Assert.Equal(10.0, n.FreeVATAmout, 6)
+    End Sub
+
     ' Unknown and retired tax codes are refused by name; an empty line needs no tax at all.
     <Fact>
     Public Sub NetSalesRefusesUnknownAndRetiredTaxCodes()

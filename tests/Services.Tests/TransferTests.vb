@@ -1,0 +1,37 @@
+Imports Fennoren.Win.DShopaid.Helper
+
+' Stock moved to another location (FormUtil.UpdateBatchAndIT) on the shop database.
+<Collection("Shop")>
+Public Class TransferTests
+    Public Sub New()
+        Shop.Start()
+    End Sub
+
+    ' Part of a batch (4 and 1 free), then the rest, moves into new batches: the product keeps
+    ' all its stock and free stock.
+    <Fact>
+    Public Sub TransferToNewBatchesKeepsTheStock()
+        Dim pc = ShopDb.NewCode(), bc = pc + 1
+        Using con = ShopDb.Open(), work = ShopDb.Open(),
+              opts = New Shop.Options(con).Set(7, "ApprovalBasedInternalTransfer", "0").Set(1, "ItemCostPercentage", "85")
+            Try
+                Shop.NewTax(con, pc, 5)
+                ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName, AllowNegativeStock) VALUES (@p0, 'Bandage', 0)", pc)
+                ShopDb.Run(con, "INSERT INTO Batches (BatchCode, ProductCode, Stock, FreeStock, DisStock, BatchDescription, MRP, SalePrice, SaleUnit, PurchasePrice, PurchaseUnit, ItemCost, LocationId, SalesTaxCode, PurchaseTaxCode) " &
+                           "VALUES (@p0, @p1, 10, 2, 0, 'BD1', 12, 10, 1, 8, 1, 8, 1, @p1, @p1)", bc, pc)
+                Using tr = work.BeginTransaction()
+                    FormUtil.UpdateBatchAndIT(work, tr, False, 2, bc, pc Mod 100000, "IT", -1, 4, 1)
+                    FormUtil.UpdateBatchAndIT(work, tr, False, 2, bc, pc Mod 100000, "IT")
+                    tr.Commit()
+                End Using
+                Assert.Equal(10.0, CDbl(ShopDb.Scalar(con, "SELECT SUM(Stock) FROM Batches WHERE ProductCode = @p0", pc)))
+                Assert.Equal(2.0, CDbl(ShopDb.Scalar(con, "SELECT SUM(FreeStock) FROM Batches WHERE ProductCode = @p0", pc)))
+            Finally
+                For Each t In {"Batches", "ProductSaleInformation", "ProductTrans", "Products"}
+                    ShopDb.Run(con, "DELETE FROM " & t & " WHERE ProductCode = @p0", pc)
+                Next
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", pc)
+            End Try
+        End Using
+    End Sub
+End Class

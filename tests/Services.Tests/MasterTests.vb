@@ -56,6 +56,43 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' Read back from an exported file: an active tax stays active, a tax with empty cells (no
+    ' applicability, CESS or effective percentage) is still taken in, and a vehicle type keeps
+    ' its text abbreviation.
+    <Fact>
+    Public Sub ExportedTaxFlagsEmptyCellsAndAbbreviationsAreReadBack()
+        Dim code = ShopDb.NewCode()
+        Dim since = New Date(2030, 1, 1).AddMinutes(code Mod 500000)
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "masters" & code)
+        IO.Directory.CreateDirectory(dir)
+        Dim started = Now.AddSeconds(-2)
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(3, "MasterExportPath", dir), dlg As New Dialogs()
+            Try
+                ShopDb.Run(con, "INSERT INTO Tax (Taxcode, Description, Localsalestax, InActive, Mrpinclusive, Taxmode, TaxApplicable, CESS, EffectiveTaxPercentage, CreationDate, ModifiedDate, CreatedbyUser, ModifiedbyUser, OldCode, CommodityCode) " &
+                           "VALUES (@p0, 'GST 5', 5, 0, 1, 0, 1, 0, 5, @p2, @p2, 'ho', 'ho', 'T5', 'C5'), (@p1, 'Old VAT', 4, 1, 0, 0, NULL, NULL, NULL, @p2, @p2, 'ho', 'ho', 'V4', 'C4')", code, code + 1, since)
+                ShopDb.Run(con, "INSERT INTO VehicleType (VehicleTypeCode, VehicleTypeName, Abbreviation, CreationDate, ModifiedDate, CreatedbyUser, ModifiedbyUser, IsActive) " &
+                           "VALUES (@p0, 'Van', 'VN', @p1, @p1, 'ho', 'ho', 1)", code, since)
+                Assert.True(New ImportExportUtil().WriteMasterXml(con, since, 1))
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode IN (@p0, @p1)", code, code + 1)
+                ShopDb.Run(con, "DELETE FROM VehicleType WHERE VehicleTypeCode = @p0", code)
+
+                Dim told = New ImportExportUtil.MasterImportStatus().ReadMasterXml(con, since, IO.Path.Combine(dir, "MS" & since.ToString("ddMMyyyy") & ".xml"))
+                Assert.Empty(dlg.Seen)
+                Assert.Contains("Tax", told)
+                Assert.False(New Fennoren.DShopaid.Data4Sql.Tax("Taxcode = " & code, con).InActive)
+                Dim old As New Fennoren.DShopaid.Data4Sql.Tax("Taxcode = " & (code + 1), con)
+                Assert.True(old.InActive)
+                Assert.Equal(4.0, old.Localsalestax)
+                Assert.Equal("VN", CStr(ShopDb.Scalar(con, "SELECT Abbreviation FROM VehicleType WHERE VehicleTypeCode = @p0", code)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode IN (@p0, @p1)", code, code + 1)
+                ShopDb.Run(con, "DELETE FROM VehicleType WHERE VehicleTypeCode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM SyncErrorLog WHERE TransactionMaster IN ('Tax', 'VehicleType') AND ErrDate >= @p0", started)
+                IO.Directory.Delete(dir, True)
+            End Try
+        End Using
+    End Sub
+
     ' A file that is no master file is refused by name; an unset export folder writes nothing.
     <Fact>
     Public Sub ImportRefusesAForeignFileAndExportNeedsAFolder()

@@ -2,6 +2,7 @@ Imports Fennoren.DShopaid.Data4Sql
 
 ' Sales, purchase and scheme helpers of the data library (025 SaleInformation, PurchaseTrans,
 ' FreeScheme).
+<Collection("Shop")>
 Public Class SalesTests
 
     ' A bill's lines come as an XML copy of the bill, cancelled lines left out.

@@ -2,6 +2,7 @@ Imports Fennoren.DShopaid
 Imports Fennoren.DShopaid.Data4Sql
 
 ' Stock and batches (025 Batch, Product, BGBatch, ExpiryBatch) on the shop database.
+<Collection("Shop")>
 Public Class StockTests
 
     Private Shared Sub NewProduct(con As IDbConnection, code As Integer)

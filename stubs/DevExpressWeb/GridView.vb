@@ -373,14 +373,13 @@ Namespace DevExpress.Web.ASPxGridView
             End Get
         End Property
 
-        ''' <summary>The named fields of the selected row of this request's bound rows: a value for one
-        ''' name, an array for several; empty when no row is selected.</summary>
-        Public Function GetSelectedFieldValues(ParamArray fieldNames As String()) As List(Of Object)
+        ''' <summary>The named field of the selected row of this request's bound rows; empty when no row
+        ''' is selected.</summary>
+        Public Function GetSelectedFieldValues(fieldName As String) As List(Of Object)
             Dim values As New List(Of Object)
             Dim index = grid.PageIndex * grid.PageSize + grid.SelectedIndex
             If grid.SelectedIndex < 0 OrElse BoundItems Is Nothing OrElse index >= BoundItems.Count Then Return values
-            Dim row = BoundItems(index)
-            values.Add(If(fieldNames.Length = 1, StandIn.Rows.Value(row, fieldNames(0)), fieldNames.Select(Function(f) StandIn.Rows.Value(row, f)).ToArray()))
+            values.Add(StandIn.Rows.Value(BoundItems(index), fieldName))
             Return values
         End Function
 
@@ -643,10 +642,6 @@ Namespace DevExpress.Web.ASPxGridView.Export
 
         Public Sub WriteXlsToResponse(fileName As String, saveAsFile As Boolean)
             Send(Sub(t, s) t.WriteXls(s), "xls", "application/vnd.ms-excel", fileName, saveAsFile)
-        End Sub
-
-        Public Sub WriteXlsToResponse()
-            WriteXlsToResponse(GridViewID, True)
         End Sub
 
         Public Sub WriteRtfToResponse(fileName As String, saveAsFile As Boolean)

@@ -180,7 +180,7 @@ Partial Public Class ImportExportUtil
                         PriceRevisionHeader.MasterName = dt.Rows(i)("MasterName")
                         ' Whenever the column holds a value, the stored MasterName always ends up
                         ' as this constant, whatever the cell contains.
-                        PriceRevisionHeader.MasterName = "<ALL>"
+                        PriceRevisionHeader.MasterName = "<All>"
                     End If  'If Not IsDbNull end
                 Else
                     If i = 0 Then

@@ -402,7 +402,7 @@ Partial Public Class ImportExportUtil
                 End If
                 If dt.Columns.Contains("IsActive") Then
                     If Not IsDBNull(dt.Rows(iRowcounter)("IsActive")) Then
-                        obj.CreationDate = dt.Rows(iRowcounter)("IsActive")
+                        obj.IsActive = dt.Rows(iRowcounter)("IsActive")
                     End If
                 Else
                     If iRowcounter = 0 Then

@@ -272,9 +272,6 @@ Partial Public Class ImportExportUtil
                     If j = 0 Then
                         WriteErrorDescription(ErrText, TableName, con, trans, TransDateTime)
                     End If
-                    If j = 0 Then
-                        WriteErrorDescription(ErrText, TableName, con, trans, TransDateTime)
-                    End If
                     type.Update()
                 End Try
                 ' Clearing trans after the commit lets the outer handler tell an open
@@ -544,9 +541,6 @@ Partial Public Class ImportExportUtil
                             ErrText.Append("isactive,")
                         End If
 
-                    End If
-                    If j = 0 Then
-                        WriteErrorDescription(ErrText, TableName, con, trans, TransDateTime)
                     End If
                     If j = 0 Then
                         WriteErrorDescription(ErrText, TableName, con, trans, TransDateTime)

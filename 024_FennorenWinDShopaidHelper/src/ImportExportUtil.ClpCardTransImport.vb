@@ -59,6 +59,7 @@ Partial Public Class ImportExportUtil
         Dim recordDesc As String = "CLPCardTran"
         Try
 
+            Trans = Nothing
             For i As Integer = 0 To dt.Rows.Count - 1
                 ' A fresh transaction is begun for every row and replaces the Trans argument.
                 ' The lookup, the field assignments and the update for this row all run on it.
@@ -293,18 +294,6 @@ Partial Public Class ImportExportUtil
                     If i = 0 Then sb.Append("LastAccumulatedBillUserName,")
                 End If
 
-                If dt.Columns.Contains("LastAccumulatedBillCustomerCode") Then
-                    If Not IsDBNull(dt.Rows(i).Item("LastAccumulatedBillCustomerCode")) Then GenGr.LastRedeemedBillCustomerCode = dt.Rows(i).Item("LastAccumulatedBillCustomerCode")
-                Else
-                    If i = 0 Then sb.Append("LastAccumulatedBillCustomerCode,")
-                End If
-
-                If dt.Columns.Contains("LastAccumulatedBillCustomerName") Then
-                    If Not IsDBNull(dt.Rows(i).Item("LastAccumulatedBillCustomerName")) Then GenGr.LastRedeemedBillCustomerName = dt.Rows(i).Item("LastAccumulatedBillCustomerName")
-                Else
-                    If i = 0 Then sb.Append("LastAccumulatedBillCustomerName,")
-                End If
-
                 If dt.Columns.Contains("LastRedeemedBillDate") Then
                     If Not IsDBNull(dt.Rows(i).Item("LastRedeemedBillDate")) Then GenGr.LastRedeemedBillDate = dt.Rows(i).Item("LastRedeemedBillDate")
                 Else
@@ -342,13 +331,13 @@ Partial Public Class ImportExportUtil
                 End If
 
                 If dt.Columns.Contains("LastRedeemedBillCustomerCode") Then
-                    If Not IsDBNull(dt.Rows(i).Item("LastRedeemedBillCustomerCode")) Then GenGr.LastRenewedBillCustomerCode = dt.Rows(i).Item("LastRedeemedBillCustomerCode")
+                    If Not IsDBNull(dt.Rows(i).Item("LastRedeemedBillCustomerCode")) Then GenGr.LastRedeemedBillCustomerCode = dt.Rows(i).Item("LastRedeemedBillCustomerCode")
                 Else
                     If i = 0 Then sb.Append("LastRedeemedBillCustomerCode,")
                 End If
 
                 If dt.Columns.Contains("LastRedeemedBillCustomerName") Then
-                    If Not IsDBNull(dt.Rows(i).Item("LastRedeemedBillCustomerName")) Then GenGr.LastRenewedBillCustomerName = dt.Rows(i).Item("LastRedeemedBillCustomerName")
+                    If Not IsDBNull(dt.Rows(i).Item("LastRedeemedBillCustomerName")) Then GenGr.LastRedeemedBillCustomerName = dt.Rows(i).Item("LastRedeemedBillCustomerName")
                 Else
                     If i = 0 Then sb.Append("LastRedeemedBillCustomerName,")
                 End If
@@ -469,6 +458,13 @@ Partial Public Class ImportExportUtil
             Next i
             Return True
         Catch ex As Exception
+            If Trans IsNot Nothing Then
+                Try
+                    If Trans.Connection IsNot Nothing Then Trans.Rollback()
+                Catch
+                End Try
+                Trans.Dispose()
+            End If
             ' The failure is logged as a Master error with no transaction passed. recordDesc
             ' labels this entry the same way it labels the missing-column log.
             UpdateErrorDescInSyncErrorLog(con, Nothing, ImportExportUtil.ErrorType.Master, recordDesc, Util.FormatErrorMessage(ex), TransDateTime)

@@ -453,6 +453,9 @@ Partial Public Class ImportExportUtil
                         strErrCol.Append("IsActive,")
                     End If
                 End If
+                If isave = 0 Then
+                    WriteErrorDescription(strErrCol, Mastertype, con, Trans, TransDateTime)
+                End If
                 tpa.Update()
                 Trans.Commit()
                 ' Clearing the reference after the commit keeps the Catch from rolling back a

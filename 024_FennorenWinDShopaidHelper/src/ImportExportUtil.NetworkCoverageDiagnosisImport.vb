@@ -29,6 +29,7 @@ Partial Public Class ImportExportUtil
 ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) As Boolean
         Dim Str As New StringBuilder
         Dim mastername As String = "Network Master"
+        Dim CallerTrans As IDbTransaction = Trans
         Dim nw As Fennoren.DShopaid.Data4Sql.InsuranceNetwork
         Try
             For Finger As Integer = 0 To dt.Rows.Count - 1
@@ -126,6 +127,8 @@ ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) A
             Next
             Return True
         Catch ex As Exception
+            If Trans IsNot CallerTrans AndAlso Trans.Connection IsNot Nothing Then Trans.Rollback()
+            If Trans IsNot CallerTrans Then Trans.Dispose()
             ' The log call gets only the connection, not the row transaction. When
             ' TransDateTime is omitted it is Date's default value.
             UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, mastername, Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
@@ -144,6 +147,7 @@ ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) A
         Dim Str As New StringBuilder
         Dim CoverageGroup As Fennoren.DShopaid.Data4Sql.InsuranceCoverageGroup
         Dim mastername As String = "CoverageGroup Master"
+        Dim CallerTrans As IDbTransaction = Trans
         Try
             For Finger As Integer = 0 To dt.Rows.Count - 1
                 Trans = con.BeginTransaction()
@@ -218,6 +222,8 @@ ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) A
             Next
             Return True
         Catch ex As Exception
+            If Trans IsNot CallerTrans AndAlso Trans.Connection IsNot Nothing Then Trans.Rollback()
+            If Trans IsNot CallerTrans Then Trans.Dispose()
             UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, mastername, Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
             Return False
         End Try
@@ -232,6 +238,7 @@ ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) A
 ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) As Boolean
         Dim Str As New StringBuilder
         Dim mastername As String = "Diagnosis Master"
+        Dim CallerTrans As IDbTransaction = Trans
         Dim Diag As Fennoren.DShopaid.Data4Sql.InsuranceDiagnosis
         Try
             For Finger As Integer = 0 To dt.Rows.Count - 1
@@ -318,6 +325,8 @@ ByVal Trans As IDbTransaction, Optional ByVal TransDateTime As Date = Nothing) A
             Next
             Return True
         Catch ex As Exception
+            If Trans IsNot CallerTrans AndAlso Trans.Connection IsNot Nothing Then Trans.Rollback()
+            If Trans IsNot CallerTrans Then Trans.Dispose()
             ' Every earlier row commit stays in place when this logs the failure and returns
             ' False.
             UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, mastername, Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)

@@ -298,8 +298,12 @@ Partial Public Class ImportExportUtil
 
                 ' Update and Commit run only after every field is set, so a conversion error
                 ' on any cell aborts the row before anything is written.
+                If i = 0 Then
+                    WriteErrorDescription(colList, TableName, con, Trans, TransDateTime)
+                End If
                 Insurance.Update()
                 Trans.Commit()
+                Trans = Nothing
 
 
 
@@ -310,6 +314,7 @@ Partial Public Class ImportExportUtil
             ' transaction. A False result tells the caller that the remaining rows were
             ' skipped.
             UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, TableName, Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
+            If Not Trans Is Nothing Then Trans.Rollback()
             Return False
         End Try
     End Function

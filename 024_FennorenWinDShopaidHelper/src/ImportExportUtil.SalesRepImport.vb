@@ -45,6 +45,7 @@ Partial Public Class ImportExportUtil
         Dim ocuur As Boolean
         Dim ocuur1 As Boolean
         Dim Salesrepimp As String = "SalesRep"
+        Dim rowTransOpen As Boolean = False
 
         Try
             ' Missing columns are detected only while i is 0. The columns are the same for every
@@ -61,6 +62,7 @@ Partial Public Class ImportExportUtil
                 ' The transaction opens before the lookup so that the lookup, a new statistics row
                 ' and the rep update commit together at the end of this row.
                 trans = con.BeginTransaction()
+                rowTransOpen = True
                 Try
                     ' Only SalesRepNotFoundException leads to creating a new rep. Any other lookup
                     ' error goes to the outer handler and ends the import.
@@ -466,10 +468,19 @@ Partial Public Class ImportExportUtil
                 ' The commit comes after Update. A failure in Update leaves this row uncommitted
                 ' and goes to the outer handler.
                 trans.Commit()
+                rowTransOpen = False
 
             Next
             Return True
         Catch ex As Exception
+            If rowTransOpen Then
+                Try
+                    trans.Rollback()
+                Catch
+                Finally
+                    trans.Dispose()
+                End Try
+            End If
             ' The error is logged without a transaction. Any rows committed earlier are not
             ' undone.
             UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, Salesrepimp, Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)

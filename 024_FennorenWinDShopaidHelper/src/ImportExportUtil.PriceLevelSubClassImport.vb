@@ -161,7 +161,7 @@ Partial Public Class ImportExportUtil
 #Region "Price Level Detail Import"
     ''' <summary>
     ''' This creates or updates one price level detail per row, looked up by PriceLevelCode
-    ''' only. All writes run on the caller's con and trans, and this function never commits or
+    ''' and ProductCode. All writes run on the caller's con and trans, and this function never commits or
     ''' rolls back.
     ''' </summary>
     Private Function PriceLevelDetailImport(ByVal dt As DataTable, ByVal Transdate As String, _
@@ -174,8 +174,12 @@ Partial Public Class ImportExportUtil
             Dim oPriceLevel As PriceLevelDetail
             For i = 0 To dt.Rows.Count - 1
                 Try
+                    Dim detailFilter As String = "PriceLevelCode = '" & dt.Rows(i)("PriceLevelCode").ToString().Replace("'", "''") & "'"
+                    If dt.Columns.Contains("ProductCode") AndAlso Not IsDBNull(dt.Rows(i)("ProductCode")) Then
+                        detailFilter &= " AND ProductCode = " & CInt(dt.Rows(i)("ProductCode")).ToString()
+                    End If
                     oPriceLevel = New PriceLevelDetail _
-                    ("PriceLevelCode = '" & dt.Rows(i)("PriceLevelCode").ToString().Replace("'", "''") & "'", con, trans, False)
+                    (detailFilter, con, trans, False)
 
                 Catch PriceLevelfnf As PriceLevelDetailNotFoundException
                     user_code = dt.Rows(i)("PriceLevelCode")
@@ -254,7 +258,7 @@ Partial Public Class ImportExportUtil
                 End If
                 If dt.Columns.Contains("Price") Then
                     If Not (IsDBNull(dt.Rows(i)("Price"))) Then
-                        oPriceLevel.DiscountPercentage = CDbl(dt.Rows(i)("Price"))
+                        oPriceLevel.Price = CDbl(dt.Rows(i)("Price"))
 
                     End If
                 Else

@@ -39,7 +39,7 @@ Partial Public Class ImportExportUtil
                     If i = 0 Then strColList.Append("IsActive,")
                 End If
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(i).Item("CreationDate")) Then obj.CreationDate = dt.Rows(i).Item("CreationDate")
+                    If Not IsDBNull(dt.Rows(i).Item("CreationDate")) Then obj.CreationDate = dt.Rows(i).Item("CreationDate")
                 Else
                     If i = 0 Then strColList.Append("CreationDate,")
                 End If
@@ -72,10 +72,10 @@ Partial Public Class ImportExportUtil
             Next
             Return True
         Catch ex As Exception
-            ' Logged with no transaction so that the Rollback below cannot remove the log
-            ' entry.
-            UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, tbname, FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
+            ' Rolled back first, then logged with no transaction so that the rollback cannot
+            ' remove the log entry.
             If Not trans Is Nothing Then trans.Rollback()
+            UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, tbname, FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
             ' The user is told only after logging and rollback have finished.
             DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
@@ -127,10 +127,9 @@ Partial Public Class ImportExportUtil
             Next
             Return True
         Catch ex As Exception
-            ' Logged outside the row's transaction so the entry survives the rollback.
-            UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, "ProductOrderAttributeLink", FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
-
+            ' Rolled back first, then logged outside the row's transaction so the entry survives.
             If Not trans Is Nothing Then trans.Rollback()
+            UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, "ProductOrderAttributeLink", FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
             DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         End Try
@@ -189,27 +188,27 @@ Partial Public Class ImportExportUtil
                     If i = 0 Then strColList.Append("Receipt,")
                 End If
                 If dt.Columns.Contains("CreationDate") Then
-                    If Not IsNothing(dt.Rows(i).Item("CreationDate")) Then obj.CreationDate = dt.Rows(i).Item("CreationDate")
+                    If Not IsDBNull(dt.Rows(i).Item("CreationDate")) Then obj.CreationDate = dt.Rows(i).Item("CreationDate")
                 Else
                     If i = 0 Then strColList.Append("CreationDate,")
                 End If
                 If dt.Columns.Contains("ModifiedDate") Then
-                    If Not IsNothing(dt.Rows(i).Item("ModifiedDate")) Then obj.ModifiedDate = dt.Rows(i).Item("ModifiedDate")
+                    If Not IsDBNull(dt.Rows(i).Item("ModifiedDate")) Then obj.ModifiedDate = dt.Rows(i).Item("ModifiedDate")
                 Else
                     If i = 0 Then strColList.Append("ModifiedDate,")
                 End If
                 If dt.Columns.Contains("CreatedbyUser") Then
-                    If Not IsNothing(dt.Rows(i).Item("CreatedbyUser")) Then obj.CreatedbyUser = dt.Rows(i).Item("CreatedbyUser")
+                    If Not IsDBNull(dt.Rows(i).Item("CreatedbyUser")) Then obj.CreatedbyUser = dt.Rows(i).Item("CreatedbyUser")
                 Else
                     If i = 0 Then strColList.Append("CreatedbyUser,")
                 End If
                 If dt.Columns.Contains("ModifiedbyUser") Then
-                    If Not IsNothing(dt.Rows(i).Item("ModifiedbyUser")) Then obj.ModifiedbyUser = dt.Rows(i).Item("ModifiedbyUser")
+                    If Not IsDBNull(dt.Rows(i).Item("ModifiedbyUser")) Then obj.ModifiedbyUser = dt.Rows(i).Item("ModifiedbyUser")
                 Else
                     If i = 0 Then strColList.Append("ModifiedbyUser,")
                 End If
                 If dt.Columns.Contains("isActive") Then
-                    If Not IsNothing(dt.Rows(i).Item("isActive")) Then obj.isActive = dt.Rows(i).Item("isActive")
+                    If Not IsDBNull(dt.Rows(i).Item("isActive")) Then obj.isActive = dt.Rows(i).Item("isActive")
                 Else
                     If i = 0 Then strColList.Append("isActive,")
                 End If
@@ -227,9 +226,8 @@ Partial Public Class ImportExportUtil
             Next
             Return True
         Catch ex As Exception
-            UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, tbname, FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
-
             If Not trans Is Nothing Then trans.Rollback()
+            UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, tbname, FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
             DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         End Try

@@ -43,6 +43,7 @@ Partial Public Class MDIForm
         Util.RoleID = 1
         ' Each click assigns a newly opened connection to Util.UserCon, replacing the one from any
         ' earlier click.
+        If Util.UserCon IsNot Nothing Then Util.UserCon.Close()
         Util.UserCon = Util.GetConnection
         Util.UserCon.Open()
         Dim XX As New Secure
@@ -84,6 +85,7 @@ Partial Public Class MDIForm
 
             ' The Util settings used here are the ones last set by MDIForm_Load or by the "new p"
             ' item, so after "new p" this uses its user name.
+            If Util.UserCon IsNot Nothing Then Util.UserCon.Close()
             Util.UserCon = Util.GetConnection
             Util.UserCon.Open()
             Dim XX As New Secure

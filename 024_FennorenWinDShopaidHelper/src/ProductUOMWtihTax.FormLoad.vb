@@ -105,7 +105,7 @@ Partial Public Class ProductUOMWtihTax
             ' This runs in every mode, including when no product code was given.
             Util.ReSetFocusIndicator(sprDefaultUOM)
         Catch ex As Exception
-
+            DevExpress.XtraEditors.XtraMessageBox.Show(Me, FormatErrorMessage(ex, ErrorMsgFormat.Message), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 End Class

@@ -349,6 +349,7 @@ Partial Public Class ProductUOMWtihTax
             If e.Shift = True And e.KeyCode = Keys.Tab Then
                 Me.SprTax.ActiveSheet.SetActiveCell(1, 1)
                 Me.SprTax.Focus()
+                Exit Sub
             End If
             If e.Shift = True And e.KeyCode = Keys.Tab Then
                 Me.CboSingleUOM.Focus()

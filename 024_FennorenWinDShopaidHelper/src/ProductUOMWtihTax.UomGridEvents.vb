@@ -236,7 +236,7 @@ Partial Public Class ProductUOMWtihTax
                                         ' "=", and the stock unit locked as the base unit.
                                         If .RowCount = 0 Then
                                             .RowCount = 1
-                                            .Cells(0, 1).Text = 1
+                                            .Cells(0, 0).Text = 1
                                             .Cells(0, 2).Text = "="
                                             .Cells(0, Util.GetHeaderIndex("Base Unit", LoadPUOM)).Value = StockUOM
                                             .Cells(0, Util.GetHeaderIndex("Base Unit", LoadPUOM)).Locked = True
@@ -250,7 +250,7 @@ Partial Public Class ProductUOMWtihTax
                                 .Rows(.ActiveRowIndex).Remove()
                                 If .RowCount = 0 Then
                                     .RowCount = 1
-                                    .Cells(0, 1).Text = 1
+                                    .Cells(0, 0).Text = 1
                                     .Cells(0, 2).Text = "="
                                     .Cells(0, Util.GetHeaderIndex("Base Unit", LoadPUOM)).Value = StockUOM
                                     .Cells(0, Util.GetHeaderIndex("Base Unit", LoadPUOM)).Locked = True
@@ -265,6 +265,7 @@ Partial Public Class ProductUOMWtihTax
                 If btnUpdate.Text = "&Add" And e.Shift = True And e.KeyCode = Keys.Tab Then CboPriceUOM.Focus()
 
             Catch ex As Exception
+                XtraMessageBox.Show(Me, Util.FormatErrorMessage(ex, ErrorMsgFormat.Multiline), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
             XtraMessageBox.Show(Me, Util.FormatErrorMessage(ex, ErrorMsgFormat.Multiline), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -453,6 +454,7 @@ Partial Public Class ProductUOMWtihTax
                         XtraMessageBox.Show(Me, "Unit Qty should be greathan one!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         .SetActiveCell(.ActiveRowIndex, .ActiveColumnIndex)
                         SprUOM.Focus()
+                        e.Cancel = True
                         Exit Sub
                     End If
                 End If

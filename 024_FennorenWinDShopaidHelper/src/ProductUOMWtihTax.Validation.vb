@@ -78,12 +78,12 @@ Partial Public Class ProductUOMWtihTax
                 ' Every other row is compared with the active row. A duplicate is the same
                 ' conversion unit, or the same base unit with the same quantity.
                 If Not (i = sheet.ActiveRowIndex) Then
-                    If UOM = ActiveUOMUom Then
+                    If UOM = ActiveUOMUom And UOM > 0 Then
                         XtraMessageBox.Show(Me, "Already Exists!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         sheet.SetActiveCell(sheet.ActiveRowIndex, sheet.ActiveColumnIndex)
                         SprUOM.Focus()
                         Return False
-                    ElseIf UomUnit = ActiveUOMSup And UOMQty = ActiveUOMQty Then
+                    ElseIf UomUnit = ActiveUOMSup And UOMQty = ActiveUOMQty And UomUnit > 0 Then
                         XtraMessageBox.Show(Me, "Already Exists!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         sheet.SetActiveCell(sheet.ActiveRowIndex, sheet.ActiveColumnIndex)
                         SprUOM.Focus()
@@ -310,7 +310,7 @@ Partial Public Class ProductUOMWtihTax
                 ' On a change to either unit column, each row is tested for having the same
                 ' unit on both sides.
                 If sheet.ActiveColumnIndex = GetHeaderIndex("DesUOM", LoadPUOM) Or sheet.ActiveColumnIndex = GetHeaderIndex("Base Unit", LoadPUOM) Then
-                    If UOM = UomUnit Then
+                    If UOM = UomUnit And UOM > 0 Then
                         XtraMessageBox.Show(Me, "Cann't give same Unit for Conversion and Base Unit!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         sheet.SetActiveCell(sheet.ActiveRowIndex, sheet.ActiveColumnIndex)
                         SprUOM.Focus()
@@ -320,12 +320,12 @@ Partial Public Class ProductUOMWtihTax
 
 
                 If Not (i = sheet.ActiveRowIndex) Then
-                    If UOM = ActiveUOMUom Then
+                    If UOM = ActiveUOMUom And UOM > 0 Then
                         XtraMessageBox.Show(Me, "Already Exists!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         sheet.SetActiveCell(sheet.ActiveRowIndex, sheet.ActiveColumnIndex)
                         SprUOM.Focus()
                         Exit Sub
-                    ElseIf UomUnit = ActiveUOMSup And UOMQty = ActiveUOMQty Then
+                    ElseIf UomUnit = ActiveUOMSup And UOMQty = ActiveUOMQty And UomUnit > 0 Then
                         XtraMessageBox.Show(Me, "Already Exists!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         sheet.SetActiveCell(sheet.ActiveRowIndex, sheet.ActiveColumnIndex)
                         SprUOM.Focus()
@@ -336,8 +336,13 @@ Partial Public Class ProductUOMWtihTax
             If sheet.ActiveColumnIndex = GetHeaderIndex("Base Unit", LoadPUOM) Then
                 If ExistPriceUOM = 0 Then
                     XtraMessageBox.Show(Me, "There is no definition for this Base Unit", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    ' A rejected base unit is replaced by the column 1 value of the row above.
-                    sheet.Cells(sheet.ActiveRowIndex, sheet.ActiveColumnIndex).Value = sheet.Cells(sheet.ActiveRowIndex - 1, 1).Value
+                    ' A rejected base unit is replaced by the column 1 value of the row above, or
+                    ' by the stock unit on the first row.
+                    If sheet.ActiveRowIndex > 0 Then
+                        sheet.Cells(sheet.ActiveRowIndex, sheet.ActiveColumnIndex).Value = sheet.Cells(sheet.ActiveRowIndex - 1, 1).Value
+                    Else
+                        sheet.Cells(sheet.ActiveRowIndex, sheet.ActiveColumnIndex).Value = StockUOM
+                    End If
                     sheet.SetActiveCell(sheet.ActiveRowIndex, sheet.ActiveColumnIndex)
                     SprUOM.Focus()
                     Exit Sub

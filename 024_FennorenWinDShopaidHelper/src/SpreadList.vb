@@ -63,8 +63,10 @@ Partial Public Class SpreadList
     Private Sub SpreadList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             FpAutoList.Invalidate()
-            FpAutoList.Width = nSprWidth
-            Width = nSprWidth + 2
+            If nSprWidth > 0 Then
+                FpAutoList.Width = nSprWidth
+                Width = nSprWidth + 2
+            End If
             ' Package ids 1 and 6 share the DE caption; every other id gets RE.
             If Util.PackageId = 1 Or Util.PackageId = 6 Then
                 msgheader = "Shopaid.Net-DE"
@@ -133,7 +135,6 @@ Partial Public Class SpreadList
             Else
                 FpAutoList.Visible = False
             End If
-            DevExpress.XtraEditors.XtraMessageBox.Show("ShowSpreadList", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
             Throw ex
         End Try
@@ -188,7 +189,6 @@ Partial Public Class SpreadList
             Else
                 FpAutoList.Visible = False
             End If
-            DevExpress.XtraEditors.XtraMessageBox.Show("ShowList", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
             Throw ex
         End Try
@@ -246,7 +246,6 @@ Partial Public Class SpreadList
                 Me.Hide()
                 GC.Collect()
             End If
-            DevExpress.XtraEditors.XtraMessageBox.Show("ShowProdList", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End Try
@@ -314,7 +313,7 @@ Partial Public Class SpreadList
 
                         Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).NoteStyle = FarPoint.Win.Spread.NoteStyle.ShowNoNotes
                         If Not M_AssignExtraInfo Is Nothing Then
-                            Dim conn As IDbConnection = GetConnection()
+                            Using conn As IDbConnection = GetConnection()
                             conn.Open()
                             Dim eVal As MyParameter
                             For Each eVal In M_AssignExtraInfo
@@ -367,6 +366,7 @@ Partial Public Class SpreadList
                                 Catch ex As MasterAutolistNotFoundException
                                 End Try
                             Next
+                            End Using
                         End If
                         Util.HideSpreadList = False
                         Util.IsShowing = False
@@ -428,7 +428,11 @@ Partial Public Class SpreadList
                 End If
             End If
         Catch ex As System.ApplicationException
+            Util.HideSpreadList = False
+            If Asc(e.KeyChar) = 13 Then DevExpress.XtraEditors.XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Catch ex As Exception
+            Util.HideSpreadList = False
+            If Asc(e.KeyChar) = 13 Then DevExpress.XtraEditors.XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End Try
 
     End Sub
@@ -599,14 +603,14 @@ Partial Public Class SpreadList
                         SearchColumn = e.KeyCode - 49
                     End If
 
-                    SearchName = FpAutoList.ActiveSheet.Columns(SearchColumn).Label
+                    SearchName = FpAutoList.ActiveSheet.Columns(iSearchcolumn).Label
                     If Ctrl = 1 Then Util.AcSpCtrl.ActiveSheet.Columns(Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Tag = SearchMode + 1
 
                     FpAutoList.ActiveSheet.Columns(iSearchcolumn).ForeColor = Color.Red
                     Util.SearchModeChanged = True
 
-                    Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
-                    Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
+                    If Ctrl = 1 Then Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
+                    If Ctrl = 1 Then Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
                     Util.IsShowing = False
                     If Not Util.Ds4Autolist Is Nothing Then Util.Ds4Autolist = Nothing
                     Util.SpreadRowIndex = 0
@@ -648,14 +652,14 @@ Partial Public Class SpreadList
                     If FpAutoList.ActiveSheet.RowCount > 0 Then
                         ' Numpad 1 to 9 without Ctrl picks the row carrying that serial number,
                         ' counted from the first visible row. With the viewport top at row 20,
-                        ' NumPad3 selects row 22. The check below compares only the offset
-                        ' (KeyCode - 97) with RowCount.
-                        FpAutoList.ActiveSheet.ActiveRowIndex = FpAutoList.GetViewportTopRow(0) + e.KeyCode - 97
-                        If e.KeyCode - 97 > FpAutoList.ActiveSheet.RowCount - 1 Then
+                        ' NumPad3 selects row 22. The check below compares that row index with
+                        ' RowCount.
+                        If FpAutoList.GetViewportTopRow(0) + e.KeyCode - 97 > FpAutoList.ActiveSheet.RowCount - 1 Then
                             FpAutoList.ActiveSheet.SetActiveCell(0, 0)
                             FpAutoList.Focus()
                             Exit Sub
                         End If
+                        FpAutoList.ActiveSheet.ActiveRowIndex = FpAutoList.GetViewportTopRow(0) + e.KeyCode - 97
 
                         Dim FullItemName
 
@@ -720,14 +724,14 @@ Partial Public Class SpreadList
                 Else
                     SearchColumn = e.KeyCode - 49
                 End If
-                SearchName = FpAutoList.ActiveSheet.Columns(SearchColumn).Label
+                SearchName = FpAutoList.ActiveSheet.Columns(iSearchcolumn).Label
                 If Ctrl = 1 Then Util.AcSpCtrl.ActiveSheet.Columns(Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Tag = SearchMode + 1
 
                 FpAutoList.ActiveSheet.Columns(iSearchcolumn).ForeColor = Color.Red
                 Util.SearchModeChanged = True
 
-                Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
-                Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
+                If Ctrl = 1 Then Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
+                If Ctrl = 1 Then Util.AcSpCtrl.ActiveSheet.Cells(Util.SpreadRowIndex, Util.AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = ""
                 Util.IsShowing = False
                 If Not Util.Ds4Autolist Is Nothing Then Util.Ds4Autolist = Nothing
                 Util.SpreadRowIndex = 0
@@ -869,11 +873,11 @@ Partial Public Class SpreadList
 
             Try
                 If RowTag Then
-                    If Val(SpreadCtrl.ActiveSheet.Rows(SpreadCtrl.ActiveSheet.ActiveColumnIndex).Tag) = 0 Then
+                    If Val(SpreadCtrl.ActiveSheet.Rows(SpreadCtrl.ActiveSheet.ActiveRowIndex).Tag) = 0 Then
                         SearchMode = AutoListFld.FieldId
                         SearchColumn = SearchMode
                     Else
-                        SearchMode = Val(SpreadCtrl.ActiveSheet.Rows(SpreadCtrl.ActiveSheet.ActiveColumnIndex).Tag)
+                        SearchMode = Val(SpreadCtrl.ActiveSheet.Rows(SpreadCtrl.ActiveSheet.ActiveRowIndex).Tag)
                     End If
                 Else
                     If Val(SpreadCtrl.ActiveSheet.Columns(SpreadCtrl.ActiveSheet.ActiveColumnIndex).Tag) = 0 Then
@@ -1008,7 +1012,7 @@ Partial Public Class SpreadList
                     MyForms.FSpreadList.FpAutoList.ActiveSheet.Columns(i).Tag = dt.Rows(i)(1)
                     MyForms.FSpreadList.FpAutoList.Width = MyForms.FSpreadList.FpAutoList.Width + dt.Rows(i)(0)
                     If RowTag Then
-                        If Val(SpreadCtrl.ActiveSheet.Rows(SpreadCtrl.ActiveSheet.ActiveColumnIndex).Tag) = 0 Then
+                        If Val(SpreadCtrl.ActiveSheet.Rows(SpreadCtrl.ActiveSheet.ActiveRowIndex).Tag) = 0 Then
                             ' ColWidth here is a counter of visible columns, not a width. When the
                             ' count reaches SearchColumn, SearchColumn becomes count - 1. This
                             ' runs only when no search column is stored in the Tag.

@@ -122,6 +122,7 @@ Public Class UpdateNumberseriesNew
             ds = Util.GetDataSet4SP("dsp_Numberseries", prm, Transcon, Trans)
             If ds.Tables(0).Rows.Count <= 0 Then
                 Me.Dispose()
+                Exit Sub
             End If
             sprSeries.DataSource = ds
             ' Only the tick column stays editable and focusable.

@@ -107,6 +107,7 @@ Partial Public Class Util
                             .Columns(i).Resizable = True
                         End If
                     Next i
+                    Return True
                 End With
             Catch exp As Fennoren.DShopaid.SpreadHeaderInfoNotFoundException
                 Return False
@@ -180,6 +181,7 @@ Partial Public Class Util
                             .Columns(i).Resizable = True
                         End If
                     Next i
+                    Return True
                 End With
             Catch exp As Fennoren.DShopaid.SpreadHeaderInfoNotFoundException
                 Return False

@@ -645,11 +645,15 @@ Partial Public Class Util
                     For Each masterparam In ExtraParam
                         ' For products, the three procedure-only parameters add no column
                         ' filter. When an OrgDB filter string exists and the list is not
-                        ' multi-organisation, it is assigned to criteria and replaces
-                        ' everything collected so far. It is not appended.
+                        ' multi-organisation, it is joined to the criteria collected so far
+                        ' with "and".
                         If Master = AUTOLISTMASTER.PRODUCT And (masterparam.ParameterName = "@ValidLocation" Or UCase(masterparam.ParameterName) = "@VALIDCUSTOMER" Or UCase(masterparam.ParameterName) = "@REPACKCODE") Then
                             If Not MultiOrgProduct And Not filterstring = "" Then
-                                criteria = filterstring
+                                If criteria = "" Then
+                                    criteria = filterstring
+                                Else
+                                    criteria = criteria & " and " & filterstring
+                                End If
                             End If
                         Else
                             objUpdate = New Data4Sql.MasterAutolist("Formid = " & Master & " and  FieldId=" & masterparam.ParameterName, udtcon, Nothing, False)
@@ -1130,6 +1134,7 @@ Partial Public Class Util
                             End If
                         End If
                     Else
+                        If MyForms.FSpreadList.Visible Then MyForms.FSpreadList.Hide()
                         IsShowing = False
                         AcSpCtrl.EditModeReplace = False
                         AcSpCtrl.EditModePermanent = True

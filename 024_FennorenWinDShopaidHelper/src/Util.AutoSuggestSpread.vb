@@ -767,11 +767,15 @@ Partial Public Class Util
                     For Each myParam In ExtraParam
                         ' The named "@" product parameters were already sent to the procedure, so
                         ' they add no view condition. For them, a non-empty msg2 (the OrgDB
-                        ' condition) replaces the whole Filter built so far. An unset msg2
+                        ' condition) is joined to the Filter built so far. An unset msg2
                         ' compares equal to "" in VB, so it leaves Filter alone.
                         If Master = AUTOLISTMASTER.PRODUCT And (myParam.ParameterName = "@ValidLocation" Or UCase(myParam.ParameterName) = "@VALIDCUSTOMER" Or UCase(myParam.ParameterName) = "@REPACKCODE" Or UCase(myParam.ParameterName) = "@INVALIDDIVISIONS") Then
                             If Not MultiOrgProduct And msg2 <> "" Then
-                                Filter = msg2
+                                If Filter = "" Then
+                                    Filter = msg2
+                                Else
+                                    Filter = Filter & " and " & msg2
+                                End If
                             End If
                         Else
                             ' These three masters already passed every ExtraParam entry to their
@@ -1438,13 +1442,13 @@ Partial Public Class Util
                 ' With no matching rows and AutoCorrect on, the last typed character is dropped
                 ' and the whole lookup runs again by recursion. For example, "abcx" with no match
                 ' retries as "abc", then "ab", until rows match or the text is empty. Each retry
-                ' repeats the database call and passes TaxType.All rather than ttype.
+                ' repeats the database call and passes ttype on.
                 If Not AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = "" And IsShowing Then
                     If AutoCorrect Then
                         If Len(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text) > 0 Then
                             AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = Mid(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text, 1, Len(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text) - 1)
                             If Len(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text) > 0 Then
-                                ShowAutoSuggestBox4Spread(Activefrm, Activectrl, X, Y, Master, RowIndex, RowTag, Ev, ExtraParam, Ev2, AutoCorrect, style, AssignExtraInfo, ExtraParamWithSign, DB, MultiOrgProduct, TaxType.All)
+                                ShowAutoSuggestBox4Spread(Activefrm, Activectrl, X, Y, Master, RowIndex, RowTag, Ev, ExtraParam, Ev2, AutoCorrect, style, AssignExtraInfo, ExtraParamWithSign, DB, MultiOrgProduct, ttype)
                             End If
                         End If
                     Else

@@ -52,6 +52,12 @@ Partial Public Class Util
             ' is showing. While a list is showing, later calls requery with their own arguments,
             ' but the stored M_ values stay from the first call.
             If IsShowing = False Then
+                If Not MyForms.FSpreadList Is Nothing Then
+                    MyForms.FSpreadList.Dispose()
+                End If
+                If Not MyForms.FSearchIndex Is Nothing Then
+                    MyForms.FSearchIndex.Dispose()
+                End If
                 MyForms.FSpreadList = New SpreadList
                 MyForms.FSearchIndex = New FrmSearchIndex
 

@@ -51,6 +51,12 @@ Partial Public Class Util
             ' A fresh list form is built for each new lookup and handed every argument of this
             ' call. This path then falls through to the database query.
             If IsShowing = False Then
+                If MyForms.FSpreadList IsNot Nothing Then
+                    MyForms.FSpreadList.Dispose()
+                End If
+                If MyForms.FSearchIndex IsNot Nothing Then
+                    MyForms.FSearchIndex.Dispose()
+                End If
                 MyForms.FSpreadList = New SpreadList
                 MyForms.FSearchIndex = New FrmSearchIndex
                 MyForms.FSpreadList.Ev = Ev
@@ -93,16 +99,18 @@ Partial Public Class Util
                         If Val(Activectrl.ActiveSheet.Rows(Activectrl.ActiveSheet.ActiveRowIndex).Tag) <> 0 Then
                             SearchMode = Val(Activectrl.ActiveSheet.Rows(Activectrl.ActiveSheet.ActiveRowIndex).Tag)
                         Else
-                            ' A missing or non-numeric Tag gives Val 0, which falls back to mode
-                            ' 2. Any exception here leaves SearchMode as it was from the previous
-                            ' call.
-                            SearchMode = 2
+                            ' A missing or non-numeric Tag gives Val 0, which falls back to the
+                            ' configured field order. Any exception here leaves SearchMode as it
+                            ' was from the previous call.
+                            AStrut = GetAutoliststruct("Formid = " & Master & " and  Searchmode=1")
+                            SearchMode = AStrut.CustomizeFieldOrder
                         End If
                     Else
                         If Val(Activectrl.ActiveSheet.Columns(Activectrl.ActiveSheet.ActiveColumnIndex).Tag) <> 0 Then
                             SearchMode = Val(Activectrl.ActiveSheet.Columns(Activectrl.ActiveSheet.ActiveColumnIndex).Tag)
                         Else
-                            SearchMode = 2
+                            AStrut = GetAutoliststruct("Formid = " & Master & " and  Searchmode=1")
+                            SearchMode = AStrut.CustomizeFieldOrder
                         End If
                     End If
                 Catch ex As Exception
@@ -119,10 +127,14 @@ Partial Public Class Util
                 dvsearch = dt.DefaultView
                 ' This is a prefix match on the cached rows: typing "O'Ne" gives the filter
                 ' [Searchcolumn] like 'O''Ne%'. Empty text gives like '%', which keeps every row.
-                dvsearch.RowFilter = "[Searchcolumn]  like '" & Replace(Strtext.ToString, "'", "''") & "%'"
+                dvsearch.RowFilter = "[Searchcolumn]  like '" & Replace(Replace(Replace(Strtext.ToString, "'", "''"), "*", "[*]"), "%", "[%]") & "%'"
                 AutoListds = New DataSet
                 AutoListds.Tables.Add(dvsearch.ToTable)
                 Debug.WriteLine("filtering view")
+                If Master = AUTOLISTMASTER.PRODUCT And MultiOrgProduct = False And UBound(CommonDb) > 1 Then
+                    PmCOl = New MyParameterCollection
+                    PmCOl.Add(New MyParameter("13", "'" & Database & "'"))
+                End If
                 GoTo ShowList
             End If
             ' When UBound(CommonDb) is above 0, start from Database. DB then switches to another
@@ -438,10 +450,14 @@ ShowList:
                     For Each mpe In ExtraParam
                         ' These product parameters go to the stored procedure and are not result
                         ' columns, so no column filter is built from them. The OrgDB filter held
-                        ' in name is taken instead.
+                        ' in name is added instead.
                         If Master = AUTOLISTMASTER.PRODUCT And (mpe.ParameterName = "@ValidLocation" Or UCase(mpe.ParameterName) = "@VALIDCUSTOMER" Or UCase(mpe.ParameterName) = "@REPACKCODE") Then
                             If Not MultiOrgProduct And name <> "" Then
-                                dscolumnExtra = name
+                                If dscolumnExtra = "" Then
+                                    dscolumnExtra = name
+                                Else
+                                    dscolumnExtra = dscolumnExtra & " and " & name
+                                End If
                             End If
                             Continue For
                         End If

@@ -49,6 +49,12 @@ Partial Public Class Util
             End If
             SpreadRowIndex = RowIndex
             If IsShowing = False Then
+                If Not MyForms.FSpreadList Is Nothing Then
+                    MyForms.FSpreadList.Dispose()
+                End If
+                If Not MyForms.FSearchIndex Is Nothing Then
+                    MyForms.FSearchIndex.Dispose()
+                End If
                 MyForms.FSpreadList = New SpreadList
                 MyForms.FSearchIndex = New FrmSearchIndex
                 MyForms.FSpreadList.Ev = Ev
@@ -95,14 +101,19 @@ TryAgain:
                     ' whatever the stored type of the code is.
                     Dim searchCol As New DataColumn("SearchColumn", Type.GetType("System.String"), "[CustomerCode]")
                     dt.Columns.Add(searchCol)
+                    Dim likeText As String = EscapeAutoListLikeText(aFieldValue)
+                    ' Rows whose code starts with the typed text sort first.
+                    dt.Columns.Add(New DataColumn("SortKey", Type.GetType("System.Int32"), "IIF(ISNULL([SearchColumn], '') like '" & likeText & "%', 0, 1)"))
 
                     Dim dv As DataView = dt.DefaultView
                     ' Each term is a prefix match on code, name, phone or pincode. Typing "98"
                     ' keeps a row if any of the four starts with "98".
-                    dv.RowFilter = "[SearchColumn] like '" & aFieldValue.ToString & "%' or " & " CustomerName like '" & aFieldValue.ToString & "%' or Phone like '" & aFieldValue.ToString & "%' or Pincode like '" & aFieldValue.ToString & "%'"
-                    dv.Sort = "(case when CustomerCode like '" + aFieldValue.ToString + "%'  then null else CustomerCode end)"
+                    dv.RowFilter = "[SearchColumn] like '" & likeText & "%' or " & " CustomerName like '" & likeText & "%' or Phone like '" & likeText & "%' or Pincode like '" & likeText & "%'"
+                    dv.Sort = "SortKey, CustomerCode"
                     Dim oDs1 As New DataSet
-                    oDs1.Tables.Add(dv.ToTable)
+                    Dim filteredDt As DataTable = dv.ToTable
+                    filteredDt.Columns.Remove("SortKey")
+                    oDs1.Tables.Add(filteredDt)
                     Debug.WriteLine("filtering view")
                     ' Pointing oDs at the filtered copy means the Finally block disposes the copy
                     ' and leaves the cache in place.
@@ -420,9 +431,13 @@ TryNext:
 
                             ' A filterStr that was never assigned is Nothing, and VB compares
                             ' Nothing as equal to "", so no OrgDB condition is carried in that
-                            ' case. When it is carried, it replaces every condition built so far.
+                            ' case. When it is carried, it is joined to the conditions built so far.
                             If Not MultiOrgProduct And filterStr <> "" Then
-                                sign = filterStr
+                                If sign = "" Then
+                                    sign = filterStr
+                                Else
+                                    sign = sign & " and " & filterStr
+                                End If
                             End If
 
                         Else
@@ -754,6 +769,20 @@ TryNext:
         End Try
 
     End Sub
+
+    Private Shared Function EscapeAutoListLikeText(ByVal value As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In value
+            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
+                sb.Append("[").Append(c).Append("]")
+            ElseIf c = "'"c Then
+                sb.Append("''")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
 
 
 #End Region

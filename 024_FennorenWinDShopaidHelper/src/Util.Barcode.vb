@@ -9,7 +9,7 @@ Partial Public Class Util
         Try
             Dim Productcode As Integer
             Dim objProduct As Global.Fennoren.DShopaid.Data4Sql.Product
-            Dim AdaptIntro As String = Val(GetOptionParameter(OptionCategory.General, "BarcodeWeighingMc", True, False, Nothing, Nothing, Nothing))
+            Dim AdaptIntro As String = Convert.ToString(GetOptionParameter(OptionCategory.General, "BarcodeWeighingMc", True, False, Nothing, Nothing, Nothing)).Trim
             ' Only a 13-character trimmed barcode is checked as a scale label.
             If Barcode.Trim.Length = 13 Then
                 If Mid(Barcode.Trim, 1, 2) = AdaptIntro Then

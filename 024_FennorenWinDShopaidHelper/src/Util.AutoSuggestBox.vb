@@ -67,9 +67,9 @@ Partial Public Class Util
                 PrmCol.Add(New MyParameter("@Criteria", Replace(Replace(Mytext, "'", "''"), "*", "%") & "%"))
                 PrmCol.Add(New MyParameter("@SearchMode", SearchMode))
             Catch EX As Exception
-                ' The error is shown, but the lookup carries on with whatever parameters were
-                ' built.
+                ' The error is shown and the lookup is abandoned.
                 DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(EX, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
             Dim ds As DataSet
             Dim myPrmCol As MyParameterCollection
@@ -439,14 +439,17 @@ Partial Public Class Util
             FilterCriteria = ""
 
             ' When ExtraParam is given, the view is rebuilt from the unfiltered result, which
-            ' drops any OrgDB filter set above. For a product list, that filter is restored only
-            ' through the branch at the next If. Each other entry is ANDed in as
+            ' drops any OrgDB filter set above. For a product list, that filter is restored as the
+            ' starting criteria. Each other entry is ANDed in as
             ' "[FieldCaption]=value". FieldCaption is looked up by treating ParameterName as a
             ' FieldId of this form. The value is appended as given, so string values must arrive
             ' already quoted. Example: entries "3"→"'A1'" and "5"→"10", with captions Code and
             ' Qty, give "[Code]='A1' and [Qty]=10".
             If Not ExtraParam Is Nothing Then      ' Set RowFilter by multiple parameters
                 dv = New DataView(ds.Tables(0))
+                If MultiOrgProduct = False And Not OrgDB = "" Then
+                    FilterCriteria = OrgDB
+                End If
                 If Not ExtraParam Is Nothing And Not (Master = AUTOLISTMASTER.BATCH) Then
                     For Each Para As MyParameter In ExtraParam
                         act = New Fennoren.DShopaid.Data4Sql.MasterAutolist("Formid = " & CInt(Master) & " and  FieldId=" & Para.ParameterName, cnn, Nothing, False)
@@ -834,9 +837,10 @@ Partial Public Class Util
                 End If
             End If
         Catch ex As Exception
+            DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
             ' The connection is closed on every path, including the early exit and errors
-            ' swallowed by the Catch.
+            ' reported by the Catch.
             If cnn.State = ConnectionState.Open Then
                 cnn.Close()
             End If

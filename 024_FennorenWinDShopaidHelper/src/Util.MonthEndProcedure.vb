@@ -108,6 +108,7 @@ Partial Public Class Util
                                     XtraMessageBox.Show("Month End is not Possible for Back Date", PackageVersion, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Trans.Dispose()
                                     ConDiv.Close()
+                                    CommitLoginProcessNew()
                                     Return False
                                 End If
 
@@ -148,6 +149,7 @@ Partial Public Class Util
                                         If XtraMessageBox.Show("Do you want Create Month End Transaction for " & MonthName(Month(dFrom)) & Year(dFrom) & " ?", PackageVersion, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                                             Trans.Dispose()
                                             ConDiv.Close()
+                                            CommitLoginProcessNew()
                                             Return False
 
                                         End If
@@ -327,7 +329,7 @@ Partial Public Class Util
 
             For i = 0 To FromDbTo
 
-                If FromDbTo > 0 Then myCon.ChangeDatabase(CommonDb(i))
+                If FromDbTo > 0 Then Con.ChangeDatabase(CommonDb(i))
 
                 If Product.IsProductExists(Con) Then
 
@@ -366,6 +368,7 @@ Partial Public Class Util
                         myCon = GetConnection()
 
                         myCon.Open()
+                        If FromDbTo > 0 Then myCon.ChangeDatabase(CommonDb(i))
                         Trans = myCon.BeginTransaction(IsolationLevel.ReadCommitted)
 
                         dTo = CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy"))
@@ -387,6 +390,8 @@ Partial Public Class Util
                                 If XtraMessageBox.Show("Do you want Create Month End Transaction for " & MonthName(Month(dFrom)) & Year(dFrom) & " ?", PackageVersion, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                                     Trans.Dispose()
                                     myCon.Close()
+                                    If FromDbTo > 0 Then Con.ChangeDatabase(Database)
+                                    CommitLoginProcessNew()
                                     Return False
 
                                 End If
@@ -437,6 +442,7 @@ Partial Public Class Util
                         ' the division loop below always runs.
                         myCon = GetConnection()
                         myCon.Open()
+                        If FromDbTo > 0 Then myCon.ChangeDatabase(CommonDb(i))
                         Trans = myCon.BeginTransaction(IsolationLevel.ReadCommitted)
 
                     End If
@@ -499,6 +505,8 @@ Partial Public Class Util
                                 XtraMessageBox.Show("Month End is not Possible for Back Date", PackageVersion, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Trans.Dispose()
                                 myCon.Close()
+                                If FromDbTo > 0 Then Con.ChangeDatabase(Database)
+                                CommitLoginProcessNew()
                                 Return False
                             End If
 
@@ -538,6 +546,7 @@ Partial Public Class Util
                 End If
 
             Next
+            If FromDbTo > 0 Then Con.ChangeDatabase(Database)
             CommitLoginProcessNew()
 
             ' Shrinking is skipped in this path unless a backup succeeded.
@@ -565,6 +574,11 @@ Partial Public Class Util
             Return True
 
         Catch ex As Exception
+            If Trans IsNot Nothing Then
+                Dim TransCon As IDbConnection = Trans.Connection
+                Trans.Dispose()
+                If TransCon IsNot Nothing Then TransCon.Close()
+            End If
             Throw ex
         End Try
 ' Reached only through GoTo, so the function returns its default value of False.

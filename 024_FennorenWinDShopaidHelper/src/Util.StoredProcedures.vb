@@ -90,7 +90,8 @@ Partial Public Class Util
                 End If
             End With
             Dim Output As String
-            Output = CStr(cmd.ExecuteScalar)
+            Dim Scalar As Object = cmd.ExecuteScalar
+            Output = If(IsDBNull(Scalar), "", CStr(Scalar))
             Return Output
         Catch ex As Exception
             Throw New ApplicationException(ex.Message)
@@ -165,6 +166,7 @@ Partial Public Class Util
             Dim Da As IDbDataAdapter
             Da = GetDataAdapter()
             cmd.ExecuteNonQuery()
+            Return True
 
         Catch ex As Exception
             Throw New ApplicationException(ex.Message)
@@ -174,7 +176,7 @@ Partial Public Class Util
     Public Shared Function GetRowIndex(ByVal SpreadName As FpSpread, ByVal Myparameters As MyParameterCollection, Optional ByVal ActiveRow As Integer = -1, Optional ByVal StartRowid As Integer = 0, Optional ByVal EndRowId As Integer = 0) As Integer
         Try
             Dim i As Integer
-            Dim result As Boolean = True
+            Dim result As Boolean = False
             Dim nFormat As New FarPoint.Win.Spread.CellType.NumberCellType
             With SpreadName.ActiveSheet
                 If .RowCount = 0 Then
@@ -192,11 +194,10 @@ Partial Public Class Util
                     ' row holding the same values; -1 searches every row.
                     If i <> ActiveRow Or ActiveRow = -1 Then
                         For Each Par As MyParameter In Myparameters
-                            ' The parameter name serves as the column twice. The column lookup
-                            ' uses it as given, while the cell read passes it through Val, so
-                            ' it must be a column number such as "3". Val("Qty") is 0 and
-                            ' would read column 0.
-                            If TypeOf .Columns(Par.ParameterName).CellType Is FarPoint.Win.Spread.CellType.NumberCellType Then
+                            ' The parameter name serves as the column twice, both times passed
+                            ' through Val, so it must be a column number such as "3". Val("Qty")
+                            ' is 0 and would read column 0.
+                            If TypeOf .Columns(CInt(Val(Par.ParameterName))).CellType Is FarPoint.Win.Spread.CellType.NumberCellType Then
                                 ' Numeric columns compare by Val, so "12.5" and "12.50" match,
                                 ' and text not starting with a number counts as 0.
                                 If Val(.Cells(i, Val(Par.ParameterName)).Text) <> Val(Par.parameterValue) Then
@@ -225,6 +226,7 @@ Partial Public Class Util
             End With
         Catch ex As Exception
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Details), "GetRowIndex", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return -1
 
         End Try
     End Function

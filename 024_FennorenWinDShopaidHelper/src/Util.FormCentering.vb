@@ -584,6 +584,7 @@ Partial Public Class Util
             iconnection.Close()
             MyMenus = Menu
         Catch ex As Exception
+            iconnection.Close()
             'Error Logging
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.WithSourceLineNumber), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try

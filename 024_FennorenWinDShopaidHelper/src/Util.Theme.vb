@@ -503,12 +503,13 @@ Partial Public Class Util
                 End Select
 
             Next
-            conn.Close()
 
         Catch ex As Exception
             ' Each recursive call catches its own errors, so a failure inside one container shows
             ' a message and the parent loop carries on with the next sibling.
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        Finally
+            conn.Close()
         End Try
     End Function
 

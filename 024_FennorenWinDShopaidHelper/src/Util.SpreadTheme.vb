@@ -304,7 +304,7 @@ Partial Public Class Util
         Try
             oConnection = GetConnection()
             oConnection.Open()
-            MenuThems = New ThemeMaster(String.Format("ThemeID={0}", 1), oConnection, Nothing, False)
+            MenuThems = New ThemeMaster(String.Format("ThemeID={0}", ThemID), oConnection, Nothing, False)
 
             ' One Menuclr is reused for each pair. Both FirstColor and SecondColor are set again
             ' before every assignment.
@@ -339,7 +339,9 @@ Partial Public Class Util
             ' remain in effect.
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Full), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
-
+            If oConnection IsNot Nothing Then
+                oConnection.Dispose()
+            End If
         End Try
 
     End Function

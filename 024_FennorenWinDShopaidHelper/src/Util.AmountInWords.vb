@@ -47,7 +47,7 @@ Partial Public Class Util
                         If Val(ValAvail(intii)) = 0 Then Exit For
                         Temp = Temp & " And"
                         If Len(ValAvail(intii)) > 2 Then
-                            ValAvail(intii) = Format(Val(ValAvail(intii)), "Fixed")
+                            ValAvail(intii) = Left(ValAvail(intii), 2)
                         ElseIf Len(ValAvail(1)) < 2 Then
                             ' A one-digit fraction means tenths, so "5" becomes "50" and reads
                             ' as Fifty.
@@ -217,8 +217,8 @@ Partial Public Class Util
                             ' every other quotient is below 100.
                             If Quotient >= 100 Then
                                 HundredDigit = Int(Quotient / 100)
-                                Sys_Term = Sys_Term & Choose(HundredDigit, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine", "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
-                                Temp = Temp & Temp & " Hundred"
+                                Sys_Term = Choose(HundredDigit, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine", "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
+                                Temp = Temp & Sys_Term & " Hundred"
                                 If (Quotient Mod 100) <> 0 Then Temp = Temp & " And "
                                 Quotient = Val(Right(Quotient, 2))
 
@@ -254,7 +254,7 @@ Partial Public Class Util
                         If Val(ValAvail(intii)) = 0 Then Exit For
                         Temp = Temp & " And"
                         If Len(ValAvail(intii)) > 2 Then
-                            ValAvail(intii) = Format(Val(ValAvail(intii)), "Fixed")
+                            ValAvail(intii) = Left(ValAvail(intii), 2)
                         ElseIf Len(ValAvail(1)) < 2 Then
                             ValAvail(intii) = ValAvail(intii) & "0"
                         End If
@@ -347,7 +347,7 @@ Partial Public Class Util
                                 ' Units below twenty are joined to the preceding text with a
                                 ' dash. This is the only place this mode writes the final unit
                                 ' word in the first pass.
-                                Temp = Temp & "-" & Choose(Number, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine", "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
+                                Temp = Temp & IIf(Temp = "" Or Trim(UCase(Temp)) = "AND", " ", "-") & Choose(Number, "One", "Two", "Three", "Four", "Five", "Six", "Seven", "Eight", "Nine", "Ten", "Eleven", "Twelve", "Thirteen", "Fourteen", "Fifteen", "Sixteen", "Seventeen", "Eighteen", "Nineteen")
                                 Number = 0
                                 Continue While
 

@@ -43,12 +43,13 @@ Partial Public Class Util
                                                          Optional ByVal LastDayEndDate As Date = #12:00:00 AM#) As Boolean
 
         Dim dbcon As IDbConnection
-        Dim tempdate, dDate As Date
+        Dim tempdate, dDate, curDate As Date
         Try
             dbcon = UserCon
-            ' Builds the first day of the current month as a day-first string; a day in March
-            ' gives "01/03/yy", which CDate parses back with the current culture.
-            If Not (ProductTrans.IsMonthTransExists(CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")), dbcon)) Then
+            ' Builds the first day of the current month from its year and month parts, so the
+            ' result does not depend on the current culture.
+            curDate = GetDate(Nothing, Nothing, "")
+            If Not (ProductTrans.IsMonthTransExists(New Date(curDate.Year, curDate.Month, 1), dbcon)) Then
                 ' Both the 01/01/2000 marker and an omitted argument leave tempdate at the default
                 ' Date value.
                 If Not IsDate(LastDayEndDate) Or (LastDayEndDate = CDate("01/01/2000")) Then
@@ -58,6 +59,7 @@ Partial Public Class Util
                 End If
 
                 Globe.StartDate4MonthEnd = tempdate
+                If FrmMonthEnd IsNot Nothing Then FrmMonthEnd.Dispose()
                 FrmMonthEnd = New MonthEnd
                 FrmMonthEnd.bSelYearEndDB = bSelYearEndDB
                 FrmMonthEnd.GrpDbInfo = GrpDbInfo

@@ -26,12 +26,13 @@ Partial Public Class Util
                     sql = "Backup Database [" + Database & "_Auditlog] to disk='\\" + syname + "\" + destpath1 + "'"
                     Try
                         ' The old file is deleted first, because BACKUP to an existing file
-                        ' without INIT appends another backup set. A failed delete is ignored, and
-                        ' the backup still runs.
+                        ' without INIT appends another backup set. A failed delete stops the
+                        ' backup, and the error is shown.
                         If (IO.File.Exists("\\" + syname + "\" + destpath1) = True) Then
                             IO.File.Delete("\\" + syname + "\" + destpath1)
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                 Else
                     sql = "Backup Database [" + Database + "_Auditlog] to disk='" + destauditpath + "'"
@@ -40,6 +41,7 @@ Partial Public Class Util
                             IO.File.Delete(destauditpath)
                         End If
                     Catch exp As Exception
+                        Throw
                     End Try
 
                 End If
@@ -106,17 +108,16 @@ Partial Public Class Util
             Cmd.ExecuteNonQuery()
 
 
-            Dim fs As System.IO.FileStream
-            Dim gz As System.IO.Compression.GZipStream
-            Dim rd As System.IO.FileStream
+            Dim fs As System.IO.FileStream = Nothing
+            Dim gz As System.IO.Compression.GZipStream = Nothing
+            Dim rd As System.IO.FileStream = Nothing
             Dim cs As Byte()
 
             Try
                 rd = New System.IO.FileStream(destpath & ".Bak", IO.FileMode.Open)
-                ' ReDim sizes the array to Length+1 elements, so the compressed data ends with one
-                ' extra zero byte. CInt limits the backup to under 2 GB, and the whole file is
-                ' held in memory.
-                ReDim cs(CInt(rd.Length))
+                ' ReDim sizes the array to Length elements. CInt limits the backup to under 2 GB,
+                ' and the whole file is held in memory.
+                ReDim cs(CInt(rd.Length) - 1)
                 rd.Read(cs, 0, cs.Length)
                 rd.Close()
                 fs = New System.IO.FileStream(destpath & ".Cmp", _
@@ -130,6 +131,10 @@ Partial Public Class Util
                 ' The error goes to the outer handler, which shows it. The .Bak file is left on
                 ' disk.
                 Throw Exp
+            Finally
+                If gz IsNot Nothing Then gz.Dispose()
+                If fs IsNot Nothing Then fs.Dispose()
+                If rd IsNot Nothing Then rd.Dispose()
             End Try
 
             Try
@@ -142,9 +147,9 @@ Partial Public Class Util
                 tobackupondrive = False
             End Try
             If Not tobackupondrive Then
-                destpath1 = Windows.Forms.Application.StartupPath & ondisk
+                destpath1 = IO.Path.Combine(Windows.Forms.Application.StartupPath, ondisk)
             Else
-                destpath1 = BackUpPath & ondisk
+                destpath1 = IO.Path.Combine(BackUpPath, ondisk)
             End If
 
             ' The copy overwrites any earlier copy. Only the compressed copy is kept, because both
@@ -166,13 +171,15 @@ Partial Public Class Util
         Dim properDestination As String = ""
 
         Try
-            ' Only the host part before "\" is kept, so "SRV\SQLEXPRESS" becomes "SRV".
-            SystemName = SystemName.Split("\"c)(0)
+            ' Only the host part before "\" or "," is kept, so "SRV\SQLEXPRESS" and "SRV,1433"
+            ' become "SRV".
+            SystemName = SystemName.Split("\"c, ","c)(0)
             ApplicationPath = ApplicationPath.Trim("\"c, ":"c)
 
-            ' The host counts as local only if its name contains this machine's name. Names like
-            ' "." or "localhost" take the share branch.
-            If SystemName.ToUpper().IndexOf(Environment.MachineName.ToUpper()) = -1 Then
+            ' The host counts as local if it is this machine's name, ".", "localhost" or
+            ' "(local)". Any other name takes the share branch.
+            Dim hostName As String = SystemName.Trim().ToUpper()
+            If hostName <> Environment.MachineName.ToUpper() AndAlso hostName <> "." AndAlso hostName <> "LOCALHOST" AndAlso hostName <> "(LOCAL)" Then
                 For Each s As String In ApplicationPath.Split("\"c, ":"c)
                     If String.IsNullOrEmpty(s) Then
                         Continue For
@@ -192,7 +199,7 @@ Partial Public Class Util
                 Next
                 ' The path is rebuilt as "D\Data\", the first segment gets its colon back, and the
                 ' result is "D:\Data". If an error is shown, the function returns Nothing.
-                properDestination = properDestination.Replace(properDestination.Split("\"c)(0), properDestination.Split("\"c)(0) & ":")
+                properDestination = properDestination.Split("\"c)(0) & ":" & properDestination.Substring(properDestination.Split("\"c)(0).Length)
                 properDestination = properDestination.TrimEnd("\"c)
                 Return properDestination
             End If
@@ -372,8 +379,8 @@ Partial Public Class Util
     End Sub
     Public Shared Function GetConnection4Excel(ByVal Path As String) As OleDb.OleDbConnection
         Dim DS As New DataSet
-        ' sp_enum_oledb_providers lists the providers installed on the SQL Server machine.
-        DS = GetDataSet4Query("exec sys.sp_enum_oledb_providers", Nothing)
+        ' OleDbEnumerator lists the providers installed on this machine.
+        DS.Tables.Add(New OleDb.OleDbEnumerator().GetElements())
         Dim sqlconnection As String = ""
         If DS.Tables(0).Rows.Count > 0 Then
             ' The loop counter is the shared field i, so this call changes Util.i.
@@ -413,9 +420,9 @@ Partial Public Class Util
     End Function
     Public Shared Function GetDataset4ExcelTableschema(ByVal Query As String, ByVal Path As String) As DataTable
         Dim OleDr As System.Data.OleDb.OleDbDataReader = Nothing
+        Dim OleConnection As OleDb.OleDbConnection = Nothing
         Try
             Dim OleCmd As System.Data.OleDb.OleDbCommand
-            Dim OleConnection As OleDb.OleDbConnection
             OleConnection = GetConnection4Excel(Path)
             OleConnection.Open()
             OleCmd = New OleDb.OleDbCommand(Query, OleConnection)
@@ -430,6 +437,9 @@ Partial Public Class Util
         Finally
             If OleDr IsNot Nothing Then
                 OleDr.Close()
+            End If
+            If OleConnection IsNot Nothing Then
+                OleConnection.Close()
             End If
 
         End Try

@@ -181,6 +181,7 @@ Partial Public Class Util
                 End Try
             End If
 
+            CreateNumberSeries = True
         Catch ex As Exception
             ' Any other failure, including a failed Update, ends the whole method here and is
             ' reported in a message box with detailed text. The caller receives no exception.

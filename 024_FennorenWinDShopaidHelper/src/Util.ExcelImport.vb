@@ -249,7 +249,7 @@ Partial Public Class Util
             Ctrl.Minimum = 0
             ' The progress bar's maximum is the last row index, matching the Ctrl.Value = Row
             ' update at the end of each row.
-            Ctrl.Maximum = Result.Table.Rows.Count - 1
+            Ctrl.Maximum = Math.Max(0, Result.Table.Rows.Count - 1)
             ' For spreadsheets the status flag is the last column. For XML it is the column named
             ' IsUpdated, found by position here and then used as col for the rest of the loop.
             If Not IsXML Then
@@ -408,6 +408,7 @@ NextRowForPrint:
                                         Next
                                         blnUpdateSuccess = True
                                     Catch ex As Exception
+                                        Throw
                                     End Try
                                 End If
 
@@ -432,7 +433,7 @@ NextRowForPrint:
                                     batches.FreeStock = Result.Table.Rows(Row).Item("FreeStock")
                                     batches.DisStock = Result.Table.Rows(Row).Item("DisStock")
                                     batches.BatchDescription = Trim(Result.Table.Rows(Row).Item("BatchDescription"))
-                                    If Not IsDBNull(Result.Table.Rows(Row).Item("ExpiryDate")) And Trim(Result.Table.Rows(Row).Item("ExpiryDate")) <> "00/00" Then
+                                    If Not IsDBNull(Result.Table.Rows(Row).Item("ExpiryDate")) AndAlso Trim(Result.Table.Rows(Row).Item("ExpiryDate")) <> "00/00" Then
                                         ' An expiry given as month/year becomes the last day of
                                         ' that month: the text is turned into the 1st, one month
                                         ' is added and one day is taken away. For example, "03/24"
@@ -459,10 +460,10 @@ NextRowForPrint:
                                     batches.Rate1 = Result.Table.Rows(Row).Item("Rate1")
                                     batches.Rate2 = Result.Table.Rows(Row).Item("Rate2")
                                     batches.ConsumerOffer = Result.Table.Rows(Row).Item("ConsumerOffer")
-                                    If Not IsDBNull(Result.Table.Rows(Row).Item("LastReceivedDate")) And Trim(Result.Table.Rows(Row).Item("LastReceivedDate")) <> "00/00/0000" Then
+                                    If Not IsDBNull(Result.Table.Rows(Row).Item("LastReceivedDate")) AndAlso Trim(Result.Table.Rows(Row).Item("LastReceivedDate")) <> "00/00/0000" Then
                                         batches.LastReceivedDate = Format(CDate(Result.Table.Rows(Row).Item("LastReceivedDate")), "dd/MM/yy")
                                     End If
-                                    If Not IsDBNull(Result.Table.Rows(Row).Item("LastSaleDate")) And Trim(Result.Table.Rows(Row).Item("LastSaleDate")) <> "00/00/0000" Then
+                                    If Not IsDBNull(Result.Table.Rows(Row).Item("LastSaleDate")) AndAlso Trim(Result.Table.Rows(Row).Item("LastSaleDate")) <> "00/00/0000" Then
                                         batches.LastSaleDate = Format(CDate(Result.Table.Rows(Row).Item("LastSaleDate")), "dd/MM/yy")
                                     End If
                                     batches.ExciseDuty = Result.Table.Rows(Row).Item("ExciseDuty")
@@ -491,7 +492,7 @@ NextRowForPrint:
                                     batches.FreeStock = Val(GetSpValue(Result, SpData, "FreeStock", Row))
                                     batches.DisStock = Val(GetSpValue(Result, SpData, "DisStock", Row))
                                     batches.BatchDescription = Trim(GetSpValue(Result, SpData, "BatchDescription", Row))
-                                    If Trim(GetSpValue(Result, SpData, "ExpiryDate", Row)) <> "" Then
+                                    If Trim(GetSpValue(Result, SpData, "ExpiryDate", Row)) <> "" And Trim(GetSpValue(Result, SpData, "ExpiryDate", Row)) <> "00/00" Then
                                         Try
                                             dtValue = GetSpValue(Result, SpData, "ExpiryDate", Row)
                                             If dtValue.GetType().Name = "String" Then
@@ -507,6 +508,8 @@ NextRowForPrint:
                                                         dt = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, CDate("01/" & Mid(dtValue, 1, 2) & "/" & Mid(dtValue, 3))))
                                                     ElseIf dtValue.Length = 3 Then
                                                         dt = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, CDate("01/0" & Mid(dtValue, 1, 1) & "/" & Mid(dtValue, 2))))
+                                                    Else
+                                                        Throw New FormatException("Invalid Expiry Date " & dtValue)
                                                     End If
                                                     batches.ExpiryDate = Format(dt, "dd/MM/yy")
                                                 Else
@@ -514,6 +517,7 @@ NextRowForPrint:
                                                 End If
                                             End If
                                         Catch ex As Exception
+                                            Throw
                                         End Try
                                     End If
                                     batches.PurchaseTaxCode = Val(GetSpValue(Result, SpData, "PurchaseTaxCode", Row))
@@ -1231,7 +1235,7 @@ NextRowForPrint:
                                         End If
                                         ' FSF is the ratio of ordered to free quantity. For
                                         ' example, 12 ordered with 2 free gives 6.
-                                        Result1.FSF = Val(hs("Orderquantity") / hs("Freequantity"))
+                                        If Val(hs("Freequantity")) <> 0 Then Result1.FSF = Val(hs("Orderquantity") / hs("Freequantity"))
                                         ' The scheme's batch is the first row returned for the
                                         ' free product's free-stock batches, or else its last
                                         ' batch. Columns 0 and 9 of that row supply the code and
@@ -1564,7 +1568,7 @@ NextRowForPrint:
                                     ElseIf iMessageResult = 2 Then
                                         GoTo RowCheckEnd
                                     End If
-                                Catch UnitDescriptionNotFnd As CityNotFoundException
+                                Catch UnitDescriptionNotFnd As UnitDescriptionNotFoundException
                                     SelectedUnitDescription = New UnitDescription(con, trn)
                                     SelectedUnitDescription.SetProperties(hs)
                                     ' New units are always numbered last unit code + 1, whatever
@@ -1886,13 +1890,13 @@ RowEnd:
                         ' number, allowing for the header row and 1-based numbering. Row 0 is
                         ' logged as "Row No -2".
                         StoreLogInformation(ModuleName, 0, 0, ue.InnerExceptionMessage & " in Row No -" & Row + 2)
-                        ' Failures write 0 into the last column, not into col. In a spreadsheet
-                        ' import these are the same status column.
-                        Result.Table.Rows(Row).Item(Result.Table.Columns.Count - 1) = 0
+                        ' Failures write 0 into col, the same status column that is read at the
+                        ' top of the loop.
+                        Result.Table.Rows(Row).Item(col) = 0
                     Catch Exp As Exception
                         If trn Is Nothing = False Then trn.Rollback()
                         StoreLogInformation(ModuleName, 0, 0, Exp.Message & " in Row No -" & Row + 2)
-                        Result.Table.Rows(Row).Item(Result.Table.Columns.Count - 1) = 0
+                        Result.Table.Rows(Row).Item(col) = 0
                     Finally
                         ' Each row opens its own connection, which is closed here whether the row
                         ' succeeded, failed or left through a GoTo or Return.

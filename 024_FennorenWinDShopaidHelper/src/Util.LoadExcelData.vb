@@ -51,7 +51,7 @@ Partial Public Class Util
                         ' this form. If none matches, Rows(0) throws and the whole row loads as
                         ' Nothing. Single quotes are doubled so the caption stays inside the SQL
                         ' literal.
-                        ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(DT.Columns(i).ColumnName, "'", "''") & "'", Nothing)
+                        ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(FieldName, "'", "''") & "'", Nothing)
                         If Val(ds.Tables(0).Rows(0).Item(2)) = 1 Then
                             ' Removes the marker text and every "]" in the value, including any
                             ' that belong to the text itself.
@@ -84,7 +84,7 @@ Partial Public Class Util
                         End If
                     Else
                         ds = New DataSet
-                        ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(DT.Columns(i).ColumnName, "'", "''") & "'", Nothing)
+                        ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(FieldName, "'", "''") & "'", Nothing)
                         ' For an empty yes/no cell, the stored ParameterValue is used as-is, keyed
                         ' by the stripped caption rather than through GetFieldNameFromHashtable.
                         If Val(ds.Tables(0).Rows(0).Item(2)) = 2 Then
@@ -223,7 +223,7 @@ Partial Public Class Util
                     ' Unlike LoadExcelData, a DBNull cell is skipped without any setting lookup.
                     If Not IsDBNull(DT.Rows(n)(i)) Then
                         ds = New DataSet
-                        ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(DT.Columns(i).ColumnName, "'", "''") & "'", Nothing)
+                        ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(FieldName, "'", "''") & "'", Nothing)
                         If Val(ds.Tables(0).Rows(0).Item(2)) = 1 Then
                             DStr = Replace(DT.Rows(n)(i), "!CDATA[", "")
                             DStr = Replace(DStr, "]", "")

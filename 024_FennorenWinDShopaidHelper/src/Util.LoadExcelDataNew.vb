@@ -53,7 +53,7 @@ Partial Public Class Util
                             DS4FieldType = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue,AsbMasterClass,AsbInputField From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(FieldName, "'", "''") & "'", Nothing)
                             If Val(DS4FieldType.Tables(0).Rows(0)(2)) = 1 Then
                                 ' Every "]" in the value is removed, not only the closing one.
-                                FieldValue = Replace(DT.Rows(n)(i), "!CDATA[", "")
+                                FieldValue = Replace(DT.Rows(n)(i), "![CDATA[", "")
                                 FieldValue = Replace(FieldValue, "]", "")
                                 ' Hashtable.Add throws on a key already present, so two columns
                                 ' that resolve to the same field end the whole import through the
@@ -244,8 +244,9 @@ Partial Public Class Util
     ''' file of that name, but only when the first table has rows.
     ''' </summary>
     Public Shared Function CreateTransferOut(ByVal BillNo As String, ByVal Billdate As Date)
+        Dim dbC As IDbConnection = Nothing
         Try
-            Dim dbC As IDbConnection = GetConnection()
+            dbC = GetConnection()
             dbC.Open()
             Dim MPC As MyParameterCollection = New MyParameterCollection
             MPC.Add(New MyParameter("@BillNumber", CObj(BillNo)))
@@ -267,6 +268,10 @@ Partial Public Class Util
         Catch ex As Exception
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Message), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+        Finally
+            If Not (dbC Is Nothing) Then
+                dbC.Dispose()
+            End If
         End Try
 
     End Function

@@ -175,17 +175,17 @@ Partial Public Class Util
             End If
 
             If sk.AltKey = True Then
-                Res &= "+ALT"
+                Res &= IIf(Res = "", "", "+") & "ALT"
             End If
 
             If sk.ShiftKey Then
-                Res &= "+SHIFT"
+                Res &= IIf(Res = "", "", "+") & "SHIFT"
             End If
 
             If Res = "" Then
-                Res = [Enum].GetName(GetType(Shortcut), sk.Shortcut)
+                Res = [Enum].GetName(GetType(Keys), CInt(sk.Shortcut))
             Else
-                Res &= "+" & [Enum].GetName(GetType(Shortcut), sk.Shortcut)
+                Res &= "+" & [Enum].GetName(GetType(Keys), CInt(sk.Shortcut))
             End If
             GetShortcutKeys = Res
         Catch ex As Exception

@@ -108,12 +108,14 @@ Partial Public Class Util
                 End Try
 
                 ' A field that still fails after correction is named in the message. The message
-                ' is shown even when the retry succeeded.
-                Dim Str As String = CheckXml(FileName, SourceTable, TempCon, TempTrans)
-                If Str = "" Then
-                    XtraMessageBox.Show("Error in importing File " & FileName, "Import", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Else
-                    XtraMessageBox.Show("Error in importing File " & FileName & vbCrLf & " due to " & Str, "Import", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ' is shown only when the retry failed.
+                If Not IsOK Then
+                    Dim Str As String = CheckXml(FileName, SourceTable, TempCon, TempTrans)
+                    If Str = "" Then
+                        XtraMessageBox.Show("Error in importing File " & FileName, "Import", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        XtraMessageBox.Show("Error in importing File " & FileName & vbCrLf & " due to " & Str, "Import", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
                 End If
                 Exit Try
             End Try
@@ -145,8 +147,8 @@ Partial Public Class Util
         Try
             Dim StartDate, EndDate, dt As Date
             ' These bounds match the SQL Server datetime range.
-            StartDate = CDate("01/01/1753")
-            EndDate = CDate("31/12/9999")
+            StartDate = New Date(1753, 1, 1)
+            EndDate = New Date(9999, 12, 31)
 
             doc.XmlResolver = Nothing
             doc.Load(FileName)
@@ -192,8 +194,8 @@ Partial Public Class Util
                                     Try
                                         dt = CDate(doc.ChildNodes(i).ChildNodes(j).ChildNodes(k).InnerText)
                                         ' Exit Try here and at the catch below leaves only this
-                                        ' inner Try, so scanning goes on. A later failing field
-                                        ' then replaces this message.
+                                        ' inner Try. The check after it then leaves the outer
+                                        ' Try, so the scan stops at this field.
                                         If dt < StartDate Or dt > EndDate Then
                                             LogMessage = "Xml File format is incorrect for " & vbCrLf & doc.ChildNodes(i).ChildNodes(j).ChildNodes(k).OuterXml
                                             Exit Try
@@ -202,6 +204,7 @@ Partial Public Class Util
                                         LogMessage = "Xml File format is incorrect for " & vbCrLf & doc.ChildNodes(i).ChildNodes(j).ChildNodes(k).OuterXml
                                         Exit Try
                                     End Try
+                                    If LogMessage <> "" Then Exit Try
                                 End If
                             End If
                         End If
@@ -229,8 +232,8 @@ Partial Public Class Util
             ' Taken once so every log entry from this run carries the same date.
             LogDate = GetDate(Nothing, Nothing, "")
             Dim StartDate, EndDate, dt As Date
-            StartDate = CDate("01/01/1753")
-            EndDate = CDate("31/12/9999")
+            StartDate = New Date(1753, 1, 1)
+            EndDate = New Date(9999, 12, 31)
             Dim sFolderName As String = Environment.CurrentDirectory
             ' Mid is 1-based, hence +2 on the 0-based index. For example, C:\in\SH01.xml gives
             ' index 5, start 7, "SH01.xml", and then "SH01".

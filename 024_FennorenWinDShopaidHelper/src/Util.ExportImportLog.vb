@@ -25,11 +25,11 @@ Partial Public Class Util
             DS = GetDataSet4Query("Select  TransactionMode,Max(TransactionDate) as TransactionDate From exportimportlog group By TransactionMode", Con, Trans)
             If DS.Tables(0).Rows.Count > 0 Then
                 For i = 0 To DS.Tables(0).Rows.Count - 1
-                    oDate = CDate(DS.Tables(0).Rows(0).Item(1))
-                    Mycount = CInt(DS.Tables(0).Rows(0).Item(0))
-                    ' Only month numbers are compared, so the year of either date plays no part.
-                    If Month(oDate) = Month(Mdate) Then
-                        Delete("exportimportlog", Con, Trans, "month(TransactionDate)<" & Month(Mdate))
+                    oDate = CDate(DS.Tables(0).Rows(i).Item(1))
+                    Mycount = CInt(DS.Tables(0).Rows(i).Item(0))
+                    ' Year and month are compared together, so rows of earlier years count as older.
+                    If Year(oDate) = Year(Mdate) AndAlso Month(oDate) = Month(Mdate) Then
+                        Delete("exportimportlog", Con, Trans, "year(TransactionDate)*12+month(TransactionDate)<" & (Year(Mdate) * 12 + Month(Mdate)))
                     Else
                         ' The date literal is month-first, so deletion depends on the server
                         ' reading dates that way.
@@ -40,9 +40,9 @@ Partial Public Class Util
                 Next
             End If
 
-            ' This runs whatever the export log held. For a January Mdate (month 1), no month is
-            ' below 1, so nothing is deleted.
-            Delete("syncerrorlog", Con, Trans, "month(ErrDate)<" & Month(Mdate))
+            ' This runs whatever the export log held. Rows from months before Mdate's month,
+            ' in any earlier year too, are deleted.
+            Delete("syncerrorlog", Con, Trans, "year(ErrDate)*12+month(ErrDate)<" & (Year(Mdate) * 12 + Month(Mdate)))
         Catch ex As Exception
             ' Errors are shown and not rethrown. The caller's transaction is left for the caller
             ' to commit or roll back.

@@ -109,7 +109,7 @@ Partial Public Class Util
                     ' Max without Group By returns a single row, holding NULL when
                     ' NumberSeries is empty.
                     Ds = Util.GetDataSet4Query("Select Max(SeriesId) from NumberSeries", TempCon, TempTrans)
-                    If Ds.Tables(0).Rows.Count = 1 Then
+                    If Ds.Tables(0).Rows.Count = 1 AndAlso Not IsDBNull(Ds.Tables(0).Rows(0)(0)) Then
                         objGenericSeries.SeriesID = Val(Ds.Tables(0).Rows(0)(0)) + 1
                     Else
                         objGenericSeries.SeriesID = 1
@@ -233,8 +233,8 @@ Partial Public Class Util
             sql.Append(TableDetail & ".FreeProductGroupID")
             sql.Append(" from " & TableDetail)
             sql.Append(" Inner Join " & SrcDetTable)
-            sql.Append(" on " & SrcDetTable & "." & splitTransNo(1) & "=" & SrcDetTable & "." & splitTransNo(1) & vbCrLf)
-            sql.Append(" and " & SrcDetTable & "." & splitTransDate(1) & "=" & SrcDetTable & "." & splitTransDate(1) & vbCrLf)
+            sql.Append(" on " & TableDetail & "." & splitTransNo(1) & "=" & SrcDetTable & "." & splitTransNo(1) & vbCrLf)
+            sql.Append(" and " & TableDetail & "." & splitTransDate(1) & "=" & SrcDetTable & "." & splitTransDate(1) & vbCrLf)
             sql.Append(" inner join " & srcHdrTable & vbCrLf)
             sql.Append(" on " & srcHdrTable & "." & splitTransNo(0) & "=" & SrcDetTable & "." & splitTransNo(1) & vbCrLf)
             sql.Append(" and " & srcHdrTable & "." & splitTransDate(0) & "=" & SrcDetTable & "." & splitTransDate(1) & vbCrLf)
@@ -282,12 +282,12 @@ Partial Public Class Util
                         ' and SchemeTag are written only for PURCHASETRANS, so other detail
                         ' tables get just the free tags and group ids.
                         If UCase(TableDetail) = "PURCHASETRANS" Then
-                            Update(TableDetail, "MainProductCode=" & ds.Tables(0).Rows(index)(1), TempCon, TempTrans, "Id =" & tempid2, Nothing)
+                            Update(TableDetail, "MainProductCode=" & productcode, TempCon, TempTrans, "Id =" & tempid2, Nothing)
                             Update(TableDetail, "SchemeTag=1", TempCon, TempTrans, "Id =" & tempid2 - 1, Nothing)
                         End If
                         Update(TableDetail, "FreeTag=1", TempCon, TempTrans, "Id =" & tempid2, Nothing)
                         Update(TableDetail, "FreeproductGroupId=" & tempid2, TempCon, TempTrans, "Id =" & tempid2, Nothing)
-                        Update(TableDetail, "FreeProductCode=" & productcode, TempCon, TempTrans, "Id =" & tempid2 - 1, Nothing)
+                        Update(TableDetail, "FreeProductCode=" & ds.Tables(0).Rows(index)(1), TempCon, TempTrans, "Id =" & tempid2 - 1, Nothing)
                         Update(TableDetail, "FreeProductGroupId=" & tempid2, TempCon, TempTrans, "Id =" & tempid2 - 1, Nothing)
                     ElseIf index1 > 1 Then
                         Update(TableDetail, "FreeProductCode=" & ds.Tables(0).Rows(index)(1), TempCon, TempTrans, "Id =" & tempid2 - 1, Nothing)
@@ -297,7 +297,7 @@ Partial Public Class Util
                         End If
                         Update(TableDetail, "FreeProductGroupId=" & tempid, TempCon, TempTrans, "Id =" & tempid2 - 1, Nothing)
 
-                        For Tag = 0 To index1
+                        For Tag = 0 To Math.Min(index1, ds.Tables(0).Rows.Count - 1 - index)
                             If UCase(TableDetail) = "PURCHASETRANS" Then
                                 Update(TableDetail, "MainProductCode=" & productcode, TempCon, TempTrans, "Id =" & tempid2 + Tag, Nothing)
                             End If

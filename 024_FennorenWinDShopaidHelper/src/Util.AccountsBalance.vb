@@ -251,7 +251,7 @@ Partial Public Class Util
                 qstr = "Insert into CustomerTrans(MonthOfStatistics,CustomerCode)"
                 qstr = qstr & " Select '" & LastDate & "',Customers.Customercode from Customers"
                 qstr = qstr & " Left join customertrans"
-                qstr = qstr & " on customertrans.customercode = Customers.customercode and customertrans.monthofstatistics = '" & LastDate & "'"
+                qstr = qstr & " on customertrans.customercode = Customers.customercode and month(customertrans.monthofstatistics)=month('" & LastDate & "') and year(customertrans.monthofstatistics)=year('" & LastDate & "')"
                 qstr = qstr & " where(CustomerTrans.Customercode Is null)"
                 cmd = New SqlClient.SqlCommand
                 cmd.Connection = TempCon
@@ -350,7 +350,7 @@ Partial Public Class Util
                 qstr = "Insert into supplierTrans(MonthOfStatistics,supplierCode)"
                 qstr = qstr & " Select '" & LastDate & "',suppliers.suppliercode from suppliers"
                 qstr = qstr & " Left join suppliertrans"
-                qstr = qstr & " on suppliertrans.suppliercode = suppliers.suppliercode and suppliertrans.monthofstatistics = '" & LastDate & "'"
+                qstr = qstr & " on suppliertrans.suppliercode = suppliers.suppliercode and month(suppliertrans.monthofstatistics)=month('" & LastDate & "') and year(suppliertrans.monthofstatistics)=year('" & LastDate & "')"
                 qstr = qstr & " where(supplierTrans.suppliercode Is null)"
                 cmd = New SqlClient.SqlCommand
                 cmd.Connection = TempCon
@@ -387,9 +387,9 @@ Partial Public Class Util
             ' MAX with GROUP BY returns no row when nothing matches. The IF EXISTS/ELSE makes sure
             ' exactly one row comes back, so ExecuteScalar yields 0 rather than Nothing for an
             ' empty table.
-            qstr = "if exists(Select Top 1 * from PickListMaster where PickListMaster.LocationId=0)"
+            qstr = "if exists(Select Top 1 * from PickListMaster where PickListMaster.LocationId=@LocId)"
             qstr = qstr & " select isnull(max(PLNumber),0) as LastPLNumber from PicklistMaster "
-            qstr = qstr & " where(PickListMaster.LocationId = 0)"
+            qstr = qstr & " where(PickListMaster.LocationId = @LocId)"
             qstr = qstr & " group by PickListMaster.LocationId"
             qstr = qstr & " else"
             qstr = qstr & " select 0 as LastPLNumber"
@@ -400,6 +400,7 @@ Partial Public Class Util
             cmd.CommandType = CommandType.Text
             cmd.CommandTimeout = 0
             cmd.CommandText = qstr
+            cmd.Parameters.AddWithValue("@LocId", Locid)
             LastPLNumber = cmd.ExecuteScalar
             Return LastPLNumber
         Catch ex As Exception

@@ -173,9 +173,9 @@ Partial Public Class Util
         Catch ex As Exception
             Return ""
         Finally
-            ' Runs on every return path and closes the connection if it is open, including one
-            ' passed in as Con.
-            If MyCon.State = ConnectionState.Open Then
+            ' Runs on every return path and closes the connection if it is open, but only when it
+            ' was opened here rather than passed in as Con.
+            If Con Is Nothing AndAlso MyCon.State = ConnectionState.Open Then
                 MyCon.Close()
             End If
         End Try
@@ -184,11 +184,16 @@ Partial Public Class Util
     Public Shared Function RoundtoNextMax(ByVal Qty As Double, ByVal Roundto As Double) As Double
         Try
             ' Mod takes the sign of Qty, and Abs keeps the step positive. 7 with 5 gives remainder
-            ' 2, so the result is 10. -7 with 5 gives -4.
+            ' 2, so the result is 10. -7 with 5 gives -5.
+            If Roundto = 0 Then Return Qty
             Dim remainder As Double = Math.Abs(Qty Mod Roundto)
             If remainder <> 0 Then
                 If remainder < Roundto Then
-                    Qty += Roundto - remainder
+                    If Qty < 0 Then
+                        Qty += remainder
+                    Else
+                        Qty += Roundto - remainder
+                    End If
                     Return Qty
                 End If
             Else : Return Qty
@@ -214,7 +219,7 @@ Partial Public Class Util
             noVar = Math.Round(Qty / Roundto)
             ' A nonzero quantity never rounds to zero. 2 with 5 gives 0.4, then 0, and it is
             ' forced to 1 pack, so the result is 5.
-            If noVar = 0 Then noVar = 1
+            If noVar = 0 Then noVar = Math.Sign(Qty)
             NewVal = Roundto * noVar
             Return NewVal
         Catch ex As Exception

@@ -68,7 +68,8 @@ Partial Public Class Util
             ' FTPid must hold at least four "|"-separated parts: server, catalog, user id and
             ' password. Fewer parts throw an index error, which the outer handler reports.
             ' Connection Timeout is in seconds.
-            constr = "workstation id=" & Wstr & "; packet size=4096; user id= " & UserId & "; password=" & Password & "; data source=" & Wstr & "; persist security info=False; initial catalog=" & cat & "; Connection Timeout=10000"
+            constr = "workstation id=" & Wstr & "; packet size=4096; user id= " & UserId & "; password=" & Password & "; data source=" & Wstr & "; persist security info=False; initial catalog=" & cat & "; Connection Timeout=15"
+            con.Close()
             Try
                 ' From here on, con refers to the field-sales database, not the local
                 ' connection opened above.
@@ -174,6 +175,7 @@ Partial Public Class Util
                             End If
                             Exit Sub
                         End If
+                        Throw
                     End Try
                     ov.Rate = Batch.SalePrice
                     ov.BatchDescription = Batch.BatchDescription
@@ -234,6 +236,7 @@ Partial Public Class Util
                                         End If
                                         Exit Sub
                                     End If
+                                    Throw
                                 End Try
                                 wh = "ProductCode = " & Schm.Freeproductcode
                                 ov = New Fennoren.DShopaid.Data4Sql.SalesOrderDetail(sqlconn, txn2)
@@ -284,12 +287,14 @@ Partial Public Class Util
                 TerminalSeries = New Fennoren.DShopaid.Data4Sql.NumberSeries4Terminal("TerminalNo=1 and SeriesName='" & Nseries.SeriesName & "'", sqlconn, txn2, True)
                 TerminalSeries.LastBillNo = TerminalSeries.LastBillNo + 1
                 TerminalSeries.Update()
+                Fennoren.DShopaid.Data4Sql.PendingSalesOrderDetails.UpdatePSOTabel(sqlconn, txn2, " OrderNumber = '" & onumber & "' and  OrderDate = '" & Format(GetDate(Nothing, Nothing, ""), "MM/dd/yy") & "'")
             Next
-            Fennoren.DShopaid.Data4Sql.PendingSalesOrderDetails.UpdatePSOTabel(sqlconn, txn2, " OrderNumber = '" & onumber & "' and  OrderDate = '" & Format(GetDate(Nothing, Nothing, ""), "MM/dd/yy") & "'")
-            ' The field-sales transaction commits before the local one. Each commit is
+            ' The local transaction commits before the field-sales one. Each commit is
             ' independent of the other.
-            txn.Commit()
             txn2.Commit()
+            txn2 = Nothing
+            txn.Commit()
+            txn = Nothing
             If IsPending Then
                 XtraMessageBox.Show("Sync Completed with Pending", "Customer Order Sync", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
@@ -298,14 +303,18 @@ Partial Public Class Util
         Catch ex As Exception
             If Not txn2 Is Nothing Then
                 txn2.Rollback()
+            End If
+            If Not txn Is Nothing Then
                 txn.Rollback()
-            Else
-                If Not txn Is Nothing Then
-                    txn.Rollback()
-                    txn2.Rollback()
-                End If
             End If
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Server), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            If Not sqlconn Is Nothing Then
+                sqlconn.Close()
+            End If
+            If Not con Is Nothing Then
+                con.Close()
+            End If
         End Try
     End Sub
 

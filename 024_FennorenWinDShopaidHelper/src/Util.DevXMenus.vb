@@ -89,30 +89,35 @@ Partial Public Class Util
                     Next
 
                     ' Widths, locks and visibility are applied by position after the reorder, so
-                    ' entry j of each list goes to whatever column now sits at position j. The
+                    ' entry j of each list goes to the position its column was moved to, and
+                    ' entries for saved labels missing from the grid are skipped. The
                     ' width, locked and visible lists must have at least as many entries as the
                     ' index list.
+                    moveindex = 0
                     For j = 0 To UBound(arrI)
-                        .Columns(j).Width = Val(arrW(j))
+                        If Not hashHeaderIndex.Contains(UCase(arrI(j))) Then Continue For
+                        .Columns(moveindex).Width = Val(arrW(j))
                         If arrL(j) = "0" Then
-                            .Columns(j).Locked = False
+                            .Columns(moveindex).Locked = False
                         Else
-                            .Columns(j).Locked = True
+                            .Columns(moveindex).Locked = True
                         End If
                         ' "0" hides the column. Any other value shows it only if it is resizable,
                         ' so a non-resizable column keeps its current visibility.
                         If arrH(j) = "0" Then
-                            .Columns(j).Visible = False
+                            .Columns(moveindex).Visible = False
                         Else
-                            If .Columns(j).Resizable Then
-                                .Columns(j).Visible = True
+                            If .Columns(moveindex).Resizable Then
+                                .Columns(moveindex).Visible = True
                             End If
 
                         End If
+                        moveindex = moveindex + 1
 
                     Next
 
                 End With
+                Return True
             Catch eNotfound As ReportDisplaySettingNotFoundException
                 Return False 'no config data there
             End Try
@@ -265,6 +270,7 @@ Partial Public Class Util
                         ' An existing item marked in hashMenuVisibility is skipped and does not
                         ' become the current parent.
                         If hashMenuVisibility.Item(CInt(actualMenus(index))) Then
+                            flag = False
                             Continue For
                         End If
 
@@ -436,6 +442,8 @@ Partial Public Class Util
 
         Catch ex As Exception
             XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            cn.Dispose()
         End Try
     End Sub
 #End Region

@@ -11,7 +11,7 @@ Partial Public Class Util
     Public Shared Sub BGW_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGW.DoWork
         Try
             FrmActive.Invoke(New MethodInvoker(AddressOf Stheme))
-            FrmActive.Refresh()
+            FrmActive.Invoke(New MethodInvoker(AddressOf FrmActive.Refresh))
         Catch ex As Exception
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.BRIEF), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End Try

@@ -60,10 +60,10 @@ Partial Public Class Util
             Dim Date_1, Date_2 As Date
 
             ' The range 1753-01-01 to 9999-12-31 is what SQL Server datetime can store. CDate
-            ' reads these strings with the current culture, so "31/12/9999" only parses where
-            ' day comes before month.
+            ' reads "01/01/1753" with the current culture, which gives the same date whether
+            ' day or month comes first; the upper bound is built directly.
             Date_1 = CDate("01/01/1753")
-            Date_2 = CDate("31/12/9999")
+            Date_2 = New Date(9999, 12, 31)
 
             ' An XML declaration or comment at the top has no children, so only the root
             ' element yields records. x walks the records and d walks the columns in document
@@ -193,7 +193,7 @@ Partial Public Class Util
 
                                         Else
                                             msg = "   in Line No: " & CStr(((x * (Val(Doc.ChildNodes(z).ChildNodes(x).ChildNodes.Count) + 2)) + 3) + (d + 1))
-                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError")
+                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError:-" & msg)
                                         End If
                                     Catch ex As Exception
 
@@ -218,7 +218,7 @@ Partial Public Class Util
                                             StoreLogInformation(currentdir, start, file_end, 0, 0, "Error In Date:" & msg)
                                         End If
                                     Catch ex As Exception
-                                        msg = "   in Line No: " & CStr(((x + 1) * (Val(Doc.ChildNodes(z).ChildNodes(x).ChildNodes.Count))))
+                                        msg = "   in Line No: " & CStr(((x * (Val(Doc.ChildNodes(z).ChildNodes(x).ChildNodes.Count) + 2)) + 3) + (d + 1))
                                         StoreLogInformation(currentdir, start, file_end, 0, 0, ex.Message & msg)
                                     End Try
 
@@ -227,7 +227,7 @@ Partial Public Class Util
                                         If IsNumeric(Doc.ChildNodes(z).ChildNodes(x).ChildNodes(d).InnerText) Then
                                         Else
                                             msg = "   in Line No: " & CStr(((x * (Val(Doc.ChildNodes(z).ChildNodes(x).ChildNodes.Count) + 2)) + 3) + (d + 1))
-                                            StoreLogInformation(currentdir, start, file_end, CShort("accounts"), 0, "NumberFormatError:-" & msg)
+                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError:-" & msg)
                                         End If
                                     Catch ex As Exception
 
@@ -261,7 +261,7 @@ Partial Public Class Util
                                         If IsNumeric(Doc.ChildNodes(z).ChildNodes(x).ChildNodes(d).InnerText) Then
                                         Else
                                             msg = "   in Line No: " & CStr(((x * (Val(Doc.ChildNodes(z).ChildNodes(x).ChildNodes.Count) + 2)) + 3) + (d + 1))
-                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError")
+                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError:-" & msg)
                                         End If
                                     Catch ex As Exception
 
@@ -294,7 +294,7 @@ Partial Public Class Util
                                         If IsNumeric(Doc.ChildNodes(z).ChildNodes(x).ChildNodes(d).InnerText) Then
                                         Else
                                             msg = "   in Line No: " & CStr(((x * (Val(Doc.ChildNodes(z).ChildNodes(x).ChildNodes.Count) + 2)) + 3) + (d + 1))
-                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError")
+                                            StoreLogInformation(currentdir, start, file_end, 0, 0, "NumberFormatError:-" & msg)
                                         End If
                                     Catch ex As Exception
 
@@ -362,8 +362,8 @@ Partial Public Class Util
             myParameters = New MyParameterCollection
             myParameters.Add(New MyParameter("@dbname", "DshopaidTemplate"))
             ' SQL Server keeps an attached database's files open, so the template must be
-            ' detached before its files can be copied. Any early return after this point
-            ' leaves the template detached.
+            ' detached before its files can be copied. An early return after this point
+            ' attaches the template again first.
             GetDataSet4SP("sp_detach_db", myParameters, TempCon, Nothing)
 
             Try
@@ -371,6 +371,7 @@ Partial Public Class Util
                 System.IO.File.Copy(Destination & "DShopaidTemplate_Data.MDF", Destination & NewDbName & "_Data.MDF", True)
             Catch ex As Exception
                 XtraMessageBox.Show("Error in Copying Data File", MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ReattachTemplate(Destination, TempCon)
                 Return Nothing
 
             End Try
@@ -380,6 +381,7 @@ Partial Public Class Util
                 System.IO.File.Copy(Destination & "DShopaidTemplate_log.LDF", Destination & NewDbName & "_log.LDF", True)
             Catch ex As Exception
                 XtraMessageBox.Show("Error in Copying Log File", MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ReattachTemplate(Destination, TempCon)
                 Return Nothing
             End Try
 
@@ -394,6 +396,7 @@ Partial Public Class Util
                 GetDataSet4SP("sp_attach_db", myParameters, TempCon, Nothing)
             Catch ex As Exception
                 XtraMessageBox.Show("Error in Attaching " & NewDbName, MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ReattachTemplate(Destination, TempCon)
                 Return Nothing
             End Try
 
@@ -419,6 +422,14 @@ Partial Public Class Util
         Return True
 
     End Function
+
+    Private Shared Sub ReattachTemplate(ByVal Destination As String, ByVal TempCon As IDbConnection)
+        Dim myParameters As New MyParameterCollection
+        myParameters.Add(New MyParameter("@dbname", "DshopaidTemplate"))
+        myParameters.Add(New MyParameter("@filename1", Destination & "DShopaidTemplate_Data.MDF"))
+        myParameters.Add(New MyParameter("@filename2", Destination & "DShopaidTemplate_log.ldf"))
+        GetDataSet4SP("sp_attach_db", myParameters, TempCon, Nothing)
+    End Sub
 
     ''' <summary>
     ''' Asks dsp_CheckDbIsExist about DbName. A first cell of 0 means absent, and any other

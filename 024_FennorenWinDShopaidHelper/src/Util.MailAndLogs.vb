@@ -41,12 +41,13 @@ Partial Public Class Util
     ''' This function is to create the table using the Xml Schema
     ''' </summary>
     ''' <returns>Boolean</returns>
-    Public Shared Function CreateXmlTable(ByVal FileName As String, ByVal TableName As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing) As Boolean
+    Public Shared Function CreateXmlTable(ByVal FileName As String, ByVal TableName As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Corrected As Boolean = False) As Boolean
         Dim ds As DataSet
         Dim ret As Boolean = True
         Try
             Dim cmd As New SqlClient.SqlCommand
             cmd.Connection = TempCon
+            cmd.Transaction = TempTrans
             ' The 1=2 filter returns no rows, so Fill copies only the column layout of the target
             ' table. ReadXml then adds the file's rows and Update inserts them.
             cmd.CommandText = "Select * from " + TableName + " where 1=2"
@@ -63,13 +64,13 @@ Partial Public Class Util
                 da.Update(ds)
             Catch ex As Exception
                 If Not (ds Is Nothing) Then ds.Dispose()
+                ' A corrected file that still fails is not corrected again.
+                If Corrected Then Throw
                 Try
                     ' After a failed load the file goes through CheckAndCorrectXml and the whole
-                    ' import starts again. ret becomes True whenever that call returns without
-                    ' throwing.
+                    ' import starts again. ret takes the result of the repeated import.
                     CheckAndCorrectXml(FileName, TableName, TempCon, TempTrans)
-                    CreateXmlTable(FileName, TableName, TempCon, TempTrans)
-                    ret = True
+                    ret = CreateXmlTable(FileName, TableName, TempCon, TempTrans, True)
                 Catch ex2 As Exception
                     ret = False
                     ' CheckXml returns a reason text. An empty string means no reason was found,
@@ -234,13 +235,13 @@ Partial Public Class Util
             End If
             msg.Subject = strSubject
             Dim j As Integer
-            ' A new MailMessage has no attachments, so the Else branch always runs and FleName is
-            ' always attached. The default empty name makes the Attachment constructor throw.
+            ' A new MailMessage has no attachments, so FleName is attached whenever it is not
+            ' empty. The default empty name sends the mail without an attachment.
             If msg.Attachments.Count > 0 Then
                 For j = 0 To msg.Attachments.Count - 1
                     msg.Attachments.RemoveAt(j)
                 Next
-            Else
+            ElseIf FleName <> "" Then
                 msg.Attachments.Add(New Mail.Attachment(FleName))
             End If
 
@@ -252,9 +253,13 @@ Partial Public Class Util
         Catch webex As Net.WebException
             MailSent = False
             Return False
+        Catch smtpex As SmtpException
+            MailSent = False
+            Return False
         Finally
             ' Disposing the message also releases the attachment files.
             msg.Dispose()
+            smtp.Dispose()
 
         End Try
     End Function
@@ -310,15 +315,15 @@ Partial Public Class Util
             End If
             msg.Subject = strSubject
             Dim j As Integer
-            ' A new MailMessage has no attachments, so the Else branch always runs.
+            ' A new MailMessage has no attachments, so the ElseIf branch runs whenever FolderName
+            ' is not empty.
             If msg.Attachments.Count > 0 Then
                 For j = 0 To msg.Attachments.Count - 1
                     msg.Attachments.RemoveAt(j)
                 Next
-            Else
+            ElseIf FolderName <> "" Then
                 ' Every file directly in FolderName is attached, with no filter and no subfolders.
-                ' An empty folder sends the mail without attachments, and the default empty name
-                ' makes DirectoryInfo throw.
+                ' An empty folder, or the default empty name, sends the mail without attachments.
                 Dim di As New IO.DirectoryInfo(FolderName)
                 Dim aryFi As IO.FileInfo() = di.GetFiles()
                 Dim fi As IO.FileInfo
@@ -335,9 +340,13 @@ Partial Public Class Util
         Catch webex As Net.WebException
             MailSent = False
             Return False
+        Catch smtpex As SmtpException
+            MailSent = False
+            Return False
         Finally
             ' Disposing the message releases every attached file in the folder.
             msg.Dispose()
+            smtp.Dispose()
 
         End Try
     End Function
@@ -495,9 +504,8 @@ Partial Public Class Util
                 mbdl = New Fennoren.DShopaid.Data4Sql.BackDatedLog(Tempcon, temptrans)
             End If
 
-            ' The text round trip drops the time of day. CDate parses the "dd/MM/yy" text under
-            ' the current culture.
-            mbdl.Serverdate = CDate(Format(GetServerDate(), "dd/MM/yy"))
+            ' Only the date part is kept; the time of day is dropped.
+            mbdl.Serverdate = CDate(GetServerDate()).Date
             ' Servertime keeps the full server date and time.
             mbdl.Servertime = GetServerDate()
             mbdl.Seriestransid = Seriestransid
@@ -551,6 +559,7 @@ Partial Public Class Util
                 Else
                     f1.ShowDialog()
                     f1.BringToFront()
+                    f1.Dispose()
                 End If
             End If
         Catch ex As Exception

@@ -35,11 +35,12 @@ Partial Public Class Util
         ' Caption for message boxes: PackageId 1 or 6 gives "Shopaid.Net-DE", any other value
         ' "Shopaid.Net-RE".
         Dim strUpVersion As String = IIf(PackageId = 1 Or PackageId = 6, "Shopaid.Net-DE", "Shopaid.Net-RE")
+        Dim cn As IDbConnection = Nothing
+        Dim Trans As IDbTransaction = Nothing
+        Dim bMarked As Boolean = False
         Try
             Dim cnn As IDbConnection = UserCon
             Dim IdDate As Date
-            Dim cn As IDbConnection
-            Dim Trans As IDbTransaction
             Dim LastMonthDate As String
             Dim MonthEndDate As Date
             If GrpDbInfo Is Nothing Then
@@ -72,6 +73,7 @@ Partial Public Class Util
                                     Return False
                                 Else
                                     Util.UpdateLoginProcessNew(3, UserName)
+                                    bMarked = True
                                 End If
                                 Dim lrG As Integer
                                 cn = GetConnection()
@@ -94,6 +96,7 @@ Partial Public Class Util
                                     XtraMessageBox.Show("Month End is not Possible for Back Date", strUpVersion, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Trans.Dispose()
                                     cn.Close()
+                                    CommitLoginProcessNew()
                                     Return False
                                 End If
 
@@ -258,6 +261,7 @@ Partial Public Class Util
                                 Trans.Commit()
                                 cn.Close()
                                 CommitLoginProcessNew()
+                                bMarked = False
                                 ' Shrinking runs only after the commit and the login release,
                                 ' outside any transaction.
                                 For i = 0 To loopUpper
@@ -312,10 +316,11 @@ Partial Public Class Util
                 Return False
             Else
                 Util.UpdateLoginProcessNew(3, UserName)
+                bMarked = True
             End If
             For index = 0 To loopcount
                 If loopcount > 0 Then
-                    cn.ChangeDatabase(CommonDb(index))
+                    cnn.ChangeDatabase(CommonDb(index))
                 End If
 
                 If Product.IsProductExists(cnn) Then
@@ -348,6 +353,7 @@ Partial Public Class Util
                         End If
                         cn = GetConnection()
                         cn.Open()
+                        If loopcount > 0 Then cn.ChangeDatabase(CommonDb(index))
 
                         Trans = cn.BeginTransaction(IsolationLevel.ReadCommitted)
 
@@ -374,6 +380,7 @@ Partial Public Class Util
                                         FrmMonthEnd.Hide()
                                     End If
 
+                                    CommitLoginProcessNew()
                                     Return False
                                 End If
                             End If
@@ -418,6 +425,7 @@ Partial Public Class Util
                     Else
                         cn = GetConnection()
                         cn.Open()
+                        If loopcount > 0 Then cn.ChangeDatabase(CommonDb(index))
                         Trans = cn.BeginTransaction(IsolationLevel.ReadCommitted)
 
                     End If
@@ -478,6 +486,7 @@ Partial Public Class Util
                                     FrmMonthEnd.Hide()
                                 End If
 
+                                CommitLoginProcessNew()
                                 Return False
                             End If
                             While MonthEndDate <= IdDate
@@ -498,9 +507,9 @@ Partial Public Class Util
                                 GrpDbInfo.Refresh()
                                 BGBatch.CreateMonthEndBatch(MonthEndDate, cn, Trans, " DivisionCode='" & Replace(CStr(row("DivisionCode")), "'", "''") & "'")
 
-                                ' Replaces the shared FrmMonthEnd. The Visible check before
-                                ' returning applies to this new instance.
-                                FrmMonthEnd = New MonthEnd
+                                ' Creates the shared FrmMonthEnd only when none exists, so the
+                                ' shown form is the one updated.
+                                If FrmMonthEnd Is Nothing Then FrmMonthEnd = New MonthEnd
                                 FrmMonthEnd.sprMonthEnd.ActiveSheet.Cells(0, 1).Text = MonthEndDate
                                 MonthEndDate = DateAdd(DateInterval.Month, 1, MonthEndDate)
                             End While
@@ -514,7 +523,9 @@ Partial Public Class Util
                 End If
             Next
 
+            If loopcount > 0 Then cnn.ChangeDatabase(Database)
             CommitLoginProcessNew()
+            bMarked = False
             ' Databases are shrunk only when at least one backup succeeded during this run.
             If bSuccess Then
                 For i = 0 To loopcount
@@ -542,6 +553,9 @@ Partial Public Class Util
             Return True
 
         Catch ex As Exception
+            If Trans IsNot Nothing AndAlso Trans.Connection IsNot Nothing Then Trans.Rollback()
+            If cn IsNot Nothing Then cn.Close()
+            If bMarked Then CommitLoginProcessNew()
             Throw ex
         End Try
     End Function

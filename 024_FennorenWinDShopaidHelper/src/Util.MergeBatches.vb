@@ -48,9 +48,8 @@ Partial Public Class Util
 
                 Case "KEY_REAL"
 
-                    ' Only digits, Enter and Backspace pass here. The decimal point is not in this
-                    ' set.
-                    If Not ((keyvalue > 47 And keyvalue < 58) Or keyvalue = 13 Or keyvalue = 8) Then
+                    ' Only digits, Enter, Backspace and the decimal point (46) pass here.
+                    If Not ((keyvalue > 47 And keyvalue < 58) Or keyvalue = 13 Or keyvalue = 8 Or keyvalue = 46) Then
                         Return True
                     End If
 
@@ -387,7 +386,7 @@ Partial Public Class Util
             If IsMultiLocation Then
 
                 DtLocationID = New DataSet
-                DtLocationID = GetDataSet4Query("select LocationID from Batches where ProductCode=" & PCode & " group by Locationid ", Nothing)
+                DtLocationID = GetDataSet4Query("select LocationID from Batches where ProductCode=" & PCode & " group by Locationid ", TransCon, Trans)
                 If DtLocationID.Tables.Count > 0 Then
                     If DtLocationID.Tables(0).Rows.Count > 0 Then
                         For j = 0 To DtLocationID.Tables(0).Rows.Count - 1
@@ -395,7 +394,7 @@ Partial Public Class Util
                             totalItemcost = 0
                             DtBatches = New DataSet
                             DtBatches = GetDataSet4Query("select * from Batches where ProductCode=" & PCode & " and LocationId=" & Val(DtLocationID.Tables(0).Rows(j)("LocationID")) & _
-                                                              " and SalePrice = " & Val(SPrice), Nothing)
+                                                              " and SalePrice = " & Val(SPrice), TransCon, Trans)
                             If DtBatches.Tables.Count > 0 Then
                                 For i = 0 To DtBatches.Tables(0).Rows.Count - 1
                                     StockSum = StockSum + DtBatches.Tables(0).Rows(i)("Stock")
@@ -411,7 +410,7 @@ Partial Public Class Util
                                 s = CalcUtil.GettingStockandStockValue4SingleBatchBasedOnRate(PCode, Val(DtLocationID.Tables(0).Rows(j)("LocationID")), SPrice, TransCon, Trans)
                                 stockValue = s.StockValue
                                 DtBatches1 = GetDataSet4Query("select max(batchcode)as Batchcode from batches where productcode=" & PCode & " and LocationId=" & Val(DtLocationID.Tables(0).Rows(j)("LocationID")) & _
-                                                              " and SalePrice = " & SPrice, Nothing)
+                                                              " and SalePrice = " & SPrice, TransCon, Trans)
                                 If DtBatches1.Tables(0).Rows.Count > 0 Then
                                     CalcUtil.SingleMergeBatches(PCode, DtBatches1.Tables(0).Rows(0)("Batchcode"), TransCon, Trans, GetDate(Nothing, Nothing, ""), "SingleBatchMerge")
 
@@ -434,6 +433,7 @@ Partial Public Class Util
                 End If
             End If
         Catch ex As Exception
+            Throw ex
 
         End Try
     End Function

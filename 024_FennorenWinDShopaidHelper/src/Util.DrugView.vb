@@ -91,6 +91,7 @@ Partial Public Class Util
                 StrTempval = "" & "|" & temprefarr(1) & "|"
                 ' Column2 is read for every other product and unscrambled here, one row at a
                 ' time. This filter therefore runs in memory over the whole table, not in SQL.
+                QueryStr = ""
                 d = GetDataSet4Query("Select column1,column2 from DTrans where Column1<>'" & Pcode & "'", Nothing)
                 If d.Tables(0).Rows.Count > 0 Then
                     QueryStr = ""
@@ -99,12 +100,14 @@ Partial Public Class Util
                             QueryStr = QueryStr & d.Tables(0).Rows(i)(0) & ","
                         End If
                     Next
-                    QueryStr = QueryStr.Substring(0, Len(QueryStr) - 1)
                 End If
-                sqlcmd = sqlcmd & Drugvieworderstr(DvOrder, QueryStr, skipnilstock)
-                ds = GetDataSet4Query(sqlcmd, Nothing)
-                Tbl2 = ds.Tables(0)
-                Tbl2.TableName = "Drug Combination"
+                If QueryStr <> "" Then
+                    QueryStr = QueryStr.Substring(0, Len(QueryStr) - 1)
+                    sqlcmd = sqlcmd & Drugvieworderstr(DvOrder, QueryStr, skipnilstock)
+                    ds = GetDataSet4Query(sqlcmd, Nothing)
+                    Tbl2 = ds.Tables(0)
+                    Tbl2.TableName = "Drug Combination"
+                End If
             End If
             ds = New DataSet
             Tbl3 = New DataTable
@@ -150,7 +153,7 @@ Partial Public Class Util
                 ' entries as Column2.
                 tempstrarr = Strtemp.Split(CChar("|"))
                 For i = 0 To UBound(temprefarr)
-                    DrugCode = IIf(StrTempval(i) = "", 0, temprefarr(i))
+                    DrugCode = IIf(CStr(temprefarr(i)) = "", 0, temprefarr(i))
                     Strength = tempstrarr(i)
                     tempds = New DataSet
                     tempds = GetDataSet4Query("Select * from Drug where DrugCode='" & Replace(DrugCode, "'", "''") & "'", con, Nothing)
@@ -204,8 +207,8 @@ Partial Public Class Util
                 ds = New DataSet
                 tempds = New DataSet
                 ds = GetDataSet4Query("Select Ref1 from TTrans where BproductCode=" & Val(Pcode), con, Nothing)
-                TValue = Trim(CStr(ds.Tables(0).Rows(0)(0)))
                 If ds.Tables(0).Rows.Count >= 1 Then
+                    TValue = Trim(CStr(ds.Tables(0).Rows(0)(0)))
                     SqliteCmd = SqliteCmd & "Declare @order int" & vbNewLine
                     SqliteCmd = SqliteCmd & "Declare @skipnilstock int" & vbNewLine
                     SqliteCmd = SqliteCmd & "set @order=" & DvOrder & vbNewLine
@@ -218,7 +221,7 @@ Partial Public Class Util
                     SqliteCmd = SqliteCmd & "on TTrans.ManufacturerCode=DrugManufacturers.ManufacturerCode " & vbNewLine
                     SqliteCmd = SqliteCmd & "where Cast(Ref1 As VarBinary(4000)) =Cast('" & Replace(TValue, "'", "''") & "'As VarBinary(4000))" & vbNewLine
                     SqliteCmd = SqliteCmd & "group by TTrans.BProductcode,Ttrans.Bproductname " & vbNewLine
-                    SqliteCmd = SqliteCmd & Drugvieworderstr(DvOrder, CStr(skipnilstock), 0)
+                    SqliteCmd = SqliteCmd & Drugvieworderstr(DvOrder, "select Pcode from @tempTable", 0)
                     tempds = GetDataSet4Query(SqliteCmd, Nothing)
                 End If
             ElseIf DMode = 1 Then
@@ -245,7 +248,7 @@ Partial Public Class Util
                     ' becomes "00042". It is then searched for anywhere inside Ref1.
                     SqliteCmd = SqliteCmd & "where Cast(Ref1 As VarBinary(4000)) like '%" & Secure.ScrambleOne(Format(Val(TValue), "00000")) & "%'" & vbNewLine
                     SqliteCmd = SqliteCmd & "group by TTrans.BProductcode,Ttrans.Bproductname " & vbNewLine
-                    SqliteCmd = SqliteCmd & Drugvieworderstr(DvOrder, CStr(skipnilstock), 0)
+                    SqliteCmd = SqliteCmd & Drugvieworderstr(DvOrder, "select Pcode from @tempTable", 0)
                     tempds = GetDataSet4Query(SqliteCmd, Nothing)
                 End If
 
@@ -255,8 +258,8 @@ Partial Public Class Util
                 ds = New DataSet
                 tempds = New DataSet
                 ds = GetDataSet4Query("Select Ref2 from TTrans where BproductCode=" & Val(Pcode), con, Nothing)
-                TValue = Trim(CStr(ds.Tables(0).Rows(0)(0)))
                 If ds.Tables(0).Rows.Count > 0 Then
+                    TValue = Trim(CStr(ds.Tables(0).Rows(0)(0)))
                     SqliteCmd = SqliteCmd & "Declare @order int" & vbNewLine
                     SqliteCmd = SqliteCmd & "Declare @skipnilstock int" & vbNewLine
                     SqliteCmd = SqliteCmd & "set @order=" & DvOrder & vbNewLine
@@ -269,7 +272,7 @@ Partial Public Class Util
                     SqliteCmd = SqliteCmd & "on TTrans.ManufacturerCode=DrugManufacturers.ManufacturerCode " & vbNewLine
                     SqliteCmd = SqliteCmd & "where Cast(Ref2 As VarBinary(4000))=Cast('" & Replace(TValue, "'", "''") & "'As VarBinary(4000))" & vbNewLine
                     SqliteCmd = SqliteCmd & "group by TTrans.BProductcode,Ttrans.Bproductname " & vbNewLine
-                    SqliteCmd = SqliteCmd & Drugvieworderstr(DvOrder, CStr(skipnilstock), 0)
+                    SqliteCmd = SqliteCmd & Drugvieworderstr(DvOrder, "select Pcode from @tempTable", 0)
                     tempds = GetDataSet4Query(SqliteCmd, Nothing)
                 End If
             ElseIf DMode = 3 Then
@@ -300,7 +303,7 @@ Partial Public Class Util
             End If
             ' An empty result leaves the function without a return, so the caller gets
             ' Nothing.
-            If tempds.Tables(0).Rows.Count > 0 Then
+            If tempds.Tables.Count > 0 AndAlso tempds.Tables(0).Rows.Count > 0 Then
                 Tbl = tempds
                 Return Tbl
             End If
@@ -482,13 +485,17 @@ Partial Public Class Util
             End If
             ' True is also returned when no path is configured or no rows came back, and no
             ' file is written in those cases. False only means an exception occurred.
+            tempTran.Commit()
             result = True
         Catch ex
             result = False
-        Finally
             If tempTran IsNot Nothing Then
-                tempTran.Commit()
+                Try
+                    tempTran.Rollback()
+                Catch
+                End Try
             End If
+        Finally
             If tempConn IsNot Nothing Then
                 If tempConn.State = ConnectionState.Open Then
                     tempConn.Close()

@@ -68,6 +68,8 @@ Partial Public Class Util
             pc.Add(New MyParameter("@Username", UserName))
             pc.Add(New MyParameter("@Systemname", System.Environment.MachineName))
             DsPrintsettings = GetDataSet4SP("dsp_GetPrintSettings4dataset", pc, con, trn)
+            trn.Commit()
+            trn = Nothing
 
         Catch ex As Exception
             Throw ex
@@ -75,7 +77,10 @@ Partial Public Class Util
         Finally
 
             If Not (trn Is Nothing) Then
-                trn.Commit()
+                Try
+                    trn.Rollback()
+                Catch
+                End Try
             End If
             If Not (con Is Nothing) Then
                 If con.State = ConnectionState.Open Then
@@ -98,6 +103,7 @@ Partial Public Class Util
         Dim bds As DataSet
         Dim i As Integer
         Dim j As Integer
+        Dim objXmlWriter As System.Xml.XmlTextWriter = Nothing
         Try
             Try
                 ' If the option read fails, or its value is non-numeric or zero, the export is
@@ -121,7 +127,7 @@ Partial Public Class Util
             End If
 
             ' The file name is fixed, so each bill overwrites the previous Bill.xml in the folder.
-            Dim objXmlWriter As New System.Xml.XmlTextWriter(BillXMLFilePath & "\Bill.xml", System.Text.Encoding.UTF8)
+            objXmlWriter = New System.Xml.XmlTextWriter(BillXMLFilePath & "\Bill.xml", System.Text.Encoding.UTF8)
             objXmlWriter.WriteStartDocument(True)
             objXmlWriter.Formatting = System.Xml.Formatting.Indented
             objXmlWriter.Indentation = 2
@@ -214,17 +220,23 @@ Partial Public Class Util
                         objXmlWriter.WriteEndElement()
                     Next
 
+                    ' Closes pos_Bill.
+                    objXmlWriter.WriteEndElement()
+
                 End If
 
             End If
-            ' These two calls close pos_Bill and the pos_capillary_integration root.
-            objXmlWriter.WriteEndElement()
+            ' Closes the pos_capillary_integration root.
             objXmlWriter.WriteEndElement()
             objXmlWriter.WriteEndDocument()
             objXmlWriter.Close()
         Catch ex As Exception
             ' Failures are shown to the user and not rethrown.
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            If Not (objXmlWriter Is Nothing) AndAlso objXmlWriter.WriteState <> System.Xml.WriteState.Closed Then
+                objXmlWriter.Close()
+            End If
         End Try
 
 

@@ -126,6 +126,7 @@ Partial Public Class Util
                                                 Retailerprice = 0
                                                 Salestaxcode = 0
                                                 Costprice = 0
+                                                Expirydate = Nothing
 
                                                 ' When stock may go negative, the lowest-coded batch
                                                 ' is taken whatever its stock, so the whole quantity
@@ -174,11 +175,12 @@ Partial Public Class Util
                                                             If qtytoreduce > 0 Then
 
                                                                 ' The test compares this batch's stock with the
-                                                                ' per-unit recipe quantity, not with qtytoreduce.
+                                                                ' remaining qtytoreduce.
                                                                 ' When it passes, or stock may go negative, the
                                                                 ' whole remainder comes off this batch and the loop
-                                                                ' stops, so the batch can end below zero.
-                                                                If Val(Batchds.Tables(0).Rows(i).Item("Stock")) >= Val(ds1.Tables(0).Rows(i1).Item(3)) Or b4neg = True Then
+                                                                ' stops, so only in the negative case can the batch
+                                                                ' end below zero.
+                                                                If Val(Batchds.Tables(0).Rows(i).Item("Stock")) >= qtytoreduce Or b4neg = True Then
 
                                                                     objbatch = New Batch("ProductCode=" & Val(ds1.Tables(0).Rows(i1).Item(2)) & " and BatchCode=" & Val(Batchds.Tables(0).Rows(i).Item("BatchCode")), TransCon, Trans, False, False)
 
@@ -294,10 +296,10 @@ Partial Public Class Util
                                                 'Update sale in producttrans
                                                 Dim Pdate As Date = BillDate
                                                 ' Steps one month at a time from the bill date up to
-                                                ' the current date, so a back-dated sale also
+                                                ' the current month, so a back-dated sale also
                                                 ' adjusts every later month's statistics row. A bill
                                                 ' on 15 Mar read on 10 May touches Mar, Apr and May.
-                                                While Pdate <= GetDate(Nothing, Nothing, "")
+                                                While DateSerial(Year(Pdate), Month(Pdate), 1) <= GetDate(Nothing, Nothing, "")
                                                     ' Monthly rows are keyed by the first day of the
                                                     ' month. The formatted text is parsed back by CDate
                                                     ' under the current culture.
@@ -316,19 +318,19 @@ Partial Public Class Util
 
                                                     Try
 
-                                                        pt.StockInHand = pt.StockInHand - Val(ds1.Tables(0).Rows(i1).Item(3))
+                                                        pt.StockInHand = pt.StockInHand - (Val(ds1.Tables(0).Rows(i1).Item(3)) * ReduceQty)
 
                                                         ' Months after the bill month started with this
                                                         ' stock still on hand, so their opening stock drops
                                                         ' too. Only the bill month counts the sale itself.
-                                                        If DateAndTime.Month(Pdate) <> DateAndTime.Month(BillDate) Then
-                                                            pt.OpeningStock = pt.OpeningStock - Val(ds1.Tables(0).Rows(i1).Item(3))
+                                                        If DateAndTime.Month(Pdate) <> DateAndTime.Month(BillDate) Or DateAndTime.Year(Pdate) <> DateAndTime.Year(BillDate) Then
+                                                            pt.OpeningStock = pt.OpeningStock - (Val(ds1.Tables(0).Rows(i1).Item(3)) * ReduceQty)
                                                         End If
 
 
-                                                        If DateAndTime.Month(Pdate) = DateAndTime.Month(BillDate) Then
+                                                        If DateAndTime.Month(Pdate) = DateAndTime.Month(BillDate) And DateAndTime.Year(Pdate) = DateAndTime.Year(BillDate) Then
 
-                                                            pt.SaleQuantity = pt.SaleQuantity + Val(ds1.Tables(0).Rows(i1).Item(3))
+                                                            pt.SaleQuantity = pt.SaleQuantity + (Val(ds1.Tables(0).Rows(i1).Item(3)) * ReduceQty)
                                                             pt.LastBillNumber = BNumber
                                                             pt.LastBillDate = BillDate
                                                             pt.SaleTransactionCount = pt.SaleTransactionCount + 1
@@ -339,7 +341,7 @@ Partial Public Class Util
                                                         ' A failure on one month's row is swallowed so the
                                                         ' remaining months are still processed. The batch
                                                         ' and sale-line writes above stay in place.
-                                                        ProductTrans.UpdateStockValue(CDate(Format(BillDate, "01/MM/yy")), CLng(Val(ds1.Tables(0).Rows(i1).Item(2))), TransCon, Trans)
+                                                        ProductTrans.UpdateStockValue(DateSerial(Year(Pdate), Month(Pdate), 1), CLng(Val(ds1.Tables(0).Rows(i1).Item(2))), TransCon, Trans)
                                                     Catch ex As Exception
 
                                                     End Try

@@ -77,10 +77,10 @@ Partial Public Class Util
 
             Dim MonthOfStat As DateTime
             Dim MonthOfState As Date
-            ' Formatting and converting back moves the date to the first of its month, so the loop
-            ' below steps by whole months.
-            MonthOfState = Format(MonthofStatistics, "01/MM/yy")
-            MonthOfStat = Format(GetDate(TempCon, TempTrans, ""), "01/MM/yy")
+            ' Both dates are moved to the first of their month, so the loop below steps by whole
+            ' months.
+            MonthOfState = FirstOfMonth(MonthofStatistics)
+            MonthOfStat = FirstOfMonth(GetDate(TempCon, TempTrans, ""))
             Dim Qry As String = ""
             ' The current month is excluded, so only completed months before the server date get a
             ' snapshot.
@@ -108,6 +108,10 @@ Partial Public Class Util
         End Try
     End Sub
 
+    Private Shared Function FirstOfMonth(ByVal Value As Date) As Date
+        Return DateSerial(Value.Year, Value.Month, 1)
+    End Function
+
     'Added as per Change Request Shopaid/2006/00112 on 04-11-2008
     Public Shared Sub CreateMonthEndBatches(ByVal MonthofStatistics As Date, ByVal BCode As Integer, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing)
 
@@ -115,8 +119,8 @@ Partial Public Class Util
 
             Dim MonthOfStat As DateTime
             Dim MonthOfState As Date
-            MonthOfState = Format(MonthofStatistics, "01/MM/yy")
-            MonthOfStat = Format(GetDate(TempCon, TempTrans, ""), "01/MM/yy")
+            MonthOfState = FirstOfMonth(MonthofStatistics)
+            MonthOfStat = FirstOfMonth(GetDate(TempCon, TempTrans, ""))
             Dim Qry As String = ""
             While MonthOfState < MonthOfStat
                 Try
@@ -149,8 +153,8 @@ Partial Public Class Util
         Dim InsertValues As String = ""
         Dim ProductTransRecord As ProductTrans
         Try
-            MonthOfState = Format(MonthofStatistics, "01/MM/yy")
-            LastDate = Format(GetDate(TempCon, TempTrans, ""), "01/MM/yy")
+            MonthOfState = FirstOfMonth(MonthofStatistics)
+            LastDate = FirstOfMonth(GetDate(TempCon, TempTrans, ""))
             Qry = ""
 
             ' Each subquery takes only the latest row for one transaction type, so the union gives
@@ -249,8 +253,8 @@ Partial Public Class Util
 
             Dim MonthOfStat As DateTime
             Dim MonthOfState As Date
-            MonthOfState = Format(MonthofStatistics, "01/MM/yy")
-            MonthOfStat = Format(GetDate(TempCon, TempTrans, ""), "01/MM/yy")
+            MonthOfState = FirstOfMonth(MonthofStatistics)
+            MonthOfStat = FirstOfMonth(GetDate(TempCon, TempTrans, ""))
             Dim Qry As String = ""
             While MonthOfState < MonthOfStat
                 Try
@@ -280,7 +284,7 @@ Partial Public Class Util
             Dim LastDate As DateTime
             Dim MonthOfState As Date
             Dim Qry As String = ""
-            MonthOfState = Format(MonthofStatistics, "01/MM/yy")
+            MonthOfState = FirstOfMonth(MonthofStatistics)
 
             Try
                 Dim ProductTransRecord = New ProductTrans("Productcode = " & Val(PCode) & " and MonthofStatistics = '" & CDate(Format(MonthOfState, "MM/01/yy")) & "'", TempCon, TempTrans, IsLockRequired)

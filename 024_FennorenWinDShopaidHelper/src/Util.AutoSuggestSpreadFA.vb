@@ -1274,13 +1274,13 @@ Partial Public Class Util
                 If AcSpCtrl Is Nothing Then Exit Sub
                 AcSpCtrl = Activectrl
                 If Not AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = "" And IsShowing Then
-                    ' Example: "parax" with no match becomes "para", and ShowAutoSuggestBox4Spread
-                    ' is called with TaxType.All. Trimming down to empty stops the search.
+                    ' Example: "parax" with no match becomes "para", and the search is repeated
+                    ' with the same tax type and criteria. Trimming down to empty stops the search.
                     If AutoCorrect Then
                         If Len(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text) > 0 Then
                             AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text = Mid(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text, 1, Len(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text) - 1)
                             If Len(AcSpCtrl.ActiveSheet.Cells(RowIndex, AcSpCtrl.ActiveSheet.ActiveColumnIndex).Text) > 0 Then
-                                ShowAutoSuggestBox4Spread(Activefrm, Activectrl, X, Y, Master, RowIndex, RowTag, Ev, ExtraParam, Ev2, AutoCorrect, style, AssignExtraInfo, ExtraParamWithSign, DB, MultiOrgProduct, TaxType.All)
+                                ShowAutoSuggestBox4SpreadFA(Activefrm, Activectrl, X, Y, Master, RowIndex, RowTag, Ev, ExtraParam, Ev2, AutoCorrect, style, AssignExtraInfo, ExtraParamWithSign, DB, MultiOrgProduct, ttype, AddlParam)
                             End If
                         End If
                     Else

@@ -17,7 +17,7 @@ Partial Public Class Util
     ''' <summary>
     ''' Returns the highest row count among the five statistics tables for StartDate's month, so any
     ''' nonzero result means some statistics exist. It returns 0 when no table or row comes back,
-    ''' and on any error.
+    ''' and passes any error on to the caller.
     ''' </summary>
     Public Shared Function IsTransExists(ByVal StartDate As DateTime, ByVal TransCon As IDbConnection, ByVal Trans As IDbTransaction) As Integer
         Dim ds As DataSet
@@ -51,8 +51,8 @@ Partial Public Class Util
                 End If
             End If
         Catch ex As Exception
-            ' An error gives the same 0 as no statistics, so callers cannot tell the two apart.
-            IsTransExists = 0
+            ' An error is passed on so callers can tell it apart from a month with no statistics.
+            Throw
         End Try
     End Function
 

@@ -96,7 +96,7 @@ Partial Public Class Util
             DsMarquee = New DataSet
             ' Index i is shared by both queries. The code assumes both return the rows in the same
             ' order.
-            DsMarquee = GetDataSet4Query("Select * from MarqueeSettings ", Nothing)
+            DsMarquee = GetDataSet4Query("Select * from MarqueeSettings order by Id", Nothing)
             If DsMarquee.Tables(0).Rows.Count > 0 Then
                 For i = 0 To DsMarquee.Tables(0).Rows.Count - 1
 
@@ -176,23 +176,29 @@ Partial Public Class Util
         Try
             Dim i As Int16
             DsMarkeeSetting = New DataSet
-            DsMarkeeSetting = GetDataSet4Query("Select * from MarqueeSettings", Nothing)
+            DsMarkeeSetting = GetDataSet4Query("Select * from MarqueeSettings order by Id", Nothing)
             If DsMarkeeSetting.Tables(0).Rows.Count > 0 Then
+                Dim DsSettings As DataSet = DsMarkeeSetting
                 DsMarkeeSetting = New DataSet
                 DsMarkeeSetting = GetDataSet4Query("Select max(MId) from MarqueeMaster", UserCon, Nothing)
                 ' With an empty MarqueeMaster, max returns NULL and MaxMarqueeCount keeps whatever
                 ' value it held from an earlier call.
                 If Not IsDBNull(DsMarkeeSetting.Tables(0).Rows(0)(0)) Then MaxMarqueeCount = DsMarkeeSetting.Tables(0).Rows(0)(0)
+                MaxMarqueeCount = Math.Min(MaxMarqueeCount, DsSettings.Tables(0).Rows.Count)
                 ReDim MarqueeType(MaxMarqueeCount)
                 ReDim MarqueeDataSet(MaxMarqueeCount)
-                ' The loop runs to MaxMarqueeCount inclusive. The last slot asks for Mid =
-                ' MaxMarqueeCount + 1, which normally has no rows and gets type -1.
+                ' The loop runs to MaxMarqueeCount inclusive. The last slot normally has no rows
+                ' and gets type -1.
                 For i = 0 To MaxMarqueeCount
                     MarqueeDataSet(i) = New DataSet
-                    ' Group slot i holds the rows whose Mid is i + 1, and it is read together with
-                    ' MarqueeParamList(i), so the i-th settings row must be the one whose Id is i
-                    ' + 1.
-                    MarqueeDataSet(i) = GetDataSet4Query("Select Id,ProductCode,ProductName,RefreshDateTime,Type,Mid from MarqueeMaster where Mid= " & i + 1, UserCon, Nothing)
+                    ' Group slot i holds the rows of the i-th settings row in Id order, and it is
+                    ' read together with MarqueeParamList(i), which LoadMarqueeSetting fills in
+                    ' the same order.
+                    If i < DsSettings.Tables(0).Rows.Count Then
+                        MarqueeDataSet(i) = GetDataSet4Query("Select Id,ProductCode,ProductName,RefreshDateTime,Type,Mid from MarqueeMaster where Mid= " & Val(DsSettings.Tables(0).Rows(i)("Id")), UserCon, Nothing)
+                    Else
+                        MarqueeDataSet(i) = GetDataSet4Query("Select Id,ProductCode,ProductName,RefreshDateTime,Type,Mid from MarqueeMaster where 1=0", UserCon, Nothing)
+                    End If
                     If MarqueeDataSet(i).Tables(0).Rows.Count > 0 Then
                         MarqueeType(i) = CType(MarqueeDataSet(i).Tables(0).Rows(0)("Type"), Int16)
                         ' This is overwritten on each group that has rows, so it ends up as the
@@ -204,6 +210,11 @@ Partial Public Class Util
                 Next
             Else
                 MaxMarqueeCount = 0
+                ReDim MarqueeType(0)
+                ReDim MarqueeDataSet(0)
+                MarqueeType(0) = -1
+                MarqueeDataSet(0) = New DataSet
+                MarqueeDataSet(0).Tables.Add()
             End If
 
             Dim j As Int16

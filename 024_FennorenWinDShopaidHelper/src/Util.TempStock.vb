@@ -178,7 +178,7 @@ Partial Public Class Util
             ST = New NumberSeries4Terminal("TerminalNo=1 and SeriesName='" & GNumberSeries.SeriesName & "'", Con, Trans, False)
             ST.LastBillNo = lastbillno
             ST.Update()
-            Return GNumberSeries.SeriesName & "01" & Format(Val(lastbillno), "00000")
+            Return GNumberSeries.SeriesName & "01" & Format(Val(lastbillno), "000000")
         Catch ex As Exception
             Throw ex
         End Try
@@ -326,7 +326,7 @@ Partial Public Class Util
             ST = New NumberSeries4Terminal("TerminalNo=1 and SeriesName='" & GNumberSeries.SeriesName & "'", Con, Trans, True)
             ST.LastBillNo = lastbillno
             ST.Update()
-            Return GNumberSeries.SeriesName & "01" & Format(Val(lastbillno), "00000")
+            Return GNumberSeries.SeriesName & "01" & Format(Val(lastbillno), "000000")
         Catch ex As Exception
             Throw ex
         End Try

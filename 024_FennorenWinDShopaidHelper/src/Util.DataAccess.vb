@@ -201,7 +201,7 @@ Partial Public Class Util
         Catch ex As Exception
             Throw (New ApplicationException(ex.Message))
         Finally
-            Cmd.Dispose()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
             Con.Close()
         End Try
     End Function
@@ -244,7 +244,7 @@ Partial Public Class Util
         Catch ex As Exception
             Throw (New ApplicationException(ex.Message))
         Finally
-            Cmd.Dispose()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
             Con.Close()
         End Try
     End Function
@@ -321,6 +321,7 @@ Partial Public Class Util
         Dim Cmd As IDbCommand
         Dim Reader As IDataReader
         Dim MastercodeValue As Integer
+        Dim OwnsCon As Boolean = Con Is Nothing
         Try
             Dim TableNameUpper As String
             If Con Is Nothing Then
@@ -367,10 +368,11 @@ Partial Public Class Util
         Catch ex As Exception
             Throw (New ApplicationException(ex.Message))
         Finally
-            If Reader.IsClosed = False Then
+            If Reader IsNot Nothing AndAlso Reader.IsClosed = False Then
                 Reader.Close()
             End If
-            Cmd.Dispose()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
+            If OwnsCon AndAlso Con IsNot Nothing Then Con.Close()
         End Try
     End Function
 
@@ -381,6 +383,7 @@ Partial Public Class Util
         Dim Cmd As IDbCommand
         Dim Reader As IDataReader
         Dim ReturnValue As String = ""
+        Dim OwnsCon As Boolean = Con Is Nothing
         Try
             If Con Is Nothing Then
                 Con = GetConnection()
@@ -439,7 +442,8 @@ Partial Public Class Util
             If Not Reader Is Nothing Then
                 Reader.Close()
             End If
-            Cmd.Dispose()
+            If OwnsCon AndAlso Con IsNot Nothing Then Con.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
     End Function
 

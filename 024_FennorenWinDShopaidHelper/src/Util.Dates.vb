@@ -70,8 +70,13 @@ Partial Public Class Util
                         End Try
                     End If
                 End If
-                Return CDate(Format(CurrDate, "dd/MM/yy"))
+                Return CurrDate.Date
             Else
+                If TCon Is Nothing Then
+                    Con = UserCon
+                Else
+                    Con = TCon
+                End If
                 If DivisionCode <> "" Then
                     If CBool(GetOptionParameter(1, "Division Based MonthEnd", True)) Then
                         Try
@@ -86,9 +91,9 @@ Partial Public Class Util
                     End If
                 End If
                 If String.IsNullOrEmpty(GetOptionParameter(1, "Set Operating Date")) Then
-                    Return CDate(Format(CurrDate, "dd/MM/yy"))
+                    Return GetDateTime(Con, Trans).Date
                 Else
-                    Return CDate(Format(CDate(GetOptionParameter(1, "Set Operating Date")), "dd/MM/yy"))
+                    Return CDate(GetOptionParameter(1, "Set Operating Date")).Date
                 End If
             End If
         Catch ex As Exception
@@ -246,6 +251,9 @@ Partial Public Class Util
             Return dt
         Catch ex As Exception
             Throw ex
+        Finally
+            If Dc IsNot Nothing Then Dc.Dispose()
+            If Con IsNot Nothing Then Con.Close()
         End Try
     End Function
 
@@ -430,7 +438,7 @@ Partial Public Class Util
                         Return 3
                     End If
                 Case "KEY_REAL"
-                    If Not (keyvalue > 47 And keyvalue < 58 Or keyvalue = 13 Or keyvalue = 8) Then
+                    If Not (keyvalue > 47 And keyvalue < 58 Or keyvalue = 13 Or keyvalue = 8 Or keyvalue = 46) Then
                         Return 3
                     End If
             End Select

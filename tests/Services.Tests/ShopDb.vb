@@ -47,7 +47,7 @@ Public Module Shop
     Private _con As IDbConnection
 
     Public Sub Start()
-        ' The program reads dates back from "dd/MM/yy" text (Util.GetDate): it runs in a
+        ' The program reads dates back from "dd/MM/yy" text: it runs in a
         ' day-first culture.
         Dim gb = Globalization.CultureInfo.GetCultureInfo("en-GB")
         Globalization.CultureInfo.DefaultThreadCurrentCulture = gb

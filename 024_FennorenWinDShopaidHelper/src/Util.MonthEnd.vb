@@ -23,6 +23,8 @@ Partial Public Class Util
         Dim bBackupTaken As Boolean = False
         Dim PrgTitle As String = IIf(PackageId = 1 Or PackageId = 6, "Shopaid.Net-DE", "Shopaid.Net-RE")
         Dim sSql As String = ""
+        Dim bMonthEndLocked As Boolean = False
+        Dim MonthEndTranscon As IDbConnection = Nothing
         Try
             Dim Con As IDbConnection = UserCon
             If GrpDbInfo Is Nothing Then GrpDbInfo = frm
@@ -42,11 +44,13 @@ Partial Public Class Util
                                 ' nothing.
                                 If Not LoginUnderProcessNew(UserCon) = True Then 'for dm
                                     UpdateLoginProcessNew(3, UserName) 'Lock for month End
+                                    bMonthEndLocked = True
                                 Else
                                     GoTo Skip
                                 End If
                                 Dim Transcon As IDbConnection = GetConnection()
                                 Transcon.Open()
+                                MonthEndTranscon = Transcon
                                 Dim trans As IDbTransaction
                                 trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
                                 Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
@@ -67,6 +71,7 @@ Partial Public Class Util
                                     XtraMessageBox.Show("Month End is not Possible for Back Date", PrgTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     trans.Dispose()
                                     Transcon.Close()
+                                    CommitLoginProcessNew()
                                     Return False
                                 End If
                                 Dim j As Integer = 0
@@ -212,6 +217,7 @@ Partial Public Class Util
                                                         FrmUpdateNumberseriesNew.Transcon = Transcon
                                                         FrmUpdateNumberseriesNew.Trans = trans
                                                         FrmUpdateNumberseriesNew.ShowDialog()
+                                                        FrmUpdateNumberseriesNew.Dispose()
                                                         frm.Show()
 
                                                     End If
@@ -288,6 +294,7 @@ Prod:
                                 trans.Commit()
                                 Transcon.Close()
                                 CommitLoginProcessNew()
+                                bMonthEndLocked = False
                                 'shrink the database
 
                                 For k As Integer = 0 To nDatabases
@@ -343,6 +350,7 @@ Prod:
 
                 If Not LoginUnderProcessNew(UserCon) = True Then 'for dm
                     UpdateLoginProcessNew(3, UserName) 'Lock for month End
+                    bMonthEndLocked = True
                 Else
                     GoTo Skip
                 End If
@@ -381,6 +389,7 @@ Prod:
 
                             Transcon = GetConnection()
                             Transcon.Open()
+                            MonthEndTranscon = Transcon
                             trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
                             Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
                             Dim LastMonthTrans As String = CustomerTrans.GetLastMonthTrans(Transcon, trans)
@@ -399,6 +408,7 @@ Prod:
                                     If XtraMessageBox.Show("Do you want Create Month End Transaction for " & MonthName(Month(ActualMonthtoEnd)) & Year(ActualMonthtoEnd) & " ?", PrgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                                         trans.Dispose()
                                         Transcon.Close()
+                                        CommitLoginProcessNew()
                                         If FrmMonthEnd.Visible = True Then
                                             Globe.TerminateMonthEnd = True
                                             FrmMonthEnd.Hide()
@@ -449,7 +459,7 @@ Prod:
                                 frm.ResetText()
                                 frm.Text = "Login"
                                 GrpDbInfo.Refresh()
-                                If CheckDbIsExists(Database & "_AuditLog", Con, trans) Then AuditLogTableCreationNew(ActualMonthtoEnd)
+                                If CheckDbIsExists(Database & "_AuditLog", Con) Then AuditLogTableCreationNew(ActualMonthtoEnd)
 
                                 FrmMonthEnd.sprMonthEnd.ActiveSheet.Cells(0, 1).Text = ActualMonthtoEnd
 
@@ -479,6 +489,7 @@ Prod:
                             ' pass below runs, in a new transaction.
                             Transcon = GetConnection()
                             Transcon.Open()
+                            MonthEndTranscon = Transcon
                             trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
                         End If
 
@@ -534,6 +545,7 @@ Prod:
                                     XtraMessageBox.Show("Month End is not Possible for Back Date", PrgTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     trans.Dispose()
                                     Transcon.Close()
+                                    CommitLoginProcessNew()
                                     If FrmMonthEnd.Visible = True Then
                                         Globe.TerminateMonthEnd = True
                                         FrmMonthEnd.Hide()
@@ -563,10 +575,10 @@ Prod:
                                     GrpDbInfo.Refresh()
                                     BGBatch.CreateMonthEndBatch(ActualMonthtoEnd, Transcon, trans, " DivisionCode='" & CStr(dr("DivisionCode")).Replace("'", "''") & "'")
 
-                                    ' A fresh MonthEnd form is assigned for every month, so the
-                                    ' cell below and the Visible check at the end refer to this
-                                    ' new instance.
-                                    FrmMonthEnd = New MonthEnd
+                                    ' A MonthEnd form is created only when none exists, so the
+                                    ' cell below and the Visible check at the end refer to the
+                                    ' shown instance.
+                                    If FrmMonthEnd Is Nothing Then FrmMonthEnd = New MonthEnd
                                     FrmMonthEnd.sprMonthEnd.ActiveSheet.Cells(0, 1).Text = ActualMonthtoEnd
 
                                     sSql = ""
@@ -595,8 +607,8 @@ Prod:
                         Next
                         If Not Val(GetOptionParameter(8, "Pending_PO_Qty_MonEnd")) = 1 Then GoTo Export
 
-                        Update("Producttrans", "pendingpoquantity=0", Transcon, Nothing, Nothing)
-                        Update("Pendingpoheader", "Transactionvalidity=1", Transcon, Nothing, Nothing)
+                        Update("Producttrans", "pendingpoquantity=0", Transcon, trans, " MonthofStatistics='" & Format(GetDate, "MM/01/yy") & "'")
+                        Update("Pendingpoheader", "Transactionvalidity=1", Transcon, trans)
 Export:
                         ClearExportImportLog(DateAdd(DateInterval.Month, -1, GetDate), Transcon, trans)
 PTrans:
@@ -608,6 +620,7 @@ PTrans:
                 Next
                 ' The lock is released once, after all databases.
                 CommitLoginProcessNew()
+                bMonthEndLocked = False
                 'shrink the database
                 If bBackupTaken Then
                     For i As Integer = 0 To nDatabases
@@ -638,6 +651,8 @@ PTrans:
                 Return True
             End If
         Catch MonthEndEx As Exception
+            If MonthEndTranscon IsNot Nothing Then MonthEndTranscon.Close()
+            If bMonthEndLocked Then CommitLoginProcessNew()
             Throw MonthEndEx
         End Try
 

@@ -297,10 +297,12 @@ Partial Public Class Util
     ''' </summary>
     Public Shared Sub AuditLogTableCreationNew(ByVal dt As Date)
 
+        Dim conDb As IDbConnection = Nothing
+        Dim trsSecure As IDbTransaction = Nothing
         Try
 
             Dim strDatabase As String = Database
-            Dim conDb As IDbConnection = GetConnection()
+            conDb = GetConnection()
             Dim strUsrCreation As String
             Dim ds As DataSet
             Dim i As Integer
@@ -308,7 +310,7 @@ Partial Public Class Util
 
             conDb.Open()
             conDb.ChangeDatabase(strDatabase + "_AuditLog")
-            Dim trsSecure As IDbTransaction = conDb.BeginTransaction(IsolationLevel.ReadCommitted)
+            trsSecure = conDb.BeginTransaction(IsolationLevel.ReadCommitted)
             Dim dtDate As Date = dt
             Dim nMonth As Integer = dtDate.Month
             Dim nYear As Integer = dtDate.Year
@@ -368,13 +370,21 @@ Partial Public Class Util
             conDb.Close()
 
         Catch ex As Exception
+            If Not trsSecure Is Nothing Then
+                Try
+                    trsSecure.Rollback()
+                Catch
+                End Try
+                trsSecure.Dispose()
+            End If
+            If Not conDb Is Nothing Then conDb.Close()
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
     ''' <summary>
     ''' Opens a connection and a transaction that stay open in the shared LoginCon and
-    ''' LoginTrans after this method returns. CommitLoginProcessNew must be called later to
+    ''' LoginTrans after this method succeeds. CommitLoginProcessNew must be called later to
     ''' finish them. The loginProcess write records the process id, the user name and this
     ''' machine's name.
     ''' </summary>
@@ -398,6 +408,13 @@ Partial Public Class Util
             loginProc.Update()
 
         Catch ex As Exception
+            If Not LoginTrans Is Nothing Then
+                Try
+                    LoginTrans.Rollback()
+                Catch
+                End Try
+            End If
+            If Not LoginCon Is Nothing Then LoginCon.Close()
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
@@ -448,14 +465,14 @@ Partial Public Class Util
 
                 ' The choice of key here must match the one RestoreSpreadSettingsFromTempSave
                 ' makes, or no saved entries will be found.
-                If Not Ctl.Tag Is Nothing AndAlso Ctl.Tag = "TAG" Then
-                    ' Hashtable.Add throws on a duplicate or Nothing key. The exception is
-                    ' caught below, leaving the snapshot holding only the columns before it.
-                    HashTbl.Add(Ctl.ActiveSheet.Columns(c).Tag, CStr(Ctl.ActiveSheet.Columns(c).Visible) & "|" & CStr(Ctl.ActiveSheet.Columns(c).Width))
+                If Not Ctl.Tag Is Nothing AndAlso UCase(Ctl.Tag.ToString) = "TAG" Then
+                    ' A column without a Tag is skipped, and a repeated key keeps the values
+                    ' of the last column that has it.
+                    If Not Ctl.ActiveSheet.Columns(c).Tag Is Nothing Then HashTbl(Ctl.ActiveSheet.Columns(c).Tag) = CStr(Ctl.ActiveSheet.Columns(c).Visible) & "|" & CStr(Ctl.ActiveSheet.Columns(c).Width)
 
 
                 Else
-                    HashTbl.Add(Ctl.ActiveSheet.Columns(c).Label, CStr(Ctl.ActiveSheet.Columns(c).Visible) & "|" & CStr(Ctl.ActiveSheet.Columns(c).Width))
+                    HashTbl(Ctl.ActiveSheet.Columns(c).Label) = CStr(Ctl.ActiveSheet.Columns(c).Visible) & "|" & CStr(Ctl.ActiveSheet.Columns(c).Width)
                 End If
             Next
 
@@ -489,8 +506,9 @@ Partial Public Class Util
 
                 If Not Ctl.Tag Is Nothing AndAlso UCase(Ctl.Tag.ToString) = "TAG" Then
                     ' A key that is not in the table gives Nothing, which becomes "" and
-                    ' splits into a single element. Reading arrProps(1) then throws, the loop
-                    ' stops, and this column and the ones after it stay hidden.
+                    ' splits into a single element. Such a column stays hidden and the loop
+                    ' goes on with the next one.
+                    If Ctl.ActiveSheet.Columns(c).Tag Is Nothing Then Continue For
                     arrProps = Split(CStr(HashTbl(Ctl.ActiveSheet.Columns(c).Tag)), "|")
                 Else
                     arrProps = Split(CStr(HashTbl(Ctl.ActiveSheet.Columns(c).Label)), "|")
@@ -498,8 +516,10 @@ Partial Public Class Util
 
                 ' The "True"/"False" and width strings are converted by late binding. They
                 ' round-trip because both were written with CStr under the same culture.
-                Ctl.ActiveSheet.Columns(c).Visible = arrProps(0)
-                Ctl.ActiveSheet.Columns(c).Width = arrProps(1)
+                If arrProps.Length > 1 Then
+                    Ctl.ActiveSheet.Columns(c).Visible = arrProps(0)
+                    Ctl.ActiveSheet.Columns(c).Width = arrProps(1)
+                End If
             Next
         Catch ex As Exception
             XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader)

@@ -25,7 +25,7 @@ Partial Public Class CalcUtil
             ' key already lies past StartDate writes nothing.
             Do Until LocMonthEnd > StartDate
                 TempStatement = " If exists (select * from H_SPendingPayments Where " & temptransactions & " And MonthOfStatistics = '" & Format(LocMonthEnd, "MM/dd/yy") & "')"
-                TempStatement += "   Update H_SPendingPayments Set AmountPaid = AmountPaid - " & Amount & ", AmountPaidVoucherNo = NULL where " & temptransactions & " And MonthOfStatistics = '" & Format(LocMonthEnd, "MM/dd/yy") & "'"
+                TempStatement += "   Update H_SPendingPayments Set AmountPaid = AmountPaid - " & Amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", AmountPaidVoucherNo = NULL where " & temptransactions & " And MonthOfStatistics = '" & Format(LocMonthEnd, "MM/dd/yy") & "'"
                 TempStatement += " Else"
                 ' With no snapshot for that month, the current SPendingPayments row is copied
                 ' with the key put first, so its columns must line up with H_SPendingPayments.

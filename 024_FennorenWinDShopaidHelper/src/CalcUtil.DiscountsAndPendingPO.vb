@@ -119,6 +119,8 @@ ByVal DisPercentage As Double, ByVal BatchExciseDuty As Double, ByVal MRP As Dou
 			If NavigatorExciseDuty <> 0 Then
 				ExciseDutyValue = Rate / SaleUnit * NavigatorExciseDuty / 100
 				Rate -= ExciseDutyValue
+			Else
+				Rate -= ExciseDutyValue
 			End If
 			' Applied after the percentage duty, so that percentage is taken before batch duty
 			' comes off.

@@ -172,8 +172,8 @@ Public Class sprDisplaysettings
                 sprsettings.ActiveSheet.RowCount += 1
                 Node = XmlDoc.createElement("MasterField")
                 ' Both branches fill the row the same way. Only the XML IsVisible differs: it
-                ' comes from width, while the Select cell comes from the Visible flag. A rebuild
-                ' from XML can therefore show a zero-width visible column as unselected.
+                ' comes from width, while the Select cell comes from the Visible flag. Each rebuild
+                ' from XML first copies the rows into it, so the Select cell is what it shows.
                 If spr.ActiveSheet.ColumnHeader.Columns(colIndex).Width <= 0 Then
                     sprsettings.ActiveSheet.Cells(counter, 0).Value = IIf(spr.ActiveSheet.ColumnHeader.Columns(colIndex).Visible, 1, 0)
                     sprsettings.ActiveSheet.Cells(counter, 1).Text = spr.ActiveSheet.ColumnHeader.Columns(colIndex).Label
@@ -203,6 +203,7 @@ Public Class sprDisplaysettings
                 End If
                 ' Non-resizable columns keep a row so row and node indexes stay aligned, but the
                 ' row is hidden from the user.
+                Node.setAttribute("Hidden", IIf(spr.ActiveSheet.ColumnHeader.Columns(colIndex).Resizable, 0, 1))
                 If Not spr.ActiveSheet.ColumnHeader.Columns(colIndex).Resizable Then
                     sprsettings.ActiveSheet.Rows(counter).Visible = False
                 End If
@@ -241,6 +242,7 @@ Public Class sprDisplaysettings
                 Dim rowindex As Int64
                 rowindex = sprsettings.ActiveSheet.ActiveRowIndex
                 If e.Control And (e.KeyCode = Keys.Down Or e.KeyCode = Keys.Up) Then
+                    SyncXmlFromSheet(0, 0)
 
                     If e.Control And e.KeyCode = Keys.Up Then
                         Dim Node1 As MSXML2.IXMLDOMNode
@@ -281,6 +283,9 @@ Public Class sprDisplaysettings
                             .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Width")
                             .Cells(.RowCount - 1, 3).Value = Node.getAttribute("Focus")
                             .Cells(.RowCount - 1, 4).Value = Node.getAttribute("Locked")
+                            .Cells(.RowCount - 1, 1).Locked = True
+                            .Cells(.RowCount - 1, 1).CanFocus = False
+                            If Node.getAttribute("Hidden") = 1 Then .Rows(.RowCount - 1).Visible = False
 
                         Next
 
@@ -314,6 +319,7 @@ Public Class sprDisplaysettings
             ' The XML has not been changed yet, so rebuilding from it returns the rows to their
             ' order before the drop.
             If hLockcol.ContainsKey("i" & (e.ToIndex + 1)) Then
+                SyncXmlFromSheet(e.FromIndex, e.ToIndex)
                 Nodes = XmlDoc.selectNodes("//MasterXMLIsland/MasterField")
                 sprsettings.ActiveSheet.RowCount = 0
                 With sprsettings.ActiveSheet
@@ -324,6 +330,9 @@ Public Class sprDisplaysettings
                         .Cells(.RowCount - 1, 2).Value = Node.getAttribute("Width")
                         .Cells(.RowCount - 1, 3).Value = Node.getAttribute("Focus")
                         .Cells(.RowCount - 1, 4).Value = Node.getAttribute("Locked")
+                        .Cells(.RowCount - 1, 1).Locked = True
+                        .Cells(.RowCount - 1, 1).CanFocus = False
+                        If Node.getAttribute("Hidden") = 1 Then .Rows(.RowCount - 1).Visible = False
                     Next
                 End With
                 Exit Sub
@@ -357,6 +366,33 @@ Public Class sprDisplaysettings
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Copies the Select, Width and Locked cells of each row into its XML node. fromIndex and
+    ''' toIndex describe a row move already made in the sheet but not in the XML; pass equal values
+    ''' when both are in the same order.
+    ''' </summary>
+    Private Sub SyncXmlFromSheet(ByVal fromIndex As Integer, ByVal toIndex As Integer)
+        Dim I As Integer
+        Dim J As Integer
+        Dim N As MSXML2.IXMLDOMElement
+        With sprsettings.ActiveSheet
+            For I = 0 To .RowCount - 1
+                J = I
+                If I = toIndex Then
+                    J = fromIndex
+                ElseIf fromIndex > toIndex And I > toIndex And I <= fromIndex Then
+                    J = I - 1
+                ElseIf fromIndex < toIndex And I >= fromIndex And I < toIndex Then
+                    J = I + 1
+                End If
+                N = XmlDoc.documentElement.childNodes.item(J)
+                N.setAttribute("IsVisible", IIf(Val(.Cells(I, 0).Value) <> 0, 1, 0))
+                N.setAttribute("Width", .Cells(I, 2).Text)
+                N.setAttribute("Locked", IIf(Val(.Cells(I, 4).Value) <> 0, 1, 0))
+            Next
+        End With
     End Sub
 
 End Class

@@ -276,7 +276,7 @@ Partial Public Class Util
                     IsShowing = False
                 End If
             End If
-            If e.KeyCode = Keys.Down Or e.KeyCode = Keys.PageDown Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Then
+            If e.KeyCode = Keys.Down Or e.KeyCode = Keys.PageDown Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.PageUp Then
                 If SpreadControl Then
                     If Not AcSpCtrl Is Nothing Then
                         AcSpCtrl.EditModePermanent = False
@@ -294,7 +294,7 @@ Partial Public Class Util
                         If MyForms.FSpreadList.FpAutoList.ActiveSheet.RowCount - 1 >= 1 Then ' Checks if only one row is present then the cursor stays at the same row.
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.AddSelection(1, 0, 1, MyForms.FSpreadList.FpAutoList.ActiveSheet.ColumnCount)
-                            MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell(0, 1)
+                            MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell(1, 0)
                         Else
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell(0, 1)
@@ -305,11 +305,11 @@ Partial Public Class Util
                         If MyForms.FSpreadList.FpAutoList.ActiveSheet.RowCount - 1 >= 8 Then ' Checks if only page is present then the cursor stays at the same row.
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.AddSelection(8, 0, 1, MyForms.FSpreadList.FpAutoList.ActiveSheet.ColumnCount)
-                            MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell(0, 8)
+                            MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell(8, 0)
                         Else
                             MyForms.FSpreadList.FpAutoList.ActiveSheet.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
-                            MyForms.FSpreadList.FpAutoList.ActiveSheet.AddSelection(8, 0, 1, MyForms.FSpreadList.FpAutoList.ActiveSheet.ColumnCount)
-                            MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell(0, (MyForms.FSpreadList.FpAutoList.ActiveSheet.RowCount - 1))
+                            MyForms.FSpreadList.FpAutoList.ActiveSheet.AddSelection(MyForms.FSpreadList.FpAutoList.ActiveSheet.RowCount - 1, 0, 1, MyForms.FSpreadList.FpAutoList.ActiveSheet.ColumnCount)
+                            MyForms.FSpreadList.FpAutoList.ActiveSheet.SetActiveCell((MyForms.FSpreadList.FpAutoList.ActiveSheet.RowCount - 1), 0)
                         End If
                     End If
                     MyForms.FSpreadList.FpAutoList_KeyUp(sender, e)

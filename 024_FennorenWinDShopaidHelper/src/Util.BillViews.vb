@@ -162,7 +162,8 @@ Partial Public Class Util
                 IsShow = False
                 If IsShow = False Then
                     FFrmdisplay = New FrmDisplay
-                    FMDIForm = New MDIForm
+                    Dim ParentLocation As System.Drawing.Point = System.Drawing.Point.Empty
+                    If Activefrm.MdiParent IsNot Nothing Then ParentLocation = Activefrm.MdiParent.Location
                     FFrmdisplay.M_Activectrl = Activectrl
                     FFrmdisplay.M_Activefrm = CType(Activefrm, XtraForm)
                     FFrmdisplay.M_RowIndex = RowIndex
@@ -174,8 +175,8 @@ Partial Public Class Util
                     ' The X parameter carries the vertical offset and Y the horizontal one,
                     ' because CallTextBox passes its y before its X, so Top is built from X
                     ' and Left from Y.
-                    FFrmdisplay.Top = FMDIForm.Location.Y + Activefrm.Location.Y + 89 + X
-                    FFrmdisplay.Left = (FMDIForm.Location.X + 10) + Activefrm.Location.X + Y
+                    FFrmdisplay.Top = ParentLocation.Y + Activefrm.Location.Y + 89 + X
+                    FFrmdisplay.Left = (ParentLocation.X + 10) + Activefrm.Location.X + Y
                     FFrmdisplay.Height = FFrmdisplay.TxtString.Height + 1
                     ' The overlay is as wide as the grid column, so it covers just that cell.
                     FFrmdisplay.TxtString.Width = CInt(Activectrl.ActiveSheet.Columns(ColIndex).Width)
@@ -372,6 +373,7 @@ Partial Public Class Util
                         End If
                     Next
                 End With
+                Return True
 
             Catch ex As Fennoren.DShopaid.SpreadHeaderInfoNotFoundException
                 ' A grid with no saved layout keeps its designed columns and gives False.

@@ -101,7 +101,7 @@ Partial Public Class Util
                     If MenuFound Then 'case where there are caption for MyReports 
                         ' A found master does not become the current parent, and nothing else
                         ' is done for it at this step.
-                        If CBool(IsMaster(CInt(mMenus(j)))) Then Continue For ''if Master then subsequently will not show child records
+                        If CBool(IsMaster(CInt(mMenus(j)))) Then MenuFound = False : Continue For ''if Master then subsequently will not show child records
                         ' DirectCast fails when the found item is a BarButtonItem. The error
                         ' is swallowed and mItem keeps its previous parent.
                         Try : mItem = DirectCast(MenuManager.Items.FindById(CType(mMenus(j), Integer)), BarSubItem) : Catch ex As Exception : End Try
@@ -233,6 +233,8 @@ Partial Public Class Util
 
         Catch ex As Exception
             XtraMessageBox.Show(Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            Conx.Dispose()
         End Try
     End Sub
     ''First checking by Using IsMenuExistInMyReport if the Menu item is not present in myreport hashtable adding to the table

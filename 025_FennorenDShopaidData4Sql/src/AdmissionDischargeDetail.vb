@@ -28,11 +28,12 @@ Imports Fennoren.DShopaidExceptions
     End Sub
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal DataReader As IDataReader)
+        Dim cmd As SqlClient.SqlCommand = Nothing
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Try
-            Dim phrase As String = "SELECT * FROM " & Table & " WHERE " & Condition
-            Dim cmd As SqlClient.SqlCommand = New SqlCommand(phrase, Connection)
+            Dim phrase As String = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
+            cmd = New SqlCommand(phrase, Connection)
             cmd.Transaction = Transaction
-            Dim reader As SqlClient.SqlDataReader
             reader = cmd.ExecuteReader()
             If reader.HasRows Then
                 reader.Read()
@@ -59,6 +60,8 @@ Imports Fennoren.DShopaidExceptions
         Catch ex As Exception
             Throw ex
         Finally
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Sub
 

@@ -34,7 +34,7 @@ Imports Fennoren.DShopaidExceptions
         Dim reader As SqlClient.SqlDataReader
         Try
             Dim phrase As String
-            phrase = "SELECT * FROM " & Table & " WHERE " & Condition
+            phrase = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
 
             cmd = New SqlCommand(phrase, Connection)
             cmd.Transaction = Transaction

@@ -143,7 +143,11 @@ Public Class AutolistProcedure
                 Cols = Cols & " from " & Table & " with (nolock) " & vbNewLine & SmanTbl
                 srchcol = Mid$(srchcol, 1, InStrRev(srchcol, ",") - 1)
                 srchcol = srchcol & " from " & Table & " with (nolock) " & vbNewLine & CustTbl
-                strSQL = strSQL & Cols & " Order by " & Table & "." & Strwhere
+                If UCase(Strwhere) = "CITYNAME" Then
+                    strSQL = strSQL & Cols & " Order by City.CityName"
+                Else
+                    strSQL = strSQL & Cols & " Order by " & Table & "." & Strwhere
+                End If
             Else
                 For Each col In cols1
                     If col.getAttribute("Visible") = "-1" Then
@@ -172,7 +176,7 @@ Public Class AutolistProcedure
             ' sp_executesql needs a Unicode statement, hence NVARCHAR. The built query must fit in
             ' 4000 characters.
             strProc = strProc & "Declare @Qry  NVARCHAR(4000)  " & vbNewLine
-            strProc = strProc & "declare @Columnsearch as varchar(50)  " & vbNewLine
+            strProc = strProc & "declare @Columnsearch as varchar(4000)  " & vbNewLine
             ' @Qry starts as '' so the later @Qry+... concatenation does not begin from NULL.
             strProc = strProc & "select  @Qry='' " & vbNewLine
 
@@ -201,6 +205,8 @@ Public Class AutolistProcedure
                             colsrch = colsrch & "    When " & i & " then 'salesrep.SalesManName'" & vbNewLine
                         ElseIf UCase(col.getAttribute("FieldName")) = "AREA" Then
                             colsrch = colsrch & "    When " & i & " then 'Area.Description'" & vbNewLine
+                        ElseIf UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                            colsrch = colsrch & "    When " & i & " then 'City.CityName'" & vbNewLine
                         Else
                             colsrch = colsrch & "    When " & i & " then '" & Table & "." & col.getAttribute("FieldName") & "'" & vbNewLine
                         End If
@@ -212,7 +218,13 @@ Public Class AutolistProcedure
                 For Each col In cols1
                     If col.getAttribute("Visible") = "-1" Then
                         If i = 1 Then colsrch = colsrch & " (Case @Searchmode" & vbNewLine
-                        colsrch = colsrch & "    When " & i & " then '" & Table & "." & col.getAttribute("FieldName") & "'" & vbNewLine
+                        If UCase(Table) = UCase("Products") And UCase(col.getAttribute("FieldName")) = "STOCK" Then
+                            colsrch = colsrch & "    When " & i & " then 'cast((select sum(Batches.stock) from Batches with (nolock) where Productcode=Products.Productcode) as int)'" & vbNewLine
+                        ElseIf UCase(Table) = UCase("Suppliers") And UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                            colsrch = colsrch & "    When " & i & " then 'City.CityName'" & vbNewLine
+                        Else
+                            colsrch = colsrch & "    When " & i & " then '" & Table & "." & col.getAttribute("FieldName") & "'" & vbNewLine
+                        End If
                         i = i + 1
                     End If
                 Next
@@ -225,7 +237,7 @@ Public Class AutolistProcedure
             If UCase(Table) = UCase("EmailBook") Then
                 ' EmailBook matches the criterion anywhere in three fixed fields, whatever
                 ' @Searchmode says. Every other table uses a prefix match on one column.
-                strProc = strProc & "where EmailBook.MailId Like ''%''+@Criteria +''%''" & " or EmailBook.FirstName Like ''%''+@Criteria +''%''" & " or EmailBook.LastName Like ''%''+@Criteria +''%'' " & strtmp & "'" & vbNewLine
+                strProc = strProc & "where (EmailBook.MailId Like ''%''+@Criteria +''%''" & " or EmailBook.FirstName Like ''%''+@Criteria +''%''" & " or EmailBook.LastName Like ''%''+@Criteria +''%'') " & strtmp & "'" & vbNewLine
                 strProc = strProc & "exec SP_EXECUTESQL @Qry, N'@Criteria varchar(50)', @Criteria  " & vbNewLine
                 strProc = strProc & "End"
                 ' EmailBook returns here with the same two items, in the same order as the main
@@ -309,6 +321,9 @@ Public Class AutolistProcedure
                         ElseIf UCase(col.getAttribute("FieldName")) = "AREA" Then
                             Cols = Cols & "Area.Description as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
                             SmanTbl = SmanTbl & "left outer join Area with (nolock) " & " on Area.Areacode=Customers.Areacode" & vbNewLine
+                        ElseIf UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                            Cols = Cols & "City.CityName as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
+                            SmanTbl = SmanTbl & "left outer join City with (nolock)" & " on City.Citycode=Customers.citycode" & vbNewLine
                         Else
                             Cols = Cols & Table & "." & col.getAttribute("FieldName") & " as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
                         End If
@@ -319,6 +334,9 @@ Public Class AutolistProcedure
                     ElseIf UCase(col.getAttribute("FieldName")) = "AREA" Then
                         srchcol = srchcol & "Area.Description as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
                         CustTbl = CustTbl & "left outer join Area with (nolock)" & " on Area.Areacode=Customers.Areacode" & vbNewLine
+                    ElseIf UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                        srchcol = srchcol & "City.CityName as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
+                        CustTbl = CustTbl & "left outer join City with (nolock)" & " on City.Citycode=Customers.citycode" & vbNewLine
                     Else
                         srchcol = srchcol & Table & "." & col.getAttribute("FieldName") & " as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
                     End If
@@ -332,6 +350,35 @@ Public Class AutolistProcedure
                     strSQL = strSQL & Cols & " Order by salesrep.SalesManName"
                 ElseIf UCase(Strwhere) = "AREA" Then
                     strSQL = strSQL & Cols & " Order by Area.Description"
+                ElseIf UCase(Strwhere) = "CITYNAME" Then
+                    strSQL = strSQL & Cols & " Order by City.CityName"
+                Else
+                    strSQL = strSQL & Cols & " Order by " & Table & "." & Strwhere
+                End If
+            ElseIf UCase(Table) = UCase("Suppliers") Then
+                For Each col In cols1
+                    If col.getAttribute("Visible") = "-1" Then
+                        If UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                            Cols = Cols & "city.Cityname as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
+                            SmanTbl = SmanTbl & "left outer join City with (nolock)" & " on City.Citycode=Suppliers.Citycode" & vbNewLine
+                        Else
+                            Cols = Cols & Table & "." & col.getAttribute("FieldName") & " as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
+                        End If
+                    End If
+                    If UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                        srchcol = srchcol & "city.Cityname as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
+                        CustTbl = CustTbl & "left outer join City with (nolock)" & " on City.Citycode=Suppliers.Citycode" & vbNewLine
+                    Else
+                        srchcol = srchcol & Table & "." & col.getAttribute("FieldName") & " as [" & col.getAttribute("FieldCaption") & "]," & vbNewLine
+                    End If
+                    If col.getAttribute("SearchMode") = "-1" Then Strwhere = col.getAttribute("FieldName")
+                Next
+                Cols = Mid$(Cols, 1, InStrRev(Cols, ",") - 1)
+                Cols = Cols & " from " & Table & " with (nolock) " & vbNewLine & SmanTbl
+                srchcol = Mid$(srchcol, 1, InStrRev(srchcol, ",") - 1)
+                srchcol = srchcol & " from " & Table & " with (nolock) " & vbNewLine & CustTbl
+                If UCase(Strwhere) = "CITYNAME" Then
+                    strSQL = strSQL & Cols & " Order by City.CityName"
                 Else
                     strSQL = strSQL & Cols & " Order by " & Table & "." & Strwhere
                 End If
@@ -403,6 +450,8 @@ Public Class AutolistProcedure
                             colsrch = colsrch & "    When " & i & " then cast(salesrep.SalesManName as varchar(50))" & vbNewLine
                         ElseIf UCase(col.getAttribute("FieldName")) = "AREA" Then
                             colsrch = colsrch & "    When " & i & " then cast(Area.Description as varchar(50))" & vbNewLine
+                        ElseIf UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                            colsrch = colsrch & "    When " & i & " then cast(City.CityName as varchar(50))" & vbNewLine
                         Else
                             colsrch = colsrch & "    When " & i & " then cast(" & Table & "." & col.getAttribute("FieldName") & " as varchar(50))" & vbNewLine
                         End If
@@ -419,7 +468,11 @@ Public Class AutolistProcedure
                 For Each col In cols1
                     If col.getAttribute("Visible") = "-1" Then
                         If i = 1 Then colsrch = colsrch & " (Case @Searchmode" & vbNewLine
-                        colsrch = colsrch & "    When " & i & " then cast(" & Table & "." & col.getAttribute("FieldName") & " as varchar(50))" & vbNewLine
+                        If UCase(Table) = UCase("Suppliers") And UCase(col.getAttribute("FieldName")) = "CITYNAME" Then
+                            colsrch = colsrch & "    When " & i & " then cast(City.CityName as varchar(50))" & vbNewLine
+                        Else
+                            colsrch = colsrch & "    When " & i & " then cast(" & Table & "." & col.getAttribute("FieldName") & " as varchar(50))" & vbNewLine
+                        End If
                         i = i + 1
                     End If
                 Next

@@ -34,13 +34,23 @@
             Dim StrActionQuery As String
             Dim Cmd As SqlClient.SqlCommand
             Dim RowsReader As SqlClient.SqlDataReader
-            StrActionQuery = "SELECT * FROM " & Table & " WHERE " & Condition
+            If IsLockRequired Then
+                StrActionQuery = "SELECT * FROM " & Table & " WITH (UPDLOCK, ROWLOCK) WHERE " & Condition
+            Else
+                StrActionQuery = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
             Cmd = New SqlClient.SqlCommand(StrActionQuery, Connection)
             Cmd.Transaction = Transaction
             RowsReader = Cmd.ExecuteReader()
             If RowsReader.HasRows Then
                 RowsReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(RowsReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(RowsReader)
+                Catch
+                    RowsReader.Close()
+                    Cmd.Dispose()
+                    Throw
+                End Try
                 '   To find if only one row satisfies the Condition
                 If RowsReader.Read() Then
                     RowsReader.Close()

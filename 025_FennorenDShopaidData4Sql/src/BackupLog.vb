@@ -34,13 +34,21 @@
             Dim StrActionQuery As String
             Dim Cmd As SqlClient.SqlCommand
             Dim RowsReader As SqlClient.SqlDataReader
-            StrActionQuery = "SELECT * FROM " & Table & " WHERE " & Condition
+            StrActionQuery = "SELECT * FROM " & Table
+            If IsLockRequired Then StrActionQuery &= " WITH (UPDLOCK, ROWLOCK)"
+            StrActionQuery &= " WHERE " & Condition
             Cmd = New SqlClient.SqlCommand(StrActionQuery, Connection)
             Cmd.Transaction = Transaction
             RowsReader = Cmd.ExecuteReader()
             If RowsReader.HasRows Then
-                RowsReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(RowsReader)
+                Try
+                    RowsReader.Read()
+                    MyBase.SetFieldValuesToFieldMembers(RowsReader)
+                Catch
+                    RowsReader.Close()
+                    Cmd.Dispose()
+                    Throw
+                End Try
                 '   To find if only one row satisfies the Condition
                 If RowsReader.Read() Then
                     RowsReader.Close()

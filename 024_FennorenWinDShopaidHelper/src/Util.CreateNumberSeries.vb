@@ -58,7 +58,7 @@ Partial Public Class Util
                     ' The new SeriesID is the current maximum plus one. For example, a highest
                     ' SeriesId of 4 gives the new series 5.
                     DStemp = GetDataSet4Query("Select Max(SeriesId) from NumberSeries", Nothing)
-                    If DStemp.Tables(0).Rows.Count = 1 Then
+                    If DStemp.Tables(0).Rows.Count = 1 AndAlso Not IsDBNull(DStemp.Tables(0).Rows(0)(0)) Then
                         NumSer.SeriesID = Val(DStemp.Tables(0).Rows(0)(0)) + 1
                     Else
                         NumSer.SeriesID = 1
@@ -96,7 +96,7 @@ Partial Public Class Util
                     Dim NumSer As New NumberSeries(Con, Nothing)
                     Dim DStemp As New DataSet
                     DStemp = GetDataSet4Query("Select Max(SeriesId) from NumberSeries", Nothing)
-                    If DStemp.Tables(0).Rows.Count = 1 Then
+                    If DStemp.Tables(0).Rows.Count = 1 AndAlso Not IsDBNull(DStemp.Tables(0).Rows(0)(0)) Then
                         NumSer.SeriesID = Val(DStemp.Tables(0).Rows(0)(0)) + 1
                     Else
                         NumSer.SeriesID = 1
@@ -131,7 +131,7 @@ Partial Public Class Util
                     Dim NumSer As New NumberSeries(Con, Nothing)
                     Dim DStemp As New DataSet
                     DStemp = GetDataSet4Query("Select Max(SeriesId) from NumberSeries", Nothing)
-                    If DStemp.Tables(0).Rows.Count = 1 Then
+                    If DStemp.Tables(0).Rows.Count = 1 AndAlso Not IsDBNull(DStemp.Tables(0).Rows(0)(0)) Then
                         NumSer.SeriesID = Val(DStemp.Tables(0).Rows(0)(0)) + 1
                     Else
                         NumSer.SeriesID = 1
@@ -163,7 +163,7 @@ Partial Public Class Util
                     Dim NumSer As New NumberSeries(Con, Nothing)
                     Dim DStemp As New DataSet
                     DStemp = GetDataSet4Query("Select Max(SeriesId) from NumberSeries", Nothing)
-                    If DStemp.Tables(0).Rows.Count = 1 Then
+                    If DStemp.Tables(0).Rows.Count = 1 AndAlso Not IsDBNull(DStemp.Tables(0).Rows(0)(0)) Then
                         NumSer.SeriesID = Val(DStemp.Tables(0).Rows(0)(0)) + 1
                     Else
                         NumSer.SeriesID = 1

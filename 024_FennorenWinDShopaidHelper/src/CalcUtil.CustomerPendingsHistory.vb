@@ -34,7 +34,7 @@ Partial Public Class CalcUtil
             ' A receipt in the current month leaves no month to write, so nothing runs.
             While StatsMonth <= CurrentDate
                 Qs = " If exists (select * from H_CPendingPayments Where " & TransCriteria & " And MonthOfStatistics = '" & Format(StatsMonth, "MM/dd/yy") & "')"
-                Qs &= "   Update H_CPendingPayments Set AmountPaid = AmountPaid - " & Amount & ", AmountPaidReceiptNo = NULL where " & TransCriteria & " And MonthOfStatistics = '" & Format(StatsMonth, "MM/dd/yy") & "'"
+                Qs &= "   Update H_CPendingPayments Set AmountPaid = AmountPaid - " & Amount.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", AmountPaidReceiptNo = NULL where " & TransCriteria & " And MonthOfStatistics = '" & Format(StatsMonth, "MM/dd/yy") & "'"
                 Qs &= " Else"
                 ' The history row is the month followed by every CPendingPayments column, so
                 ' both tables must keep that column order.

@@ -93,6 +93,33 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' A location read back from an exported file is taken in although its creation date is empty.
+    <Fact>
+    Public Sub ExportedLocationWithoutCreationDateIsReadBack()
+        Dim code = ShopDb.NewCode()
+        Dim since = New Date(2031, 1, 1).AddMinutes(code Mod 500000)
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "masters" & code)
+        IO.Directory.CreateDirectory(dir)
+        Dim started = Now.AddSeconds(-2)
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(3, "MasterExportPath", dir), dlg As New Dialogs()
+            Try
+                ShopDb.Run(con, "INSERT INTO Location (Locationid, Description, CreationDate, ModifiedDate, isActive) " &
+                           "VALUES (@p0, 'Shelf A', @p2, @p2, 1), (@p1, 'Shelf B', NULL, @p2, 1)", code, code + 1, since)
+                Assert.True(New ImportExportUtil().WriteMasterXml(con, since, 1))
+                ShopDb.Run(con, "DELETE FROM Location WHERE Locationid IN (@p0, @p1)", code, code + 1)
+
+                Dim told = New ImportExportUtil.MasterImportStatus().ReadMasterXml(con, since, IO.Path.Combine(dir, "MS" & since.ToString("ddMMyyyy") & ".xml"))
+                Assert.Empty(dlg.Seen)
+                Assert.Contains("Location", told)
+                Assert.Equal("Shelf B", CStr(ShopDb.Scalar(con, "SELECT Description FROM Location WHERE Locationid = @p0", code + 1)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM Location WHERE Locationid IN (@p0, @p1)", code, code + 1)
+                ShopDb.Run(con, "DELETE FROM SyncErrorLog WHERE TransactionMaster = 'Location' AND ErrDate >= @p0", started)
+                IO.Directory.Delete(dir, True)
+            End Try
+        End Using
+    End Sub
+
     ' A file that is no master file is refused by name; an unset export folder writes nothing.
     <Fact>
     Public Sub ImportRefusesAForeignFileAndExportNeedsAFolder()

@@ -413,7 +413,7 @@ Partial Public Class ProductUOMWtihTax
                     CBase = Val(.Cells(.ActiveRowIndex, Util.GetHeaderIndex("Base Unit", LoadPUOM)).Value)
                     ' This runs over every row, not only the active one. Any row with the same
                     ' DesUOM and base unit cancels the cell change.
-                    If Des = BaseUnit Then
+                    If Des = BaseUnit And Des > 0 Then
                         XtraMessageBox.Show(Me, "Cann't give same Unit for Des and Base!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         .SetActiveCell(.ActiveRowIndex, .ActiveColumnIndex)
                         SprUOM.Focus()
@@ -421,7 +421,7 @@ Partial Public Class ProductUOMWtihTax
                         Exit Sub
                     End If
                     If .ActiveColumnIndex = Util.GetHeaderIndex("DesUOM", LoadPUOM) Or .ActiveColumnIndex = Util.GetHeaderIndex("Base Unit", LoadPUOM) Then
-                        If Des = BaseUnit Then
+                        If Des = BaseUnit And Des > 0 Then
                             XtraMessageBox.Show(Me, "Cann't give same UOM for Des and Base!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             .SetActiveCell(.ActiveRowIndex, .ActiveColumnIndex)
                             SprUOM.Focus()
@@ -431,13 +431,13 @@ Partial Public Class ProductUOMWtihTax
                     ' No two rows may share a DesUOM, or a base unit together with a UOMQty.
                     ' Cancelling the leave keeps the cursor in the cell being edited.
                     If K <> .ActiveRowIndex Then
-                        If Des = CDes Then
+                        If Des = CDes And Des > 0 Then
                             XtraMessageBox.Show(Me, "Already Exists!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             .SetActiveCell(.ActiveRowIndex, .ActiveColumnIndex)
                             SprUOM.Focus()
                             e.Cancel = True
                             Exit Sub
-                        ElseIf BaseUnit = CBase And UOMQty = CbaseQty Then
+                        ElseIf BaseUnit = CBase And UOMQty = CbaseQty And BaseUnit > 0 Then
                             XtraMessageBox.Show(Me, "Already Exists!", msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             .SetActiveCell(.ActiveRowIndex, .ActiveColumnIndex)
                             SprUOM.Focus()

@@ -56,4 +56,35 @@ Public Class ProductUomTests
             End Using
         End Using
     End Sub
+
+    ' The only conversion row, not yet saved, deleted with the Delete key: the grid gets back its
+    ' seeded row, 1 in the quantity column and the unit column empty.
+    <Fact>
+    Public Sub DeletingTheOnlyUnsavedUnitRowSeedsTheGridAgain()
+        Shop.SignIn()
+        Dim n = Shop.NewCode()
+        Shop.Exec("INSERT INTO UOM (UOMCode, Description, IsActive) VALUES (@p0, @p1, 1), (@p2, @p3, 1)", n, "Strip " & n, n + 1, "Box " & n)
+        Shop.Exec("INSERT INTO Products (ProductCode, ProductName, isActive) VALUES (@p0, 'Crocin 500', 1)", n)
+        Dim seeded As String() = Nothing
+        Shop.WhenShown(Of ProductUOMWtihTax)(
+            Sub(f)
+                Choose(Shop.Find(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "CboStockUOM"), n)
+                Choose(Shop.Find(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "CboPriceUOM"), n)
+                Shop.Find(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "CboSingleUOM").SelectedIndex = 1
+                Dim g = Shop.Find(Of FpSpread)(f, "SprUOM")
+                g.ActiveSheet.Cells(0, 1).Value = n + 1
+                g.ActiveSheet.SetActiveCell(0, 1)
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                    Invoke(g, New Object() {New KeyEventArgs(Keys.Delete)})
+                seeded = {g.ActiveSheet.Cells(0, 0).Text, g.ActiveSheet.Cells(0, 1).Text}
+                f.Close()
+            End Sub)
+        Shop.OnUi(Sub()
+                      Dim f As New ProductUOMWtihTax With {.FormMode = 2}
+                      ProductUOMWtihTax.Productcode = n
+                      f.ShowDialog()
+                  End Sub)
+        Assert.Equal({"1", ""}, seeded)
+        Assert.Empty(Shop.Messages())
+    End Sub
 End Class

@@ -70,4 +70,31 @@ Public Class GridLayoutTests
                   End Sub)
         Assert.Equal("Code|Product Name|Rate / 60|0|95 / 1|0|1 / 0|0|0", Saved(moduleName, "sprBill"))
     End Sub
+
+    ' A column unselected, then the rows reordered with Ctrl+Up before Apply: the column stays
+    ' unselected.
+    <Fact>
+    Public Sub DisplaySettingsKeepTheSelectionWhenRowsAreReordered()
+        Shop.SignIn()
+        Dim moduleName = "Display " & Shop.NewCode()
+        Shop.WhenShown(Of sprDisplaysettings)(
+            Sub(f)
+                Dim g = Shop.Find(Of FpSpread)(f, "sprsettings")
+                g.ActiveSheet.Cells(1, 0).Value = 0
+                g.ActiveSheet.SetActiveCell(2, 0)
+                GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                    Invoke(g, New Object() {New KeyEventArgs(Keys.Control Or Keys.Up)})
+                Shop.Click(f, "btnok")
+            End Sub)
+        Shop.OnUi(Sub()
+                      Dim bill = Grid("sprBill")
+                      bill.ActiveSheet.ColumnCount = 4
+                      bill.ActiveSheet.Columns(3).Label = "Qty"
+                      bill.ActiveSheet.Columns(3).Width = 50
+                      Dim f As New sprDisplaysettings With {.ModuleName = moduleName, .Lockedcol = "1"}
+                      f.LaodSprSettings(bill, "1")
+                      f.ShowDialog()
+                  End Sub)
+        Assert.Equal("Code|Product Name|Qty|Rate / 60|0|50|80 / 1|0|1|1 / 0|0|0|0", Saved(moduleName, "sprBill"))
+    End Sub
 End Class

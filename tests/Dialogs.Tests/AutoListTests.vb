@@ -152,4 +152,20 @@ Public Class AutoListTests
                              End Function)
         Assert.Equal({n & "=Qarea" & n}, rows.ToArray())
     End Sub
+
+    ' The list opened on a cell is as wide as its grid, which is as wide as its columns.
+    <Fact>
+    Public Sub AutoListShowsItsColumns()
+        Shop.SignIn()
+        Dim n = Divisions()
+        Dim widths = Shop.OnUi(Function()
+                                   Dim g = ProductScreen()
+                                   TypeIn(g, "Zeta" & n & " C")
+                                   Dim w = {MyForms.FSpreadList.Width, MyForms.FSpreadList.FpAutoList.Width}
+                                   CloseScreens()
+                                   Return w
+                               End Function)
+        Assert.True(widths(1) > 0, "grid width " & widths(1))
+        Assert.True(widths(0) >= widths(1), "form width " & widths(0))
+    End Sub
 End Class

@@ -502,10 +502,14 @@ Partial Public Class Util
                     For Each Prm In ExtraParam
                         ' For products, these names are procedure parameters rather than grid
                         ' columns, so they add no column condition. If an OrgDB filter was built,
-                        ' strfilter is replaced by it, not appended to.
+                        ' it is joined to strfilter with "and".
                         If Master = AUTOLISTMASTER.PRODUCT And (Prm.ParameterName = "@ValidLocation" Or UCase(Prm.ParameterName) = "@VALIDCUSTOMER" Or UCase(Prm.ParameterName) = "@REPACKCODE") Then
                             If MultiOrgProduct = False And filterstring <> "" Then
-                                strfilter = filterstring
+                                If strfilter = "" Then
+                                    strfilter = filterstring
+                                Else
+                                    strfilter = strfilter & " and " & filterstring
+                                End If
                             End If
                         Else
                             Dim Autoliststruct2 As MALStruct = GetAutoliststruct("Formid = " & Master & " and  FieldId=" & Prm.ParameterName)

@@ -685,12 +685,15 @@ Partial Public Class Util
                         Dim ms As MyParameter
                         For Each ms In ExtraParam
                             ' For a product, the four named parameters went to the procedure, so
-                            ' they add no row filter. They only restore the org filter Fil as the
-                            ' whole of Criteria1, which overwrites anything built from
-                            ' ExtraParamWithSign or AddlParam.
+                            ' they add no row filter. They only join the org filter Fil to
+                            ' Criteria1 with "and".
                             If Master = AUTOLISTMASTER.PRODUCT And (ms.ParameterName = "@ValidLocation" Or UCase(ms.ParameterName) = "@VALIDCUSTOMER" Or UCase(ms.ParameterName) = "@REPACKCODE" Or UCase(ms.ParameterName) = "@INVALIDDIVISIONS") Then
                                 If Not MultiOrgProduct And Not Fil = "" Then
-                                    Criteria1 = Fil
+                                    If Criteria1 = "" Then
+                                        Criteria1 = Fil
+                                    Else
+                                        Criteria1 = Criteria1 & " and " & Fil
+                                    End If
                                 End If
                             ElseIf Master = AUTOLISTMASTER.BILLINFO Then
                                 Criteria1 = ""

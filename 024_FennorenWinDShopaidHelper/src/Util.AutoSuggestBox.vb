@@ -455,14 +455,9 @@ Partial Public Class Util
                         act = New Fennoren.DShopaid.Data4Sql.MasterAutolist("Formid = " & CInt(Master) & " and  FieldId=" & Para.ParameterName, cnn, Nothing, False)
 
                         ' For a product, the server-side names @ValidLocation, @VALIDCUSTOMER and
-                        ' @REPACKCODE are not turned into column filters. Instead they replace the
-                        ' criteria built so far with the OrgDB filter, so any entry before them is
-                        ' lost. Entries after them are still ANDed on. When OrgDB is empty they
-                        ' leave the criteria unchanged.
+                        ' @REPACKCODE are not turned into column filters; the OrgDB filter already
+                        ' starts the criteria.
                         If Master = AUTOLISTMASTER.PRODUCT And (Para.ParameterName = "@ValidLocation" Or UCase(Para.ParameterName) = "@VALIDCUSTOMER" Or UCase(Para.ParameterName) = "@REPACKCODE") Then
-                            If MultiOrgProduct = False And Not OrgDB = "" Then
-                                FilterCriteria = OrgDB
-                            End If
                         Else
                             If FilterCriteria = "" Then
                                 FilterCriteria = "[" & act.FieldCaption & "]=" & Para.parameterValue & ""

@@ -757,26 +757,25 @@ Partial Public Class Util
                 Next
             End If
 
-            ' When ExtraParam is given, the view is rebuilt from the raw table, so the tax and
-            ' OrgDB filters set above no longer apply; only the Filter string built here reaches
-            ' RowFilter. Conditions from ExtraParamWithSign stay at the front of Filter, and
-            ' ExtraParam conditions are appended with "and".
+            ' When ExtraParam is given, the view is rebuilt from the raw table, so the tax filter
+            ' set above no longer applies; only the Filter string built here reaches RowFilter.
+            ' Conditions from ExtraParamWithSign stay at the front of Filter, a non-empty msg2
+            ' (the OrgDB condition) is joined to them, and ExtraParam conditions are appended
+            ' with "and".
             If Not ExtraParam Is Nothing Then
                 dtview = New DataView(dsmaster.Tables(0))
+                If Not MultiOrgProduct And msg2 <> "" Then
+                    If Filter = "" Then
+                        Filter = msg2
+                    Else
+                        Filter = Filter & " and " & msg2
+                    End If
+                End If
                 If Not ExtraParam Is Nothing And (Master <> AUTOLISTMASTER.BATCH) Then
                     For Each myParam In ExtraParam
                         ' The named "@" product parameters were already sent to the procedure, so
-                        ' they add no view condition. For them, a non-empty msg2 (the OrgDB
-                        ' condition) is joined to the Filter built so far. An unset msg2
-                        ' compares equal to "" in VB, so it leaves Filter alone.
+                        ' they add no view condition.
                         If Master = AUTOLISTMASTER.PRODUCT And (myParam.ParameterName = "@ValidLocation" Or UCase(myParam.ParameterName) = "@VALIDCUSTOMER" Or UCase(myParam.ParameterName) = "@REPACKCODE" Or UCase(myParam.ParameterName) = "@INVALIDDIVISIONS") Then
-                            If Not MultiOrgProduct And msg2 <> "" Then
-                                If Filter = "" Then
-                                    Filter = msg2
-                                Else
-                                    Filter = Filter & " and " & msg2
-                                End If
-                            End If
                         Else
                             ' These three masters already passed every ExtraParam entry to their
                             ' procedure, so Filter is reset and no view condition is built for

@@ -492,25 +492,24 @@ Partial Public Class Util
                     End If
                 Next
             End If
-            ' When ExtraParam is given, the view is rebuilt from the table, so the Tax and OrgDB
-            ' filters set above do not carry over; only strfilter applies. For ExtraParamWithSign
-            ' alone the same rebuild happens at the ElseIf below.
+            ' When ExtraParam is given, the view is rebuilt from the table, so the Tax filter set
+            ' above does not carry over; only strfilter, joined with the OrgDB filter, applies.
+            ' For ExtraParamWithSign alone the same rebuild happens at the ElseIf below.
             If Not ExtraParam Is Nothing Then
                 MyDataView = New DataView(ds.Tables(0))
+                If MultiOrgProduct = False And filterstring <> "" Then
+                    If strfilter = "" Then
+                        strfilter = filterstring
+                    Else
+                        strfilter = strfilter & " and " & filterstring
+                    End If
+                End If
                 If Not ExtraParam Is Nothing And Master <> AUTOLISTMASTER.BATCH Then
                     Dim Prm As MyParameter
                     For Each Prm In ExtraParam
                         ' For products, these names are procedure parameters rather than grid
-                        ' columns, so they add no column condition. If an OrgDB filter was built,
-                        ' it is joined to strfilter with "and".
+                        ' columns, so they add no column condition.
                         If Master = AUTOLISTMASTER.PRODUCT And (Prm.ParameterName = "@ValidLocation" Or UCase(Prm.ParameterName) = "@VALIDCUSTOMER" Or UCase(Prm.ParameterName) = "@REPACKCODE") Then
-                            If MultiOrgProduct = False And filterstring <> "" Then
-                                If strfilter = "" Then
-                                    strfilter = filterstring
-                                Else
-                                    strfilter = strfilter & " and " & filterstring
-                                End If
-                            End If
                         Else
                             Dim Autoliststruct2 As MALStruct = GetAutoliststruct("Formid = " & Master & " and  FieldId=" & Prm.ParameterName)
                             If strfilter = "" Then

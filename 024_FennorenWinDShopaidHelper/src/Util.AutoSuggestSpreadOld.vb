@@ -634,27 +634,25 @@ Partial Public Class Util
                     End If
                 Next
             End If
-            ' Any ExtraParam rebuilds the view from the first table. This drops the Tax and
-            ' OrgDB filters set above, so from here on only the criteria string built below
-            ' applies. Each entry name is a master autolist FieldId whose caption becomes the
-            ' column compared with "=". Sign criteria collected above are joined in front with
-            ' "and".
+            ' Any ExtraParam rebuilds the view from the first table. This drops the Tax filter
+            ' set above, so from here on only the criteria string built below, joined with the
+            ' OrgDB filter, applies. Each entry name is a master autolist FieldId whose caption
+            ' becomes the column compared with "=". Sign criteria collected above are joined in
+            ' front with "and".
             If Not (ExtraParam Is Nothing) Then
                 dvwDs = New DataView(ds.Tables(0))
+                If Not MultiOrgProduct And Not filterstring = "" Then
+                    If criteria = "" Then
+                        criteria = filterstring
+                    Else
+                        criteria = criteria & " and " & filterstring
+                    End If
+                End If
                 If Not (ExtraParam Is Nothing) And Not Master = AUTOLISTMASTER.BATCH Then
                     For Each masterparam In ExtraParam
                         ' For products, the three procedure-only parameters add no column
-                        ' filter. When an OrgDB filter string exists and the list is not
-                        ' multi-organisation, it is joined to the criteria collected so far
-                        ' with "and".
+                        ' filter.
                         If Master = AUTOLISTMASTER.PRODUCT And (masterparam.ParameterName = "@ValidLocation" Or UCase(masterparam.ParameterName) = "@VALIDCUSTOMER" Or UCase(masterparam.ParameterName) = "@REPACKCODE") Then
-                            If Not MultiOrgProduct And Not filterstring = "" Then
-                                If criteria = "" Then
-                                    criteria = filterstring
-                                Else
-                                    criteria = criteria & " and " & filterstring
-                                End If
-                            End If
                         Else
                             objUpdate = New Data4Sql.MasterAutolist("Formid = " & Master & " and  FieldId=" & masterparam.ParameterName, udtcon, Nothing, False)
                             If criteria = "" Then

@@ -446,19 +446,19 @@ ShowList:
             If Not ExtraParam Is Nothing Then
                 Dim mpe As MyParameter
                 autolistview = New DataView(AutoListds.Tables(0))
+                If Not MultiOrgProduct And name <> "" Then
+                    If dscolumnExtra = "" Then
+                        dscolumnExtra = name
+                    Else
+                        dscolumnExtra = dscolumnExtra & " and " & name
+                    End If
+                End If
                 If Not ExtraParam Is Nothing And Master <> AUTOLISTMASTER.BATCH Then
                     For Each mpe In ExtraParam
                         ' These product parameters go to the stored procedure and are not result
                         ' columns, so no column filter is built from them. The OrgDB filter held
-                        ' in name is added instead.
+                        ' in name was added above.
                         If Master = AUTOLISTMASTER.PRODUCT And (mpe.ParameterName = "@ValidLocation" Or UCase(mpe.ParameterName) = "@VALIDCUSTOMER" Or UCase(mpe.ParameterName) = "@REPACKCODE") Then
-                            If Not MultiOrgProduct And name <> "" Then
-                                If dscolumnExtra = "" Then
-                                    dscolumnExtra = name
-                                Else
-                                    dscolumnExtra = dscolumnExtra & " and " & name
-                                End If
-                            End If
                             Continue For
                         End If
                         AStrut = GetAutoliststruct("Formid = " & Master & " and  FieldId=" & mpe.ParameterName)

@@ -421,24 +421,20 @@ TryNext:
 
                 Next
             End If
-            ' The view is rebuilt here, which drops the OrgDB filter set above. For products it
-            ' survives only through the three parameters handled below.
+            ' The view is rebuilt here, which drops the OrgDB filter set above; for products it is
+            ' joined to the conditions built so far.
             If Not ExtraParam Is Nothing Then
                 dv1 = New DataView(oDs.Tables(0))
+                If Not MultiOrgProduct And filterStr <> "" Then
+                    If sign = "" Then
+                        sign = filterStr
+                    Else
+                        sign = sign & " and " & filterStr
+                    End If
+                End If
                 If Not ExtraParam Is Nothing And Master <> AUTOLISTMASTER.BATCH Then
                     For Each prm In ExtraParam
                         If Master = AUTOLISTMASTER.PRODUCT And (prm.ParameterName = "@ValidLocation" Or UCase(prm.ParameterName) = "@VALIDCUSTOMER" Or UCase(prm.ParameterName) = "@REPACKCODE") Then
-
-                            ' A filterStr that was never assigned is Nothing, and VB compares
-                            ' Nothing as equal to "", so no OrgDB condition is carried in that
-                            ' case. When it is carried, it is joined to the conditions built so far.
-                            If Not MultiOrgProduct And filterStr <> "" Then
-                                If sign = "" Then
-                                    sign = filterStr
-                                Else
-                                    sign = sign & " and " & filterStr
-                                End If
-                            End If
 
                         Else
 

@@ -680,6 +680,13 @@ Partial Public Class Util
             ' above no longer apply; only Criteria1 filters the rows.
             If Not ExtraParam Is Nothing Then 'used for Location wise multiprice level is enabled.
                 mydv = New DataView(ds.Tables(0))
+                If Not MultiOrgProduct And Not Fil = "" Then
+                    If Criteria1 = "" Then
+                        Criteria1 = Fil
+                    Else
+                        Criteria1 = Criteria1 & " and " & Fil
+                    End If
+                End If
                 If Not ExtraParam Is Nothing And Not Master = AUTOLISTMASTER.BATCH Then
                     If Not ExtraParam Is Nothing Then
                         Dim ms As MyParameter
@@ -688,13 +695,6 @@ Partial Public Class Util
                             ' they add no row filter. They only join the org filter Fil to
                             ' Criteria1 with "and".
                             If Master = AUTOLISTMASTER.PRODUCT And (ms.ParameterName = "@ValidLocation" Or UCase(ms.ParameterName) = "@VALIDCUSTOMER" Or UCase(ms.ParameterName) = "@REPACKCODE" Or UCase(ms.ParameterName) = "@INVALIDDIVISIONS") Then
-                                If Not MultiOrgProduct And Not Fil = "" Then
-                                    If Criteria1 = "" Then
-                                        Criteria1 = Fil
-                                    Else
-                                        Criteria1 = Criteria1 & " and " & Fil
-                                    End If
-                                End If
                             ElseIf Master = AUTOLISTMASTER.BILLINFO Then
                                 Criteria1 = ""
                             ElseIf Master = AUTOLISTMASTER.PENDINGCCN Then

@@ -84,4 +84,22 @@ Public Class FindTests
             Shop.Exec("DELETE FROM Optionparameter WHERE Parameterkey = 'Default Find Product Option In Stock Correction'")
         End Try
     End Sub
+
+    ' A scale label whose two-digit prefix (option BarcodeWeighingMc) has a leading zero: "02",
+    ' then the five-digit product code, gives the product flagged as weighed.
+    <Fact>
+    Public Sub ScaleLabelWithALeadingZeroPrefixGivesItsProduct()
+        Shop.SignIn()
+        Dim code = 10000 + Shop.NewCode() Mod 90000
+        Shop.Exec("DELETE FROM Products WHERE ProductCode = @p0", code)
+        Shop.Exec("INSERT INTO Products (ProductCode, ProductName, isActive, BarCodeFromWeighingMachine) VALUES (@p0, 'Loose Dates', 1, 1)", code)
+        Shop.Exec("INSERT INTO Optionparameter (Optiongroupid, Parameterid, Parameterkey, Parametertype, Parametervalue, IsRoleSpecific, ClientSpecific) " &
+                  "VALUES (1, 901, 'BarcodeWeighingMc', 1, '02', 0, 0)")
+        Try
+            Dim found = Shop.OnUi(Function() Util.GetBarCodeProduct("02" & code & "012504", Util.UserCon))
+            Assert.Equal(code, found)
+        Finally
+            Shop.Exec("DELETE FROM Optionparameter WHERE Parameterkey = 'BarcodeWeighingMc'")
+        End Try
+    End Sub
 End Class

@@ -81,6 +81,12 @@ Partial Public Class Util
             ' the call that created it. Calls made while the list is visible reuse that form and
             ' its stored arguments.
             If Not IsShowing Then
+                If Not FSpreadList Is Nothing Then
+                    FSpreadList.Dispose()
+                End If
+                If Not FSearchIndex Is Nothing Then
+                    FSearchIndex.Dispose()
+                End If
                 FSpreadList = New SpreadList
                 FSearchIndex = New FrmSearchIndex
                 FSpreadList.Ev = Ev

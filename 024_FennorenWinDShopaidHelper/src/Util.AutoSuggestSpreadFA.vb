@@ -46,6 +46,12 @@ Partial Public Class Util
             ' While one is showing, later calls reuse that form, and its M_ fields keep the values
             ' from the first call. ttype and AddlParam are never stored on the form.
             If IsShowing = False Then
+                If Not MyForms.FSpreadList Is Nothing Then
+                    MyForms.FSpreadList.Dispose()
+                End If
+                If Not MyForms.FSearchIndex Is Nothing Then
+                    MyForms.FSearchIndex.Dispose()
+                End If
                 MyForms.FSpreadList = New SpreadList
                 MyForms.FSearchIndex = New FrmSearchIndex
                 MyForms.FSpreadList.Ev = Ev

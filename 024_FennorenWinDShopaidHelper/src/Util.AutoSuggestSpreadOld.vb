@@ -80,6 +80,12 @@ Partial Public Class Util
             ' only while no list is showing. A call made while the list is open reuses the
             ' open form, and the m_ values from the call that opened it stay in place.
             If Not IsShowing Then
+                If Not MyForms.FSpreadList Is Nothing Then
+                    MyForms.FSpreadList.Dispose()
+                End If
+                If Not MyForms.FSearchIndex Is Nothing Then
+                    MyForms.FSearchIndex.Dispose()
+                End If
                 MyForms.FSpreadList = New SpreadList
                 MyForms.FSearchIndex = New FrmSearchIndex
                 MyForms.FSpreadList.ev = Ev

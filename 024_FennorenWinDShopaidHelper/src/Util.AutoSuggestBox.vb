@@ -36,6 +36,12 @@ Partial Public Class Util
             ' A new popup and search index are built only when none is showing. While one is
             ' showing, it is reused and the Ev passed on this call is not applied.
             If IsShowing = False Then
+                If Not FSpreadList Is Nothing Then
+                    FSpreadList.Dispose()
+                End If
+                If Not FSearchIndex Is Nothing Then
+                    FSearchIndex.Dispose()
+                End If
                 FSpreadList = New SpreadList
                 FSpreadList.Ev = Ev
                 FSearchIndex = New FrmSearchIndex

@@ -390,6 +390,7 @@ Prod:
                             Transcon = GetConnection()
                             Transcon.Open()
                             MonthEndTranscon = Transcon
+                            If nDatabases > 0 Then Transcon.ChangeDatabase(CommonDb(i))
                             trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
                             Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
                             Dim LastMonthTrans As String = CustomerTrans.GetLastMonthTrans(Transcon, trans)
@@ -408,6 +409,7 @@ Prod:
                                     If XtraMessageBox.Show("Do you want Create Month End Transaction for " & MonthName(Month(ActualMonthtoEnd)) & Year(ActualMonthtoEnd) & " ?", PrgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                                         trans.Dispose()
                                         Transcon.Close()
+                                        If nDatabases > 0 Then Con.ChangeDatabase(Database)
                                         CommitLoginProcessNew()
                                         If FrmMonthEnd.Visible = True Then
                                             Globe.TerminateMonthEnd = True
@@ -490,6 +492,7 @@ Prod:
                             Transcon = GetConnection()
                             Transcon.Open()
                             MonthEndTranscon = Transcon
+                            If nDatabases > 0 Then Transcon.ChangeDatabase(CommonDb(i))
                             trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
                         End If
 
@@ -545,6 +548,7 @@ Prod:
                                     XtraMessageBox.Show("Month End is not Possible for Back Date", PrgTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     trans.Dispose()
                                     Transcon.Close()
+                                    If nDatabases > 0 Then Con.ChangeDatabase(Database)
                                     CommitLoginProcessNew()
                                     If FrmMonthEnd.Visible = True Then
                                         Globe.TerminateMonthEnd = True
@@ -618,6 +622,7 @@ PTrans:
                         Transcon.Close()
                     End If
                 Next
+                If nDatabases > 0 Then Con.ChangeDatabase(Database)
                 ' The lock is released once, after all databases.
                 CommitLoginProcessNew()
                 bMonthEndLocked = False

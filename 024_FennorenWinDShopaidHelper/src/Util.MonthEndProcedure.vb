@@ -29,7 +29,7 @@ Partial Public Class Util
         Dim myCon As IDbConnection
         Dim j As Int32
         Dim DivisionBasedMonthEnd As Boolean, PackageVersion As String
-        Dim isBackupTaken2 As Boolean, FromDbTo As Int16
+        Dim isBackupTaken2 As Boolean, FromDbTo As Int16, bLocked As Boolean
 
         isBackupTaken2 = False
         ' This text is used only as the message box caption.
@@ -76,7 +76,7 @@ Partial Public Class Util
                                 ' If a login is already under process, control jumps to the
                                 ' label at the end and the function returns False.
                                 If LoginUnderProcessNew(UserCon) = True Then GoTo Exceptionhandler
-                                UpdateLoginProcessNew(3, UserName)
+                                UpdateLoginProcessNew(3, UserName) : bLocked = True
 
                                 ConDiv = GetConnection()
                                 ConDiv.Open()
@@ -277,7 +277,7 @@ Partial Public Class Util
                                 ' been processed.
                                 Trans.Commit() : ConDiv.Close()
 
-                                CommitLoginProcessNew()
+                                CommitLoginProcessNew() : bLocked = False
 
                                 ' Shrinking runs only after the commit, one dsp_ShrinkDb call
                                 ' per database, on Con.
@@ -325,7 +325,7 @@ Partial Public Class Util
 
 
             If LoginUnderProcessNew(UserCon) = True Then GoTo Exceptionhandler
-            UpdateLoginProcessNew(3, UserName)
+            UpdateLoginProcessNew(3, UserName) : bLocked = True
 
             For i = 0 To FromDbTo
 
@@ -547,7 +547,7 @@ Partial Public Class Util
 
             Next
             If FromDbTo > 0 Then Con.ChangeDatabase(Database)
-            CommitLoginProcessNew()
+            CommitLoginProcessNew() : bLocked = False
 
             ' Shrinking is skipped in this path unless a backup succeeded.
             If isBackupTaken2 Then
@@ -579,6 +579,7 @@ Partial Public Class Util
                 Trans.Dispose()
                 If TransCon IsNot Nothing Then TransCon.Close()
             End If
+            If bLocked Then CommitLoginProcessNew()
             Throw ex
         End Try
 ' Reached only through GoTo, so the function returns its default value of False.

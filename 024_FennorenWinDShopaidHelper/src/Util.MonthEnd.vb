@@ -31,8 +31,8 @@ Partial Public Class Util
             If Val(GetOptionParameter(1, "Division Based MonthEnd")) = 0 Or PackageId <> 6 Then
                 If Not bSelYearEndDB Then
                     If Product.IsProductExists(Con) Then
-                        If Not ProductTrans.IsMonthTransExists(Format(GetDate, "01/MM/yy"), Con) Then
-                            If Not ProductTrans.IsPreviousMonthTrans(Format(GetDate, "01/MM/yy"), Con) Then
+                        If Not ProductTrans.IsMonthTransExists(FirstOfMonth(GetDate), Con) Then
+                            If Not ProductTrans.IsPreviousMonthTrans(FirstOfMonth(GetDate), Con) Then
                                 Dim YearEnd As Integer = Val(GetOptionParameter(1, "YearEnd", True, False, Con))
                                 Dim nDatabases As Int16 = 0
                                 ' nDatabases is the last CommonDb index processed: UBound 3 gives
@@ -53,7 +53,7 @@ Partial Public Class Util
                                 MonthEndTranscon = Transcon
                                 Dim trans As IDbTransaction
                                 trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
-                                Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
+                                Dim MonthToEnd As Date = FirstOfMonth(GetDate)
                                 Dim LastMonthTrans As String = ProductTrans.GetLastMonthTrans(Transcon, trans)
                                 Dim ActualMonthtoEnd As Date
                                 ' No last month, or one of 01/01/2000, means no month was closed yet, so
@@ -334,7 +334,7 @@ Prod:
                     Else
                         ' With no products yet, only the current month's ProductTrans is created,
                         ' on Con without a transaction. No backup or roll forward runs.
-                        Product.CreateProductTrans(Format(GetDate, "01/MM/yy"), Con)
+                        Product.CreateProductTrans(FirstOfMonth(GetDate), Con)
                     End If
                 End If
                 ' Also reached when the current month already exists or bSelYearEndDB is True;
@@ -362,7 +362,7 @@ Prod:
                     End If
                     If Product.IsProductExists(Con) Then
                         'check if transaction creation is done
-                        If Not CustomerTrans.IsMonthTransExists(Format(GetDate, "01/MM/yy"), Con) Then
+                        If Not CustomerTrans.IsMonthTransExists(FirstOfMonth(GetDate), Con) Then
 
                             'perform backup incase no backup is taken
                             If Not bBackupTaken Then
@@ -392,7 +392,7 @@ Prod:
                             MonthEndTranscon = Transcon
                             If nDatabases > 0 Then Transcon.ChangeDatabase(CommonDb(i))
                             trans = Transcon.BeginTransaction(IsolationLevel.ReadCommitted)
-                            Dim MonthToEnd As Date = Format(GetDate, "01/MM/yy")
+                            Dim MonthToEnd As Date = FirstOfMonth(GetDate)
                             Dim LastMonthTrans As String = CustomerTrans.GetLastMonthTrans(Transcon, trans)
                             Dim ActualMonthtoEnd As Date
                             If Not IsDate(LastMonthTrans) OrElse CDate(LastMonthTrans) = "01/01/2000" Then
@@ -525,9 +525,8 @@ Prod:
                             End If
                             Dim MonthToEnd As Date = dr("OperatingDate")
                             ' Truncated to the first of the division's operating month: an
-                            ' OperatingDate of 15 August gives 1 August. The text is built in
-                            ' day/month/year order and converted back to a Date.
-                            MonthToEnd = "01/" & Month(MonthToEnd) & "/" & Year(MonthToEnd)
+                            ' OperatingDate of 15 August gives 1 August.
+                            MonthToEnd = FirstOfMonth(MonthToEnd)
                             Dim DivCode As String = dr("DivisionCode")
                             ' Divisions whose month already exists are skipped. Quotes in the code
                             ' are doubled before it goes into the filter.

@@ -51,12 +51,10 @@ Partial Public Class Util
             If Val(GetOptionParameter(1, "Division Based MonthEnd", False, False, Nothing, Nothing, Nothing)) = 0 Or PackageId <> 6 Then
                 If Not bSelYearEndDB Then
                     If Product.IsProductExists(cnn) Then
-                        ' The string is built day-first, so CDate yields the first of the
-                        ' current month only under a culture that reads day/month/year.
-                        If Not ProductTrans.IsMonthTransExists(CDate((Format(GetDate(Nothing, Nothing, ""), "01/MM/yy"))), cnn) Then
+                        If Not ProductTrans.IsMonthTransExists(FirstOfMonth(GetDate(Nothing, Nothing, "")), cnn) Then
                             ' When this returns True, the Else branch refuses with "Older
                             ' Date", sets Globe.TerminateMonthEnd and returns False.
-                            If Not (Fennoren.DShopaid.Data4Sql.ProductTrans.IsPreviousMonthTrans(CDate((Format(GetDate(Nothing, Nothing, ""), "01/MM/yy"))), cnn)) Then
+                            If Not (Fennoren.DShopaid.Data4Sql.ProductTrans.IsPreviousMonthTrans(FirstOfMonth(GetDate(Nothing, Nothing, "")), cnn)) Then
                                 Dim YearEndMnt As Integer = Val(GetOptionParameter(1, "YearEnd", True, False, cnn, Nothing, Nothing))
                                 Dim loopUpper As Short
                                 ' The last CommonDb entry is never looped over. With UBound 2,
@@ -79,7 +77,7 @@ Partial Public Class Util
                                 cn = GetConnection()
                                 cn.Open()
                                 Trans = cn.BeginTransaction(IsolationLevel.ReadCommitted)
-                                IdDate = CDate((Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")))
+                                IdDate = FirstOfMonth(GetDate(Nothing, Nothing, ""))
                                 LastMonthDate = ProductTrans.GetLastMonthTrans(cn, Trans, False)
                                 ' A last month of 01/01/2000 restarts at the current month.
                                 ' Otherwise the next month after the last closed one is
@@ -214,8 +212,7 @@ Partial Public Class Util
 
                                     'Year End
                                     If Month(MonthEndDate) = YearEndMnt Then
-                                        ' The filter date is month-first (MM/dd/yy), unlike
-                                        ' the day-first string used to build dates above.
+                                        ' The filter date is month-first (MM/dd/yy).
                                         Update("CustomerTrans", "YearPurcahase=0,YearlysalesValue=0,YearlysalesVat=0", cn, Trans, "MonthofStatistics='" & Format(MonthEndDate, "MM/dd/yy") & "'", Nothing)
                                         Update("SalesRepTrans", "YearPurchase=0,YearlysalesValue=0,YearlysalesVat=0", cn, Trans, "MonthofStatistics='" & Format(MonthEndDate, "MM/dd/yy") & "'", Nothing)
 
@@ -326,7 +323,7 @@ Partial Public Class Util
                 If Product.IsProductExists(cnn) Then
                     ' Here the customer side decides whether the current month exists. When it
                     ' does, only a transaction is opened and the division loop runs.
-                    If Not (CustomerTrans.IsMonthTransExists(CDate((Format(GetDate(Nothing, Nothing, ""), "01/MM/yy"))), cnn, Nothing, Nothing)) Then
+                    If Not (CustomerTrans.IsMonthTransExists(FirstOfMonth(GetDate(Nothing, Nothing, "")), cnn, Nothing, Nothing)) Then
                         ' bSuccess keeps the backup to at most one round per run, across
                         ' databases and division rows.
                         If Not bSuccess Then
@@ -357,7 +354,7 @@ Partial Public Class Util
 
                         Trans = cn.BeginTransaction(IsolationLevel.ReadCommitted)
 
-                        IdDate = CDate((Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")))
+                        IdDate = FirstOfMonth(GetDate(Nothing, Nothing, ""))
                         LastMonthDate = CustomerTrans.GetLastMonthTrans(cn, Trans, False)
                         If Not IsDate(LastMonthDate) OrElse CDate(LastMonthDate) = CDate("01/01/2000") Then
                             MonthEndDate = IdDate
@@ -458,9 +455,8 @@ Partial Public Class Util
 
 
                         Dim OperatingDate As Date = CDate(row("OperatingDate"))
-                        ' Reduces the operating date to the first of its month, built
-                        ' day-first like the other date strings.
-                        OperatingDate = CDate("01/" & Month(OperatingDate) & "/" & Year(OperatingDate))
+                        ' Reduces the operating date to the first of its month.
+                        OperatingDate = FirstOfMonth(OperatingDate)
 
                         Dim DiVCode As String = row("DivisionCode")
 

@@ -54,11 +54,11 @@ Partial Public Class Util
                 Dim ConDiv As IDbConnection
                 If Not bSelYearEndDB Then
                     If Product.IsProductExists(Con) AndAlso _
-                            Not ProductTrans.IsMonthTransExists(CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")), Con) Then
+                            Not ProductTrans.IsMonthTransExists(FirstOfMonth(GetDate(Nothing, Nothing, "")), Con) Then
                         If XtraMessageBox.Show("Transaction Data for the Current Running Month is not Found" & vbCrLf & _
                                                 "Do you want Create it Now?", PackageVersion, MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 
-                            If Not ProductTrans.IsPreviousMonthTrans(CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")), Con) Then
+                            If Not ProductTrans.IsPreviousMonthTrans(FirstOfMonth(GetDate(Nothing, Nothing, "")), Con) Then
 
                                 Dim YearEndMonth As Integer = Val(GetOptionParameter(1, "YearEnd", True, False, Con, Nothing, Nothing))
 
@@ -85,7 +85,7 @@ Partial Public Class Util
                                 ' transaction, so every month and every database commits
                                 ' together or not at all. Backups use Con and stay outside it.
                                 Trans = ConDiv.BeginTransaction(IsolationLevel.ReadCommitted)
-                                dTo = CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy"))
+                                dTo = FirstOfMonth(GetDate(Nothing, Nothing, ""))
 
 
                                 Dim LastMonthTrans As String
@@ -335,7 +335,7 @@ Partial Public Class Util
 
                     ' This path decides on CustomerTrans for the current month, not
                     ' ProductTrans.
-                    If Not CustomerTrans.IsMonthTransExists(CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy")), Con, Nothing, Nothing) Then
+                    If Not CustomerTrans.IsMonthTransExists(FirstOfMonth(GetDate(Nothing, Nothing, "")), Con, Nothing, Nothing) Then
 
                         ' A backup is taken at most once per run, whichever path reaches it
                         ' first.
@@ -371,7 +371,7 @@ Partial Public Class Util
                         If FromDbTo > 0 Then myCon.ChangeDatabase(CommonDb(i))
                         Trans = myCon.BeginTransaction(IsolationLevel.ReadCommitted)
 
-                        dTo = CDate(Format(GetDate(Nothing, Nothing, ""), "01/MM/yy"))
+                        dTo = FirstOfMonth(GetDate(Nothing, Nothing, ""))
 
 
                         Dim LastMonthTrans As String
@@ -480,8 +480,8 @@ Partial Public Class Util
 
                         dCur = CDate(dr("OperatingDate"))
                         ' The operating date is normalised to the first of its month, e.g. 17
-                        ' March 2024 gives "01/3/2024".
-                        dCur = CDate("01/" & Month(dCur) & "/" & Year(dCur))
+                        ' March 2024 gives 1 March 2024.
+                        dCur = FirstOfMonth(dCur)
 
                         Code = dr("DivisionCode")
 

@@ -158,4 +158,38 @@ Public Class StockTests
             End Try
         End Using
     End Sub
+    ' A sale of 3 of a recipe product needing 2 of an ingredient each takes 6 of the ingredient,
+    ' from its batches in turn, and counts 6 in the month's statistics.
+    <Fact>
+    Public Sub RecipeSaleTakesTheIngredientForEveryUnitSold()
+        Shop.Start()
+        Dim pc = ShopDb.NewCode(), rm = pc + 1, b1 = ShopDb.NewCode(), b2 = b1 + 1
+        Dim today = Fennoren.Win.DShopaid.Helper.Util.GetDate(), month = New Date(today.Year, today.Month, 1)
+        Using con = ShopDb.Open()
+            Try
+                Shop.NewTax(con, pc, 5)
+                NewProduct(con, pc)
+                ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName, AllowNegativeStock, TotalStock, DoNotCheckStock, ProductTypeForProduction) VALUES (@p0, 'Sugar', 0, 15, 0, 0)", rm)
+                NewBatch(con, b1, rm, 5, 0)
+                NewBatch(con, b2, rm, 10, 0)
+                ShopDb.Run(con, "UPDATE Batches SET PurchaseUnit = 1, PurchaseTaxCode = @p1, PurchasePrice = 6, SalesTaxCode = @p1 WHERE ProductCode = @p0", rm, pc)
+                ShopDb.Run(con, "INSERT INTO RecipeHeader (RecipeCode, RecipeName, BaseOutputProduct) VALUES (@p0, 'Syrup', @p0)", pc)
+                ShopDb.Run(con, "INSERT INTO RecipeDetails (ID, RecipeCode, ProductCode, Quantity, InputOrOutput) VALUES (@p0, @p0, @p1, 2, 0)", pc, rm)
+                ShopDb.Run(con, "INSERT INTO ProductTrans (MonthofStatistics, ProductCode, StockinHand, OpeningStock, SaleQuantity) VALUES (@p0, @p1, 15, 15, 0)", month, rm)
+                Using tr = con.BeginTransaction()
+                    Assert.Equal("SUCCESS", Fennoren.Win.DShopaid.Helper.Util.UpdateStock4RecipeProducts(pc, con, tr, "SB01000001", today, 1, today, "SB", "1", "SB", 1, True, 3))
+                    tr.Commit()
+                End Using
+                Assert.Equal({0.0, 9.0}, {CDbl(ShopDb.Scalar(con, "SELECT Stock FROM Batches WHERE BatchCode = @p0", b1)), CDbl(ShopDb.Scalar(con, "SELECT Stock FROM Batches WHERE BatchCode = @p0", b2))})
+                Assert.Equal(9.0, CDbl(ShopDb.Scalar(con, "SELECT StockinHand FROM ProductTrans WHERE ProductCode = @p0 AND MonthofStatistics = @p1", rm, month)))
+                Assert.Equal(6.0, CDbl(ShopDb.Scalar(con, "SELECT SaleQuantity FROM ProductTrans WHERE ProductCode = @p0 AND MonthofStatistics = @p1", rm, month)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM RecipeHeader WHERE RecipeCode = @p0", pc)
+                ShopDb.Run(con, "DELETE FROM RecipeDetails WHERE RecipeCode = @p0", pc)
+                Clean(con, pc)
+                Clean(con, rm)
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", pc)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -110,4 +110,32 @@ Public Class MonthEndTests
             End Try
         End Using
     End Sub
+
+    ' A batch first seen in an earlier month gets a month-end row for each month from that one up
+    ' to the last, also where the program runs with month-first dates.
+    <Fact>
+    Public Sub MonthEndBatchesFollowTheMonthsUnderMonthFirstDates()
+        Dim pc = ShopDb.NewCode(), bc = pc + 1
+        Dim today = Fennoren.Win.DShopaid.Helper.Util.GetDate(), first = New Date(today.Year, today.Month, 1).AddMonths(-2)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName) VALUES (@p0, 'Antacid')", pc)
+                ShopDb.Run(con, "INSERT INTO Batches (BatchCode, ProductCode, Stock, FreeStock, DisStock, BatchDescription) VALUES (@p0, @p1, 10, 0, 0, 'AN1')", bc, pc)
+                Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("en-US")
+                Using tr = con.BeginTransaction()
+                    Fennoren.Win.DShopaid.Helper.Util.CreateMonthEndBatches(first.AddDays(9), pc, bc, con, tr)
+                    tr.Commit()
+                End Using
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                Assert.Equal(2L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM MonthEndBatches WHERE BatchCode = @p0", bc)))
+                Assert.Equal(1L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM MonthEndBatches WHERE BatchCode = @p0 AND MonthofStatistics = @p1", bc, first)))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                ShopDb.Run(con, "DELETE FROM MonthEndBatches WHERE BatchCode = @p0", bc)
+                ShopDb.Run(con, "DELETE FROM Batches WHERE BatchCode = @p0", bc)
+                ShopDb.Run(con, "DELETE FROM Products WHERE ProductCode = @p0", pc)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -198,6 +198,7 @@ Partial Public Class Util
                 rsUpdate.Dispose()
 
             End If
+            If Not cm Is Nothing Then cm.Dispose()
         End Try
     End Function
 
@@ -448,7 +449,7 @@ Partial Public Class Util
             End If
             Return Str
         Catch ex As Exception
-
+            XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.ErrorMsgOnly), MsgHeader, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Function
 
@@ -508,7 +509,7 @@ Partial Public Class Util
 
                 ' After sorting newest first, blanking the first N slots keeps the N newest files.
                 ' Every other listed file is deleted.
-                For i = 0 To NoOfFllstoRetain - 1
+                For i = 0 To Math.Min(NoOfFllstoRetain, Lst_Bkfiles_To_Retain.Length) - 1
                     Lst_Bkfiles_To_Retain(i) = ""
                 Next
                 For i = 0 To Lst_Bkfiles_To_Retain.Length - 1

@@ -60,9 +60,10 @@ Public Class MailTests
         End Using
     End Sub
 
-    ' No file to attach, or no server at the address: the send fails to the caller.
+    ' No file to attach: the mail goes without one. No server at the address: the send
+    ' reports False.
     <Fact>
-    Public Sub MailFailsWithoutFileOrServer()
+    Public Sub MailGoesWithoutFileAndFailsWithoutServer()
         Dim file = IO.Path.GetTempFileName()
         Using con = ShopDb.Open()
             Try
@@ -70,10 +71,12 @@ Public Class MailTests
                 Using sink As New SmtpSink()
                     port = sink.Port
                     PointAt(con, port)
-                    Assert.ThrowsAny(Of ArgumentException)(Sub() Util.SendEmailMessage("", "owner@pharmacy.test", "s", "m"))
-                    Assert.Equal(0, sink.Messages.Count)
+                    Assert.True(Util.SendEmailMessage("", "owner@pharmacy.test", "s", "m"))
+                    Dim msg As String = Nothing
+                    Assert.True(sink.Messages.TryTake(msg, 10000))
                 End Using
-                Assert.ThrowsAny(Of Net.Mail.SmtpException)(Sub() Util.SendEmailMessage("", "owner@pharmacy.test", "s", "m", file))
+                Assert.False(Util.SendEmailMessage("", "owner@pharmacy.test", "s", "m", file))
+                Assert.False(Util.MailSent)
             Finally
                 IO.File.Delete(file)
             End Try

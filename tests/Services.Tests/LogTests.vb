@@ -47,6 +47,24 @@ Public Class LogTests
         End Using
     End Sub
 
+    ' On a month-first machine the log still carries the server's day.
+    <Fact>
+    Public Sub BackDatedLogKeepsTheDayOnAMonthFirstMachine()
+        Dim no = "BD" & ShopDb.NewCode()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Using con = ShopDb.Open()
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("en-US")
+                Util.WriteBackDatedlog(1, no, New Date(2026, 3, 2), 2, , , , con)
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                Assert.Equal(Date.Today, CDate(ShopDb.Scalar(con, "SELECT Serverdate FROM BackDatedLog WHERE Transno = @p0", no)))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+                ShopDb.Run(con, "DELETE FROM BackDatedLog WHERE Transno = @p0", no)
+            End Try
+        End Using
+    End Sub
+
     ' Each import writes a line to the day's log in the folder it names.
     <Fact>
     Public Sub ImportLogGetsALinePerCall()

@@ -65,6 +65,21 @@ Public Class LogTests
         End Using
     End Sub
 
+    ' The January clean-up takes the sync errors of the December before.
+    <Fact>
+    Public Sub JanuaryCleanUpRemovesLastDecembersSyncErrors()
+        Dim tag = "CleanUp" & ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO SyncErrorLog (TransactionMaster, ErrorDescription, ErrDate) VALUES (@p0, 'old', @p1)", tag, New Date(2000, 12, 20))
+                Util.ClearExportImportLog(New Date(2001, 1, 10), con, Nothing)
+                Assert.Equal(0L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM SyncErrorLog WHERE TransactionMaster = @p0", tag)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM SyncErrorLog WHERE TransactionMaster = @p0", tag)
+            End Try
+        End Using
+    End Sub
+
     ' Each import writes a line to the day's log in the folder it names.
     <Fact>
     Public Sub ImportLogGetsALinePerCall()

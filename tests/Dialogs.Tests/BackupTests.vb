@@ -32,6 +32,22 @@ Public Class BackupTests
         End Try
     End Sub
 
+    ' A folder with fewer backups than are to be kept keeps them all, and the clean-up succeeds.
+    <Fact>
+    Public Sub FewerBackupsThanKeptAreAllKept()
+        Shop.SignIn()
+        Dim folder = Path.Combine(Path.GetTempPath(), "shopbackup" & Shop.NewCode())
+        Directory.CreateDirectory(folder)
+        Try
+            File.WriteAllText(Path.Combine(folder, "a.bak"), "a")
+            File.WriteAllText(Path.Combine(folder, "b.bak"), "b")
+            Assert.True(Shop.OnUi(Function() Util.DeleteBakFilesOnGivenDirectory(folder)))
+            Assert.Equal(2, Directory.GetFiles(folder, "*.bak").Length)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub NewShopDatabaseIsMadeFromTheTemplateSizedAndShrunk()
         Shop.SignIn()

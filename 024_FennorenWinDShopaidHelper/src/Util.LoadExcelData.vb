@@ -55,7 +55,7 @@ Partial Public Class Util
                         If Val(ds.Tables(0).Rows(0).Item(2)) = 1 Then
                             ' Removes the marker text and every "]" in the value, including any
                             ' that belong to the text itself.
-                            DStr = Replace(DT.Rows(n)(i), "!CDATA[", "")
+                            DStr = Replace(DT.Rows(n)(i), "![CDATA[", "")
                             DStr = Replace(DStr, "]", "")
                             hT.Add(GetFieldNameFromHashtable(FieldName), DStr)
 
@@ -225,7 +225,7 @@ Partial Public Class Util
                         ds = New DataSet
                         ds = GetDataSet4Query("Select DefaultCaption,FieldName,FieldType,ParameterValue From MasterSettings where Formid=" & FrmId & " and replace(replace(replace(replace(replace(replace( DefaultCaption,'%',''),'_',''),'.',''),',',''),'/',''),'-','')='" & Replace(FieldName, "'", "''") & "'", Nothing)
                         If Val(ds.Tables(0).Rows(0).Item(2)) = 1 Then
-                            DStr = Replace(DT.Rows(n)(i), "!CDATA[", "")
+                            DStr = Replace(DT.Rows(n)(i), "![CDATA[", "")
                             DStr = Replace(DStr, "]", "")
                             hT.Add(GetFieldNameFromHashtable(FieldName), DStr)
 

@@ -170,6 +170,26 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' A sheet whose heading carries punctuation as the screen shows it ("E-Mail") is imported.
+    <Fact>
+    Public Sub SheetHeadingWithPunctuationIsImported()
+        Dim mfr = "X" & ShopDb.NewCode()
+        Dim sheet As New DataTable()
+        For Each c In {"Manufacturer Code", "Manufacturer Name", "E-Mail", "IsUpdated"}
+            sheet.Columns.Add(c)
+        Next
+        sheet.Rows.Add(mfr, "Zen Labs", "zen@x.test", DBNull.Value)
+        Using con = ShopDb.Open(), dlg As New Dialogs()
+            Try
+                Util.ImportDataFromExcel("Manufact", sheet.DefaultView, 0, False, New Windows.Forms.ProgressBar())
+                Assert.Empty(dlg.Seen)
+                Assert.Equal("zen@x.test", New Fennoren.DShopaid.Data4Sql.Manufacturer("Manufacturercode = '" & mfr & "'", con).Email)
+            Finally
+                ShopDb.Run(con, "DELETE FROM Manufacturers WHERE Manufacturercode = @p0", mfr)
+            End Try
+        End Using
+    End Sub
+
     ' A workbook without the sheet the query names is refused (the message box tells it).
     <Fact>
     Public Sub MissingSheetIsTold()

@@ -190,6 +190,29 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' A unit whose code is not yet in the master is added (numbered after the last unit).
+    <Fact>
+    Public Sub NewUnitIsImported()
+        Dim code = ShopDb.NewCode()
+        Dim sheet As New DataTable()
+        For Each c In {"Unit Code", "Unit Name", "IsUpdated"}
+            sheet.Columns.Add(c)
+        Next
+        sheet.Rows.Add(code, "Strip of 10", DBNull.Value)
+        Using con = ShopDb.Open(), dlg As New Dialogs()
+            Try
+                ShopDb.Run(con, "INSERT INTO MasterSettings (FormID, FieldID, FieldCaption, DefaultCaption, FieldName, FieldType, IsVisible) " &
+                           "VALUES (28, 901, 'Unit Code', 'Unit Code', 'Unitcode', 1, 1), (28, 902, 'Unit Name', 'Unit Name', 'Unitdescription', 1, 1)")
+                Util.ImportDataFromExcel("UnitDescription", sheet.DefaultView, 0, False, New Windows.Forms.ProgressBar())
+                Assert.Equal("Strip of 10", ShopDb.Scalar(con, "SELECT Unitdescription FROM UnitDescription WHERE OldCode = @p0", CStr(code)))
+                Assert.Equal(1, CInt(sheet.Rows(0)("IsUpdated")))
+            Finally
+                ShopDb.Run(con, "DELETE FROM UnitDescription WHERE OldCode = @p0", CStr(code))
+                ShopDb.Run(con, "DELETE FROM MasterSettings WHERE FormID = 28 AND FieldID IN (901, 902)")
+            End Try
+        End Using
+    End Sub
+
     ' A workbook without the sheet the query names is refused (the message box tells it).
     <Fact>
     Public Sub MissingSheetIsTold()

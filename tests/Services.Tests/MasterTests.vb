@@ -213,6 +213,21 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' A sheet with no rows left to import still ends the run and writes its import log.
+    <Fact>
+    Public Sub EmptySheetImportIsLogged()
+        Dim sheet As New DataTable()
+        For Each c In {"Manufacturer Code", "Manufacturer Name", "IsUpdated"}
+            sheet.Columns.Add(c)
+        Next
+        Using con = ShopDb.Open(), dlg As New Dialogs()
+            Dim before = CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM ImportInformation WHERE Master = 'Manufact'"))
+            Util.ImportDataFromExcel("Manufact", sheet.DefaultView, 0, False, New Windows.Forms.ProgressBar())
+            Assert.Empty(dlg.Seen)
+            Assert.Equal(before + 1, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM ImportInformation WHERE Master = 'Manufact'")))
+        End Using
+    End Sub
+
     ' A workbook without the sheet the query names is refused (the message box tells it).
     <Fact>
     Public Sub MissingSheetIsTold()

@@ -124,4 +124,19 @@ Public Class SettingsTests
             End Try
         End Using
     End Sub
+
+    ' The last pick-list number is the given location's own; a location without lists has 0.
+    <Fact>
+    Public Sub LastPickListNumberIsTheLocations()
+        Dim loc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO PickListMaster (LocationId, PLNumber) VALUES (@p0, 7), (@p0, 12), (@p1, 40)", loc, loc + 1)
+                Assert.Equal("12", Util.GetLastPLNumber(loc, con))
+                Assert.Equal("0", Util.GetLastPLNumber(loc + 2, con))
+            Finally
+                ShopDb.Run(con, "DELETE FROM PickListMaster WHERE LocationId BETWEEN @p0 AND @p1", loc, loc + 1)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -139,4 +139,12 @@ Public Class SettingsTests
             End Try
         End Using
     End Sub
+
+    ' With the operating date in use but none set, the date is the server's day.
+    <Fact>
+    Public Sub UnsetOperatingDateGivesTheServersDay()
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(1, "Use Operating Date", "1").Set(1, "Set Operating Date", Nothing)
+            Assert.Equal(CDate(ShopDb.Scalar(con, "SELECT GetDate()")).Date, Util.GetDate())
+        End Using
+    End Sub
 End Class

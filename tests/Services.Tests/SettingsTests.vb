@@ -147,4 +147,16 @@ Public Class SettingsTests
             Assert.Equal(CDate(ShopDb.Scalar(con, "SELECT GetDate()")).Date, Util.GetDate())
         End Using
     End Sub
+
+    ' An amount in words: a hundred crore is one hundred, a fraction is read to its hundredths,
+    ' and a unit word starts no dash in million style.
+    <Fact>
+    Public Sub AmountInWordsSpellsTheAmount()
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(1, "AmountInWordsFormat", "Lakh And Crore").Set(1, "Descripion", "Rupees").Set(1, "Denomination", "Paise")
+            Assert.Equal("Rupees One Hundred Crore Only", Util.AmountInWords("1000000000"))
+            Assert.Equal("Rupees Twelve And Fifty Paise Only", Util.AmountInWords("12.505"))
+            opts.Set(1, "AmountInWordsFormat", "Million")
+            Assert.Equal("Rupees Seven And Five Paise Only", Util.AmountInWords("7.05"))
+        End Using
+    End Sub
 End Class

@@ -350,27 +350,31 @@ Partial Public Class Util
                     Next
 
                     ' for width
+                    cnter = 0
                     For i = 0 To UBound(columnIndexes)
-                        ' Widths, locked and visible flags are applied by position i, so the
-                        ' four pipe lists must have the same number of entries. A shorter list
-                        ' throws partway through, leaving earlier columns changed, and ends in
-                        ' Return False. A non-numeric width gives Val 0.
-                        .Columns(i).Width = Val(columnWidth(i))
+                        ' Entry i of the widths, locked and visible flags goes to the position
+                        ' its column was moved to; stored labels missing from the grid are
+                        ' skipped. The four pipe lists must have the same number of entries. A
+                        ' shorter list throws partway through, leaving earlier columns changed,
+                        ' and ends in Return False. A non-numeric width gives Val 0.
+                        If Not hshcollforSprHeaderdtls.Contains(UCase(columnIndexes(i))) Then Continue For
+                        .Columns(cnter).Width = Val(columnWidth(i))
                         ' Only "0" unlocks the column. Any other stored value locks it.
                         If lockedcolumn(i) = "0" Then
-                            .Columns(i).Locked = False
+                            .Columns(cnter).Locked = False
                         Else
-                            .Columns(i).Locked = True
+                            .Columns(cnter).Locked = True
                             ' A locked column also stops taking focus. Unlocking does not set
                             ' CanFocus back, so a column locked earlier stays unfocusable.
-                            .Columns(i).CanFocus = False
+                            .Columns(cnter).CanFocus = False
                         End If
                         ' Only "0" hides the column. Any other stored value shows it.
                         If visiblecolumn(i) = "0" Then
-                            .Columns(i).Visible = False
+                            .Columns(cnter).Visible = False
                         Else
-                            .Columns(i).Visible = True
+                            .Columns(cnter).Visible = True
                         End If
+                        cnter = cnter + 1
                     Next
                 End With
                 Return True

@@ -30,6 +30,22 @@ Public Class SettingsTests
         End Using
     End Sub
 
+    ' An option read on the caller's own connection leaves that connection open for its next
+    ' command.
+    <Fact>
+    Public Sub OptionReadOnTheCallersConnectionLeavesItOpen()
+        Dim k = "T" & ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO Optionparameter (Optiongroupid, Parameterid, Parameterkey, Parametertype, Defaultvalue, Parametervalue, IsRoleSpecific, ClientSpecific) VALUES (3, 1, @p0, 1, '0', '1', 0, 0)", k)
+                Assert.Equal("1", Util.GetOptionParameter1(3, k, False, Nothing, con, Nothing))
+                Assert.Equal(ConnectionState.Open, con.State)
+            Finally
+                ShopDb.Run(con, "DELETE FROM Optionparameter WHERE Parameterkey = @p0", k)
+            End Try
+        End Using
+    End Sub
+
     ' Option groups list those of the main module; a group's options come as an XML island.
     <Fact>
     Public Sub OptionGroupListsItsOptions()

@@ -97,4 +97,25 @@ Public Class GridLayoutTests
                   End Sub)
         Assert.Equal("Code|Product Name|Qty|Rate / 60|0|50|80 / 1|0|1|1 / 0|0|0|0", Saved(moduleName, "sprBill"))
     End Sub
+
+    ' A report layout saved before a column was dropped from the grid still sets the remaining
+    ' columns' widths and visibility.
+    <Fact>
+    Public Sub ReportLayoutSkipsASavedColumnTheGridNoLongerHas()
+        Shop.SignIn()
+        Dim report = Shop.NewCode()
+        Using con = Shop.Db()
+            Using cmd As New SqlCommand("INSERT INTO ReportDisplaysettings (Reportid, DisplayName, SpreadName, ColumnIndexes, ColumnWidth, LockedColumn, VisibleColumn, SetasDefault, ReportMode) " &
+                                        "VALUES (@p0, 'Mine', 'sprReport', 'Code|Gone|Product Name|Rate', '60|30|150|90', '0|0|0|0', '1|1|1|0', 1, 'R')", con)
+                cmd.Parameters.AddWithValue("@p0", report)
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim result = Shop.OnUi(Function()
+                                       Dim g = Grid("sprReport")
+                                       Dim applied = Util.GetReportSpreadSettingNew(report, "Mine", "R", g, Util.UserCon)
+                                       Return applied & " " & g.ActiveSheet.Columns(1).Width & " " & g.ActiveSheet.Columns(2).Width & " " & g.ActiveSheet.Columns(2).Visible
+                                   End Function)
+            Assert.Equal("True 150 90 False", result)
+        End Using
+    End Sub
 End Class

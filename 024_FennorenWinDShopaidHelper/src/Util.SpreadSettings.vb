@@ -75,6 +75,7 @@ Partial Public Class Util
                         ' Refilled before every lookup, since each MoveColumn shifts the
                         ' positions of the columns after the target.
                         LoadHeaderDetailsinHashTable(HeaderIndex, spreadControl)
+                        If Not HeaderIndex.Contains(UCase(Indexes(i))) Then Continue For
                         index = GetHeaderIndex(CStr(Indexes(i)), HeaderIndex)
                         ' Positions before j already hold earlier saved columns, so only a
                         ' column found further right is moved.
@@ -82,30 +83,33 @@ Partial Public Class Util
                         j = j + 1
                     Next
 
+                    j = 0
                     For i = 0 To UBound(Indexes)
-                        .Columns(i).Width = 0
-                        .Columns(i).Visible = False
+                        If Not HeaderIndex.Contains(UCase(Indexes(i))) Then Continue For
+                        .Columns(j).Width = 0
+                        .Columns(j).Visible = False
                         ' Val of a blank or non-numeric entry gives 0. A list shorter than
                         ' Indexes throws here, and the outer Catch returns False after earlier
                         ' columns were already changed.
-                        .Columns(i).Width = Val(Width(i))
+                        .Columns(j).Width = Val(Width(i))
                         ' Only "0" unlocks; any other value, including blank, locks the column
                         ' and stops it taking focus. Unlocked columns keep their current
                         ' CanFocus.
                         If Locked(i) = "0" Then
-                            .Columns(i).Locked = False
+                            .Columns(j).Locked = False
                         Else
-                            .Columns(i).Locked = True
-                            .Columns(i).CanFocus = False
+                            .Columns(j).Locked = True
+                            .Columns(j).CanFocus = False
                         End If
                         ' Only "0" hides; hidden columns also cannot be resized by the user.
                         If Visible(i) = "0" Then
-                            .Columns(i).Visible = False
-                            .Columns(i).Resizable = False
+                            .Columns(j).Visible = False
+                            .Columns(j).Resizable = False
                         Else
-                            .Columns(i).Visible = True
-                            .Columns(i).Resizable = True
+                            .Columns(j).Visible = True
+                            .Columns(j).Resizable = True
                         End If
+                        j = j + 1
                     Next i
                     Return True
                 End With
@@ -159,27 +163,31 @@ Partial Public Class Util
                     j = 0
                     For i = 0 To UBound(Indexes)
                         LoadHeaderDetailsinHashTable(HeaderIndex, spreadControl)
+                        If Not HeaderIndex.Contains(UCase(Indexes(i))) Then Continue For
                         index = GetHeaderIndex(CStr(Indexes(i)), HeaderIndex)
                         If index > j Then .MoveColumn(index, j, True)
                         j = j + 1
                     Next
+                    j = 0
                     For i = 0 To UBound(Indexes)
-                        .Columns(i).Width = 0
-                        .Columns(i).Visible = False
-                        .Columns(i).Width = Val(Width(i))
+                        If Not HeaderIndex.Contains(UCase(Indexes(i))) Then Continue For
+                        .Columns(j).Width = 0
+                        .Columns(j).Visible = False
+                        .Columns(j).Width = Val(Width(i))
                         If Locked(i) = "0" Then
-                            .Columns(i).Locked = False
+                            .Columns(j).Locked = False
                         Else
-                            .Columns(i).Locked = True
-                            .Columns(i).CanFocus = False
+                            .Columns(j).Locked = True
+                            .Columns(j).CanFocus = False
                         End If
                         If Visible(i) = "0" Then
-                            .Columns(i).Visible = False
-                            .Columns(i).Resizable = False
+                            .Columns(j).Visible = False
+                            .Columns(j).Resizable = False
                         Else
-                            .Columns(i).Visible = True
-                            .Columns(i).Resizable = True
+                            .Columns(j).Visible = True
+                            .Columns(j).Resizable = True
                         End If
+                        j = j + 1
                     Next i
                     Return True
                 End With

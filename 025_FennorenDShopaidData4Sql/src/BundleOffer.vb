@@ -41,7 +41,7 @@ Public Class BundleOffer
         Dim SQLStatement As String
         Dim Reader1 As SqlDataReader
         Try
-            SQLStatement = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            SQLStatement = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
 
             ActionCommand = New SqlCommand(SQLStatement, Connection)
             ActionCommand.Transaction = Me.Transaction

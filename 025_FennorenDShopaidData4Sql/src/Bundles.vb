@@ -41,7 +41,11 @@ Public Class Bundles
         Dim SQLStatement As String
         Dim Reader1 As SqlDataReader
         Try
-            SQLStatement = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            If Me.IsLockRequired Then
+                SQLStatement = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                SQLStatement = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
 
             ActionCommand = New SqlCommand(SQLStatement, Connection)
             ActionCommand.Transaction = Me.Transaction

@@ -14,13 +14,13 @@ Imports System.Data.SqlClient
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
 
         '' Variable Declaration
-        Dim lngCmd As SqlCommand
+        Dim lngCmd As SqlCommand = Nothing
         Dim lngCmdTxt As String
-        Dim lngDbReader As SqlDataReader
+        Dim lngDbReader As SqlDataReader = Nothing
 
         Try
             ' Select record from Database
-            lngCmdTxt = "SELECT * FROM " & Table & " WHERE " & Condition
+            lngCmdTxt = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
             lngCmd = New SqlCommand(lngCmdTxt, Connection)
             lngCmd.Transaction = Transaction
             lngDbReader = lngCmd.ExecuteReader()
@@ -51,6 +51,9 @@ Imports System.Data.SqlClient
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If lngDbReader IsNot Nothing Then lngDbReader.Close()
+            If lngCmd IsNot Nothing Then lngCmd.Dispose()
         End Try
 
     End Sub

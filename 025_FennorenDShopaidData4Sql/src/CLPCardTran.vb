@@ -61,7 +61,7 @@ Imports System.Data.SqlClient
 			Dim cmd As SqlCommand
 			Dim strCollectStatement As String
 
-			strCollectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			strCollectStatement = "SELECT * FROM " & MyBase.Table & If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
 			cmd = New SqlCommand(strCollectStatement, MyBase.Connection)
 			cmd.Transaction = MyBase.Transaction
 

@@ -61,7 +61,11 @@ Imports System.Data.SqlClient
 			Dim cmd As SqlCommand
 			Dim strCollectStatement As String
 
-			strCollectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			If MyBase.IsLockRequired Then
+				strCollectStatement = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+			Else
+				strCollectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			End If
 			cmd = New SqlCommand(strCollectStatement, MyBase.Connection)
 			cmd.Transaction = MyBase.Transaction
 

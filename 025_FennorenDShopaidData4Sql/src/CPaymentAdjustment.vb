@@ -97,8 +97,11 @@ Public Class CPaymentAdjustment
                 .CommandTimeout = 0
 
             End With
-            objCommand.ExecuteNonQuery()
-            objCommand.Dispose()
+            Try
+                objCommand.ExecuteNonQuery()
+            Finally
+                objCommand.Dispose()
+            End Try
         Catch ex As Exception
             Throw ex
         End Try

@@ -32,11 +32,15 @@ Public Class CPaymentAdjustmentforApproval
 
 #Region "Methods Used For Fetching The Data"
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
-        Dim objReader As SqlClient.SqlDataReader
+        Dim objReader As SqlClient.SqlDataReader = Nothing
         Dim strSelect As String
-        Dim objCommand As SqlCommand
+        Dim objCommand As SqlCommand = Nothing
         Try
-            strSelect = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            If MyBase.IsLockRequired = True Then
+                strSelect = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                strSelect = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
             objCommand = New SqlCommand(strSelect, MyBase.Connection)
             objCommand.Transaction = MyBase.Transaction
             objReader = objCommand.ExecuteReader
@@ -62,6 +66,13 @@ Public Class CPaymentAdjustmentforApproval
             Throw objException
         Catch objException As System.Exception
             Throw objException
+        Finally
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then
+                objReader.Close()
+            End If
+            If objCommand IsNot Nothing Then
+                objCommand.Dispose()
+            End If
         End Try
     End Sub
 

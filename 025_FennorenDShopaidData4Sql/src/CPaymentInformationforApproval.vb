@@ -32,11 +32,14 @@ Public Class CPaymentInformationforApproval
 
 #Region "Methods Used For Fetching The Data"
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
-        Dim objReader As SqlClient.SqlDataReader
+        Dim objReader As SqlClient.SqlDataReader = Nothing
         Dim strSelect As String
-        Dim objCommand As SqlCommand
+        Dim objCommand As SqlCommand = Nothing
         Try
             strSelect = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            If MyBase.IsLockRequired = True Then
+                strSelect = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            End If
             objCommand = New SqlCommand(strSelect, MyBase.Connection)
             objCommand.Transaction = MyBase.Transaction
             objReader = objCommand.ExecuteReader
@@ -62,6 +65,9 @@ Public Class CPaymentInformationforApproval
             Throw objException
         Catch objException As System.Exception
             Throw objException
+        Finally
+            If Not objReader Is Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
+            If Not objCommand Is Nothing Then objCommand.Dispose()
         End Try
     End Sub
 

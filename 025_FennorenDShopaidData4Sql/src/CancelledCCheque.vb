@@ -37,10 +37,10 @@ Public Class CancelledCCheque
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
         ' Create Command Object
+        Dim ActionCommand As SqlCommand = Nothing
+        Dim Reader1 As SqlDataReader = Nothing
         Try
-            Dim ActionCommand As SqlCommand
             Dim SQLStatement As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
-            Dim Reader1 As SqlDataReader
 
             ActionCommand = New SqlCommand(SQLStatement, Connection)
             ActionCommand.Transaction = Me.Transaction
@@ -67,6 +67,9 @@ Public Class CancelledCCheque
             Throw CCCOE
         Catch Ex As Exception
             Throw Ex
+        Finally
+            If Not Reader1 Is Nothing Then Reader1.Close()
+            If Not ActionCommand Is Nothing Then ActionCommand.Dispose()
         End Try
     End Sub
 

@@ -14,9 +14,9 @@ Imports System.Data.SqlClient
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
 
         '' Variable Declaration
-        Dim lngCmd As SqlCommand
+        Dim lngCmd As SqlCommand = Nothing
         Dim lngCmdTxt As String
-        Dim lngDbReader As SqlDataReader
+        Dim lngDbReader As SqlDataReader = Nothing
 
         Try
             ' Select record from Database
@@ -51,6 +51,9 @@ Imports System.Data.SqlClient
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If lngDbReader IsNot Nothing AndAlso Not lngDbReader.IsClosed Then lngDbReader.Close()
+            If lngCmd IsNot Nothing Then lngCmd.Dispose()
         End Try
 
     End Sub

@@ -56,16 +56,22 @@ Imports System.Data.SqlClient
 	''' <param name="Reader"></param>
 	Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
+		Dim cmd As SqlCommand = Nothing
+		Dim dr As SqlDataReader = Nothing
+
 		Try
 
-			Dim cmd As SqlCommand
 			Dim strCollectStatement As String
 
-			strCollectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			If MyBase.IsLockRequired Then
+				strCollectStatement = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+			Else
+				strCollectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			End If
 			cmd = New SqlCommand(strCollectStatement, MyBase.Connection)
 			cmd.Transaction = MyBase.Transaction
 
-			Dim dr As SqlDataReader = cmd.ExecuteReader
+			dr = cmd.ExecuteReader
 
 			If dr.HasRows Then
 				dr.Read()
@@ -91,6 +97,13 @@ Imports System.Data.SqlClient
 			Throw exp
 		Catch exp As Exception
 			Throw exp
+		Finally
+			If Not dr Is Nothing AndAlso Not dr.IsClosed Then
+				dr.Close()
+			End If
+			If Not cmd Is Nothing Then
+				cmd.Dispose()
+			End If
 		End Try
 
 	End Sub

@@ -68,7 +68,13 @@ Imports System.Data.SqlTypes
 
 			If dr.HasRows Then
 				dr.Read()
-				MyBase.SetFieldValuesToFieldMembers(dr)
+				Try
+					MyBase.SetFieldValuesToFieldMembers(dr)
+				Catch
+					dr.Close()
+					cmd.Dispose()
+					Throw
+				End Try
 				If dr.Read Then
 					dr.Close()
 					cmd.Dispose()

@@ -62,6 +62,9 @@ Public Class Country
             Throw objException
         Catch objException As System.Exception
             Throw objException
+        Finally
+            If Not objReader Is Nothing Then objReader.Close()
+            If Not objCommand Is Nothing Then objCommand.Dispose()
         End Try
     End Sub
 

@@ -66,10 +66,10 @@ Public Class CustomerAckDetail
         Catch ex As Exception
             Throw ex
         Finally
-            If Not Reader0.IsClosed Then
+            If Reader0 IsNot Nothing AndAlso Not Reader0.IsClosed Then
                 Reader0.Close()
             End If
-            Command.Dispose()
+            If Command IsNot Nothing Then Command.Dispose()
         End Try
     End Sub
     Public Overloads Shared Function DeleteAll(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing) As Integer

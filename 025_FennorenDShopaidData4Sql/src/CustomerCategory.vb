@@ -67,10 +67,10 @@ Public Class CustomerCategory
         Catch ex As Exception
             Throw ex
         Finally
-            If Not Reader0.IsClosed Then
+            If Reader0 IsNot Nothing AndAlso Not Reader0.IsClosed Then
                 Reader0.Close()
             End If
-            Command.Dispose()
+            If Command IsNot Nothing Then Command.Dispose()
         End Try
     End Sub
     Public Overloads Shared Function GetLastCategoryCode(ByVal Con As IDbConnection, Optional ByVal Trans As IDbTransaction = Nothing) As Integer

@@ -30,14 +30,20 @@ Public Class CustomerContactDetail
         Dim SqlCmdText As String
 
         Try
-            SqlCmdText = "SELECT * FROM " & Table & " WHERE " & Condition
+            SqlCmdText = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
             Dim Command = New SqlClient.SqlCommand(SqlCmdText, Connection)
             Command.Transaction = Transaction
             Dim Reader0 = Command.ExecuteReader()
 
             If Reader0.HasRows Then
                 Reader0.Read()
-                MyBase.SetFieldValuesToFieldMembers(Reader0)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader0)
+                Catch
+                    Reader0.Close()
+                    Command.Dispose()
+                    Throw
+                End Try
 
                 If Reader0.Read Then
                     Reader0.Close()

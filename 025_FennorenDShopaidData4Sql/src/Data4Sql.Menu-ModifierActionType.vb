@@ -30,7 +30,12 @@ Public Class ModifierActionTypeMaster
         Dim TempCmd As SqlClient.SqlCommand = Nothing
         Dim lobjDR As SqlDataReader = Nothing
         Try
-            Dim TempQuery As String = "SELECT * FROM " & Table & " WHERE " & Condition
+            Dim TempQuery As String
+            If IsLockRequired Then
+                TempQuery = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                TempQuery = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
             TempCmd = New SqlClient.SqlCommand(TempQuery, Connection)
             TempCmd.Transaction = Transaction
             lobjDR = TempCmd.ExecuteReader
@@ -442,7 +447,12 @@ Public Class MenuMaster
         Dim TempCmd As SqlClient.SqlCommand = Nothing
         Dim lobjDR As SqlDataReader = Nothing
         Try
-            Dim TempQuery As String = "SELECT * FROM " & Table & " WHERE " & Condition
+            Dim TempQuery As String
+            If IsLockRequired Then
+                TempQuery = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                TempQuery = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
             TempCmd = New SqlClient.SqlCommand(TempQuery, Connection)
             TempCmd.Transaction = Transaction
             lobjDR = TempCmd.ExecuteReader

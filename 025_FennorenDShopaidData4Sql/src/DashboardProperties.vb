@@ -33,7 +33,13 @@ Imports System.Data.SqlClient
             Dim TempReader As SqlClient.SqlDataReader = TempCmd.ExecuteReader
             If TempReader.HasRows Then
                 TempReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(TempReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(TempReader)
+                Catch
+                    TempReader.Close()
+                    TempCmd.Dispose()
+                    Throw
+                End Try
                 If TempReader.Read Then
                     TempReader.Close()
                     TempCmd.Dispose()

@@ -114,6 +114,10 @@ Public Class BatchAttribute
             retVal = CInt(cmd.ExecuteScalar())
         Catch exp As Exception
             Throw exp
+        Finally
+            If cmd IsNot Nothing Then
+                cmd.Dispose()
+            End If
         End Try
         Return retVal
     End Function
@@ -310,7 +314,11 @@ Public Class BeatMaster
         Dim sldr As SqlClient.SqlDataReader
         Dim sql As String
         Try
-            sql = "SELECT * FROM " + Table + " WHERE " + Condition
+            If IsLockRequired Then
+                sql = "SELECT * FROM " + Table + " WITH (UPDLOCK) WHERE " + Condition
+            Else
+                sql = "SELECT * FROM " + Table + " WHERE " + Condition
+            End If
             sqlCmd = New SqlClient.SqlCommand(sql, Connection)
             sqlCmd.Transaction = Transaction
             sldr = sqlCmd.ExecuteReader()

@@ -26,11 +26,13 @@ Imports System.Data.SqlClient
     End Sub
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim TempCmd As SqlClient.SqlCommand = Nothing
+        Dim TempReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sql As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
-            Dim TempCmd As SqlClient.SqlCommand = New SqlClient.SqlCommand(sql, CType(Connection, SqlClient.SqlConnection))
+            TempCmd = New SqlClient.SqlCommand(sql, CType(Connection, SqlClient.SqlConnection))
             TempCmd.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
-            Dim TempReader As SqlClient.SqlDataReader = TempCmd.ExecuteReader
+            TempReader = TempCmd.ExecuteReader
             If TempReader.HasRows Then
                 TempReader.Read()
                 MyBase.SetFieldValuesToFieldMembers(TempReader)
@@ -54,11 +56,15 @@ Imports System.Data.SqlClient
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If TempReader IsNot Nothing AndAlso Not TempReader.IsClosed Then TempReader.Close()
+            If TempCmd IsNot Nothing Then TempCmd.Dispose()
         End Try
     End Sub
 
     Public Shared Function GetLastAddresscount(ByVal Customercode As Long, ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
-        Dim TempCmd As SqlCommand
+        Dim TempCmd As SqlCommand = Nothing
+        Dim TempReader As SqlClient.SqlDataReader = Nothing
         Dim Addresscount As Integer
         Try
             TempCmd = New SqlCommand
@@ -70,7 +76,7 @@ Imports System.Data.SqlClient
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With
-            Dim TempReader As SqlClient.SqlDataReader = TempCmd.ExecuteReader
+            TempReader = TempCmd.ExecuteReader
             If TempReader.Read Then
                 If Not IsDBNull(TempReader(0)) Then Addresscount = CInt(TempReader(0))
             End If
@@ -78,6 +84,9 @@ Imports System.Data.SqlClient
             Return Addresscount
         Catch ex As Exception
             Throw ex
+        Finally
+            If TempReader IsNot Nothing AndAlso Not TempReader.IsClosed Then TempReader.Close()
+            If TempCmd IsNot Nothing Then TempCmd.Dispose()
         End Try
 
     End Function

@@ -36,7 +36,7 @@ Imports Fennoren
 		Dim DiscountMasterReader As SqlDataReader
 
 		Try
-			CommandText = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			CommandText = "SELECT * FROM " & MyBase.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
 
 			DiscountMasterCommand = New SqlCommand(CommandText, CType(MyBase.Connection, SqlConnection))
 			DiscountMasterCommand.Transaction = CType(MyBase.Transaction, SqlTransaction)

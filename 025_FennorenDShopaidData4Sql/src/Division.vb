@@ -115,7 +115,7 @@ Imports Fennoren
 
 		Try
 			Sqltext = "Insert into DivisionTrans(MonthofStatistics,DivisionCode,ManufacturerCode) "
-			Sqltext = Sqltext & " Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',Divisions.DivisionCode,Divisions.ManufacturerCode from Divisions"
+			Sqltext = Sqltext & " Select '" & Format(MonthofStatistics, "yyyyMMdd") & "',Divisions.DivisionCode,Divisions.ManufacturerCode from Divisions"
 
 			If Criteria Is Nothing = False Then
 				Sqltext = Sqltext & " where " & Criteria
@@ -170,6 +170,8 @@ Imports Fennoren
 			command.ExecuteNonQuery()
 		Catch ex As Exception
 			Throw ex
+		Finally
+			If command IsNot Nothing Then command.Dispose()
 		End Try
 	End Function
 End Class

@@ -3,6 +3,7 @@ Imports System.Data
 Imports System.Data.SqlTypes
 Imports System.text
 Imports System.Data.SqlClient
+Imports System.Globalization
 
 <Serializable()> _
 Public Class DivisionTrans
@@ -65,7 +66,7 @@ Public Class DivisionTrans
         Catch ex as exception
             Throw ex
         Finally
-            If Not Reader1.IsClosed Then
+            If Reader1 IsNot Nothing AndAlso Not Reader1.IsClosed Then
                 Reader1.Close()
             End if
             Command.Dispose()
@@ -113,9 +114,9 @@ Public Class DivisionTrans
             sb.Append(" DivisionTrans.SalesTaxcollecteduptopreviousmonth=isnull(A.SalesTaxcollectedtoday,0)+isnull(A.SalesTaxcollecteduptopreviousday,0)," & vbCrLf)
             sb.Append(" DivisionTrans.Purchasevaluepreviousmonth=isnull(A.Purchasevaluetoday,0)+isnull(A.Purchasevaluepreviousday,0)," & vbCrLf)
             sb.Append(" DivisionTrans.PurchaseTaxcollecteduptopreviousmonth = isnull(A.PurchaseTaxcollectedtoday, 0) + isnull(A.PurchaseTaxcollecteduptopreviousday, 0)" & vbCrLf)
-            sb.Append(" from (Select * from DivisionTrans where DivisionTrans.MonthofStatistics=dateadd(m,-1,'" + Format(MonthOfStatistics, "MM/dd/yy") + "'))A" & vbCrLf)
+            sb.Append(" from (Select * from DivisionTrans where DivisionTrans.MonthofStatistics=dateadd(m,-1,'" + MonthOfStatistics.ToString("yyyyMMdd", CultureInfo.InvariantCulture) + "'))A" & vbCrLf)
             sb.Append("  Where A.DivisionCode = DivisionTrans.DivisionCode" & vbCrLf)
-            sb.Append(" and DivisionTrans.MonthofStatistics='" + Format(MonthOfStatistics, "MM/dd/yy") + "'")
+            sb.Append(" and DivisionTrans.MonthofStatistics='" + MonthOfStatistics.ToString("yyyyMMdd", CultureInfo.InvariantCulture) + "'")
             updatecommand.CommandText = sb.ToString()
             updatecommand.ExecuteNonQuery()
             updatecommand.Dispose()
@@ -130,7 +131,7 @@ Public Class DivisionTrans
         Try
             Dim sql As String = "if exists(select top 1 DivisionCode "
             sql &= " from DivisionTrans"
-            sql += " where MonthOfStatistics='" + Format(MonthOfStatistics, "MM/dd/yy") + "'"
+            sql += " where MonthOfStatistics='" + MonthOfStatistics.ToString("yyyyMMdd", CultureInfo.InvariantCulture) + "'"
             If Criteria IsNot Nothing Then
                 sql += " and " & Criteria
             End If
@@ -159,7 +160,7 @@ Public Class DivisionTrans
             Throw ex
         Finally
             Command.Dispose()
-            rdr.Close()
+            If rdr IsNot Nothing Then rdr.Close()
         End Try
     End Function
     Public Shared Function GetLastMonthTrans(ByVal con As IDbConnection, Optional ByVal Trans As IDbTransaction = Nothing, _

@@ -64,10 +64,10 @@ Public Class DivisionWiseSalesRepCommission
         Catch ex as exception
             Throw ex
         Finally
-            If Not Reader1.IsClosed Then
+            If Not Reader1 Is Nothing AndAlso Not Reader1.IsClosed Then
                 Reader1.Close()
             End if
-            Command.Dispose()
+            If Not Command Is Nothing Then Command.Dispose()
         End Try
     End Sub
 #End Region

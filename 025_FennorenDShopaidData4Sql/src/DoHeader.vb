@@ -40,8 +40,14 @@ Imports System.Data.SqlClient
             ActionCommand.Transaction = Me.Transaction
             Dim DataReader As SqlDataReader = ActionCommand.ExecuteReader()
             If DataReader.HasRows Then
-                DataReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Try
+                    DataReader.Read()
+                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Catch
+                    DataReader.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If DataReader.Read() Then
                     DataReader.Close()
                     ActionCommand.Dispose()

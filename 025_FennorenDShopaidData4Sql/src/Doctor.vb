@@ -64,7 +64,7 @@ Public Class Doctor
         Catch ex as exception
             Throw ex
         Finally
-            If Not Reader1.IsClosed Then
+            If Reader1 IsNot Nothing AndAlso Not Reader1.IsClosed Then
                 Reader1.Close()
             End if
             Command.Dispose()

@@ -35,14 +35,20 @@ Imports System.Data.SqlClient
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim SelectStatement As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim SelectStatement As String = "SELECT * FROM " & Me.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
 
             Dim ActionCommand As New SqlCommand(SelectStatement, Me.Connection)
             ActionCommand.Transaction = Me.Transaction
             Dim DataReader As SqlDataReader = ActionCommand.ExecuteReader()
             If DataReader.HasRows Then
                 DataReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Catch
+                    DataReader.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If DataReader.Read() Then
                     DataReader.Close()
                     ActionCommand.Dispose()

@@ -42,7 +42,13 @@ Imports System.Data.SqlClient
             Dim DataReader As SqlDataReader = ActionCommand.ExecuteReader()
             If DataReader.HasRows Then
                 DataReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(DataReader)
+                Catch
+                    DataReader.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If DataReader.Read() Then
                     DataReader.Close()
                     ActionCommand.Dispose()

@@ -38,7 +38,7 @@ Imports System.Data.SqlClient
         Dim SelectStatement As String
         Dim DataReader As SqlDataReader = Nothing
         Try
-            SelectStatement = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            SelectStatement = "SELECT * FROM " & Me.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
 
             ActionCommand = New SqlCommand(SelectStatement, Me.Connection)
             ActionCommand.Transaction = Me.Transaction

@@ -43,7 +43,7 @@ Public Class EmailStatus
         Dim DR As SqlClient.SqlDataReader
 
         Try
-            Sql = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Sql = "SELECT * FROM " & Me.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Comm = New SqlClient.SqlCommand(Sql, Me.Connection)
             Comm.Transaction = Me.Transaction
             DR = Comm.ExecuteReader

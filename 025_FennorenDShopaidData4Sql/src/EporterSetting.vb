@@ -87,7 +87,7 @@ Public Class EporterSetting
 
     Public Shared Function IsExist(ByVal tablename As String, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing) As Boolean
         Dim comm As SqlCommand
-        Dim cnt As Int16
+        Dim cnt As Int32
         Dim SQLstring As String
 
         Try

@@ -27,14 +27,15 @@
 #End Region
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim Comm As SqlClient.SqlCommand = Nothing
+        Dim Reader2 As SqlClient.SqlDataReader = Nothing
         Try
-            Dim Comm As SqlClient.SqlCommand
             Dim SQL As String = "SELECT * FROM " & Table & " WHERE " & Condition
 
             Comm = New SqlClient.SqlCommand(SQL, Connection)
             Comm.Transaction = Transaction
 
-            Dim Reader2 As SqlClient.SqlDataReader = Comm.ExecuteReader
+            Reader2 = Comm.ExecuteReader
 
             If Reader2.HasRows Then
                 Reader2.Read()
@@ -57,6 +58,9 @@
             Throw ex2
         Catch ex As Exception
             Throw ex
+        Finally
+            If Reader2 IsNot Nothing AndAlso Not Reader2.IsClosed Then Reader2.Close()
+            If Comm IsNot Nothing Then Comm.Dispose()
         End Try
     End Sub
 

@@ -94,7 +94,7 @@
         Dim Comm As SqlClient.SqlCommand
         Try
             SQL = "insert into MonthEndExpiryBatches"
-            SQL = SQL & " select dateadd(m,-1,'" & Format(MonthofStatistics, "MM/dd/yy") & "')as MonthofStatistics,ExpiryBatches.*" & _
+            SQL = SQL & " select dateadd(m,-1,'" & Format(MonthofStatistics, "yyyyMMdd") & "')as MonthofStatistics,ExpiryBatches.*" & _
                   " from ExpiryBatches where (Stock<>0 or FreeStock<>0)"
             Comm = New SqlClient.SqlCommand
 

@@ -79,9 +79,11 @@
 
                 .CommandText = "Insert into ExpiryReplacementItems(CustomerCode,ClaimNumber,ClaimDate,ProductCode,Qty,FreeQty)" & _
                     "Select CustomerCode,TransNo,AdjustmentDate,ProductCode,Sum(Quantity) ,Sum(FreeQty)" & _
-                    "from CustomerAdjdetail Where CustomerAdjDetail.TransNo = @TransNo And AdjustmentDate = '" & Format(TransDate, "MM/dd/yy") & "'" & _
+                    "from CustomerAdjdetail Where CustomerAdjDetail.TransNo = @TransNo And AdjustmentDate >= @FromDate And AdjustmentDate < @ToDate " & _
                     "group by productcode,TransNo,Adjustmentdate, CustomerCode"
                 .Parameters.AddWithValue("@TransNo", TransNo.Trim)
+                .Parameters.AddWithValue("@FromDate", TransDate.Date)
+                .Parameters.AddWithValue("@ToDate", TransDate.Date.AddDays(1))
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
                 Result = .ExecuteNonQuery()

@@ -63,7 +63,13 @@ Public Class FACostCentre
             oDR = actionCommand.ExecuteReader
             If oDR.HasRows Then
                 oDR.Read()
-                MyBase.SetFieldValuesToFieldMembers(oDR)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(oDR)
+                Catch
+                    oDR.Close()
+                    actionCommand.Dispose()
+                    Throw
+                End Try
                 If oDR.Read Then
                     oDR.Close()
                     actionCommand.Dispose()

@@ -31,13 +31,19 @@ Public Class FALinkedLedgerMaster
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
         Try
             Dim commandText As String
-            commandText = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            commandText = "SELECT * FROM " & MyBase.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
             Dim sqlCmd As New SqlClient.SqlCommand(commandText, CType(MyBase.Connection, SqlClient.SqlConnection))
             sqlCmd.Transaction = CType(MyBase.Transaction, SqlClient.SqlTransaction)
             Dim sqlReader As SqlClient.SqlDataReader = sqlCmd.ExecuteReader()
             If sqlReader.HasRows Then
                 sqlReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                Catch
+                    sqlReader.Close()
+                    sqlCmd.Dispose()
+                    Throw
+                End Try
                 If sqlReader.Read Then      '--Row cannot be overflow
                     sqlReader.Close()
                     sqlCmd.Dispose()

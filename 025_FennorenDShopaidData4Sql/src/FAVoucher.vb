@@ -33,7 +33,7 @@ Public Class FAVoucher
         Dim commandText As String
         Dim sqlReader As SqlClient.SqlDataReader = Nothing
         Try
-            commandText = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            commandText = "SELECT * FROM " & MyBase.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
             sqlCmd = New SqlClient.SqlCommand(commandText, CType(MyBase.Connection, SqlClient.SqlConnection))
             sqlCmd.Transaction = CType(MyBase.Transaction, SqlClient.SqlTransaction)
             sqlReader = sqlCmd.ExecuteReader()

@@ -73,8 +73,10 @@ Public Class FAVoucherMaster
     End Sub
 
     Public Shared Function GetLastVoucherCode(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
+        Dim sqlCmd As SqlClient.SqlCommand = Nothing
+        Dim sqlReader As SqlClient.SqlDataReader = Nothing
         Try
-            Dim sqlCmd As New SqlClient.SqlCommand
+            sqlCmd = New SqlClient.SqlCommand
             With sqlCmd
                 .Connection = CType(TempCon, SqlClient.SqlConnection)
                 .Transaction = CType(TempTrans, SqlClient.SqlTransaction)
@@ -82,17 +84,24 @@ Public Class FAVoucherMaster
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With
-            Dim sqlReader As SqlClient.SqlDataReader = sqlCmd.ExecuteReader()
-            Dim lastVoucherCode As Integer
+            sqlReader = sqlCmd.ExecuteReader()
+            Dim lastVoucherCode As Long
             If sqlReader.Read Then
                 If Not IsDBNull(sqlReader(0)) Then
-                    lastVoucherCode = CInt(sqlReader(0))
+                    lastVoucherCode = CLng(sqlReader(0))
                 End If
             End If
             sqlReader.Close()
             Return lastVoucherCode
         Catch ex As Exception
             Throw ex
+        Finally
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then
+                sqlReader.Close()
+            End If
+            If sqlCmd IsNot Nothing Then
+                sqlCmd.Dispose()
+            End If
         End Try
     End Function
 #End Region

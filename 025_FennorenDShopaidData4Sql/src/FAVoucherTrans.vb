@@ -37,7 +37,13 @@ Public Class FAVoucherTrans
             Dim sqlReader As SqlClient.SqlDataReader = sqlCmd.ExecuteReader()
             If sqlReader.HasRows Then
                 sqlReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(sqlReader)
+                Catch
+                    sqlReader.Close()
+                    sqlCmd.Dispose()
+                    Throw
+                End Try
                 If sqlReader.Read Then      '--Row cannot be overflow
                     sqlReader.Close()
                     sqlCmd.Dispose()

@@ -37,8 +37,13 @@ Partial Public Class DailyStatistics
 
         Try
             ' open the database connection and read the db record.
-            SqlStr = "SELECT * FROM " & Me.Table & _
-                " WHERE " & Me.Condition
+            If Me.IsLockRequired Then
+                SqlStr = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) " & "WHERE " & _
+                    Me.Condition
+            Else
+                SqlStr = "SELECT * FROM " & Me.Table & _
+                    " WHERE " & Me.Condition
+            End If
             Command = New SqlClient.SqlCommand(SqlStr, Me.Connection)
             ' Make this function work in Transaction Level....
             Command.Transaction = Me.Transaction
@@ -72,7 +77,7 @@ Partial Public Class DailyStatistics
         Catch Ex As Exception
             Throw Ex
         Finally
-            If DbReader.IsClosed = False Then
+            If DbReader IsNot Nothing AndAlso DbReader.IsClosed = False Then
                 DbReader.Close()
             End If
             Command.Dispose()
@@ -116,8 +121,13 @@ Partial Public Class DailyStockDetail
 
         Try
             ' open the database connection and read the db record.
-            SqlStr = "SELECT * FROM " & Me.Table & _
-                " WHERE " & Me.Condition
+            If Me.IsLockRequired Then
+                SqlStr = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) " & "WHERE " & _
+                    Me.Condition
+            Else
+                SqlStr = "SELECT * FROM " & Me.Table & _
+                    " WHERE " & Me.Condition
+            End If
             Command = New SqlClient.SqlCommand(SqlStr, Me.Connection)
             ' Make this function work in Transaction Level....
             Command.Transaction = Me.Transaction
@@ -151,7 +161,7 @@ Partial Public Class DailyStockDetail
         Catch Ex As Exception
             Throw Ex
         Finally
-            If DbReader.IsClosed = False Then
+            If DbReader IsNot Nothing AndAlso DbReader.IsClosed = False Then
                 DbReader.Close()
             End If
             Command.Dispose()
@@ -235,7 +245,7 @@ Partial Public Class CustomerRateCategory
         Catch Ex As Exception
             Throw Ex
         Finally
-            If DbReader.IsClosed = False Then
+            If DbReader IsNot Nothing AndAlso DbReader.IsClosed = False Then
                 DbReader.Close()
             End If
             Command.Dispose()

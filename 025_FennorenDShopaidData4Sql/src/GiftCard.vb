@@ -39,7 +39,11 @@ Public Class GiftCard
         Dim SelectStatement As String
         Dim DBReader As SqlDataReader
         Try
-            SelectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            If MyBase.IsLockRequired Then
+                SelectStatement = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                SelectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
             SelectCommand = New SqlCommand(SelectStatement, CType(MyBase.Connection, SqlConnection))
             SelectCommand.Transaction = CType(MyBase.Transaction, SqlTransaction)
             DBReader = SelectCommand.ExecuteReader()

@@ -454,7 +454,11 @@ Public Class IncentiveSetting
 		Dim MySQL As String
 		Dim MyItemReader As SqlDataReader = Nothing
 		Try
-			MySQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			If MyBase.IsLockRequired Then
+				MySQL = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+			Else
+				MySQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+			End If
 			MyItemCmd = New SqlCommand(MySQL, CType(MyBase.Connection, SqlConnection))
 			MyItemCmd.Transaction = CType(MyBase.Transaction, SqlTransaction)
 			MyItemReader = MyItemCmd.ExecuteReader

@@ -91,6 +91,8 @@ Imports Fennoren.Types2
             CommandTmp.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If CommandTmp IsNot Nothing Then CommandTmp.Dispose()
         End Try
 
     End Sub

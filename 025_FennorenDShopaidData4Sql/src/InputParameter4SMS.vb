@@ -82,6 +82,8 @@ Imports System.Data.SqlClient
             LastId = CommandTmp.ExecuteScalar
         Catch ex As Exception
             Throw ex
+        Finally
+            If CommandTmp IsNot Nothing Then CommandTmp.Dispose()
         End Try
         Return LastId
     End Function

@@ -31,7 +31,7 @@ Imports System.Data.SqlClient
         Dim Query As String
         Dim Reader4FieldValues As SqlDataReader
         Try
-            Query = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            Query = "SELECT * FROM " + MyBase.Table + If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") + " WHERE " + MyBase.Condition
             Command = New SqlCommand(Query, DirectCast(MyBase.Connection, SqlConnection))
             Command.Transaction = DirectCast(MyBase.Transaction, SqlTransaction)
             Reader4FieldValues = Command.ExecuteReader()

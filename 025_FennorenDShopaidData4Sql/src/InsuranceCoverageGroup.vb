@@ -27,13 +27,13 @@ Imports System.Data.SqlClient
 #End Region
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-
+        Dim Command As SqlCommand = Nothing
+        Dim Reader4FieldValues As SqlDataReader = Nothing
         Try
-            Dim Command As SqlCommand
             Dim Query As String = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
             Command = New SqlCommand(Query, DirectCast(MyBase.Connection, SqlConnection))
             Command.Transaction = DirectCast(MyBase.Transaction, SqlTransaction)
-            Dim Reader4FieldValues As SqlDataReader = Command.ExecuteReader()
+            Reader4FieldValues = Command.ExecuteReader()
             If Reader4FieldValues.HasRows Then
                 Reader4FieldValues.Read()
                 MyBase.SetFieldValuesToFieldMembers(Reader4FieldValues)
@@ -56,6 +56,9 @@ Imports System.Data.SqlClient
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If Reader4FieldValues IsNot Nothing AndAlso Reader4FieldValues.IsClosed = False Then Reader4FieldValues.Close()
+            If Command IsNot Nothing Then Command.Dispose()
         End Try
     End Sub
 

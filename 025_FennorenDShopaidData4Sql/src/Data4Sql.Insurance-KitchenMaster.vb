@@ -31,7 +31,13 @@ Public Class InsuranceDiagnosis
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -86,7 +92,13 @@ Public Class InsuranceNetwork
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -141,7 +153,13 @@ Public Class InsurancePlan
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -196,7 +214,13 @@ Public Class InsurancePlanTreatmentLink
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -251,7 +275,13 @@ Public Class InsuranceProductDetail
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -306,7 +336,13 @@ Public Class InsuranceTPA
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -361,7 +397,13 @@ Public Class InsuranceTreatment
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()
@@ -416,7 +458,13 @@ Public Class InternalTransferHeader
 
             If lReader.HasRows Then
                 lReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(lReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(lReader)
+                Catch
+                    lReader.Close()
+                    ldrCommand.Dispose()
+                    Throw
+                End Try
                 If lReader.Read() Then
                     lReader.Close()
                     ldrCommand.Dispose()

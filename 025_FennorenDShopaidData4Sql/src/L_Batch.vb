@@ -59,6 +59,13 @@ Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data
         Throw OverFlow
     Catch ex As Exception
         Throw ex
+    Finally
+        If tempReader IsNot Nothing AndAlso tempReader.IsClosed = False Then
+            tempReader.Close()
+        End If
+        If tempCom IsNot Nothing Then
+            tempCom.Dispose()
+        End If
     End Try
 
 End Sub

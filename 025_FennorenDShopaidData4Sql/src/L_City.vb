@@ -58,6 +58,8 @@ Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data
     Catch OverFlow As L_CityOverflowException
         Throw OverFlow
     Catch ex As Exception
+        If tempReader IsNot Nothing Then tempReader.Close()
+        If tempCom IsNot Nothing Then tempCom.Dispose()
         Throw ex
     End Try
 

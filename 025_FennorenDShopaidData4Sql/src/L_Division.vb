@@ -59,6 +59,9 @@ Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data
         Throw OverFlow
     Catch ex As Exception
         Throw ex
+    Finally
+        If tempReader IsNot Nothing Then tempReader.Close()
+        If tempCom IsNot Nothing Then tempCom.Dispose()
     End Try
 
 End Sub

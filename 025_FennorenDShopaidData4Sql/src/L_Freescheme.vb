@@ -30,7 +30,7 @@ Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbCon
 End Sub
 
 Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
-    Dim tempCom As SqlCommand, Sql As String, tempReader As SqlClient.SqlDataReader
+    Dim tempCom As SqlCommand = Nothing, Sql As String, tempReader As SqlClient.SqlDataReader = Nothing
 
     Try
         Sql = "SELECT * FROM " & Table & " WHERE " & Condition
@@ -59,6 +59,9 @@ Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data
         Throw OverFlow
     Catch ex As Exception
         Throw ex
+    Finally
+        If tempReader IsNot Nothing AndAlso Not tempReader.IsClosed Then tempReader.Close()
+        If tempCom IsNot Nothing Then tempCom.Dispose()
     End Try
 
 End Sub

@@ -68,7 +68,7 @@ End Sub
 Public Shared Function GetLastCode(ByVal TempCon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal Condition As String) As Long
     Try
 
-        Dim tempCom As SqlCommand, intTemp As Integer, Reader As SqlClient.SqlDataReader
+        Dim tempCom As SqlCommand, intTemp As Long, Reader As SqlClient.SqlDataReader
 
         tempCom = New SqlCommand
         With tempCom
@@ -78,14 +78,17 @@ Public Shared Function GetLastCode(ByVal TempCon As System.Data.IDbConnection, B
             .CommandType = CommandType.Text
             .CommandTimeout = 0
         End With
-        Reader = tempCom.ExecuteReader
-        If Reader.Read = True Then
-            If Not IsDBNull(Reader.Item(0)) Then
-                intTemp = Reader.Item(0)
+        Try
+            Reader = tempCom.ExecuteReader
+            If Reader.Read = True Then
+                If Not IsDBNull(Reader.Item(0)) Then
+                    intTemp = Reader.Item(0)
+                End If
             End If
-        End If
-
-        Reader.Close()
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            tempCom.Dispose()
+        End Try
         GetLastCode = intTemp
 
     Catch ex As Exception
@@ -97,7 +100,7 @@ End Function
 Public Shared Function GetLastCode(ByVal TempCon As System.Data.IDbConnection, ByVal Condition As String) As Long
     Try
 
-        Dim tempCom As SqlCommand, intTemp As Integer, Reader As SqlClient.SqlDataReader
+        Dim tempCom As SqlCommand, intTemp As Long, Reader As SqlClient.SqlDataReader
 
         tempCom = New SqlCommand
         With tempCom
@@ -107,14 +110,17 @@ Public Shared Function GetLastCode(ByVal TempCon As System.Data.IDbConnection, B
             .CommandType = CommandType.Text
             .CommandTimeout = 0
         End With
-        Reader = tempCom.ExecuteReader
-        If Reader.Read = True Then
-            If Not IsDBNull(Reader.Item(0)) Then
-                intTemp = Reader.Item(0)
+        Try
+            Reader = tempCom.ExecuteReader
+            If Reader.Read = True Then
+                If Not IsDBNull(Reader.Item(0)) Then
+                    intTemp = Reader.Item(0)
+                End If
             End If
-        End If
-
-        Reader.Close()
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            tempCom.Dispose()
+        End Try
         GetLastCode = intTemp
 
     Catch ex As Exception

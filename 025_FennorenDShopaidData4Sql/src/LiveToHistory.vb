@@ -73,7 +73,7 @@ Public Class LiveToHistory
         Catch e As Exception
             Throw e
         Finally
-            If Not dataReader.IsClosed Then
+            If Not dataReader Is Nothing AndAlso Not dataReader.IsClosed Then
                 dataReader.Close()
             End If
             cmd.Dispose()
@@ -138,6 +138,9 @@ System.Data.DataSet
             Return ResultSet
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not dr Is Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            If Not cmd Is Nothing Then cmd.Dispose()
         End Try
 
 

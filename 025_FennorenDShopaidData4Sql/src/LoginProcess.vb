@@ -75,10 +75,12 @@ Public Class LoginProcess
         Catch e As Exception
             Throw e
         Finally
-            If Not dataReader.IsClosed Then
+            If dataReader IsNot Nothing AndAlso Not dataReader.IsClosed Then
                 dataReader.Close()
             End If
-            cmd.Dispose()
+            If cmd IsNot Nothing Then
+                cmd.Dispose()
+            End If
         End Try
 
     End Sub

@@ -97,6 +97,8 @@ Public Class MBillPayments
             com.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If com IsNot Nothing Then com.Dispose()
         End Try
     End Sub
 

@@ -127,7 +127,8 @@ Public Class MCustomerAckDetail
                 .CommandTimeout = 0
                 .CommandType = CommandType.Text
                 .CommandText = Criteria
-                GetResult = .ExecuteScalar()
+                Dim scalarResult As Object = .ExecuteScalar()
+                If Not IsDBNull(scalarResult) Then GetResult = CInt(scalarResult)
             End With
 
         Catch ex As Exception

@@ -124,7 +124,8 @@ Inherits GenericMPoDetail
 			TempCmd.CommandType = CommandType.Text
 			CmdStr = Criteria
 			TempCmd.CommandText = CmdStr
-			RecordsAffected = TempCmd.ExecuteScalar
+			Dim ScalarResult As Object = TempCmd.ExecuteScalar
+			If Not IsDBNull(ScalarResult) Then RecordsAffected = ScalarResult
 		Catch ex As Exception
 			Throw ex
 		Finally

@@ -101,6 +101,10 @@ Inherits GenericMPoHeader
 			Result = LastNumber
 		Catch ex As Exception
 			Throw ex
+		Finally
+			If Not Cmd Is Nothing Then
+				Cmd.Dispose()
+			End If
 		End Try
 
 		Return Result

@@ -75,7 +75,7 @@ Public Class MProductSaleInformation
 
 #Region "DeleteAll"
     Public Shared Sub DeleteAll(ByVal Tempcon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal Criteria As String)
-        Dim DesposalCommand As SqlClient.SqlCommand
+        Dim DesposalCommand As SqlClient.SqlCommand = Nothing
         Try
             DesposalCommand = New SqlClient.SqlCommand
             With DesposalCommand
@@ -89,6 +89,8 @@ Public Class MProductSaleInformation
             DesposalCommand.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If DesposalCommand IsNot Nothing Then DesposalCommand.Dispose()
         End Try
     End Sub
     Public Shared Sub InsertFromProductSaleInformation(ByVal Tempcon As System.Data.IDbConnection, ByVal TempTrans As System.Data.IDbTransaction, ByVal Criteria As String, ByVal ModificationCount As Integer)

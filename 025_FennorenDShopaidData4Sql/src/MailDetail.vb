@@ -74,10 +74,10 @@ Public Class MailDetail
         Catch e As Exception
             Throw e
         Finally
-            If Not dataReader.IsClosed Then
+            If dataReader IsNot Nothing AndAlso Not dataReader.IsClosed Then
                 dataReader.Close()
             End If
-            cmd.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
 
     End Sub

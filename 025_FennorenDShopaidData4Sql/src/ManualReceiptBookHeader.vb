@@ -31,13 +31,15 @@ Imports Fennoren.DShopaid
         End Try
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
+        Dim sqlCom As SqlClient.SqlCommand = Nothing
+        Dim dtrReader As SqlClient.SqlDataReader = Nothing
         Try
-            Dim sqlCom As SqlClient.SqlCommand
             Dim strSelect As String = "SELECT * FROM " & Me.Table & _
+                            If(IsLockRequired, " WITH (UPDLOCK)", "") & _
                             " WHERE " & Me.Condition
             sqlCom = New SqlClient.SqlCommand(strSelect, Me.Connection)
             sqlCom.Transaction = Me.Transaction
-            Dim dtrReader As SqlClient.SqlDataReader = sqlCom.ExecuteReader
+            dtrReader = sqlCom.ExecuteReader
             If dtrReader.HasRows Then
                 dtrReader.Read()
                 MyBase.SetFieldValuesToFieldMembers(dtrReader)
@@ -63,6 +65,9 @@ Imports Fennoren.DShopaid
         Catch ex As Exception
             'SOME INTERNAL EXCEPTION
             Throw ex
+        Finally
+            If Not dtrReader Is Nothing AndAlso Not dtrReader.IsClosed Then dtrReader.Close()
+            If Not sqlCom Is Nothing Then sqlCom.Dispose()
         End Try
     End Sub
 End Class

@@ -33,13 +33,19 @@ Imports Fennoren.DShopaid
         Try
             Dim sqlCom As SqlClient.SqlCommand
             Dim strSelect As String = "SELECT * FROM " & Me.Table & _
-                            " WHERE " & Me.Condition
+                            If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             sqlCom = New SqlClient.SqlCommand(strSelect, Me.Connection)
             sqlCom.Transaction = Me.Transaction
             Dim dtrReader As SqlClient.SqlDataReader = sqlCom.ExecuteReader
             If dtrReader.HasRows Then
-                dtrReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(dtrReader)
+                Try
+                    dtrReader.Read()
+                    MyBase.SetFieldValuesToFieldMembers(dtrReader)
+                Catch
+                    dtrReader.Close()
+                    sqlCom.Dispose()
+                    Throw
+                End Try
                 If dtrReader.Read Then
                     dtrReader.Close()
                     sqlCom.Dispose()

@@ -40,7 +40,13 @@ Public Class MasterImageSetting
             reader = com.ExecuteReader
             If reader.HasRows() Then
                 reader.Read()
-                MyBase.SetFieldValuesToFieldMembers(reader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(reader)
+                Catch
+                    reader.Close()
+                    com.Dispose()
+                    Throw
+                End Try
                 If reader.Read() Then
                     reader.Close()
                     com.Dispose()

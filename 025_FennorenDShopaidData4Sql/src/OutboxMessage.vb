@@ -93,9 +93,9 @@ Public Class OutboxMessage
         Catch ex As Exception
             Throw ex
         Finally
-            If DataReader.IsClosed = False Then DataReader.Close()
+            If DataReader IsNot Nothing AndAlso DataReader.IsClosed = False Then DataReader.Close()
 
-            DataCommand.Dispose()
+            If DataCommand IsNot Nothing Then DataCommand.Dispose()
         End Try
 
     End Sub

@@ -28,7 +28,7 @@ Public Class PendingProduction
         Dim Reader1 As SqlDataReader
         Try
             'construct the query using the condition built up by the constructor 
-            SQLString = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            SQLString = "SELECT * FROM " & Me.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Command = New SqlCommand(SQLString, CType(Me.Connection, SqlConnection))
             Command.Transaction = CType(Me.Transaction, SqlTransaction)
             Reader1 = Command.ExecuteReader

@@ -35,7 +35,7 @@ Public Class PettycashMaster
         Dim SQLStatement As String
         Dim Rdr As SqlClient.SqlDataReader
         Try
-            SQLStatement = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            SQLStatement = "SELECT * FROM " + MyBase.Table + If(IsLockRequired, " WITH (UPDLOCK)", "") + " WHERE " + MyBase.Condition
             Command = New SqlClient.SqlCommand(SQLStatement, CType(MyBase.Connection, SqlClient.SqlConnection))
             Command.Transaction = CType(MyBase.Transaction, SqlClient.SqlTransaction)
             Rdr = Command.ExecuteReader

@@ -74,7 +74,7 @@ Public Class PlanDetails
 
 
 
-            queryString = "SELECT * FROM " & Table & " WHERE " & Condition
+            queryString = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
 
 
             ObjCommand = New SqlCommand(queryString, Connection)

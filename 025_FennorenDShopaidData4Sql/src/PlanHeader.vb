@@ -76,7 +76,7 @@ Public Class PlanHeader
 
 
 
-            queryString = "SELECT * FROM " & Table & " WHERE " & Condition
+            queryString = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
 
 
             ObjCommand = New SqlCommand(queryString, Connection)

@@ -73,7 +73,7 @@ Public Class PriceLevelDetail
 
         Try
 
-            queryString = "SELECT * FROM " & Table & " WHERE " & Condition
+            queryString = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
 
 
             ObjCommand = New SqlCommand(queryString, Connection)

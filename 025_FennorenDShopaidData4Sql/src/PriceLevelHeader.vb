@@ -70,7 +70,7 @@ Public Class PriceLevelHeader
         Try
 
 
-            queryString = "SELECT * FROM " & Table & " WHERE " & Condition
+            queryString = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
 
 
             ObjCommand = New SqlCommand(queryString, Connection)

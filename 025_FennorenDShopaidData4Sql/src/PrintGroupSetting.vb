@@ -36,8 +36,14 @@ Imports Fennoren.Win.ShopaidExceptions
             drTemp = cmdTemp.ExecuteReader
 
             If drTemp.HasRows Then
-                drTemp.Read()
-                MyBase.SetFieldValuesToFieldMembers(drTemp)
+                Try
+                    drTemp.Read()
+                    MyBase.SetFieldValuesToFieldMembers(drTemp)
+                Catch
+                    drTemp.Close()
+                    cmdTemp.Dispose()
+                    Throw
+                End Try
                 If drTemp.Read Then
                     ' there are more than 1 record with given criteria
                     drTemp.Close()

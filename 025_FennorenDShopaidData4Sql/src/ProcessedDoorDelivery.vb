@@ -36,7 +36,7 @@ Public Class ProcessedDoorDelivery
         Dim reader1 As SqlDataReader
 
         Try
-            str = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            str = "SELECT * FROM " & MyBase.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
             TempCom = New SqlCommand(str, DirectCast(MyBase.Connection, SqlConnection))
             TempCom.Transaction = DirectCast(MyBase.Transaction, SqlTransaction)
             reader1 = TempCom.ExecuteReader()

@@ -29,7 +29,7 @@ Imports Fennoren.Win.ShopaidExceptions
             Dim Statement As String
             Dim drTemp As SqlDataReader
 
-            Statement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            Statement = "SELECT * FROM " & MyBase.Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
             cmdTemp = New SqlCommand(Statement, MyBase.Connection)
             cmdTemp.Transaction = MyBase.Transaction
 

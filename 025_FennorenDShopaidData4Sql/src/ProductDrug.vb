@@ -57,7 +57,7 @@ Public Class ProductDrug
         Catch ei As Exception
             Throw ei
         Finally
-            If Not Reader1.IsClosed Then Reader1.Close()
+            If Reader1 IsNot Nothing AndAlso Not Reader1.IsClosed Then Reader1.Close()
             Command.Dispose()
         End Try
     End Sub

@@ -67,7 +67,7 @@ Inherits GenericProductEnquiry
         Catch ex As System.Exception
             Throw ex
         Finally
-            If (dr.IsClosed = False) Then
+            If (dr IsNot Nothing AndAlso dr.IsClosed = False) Then
                 dr.Close()
             End If
             cmdTemp.Dispose()

@@ -70,10 +70,12 @@ Imports System.Data.SqlTypes
         Catch ex As System.Exception
             Throw ex
         Finally
-            If (dr.IsClosed = False) Then
+            If dr IsNot Nothing AndAlso dr.IsClosed = False Then
                 dr.Close()
             End If
-            cmdTemp.Dispose()
+            If cmdTemp IsNot Nothing Then
+                cmdTemp.Dispose()
+            End If
         End Try
     End Sub
 
@@ -222,7 +224,7 @@ Imports System.Data.SqlTypes
                 End If
                 'End Inherit order Attributes
 
-                If Not IsDBNull(DtRowClass("productdiscount")) AndAlso DtRowClass("productdiscount") Then
+                If Not IsDBNull(DtRowClass("productdiscount")) AndAlso DtRowClass("productdiscount") AndAlso (IsDBNull(DtRowClass("inheritlocationsetting")) OrElse Not CBool(DtRowClass("inheritlocationsetting"))) Then
                     For i = 0 To DSmode.Tables("Enterprises").Rows.Count - 1
                         DtRowMode = DSmode.Tables("Enterprises").Rows(i)
                         cmdstrNew = "select * from ProductLocationLink where productGroupCode=" & Me.ParentCode & " and EnterprisesCode=" & Me.EnterprisesCode

@@ -39,7 +39,7 @@ Imports System.Data.SqlTypes
         Dim strCommandText As String
         Dim dr As SqlDataReader
         Try
-            strCommandText = "SELECT * FROM " & Table & " WHERE " & Condition
+            strCommandText = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
             cmdTemp = New SqlCommand(strCommandText, Connection)
             cmdTemp.Transaction = Me.Transaction
             dr = cmdTemp.ExecuteReader
@@ -67,10 +67,12 @@ Imports System.Data.SqlTypes
         Catch ex As System.Exception
             Throw ex
         Finally
-            If (dr.IsClosed = False) Then
+            If (dr IsNot Nothing AndAlso dr.IsClosed = False) Then
                 dr.Close()
             End If
-            cmdTemp.Dispose()
+            If (cmdTemp IsNot Nothing) Then
+                cmdTemp.Dispose()
+            End If
         End Try
     End Sub
 

@@ -69,6 +69,7 @@ Imports System.Data.SqlTypes
         Catch ovf As ProductOrderAttributeLinkOverflowException
             Throw ovf
         Catch ex As System.Exception
+            Throw
         Finally
             If (dr.IsClosed = False) Then
                 dr.Close()

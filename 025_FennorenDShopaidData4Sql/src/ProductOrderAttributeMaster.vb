@@ -70,10 +70,12 @@ Imports System.Data.SqlTypes
         Catch ex As System.Exception
             Throw ex
         Finally
-            If (dr.IsClosed = False) Then
+            If dr IsNot Nothing AndAlso (dr.IsClosed = False) Then
                 dr.Close()
             End If
-            cmdTemp.Dispose()
+            If cmdTemp IsNot Nothing Then
+                cmdTemp.Dispose()
+            End If
         End Try
     End Sub
 

@@ -59,6 +59,7 @@ Public Class ProductOrderAttributeValue
     Catch ex2 As ProductOrderAttributeValueOverflowException  
         Throw ex2
     Catch ex3 As Exception
+        Throw ex3
     Finally
       If Not dr.IsClosed Then
         dr.Close()

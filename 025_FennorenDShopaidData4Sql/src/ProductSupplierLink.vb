@@ -61,7 +61,7 @@ Public Class ProductSupplierLink
     Catch ex3 As Exception
       Throw ex3
     Finally
-      If Not dr.IsClosed Then
+      If dr IsNot Nothing AndAlso Not dr.IsClosed Then
         dr.Close()
       End If
       cmd.Dispose()

@@ -33,7 +33,13 @@ Imports System.Data.SqlClient
             Dim sqlrdr As System.Data.SqlClient.SqlDataReader = sqlcmd.ExecuteReader
             If sqlrdr.HasRows Then
                 sqlrdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(sqlrdr)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(sqlrdr)
+                Catch
+                    sqlrdr.Close()
+                    sqlcmd.Dispose()
+                    Throw
+                End Try
                 If sqlrdr.Read Then
                     sqlrdr.Close()
                     sqlcmd.Dispose()

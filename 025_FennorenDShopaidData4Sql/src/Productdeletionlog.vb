@@ -30,7 +30,13 @@ Public Class Productdeletionlog
             Dim Reader1 As SqlClient.SqlDataReader = Command.ExecuteReader()
             If Reader1.HasRows Then
                 Reader1.Read()
-                MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(Reader1)
+                Catch
+                    Reader1.Close()
+                    Command.Dispose()
+                    Throw
+                End Try
                 If Reader1.Read Then
                     Reader1.Close()
                     Command.Dispose()

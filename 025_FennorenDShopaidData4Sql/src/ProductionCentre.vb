@@ -67,7 +67,7 @@ Imports System.Data.SqlTypes
         Catch ex As System.Exception
             Throw ex
         Finally
-            If (dr.IsClosed = False) Then
+            If (dr IsNot Nothing AndAlso dr.IsClosed = False) Then
                 dr.Close()
             End If
             cmdTemp.Dispose()

@@ -42,7 +42,11 @@ Public Class ReminderMsg
         Dim cmdText As String
         Dim Reader1 As SqlDataReader
         Try
-            cmdText = "SELECT * FROM " & Table & " WHERE " & Condition
+            If IsLockRequired Then
+                cmdText = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                cmdText = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
             Cmd = New SqlCommand(cmdText, DirectCast(Connection, SqlConnection))
             Cmd.Transaction = DirectCast(Transaction, SqlTransaction)
             Reader1 = Cmd.ExecuteReader()

@@ -32,14 +32,18 @@ Optional ByVal Transaction As IDbTransaction = Nothing)
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
 
         Dim CondStr As String
-        Dim SelectCommand As System.Data.SqlClient.SqlCommand
+        Dim SelectCommand As System.Data.SqlClient.SqlCommand = Nothing
+        Dim DReader As System.Data.SqlClient.SqlDataReader = Nothing
         Try
-            CondStr = "SELECT * FROM " + Me.Table + " WHERE " + Me.Condition
+            If Me.IsLockRequired Then
+                CondStr = "SELECT * FROM " + Me.Table + " WITH (UPDLOCK) WHERE " + Me.Condition
+            Else
+                CondStr = "SELECT * FROM " + Me.Table + " WHERE " + Me.Condition
+            End If
             SelectCommand = New System.Data.SqlClient.SqlCommand( _
             CondStr, _
             CType(Me.Connection, System.Data.SqlClient.SqlConnection))
             SelectCommand.Transaction = CType(Me.Transaction, System.Data.SqlClient.SqlTransaction)
-            Dim DReader As System.Data.SqlClient.SqlDataReader
             DReader = SelectCommand.ExecuteReader()
             If DReader.HasRows Then
                 DReader.Read()
@@ -64,6 +68,13 @@ Optional ByVal Transaction As IDbTransaction = Nothing)
             Throw RepackDetailOverflow
         Catch Exp As Exception
             Throw Exp
+        Finally
+            If DReader IsNot Nothing AndAlso Not DReader.IsClosed Then
+                DReader.Close()
+            End If
+            If SelectCommand IsNot Nothing Then
+                SelectCommand.Dispose()
+            End If
         End Try
 
     End Sub

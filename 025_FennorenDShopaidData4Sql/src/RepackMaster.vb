@@ -32,14 +32,14 @@ Optional ByVal Transaction As IDbTransaction = Nothing)
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
 
         Dim CondStr As String
-        Dim SelectCommand As System.Data.SqlClient.SqlCommand
+        Dim SelectCommand As System.Data.SqlClient.SqlCommand = Nothing
+        Dim DReader As System.Data.SqlClient.SqlDataReader = Nothing
         Try
             CondStr = "SELECT * FROM " + Me.Table + " WHERE " + Me.Condition
             SelectCommand = New System.Data.SqlClient.SqlCommand( _
             CondStr, _
             CType(Me.Connection, System.Data.SqlClient.SqlConnection))
             SelectCommand.Transaction = CType(Me.Transaction, System.Data.SqlClient.SqlTransaction)
-            Dim DReader As System.Data.SqlClient.SqlDataReader
             DReader = SelectCommand.ExecuteReader()
             If DReader.HasRows Then
                 DReader.Read()
@@ -64,6 +64,9 @@ Optional ByVal Transaction As IDbTransaction = Nothing)
             Throw RepackMasterOverflow
         Catch Exp As Exception
             Throw Exp
+        Finally
+            If Not DReader Is Nothing Then DReader.Close()
+            If Not SelectCommand Is Nothing Then SelectCommand.Dispose()
         End Try
 
     End Sub

@@ -528,7 +528,11 @@ Public Class reportsprintdesign
         Dim rdr As SqlDataReader
 
         Try
-            sSQL = "SELECT * FROM " & Table & " WHERE " & Condition
+            If IsLockRequired Then
+                sSQL = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                sSQL = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
             cmd = New SqlCommand(sSQL, Connection)
             cmd.Transaction = Transaction
             rdr = cmd.ExecuteReader()

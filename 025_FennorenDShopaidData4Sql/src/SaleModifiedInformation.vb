@@ -65,8 +65,8 @@ Public Class SaleModifiedInformation
         Catch ex As Exception
             Throw ex
         Finally
-            If Not dr.IsClosed Then dr.Close()
-            command.Dispose()
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            If command IsNot Nothing Then command.Dispose()
         End Try
     End Sub
 

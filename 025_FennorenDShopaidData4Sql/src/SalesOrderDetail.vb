@@ -123,6 +123,9 @@ Public Class SalesOrderDetail
         Catch ex As Exception
             Throw ex
         Finally
+            If rdr IsNot Nothing AndAlso Not rdr.IsClosed Then
+                rdr.Close()
+            End If
             If cmd IsNot Nothing Then
                 cmd.Dispose()
             End If

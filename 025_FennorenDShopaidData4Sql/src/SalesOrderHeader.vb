@@ -127,7 +127,7 @@ Imports Fennoren.DShopaid
             Throw SalesOrderHeader_ex
 
         Finally
-            If Reader_.IsClosed = False Then Reader_.Close()
+            If Reader_ IsNot Nothing AndAlso Reader_.IsClosed = False Then Reader_.Close()
             Command.Dispose()
 
         End Try
@@ -170,7 +170,8 @@ Imports Fennoren.DShopaid
             Command.Connection = TempCon
 
             Command.Transaction = TempTrans
-            Command.CommandText = "Select isnull(max(dayid),0) as Dayid from salesorderheader where orderdate='" & Format(Orderdate, "MM/dd/yy") & "'"
+            Command.CommandText = "Select isnull(max(dayid),0) as Dayid from salesorderheader where orderdate >= @OrderDay and orderdate < dateadd(day, 1, @OrderDay)"
+            Command.Parameters.AddWithValue("@OrderDay", Orderdate.Date)
             Command.CommandType = CommandType.Text
             Command.CommandTimeout = 0
             Dim LastDayId As Integer
@@ -245,6 +246,7 @@ Imports Fennoren.DShopaid
                         Else
                             Status = "Processed"
                         End If
+                        catElement.SetAttribute("Status", Status)
                     End If
 
                     Catalogue.DocumentElement.AppendChild(catElement)
@@ -412,6 +414,7 @@ Imports Fennoren.DShopaid
                         Else
                             Status = "Processed"
                         End If
+                        catElement.SetAttribute("Status", Status)
                     End If
                     Catalogue.DocumentElement.AppendChild(catElement)
                 Loop
@@ -494,6 +497,7 @@ Imports Fennoren.DShopaid
                         Else
                             Status = "Processed"
                         End If
+                        catElement.SetAttribute("Status", Status)
                     End If
                     Catalogue.DocumentElement.AppendChild(catElement)
                 Loop
@@ -570,7 +574,7 @@ Imports Fennoren.DShopaid
                 .Connection = Me.Connection
                 .CommandType = CommandType.Text
 
-                .CommandText = "select count(distinct(Customercode)) As Count from SalesOrderHeader WHERE OrderDate = getDate() and SalesOrderHeader.SalesRepCode= @SaleRepCode"
+                .CommandText = "select count(distinct(Customercode)) As Count from SalesOrderHeader WHERE DATEDIFF(day, OrderDate, getDate()) = 0 and SalesOrderHeader.SalesRepCode= @SaleRepCode"
                 .Parameters.AddWithValue("@SaleRepCode", SaleRepCode)
             End With
 
@@ -587,7 +591,7 @@ Imports Fennoren.DShopaid
             Throw ex
         Finally
             Command.Dispose()
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
 
@@ -603,7 +607,7 @@ Imports Fennoren.DShopaid
                 .Connection = Me.Connection
                 .CommandType = CommandType.Text
 
-                .CommandText = "select count(distinct(CustomerCode)) As Count from SalesOrderHeader WHERE ISProcessed = 1 and OrderDate = getDate() and SalesOrderHeader.SalesRepCode= @SaleRepCode"
+                .CommandText = "select count(distinct(CustomerCode)) As Count from SalesOrderHeader WHERE ISProcessed = 1 and DATEDIFF(day, OrderDate, getDate()) = 0 and SalesOrderHeader.SalesRepCode= @SaleRepCode"
                 .Parameters.AddWithValue("@SaleRepCode", SaleRepCode)
             End With
 
@@ -620,7 +624,7 @@ Imports Fennoren.DShopaid
             Throw ex
         Finally
             Command.Dispose()
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
 
@@ -639,7 +643,7 @@ Imports Fennoren.DShopaid
                 .Connection = Me.Connection
                 .CommandType = CommandType.Text
 
-                .CommandText = "select distinct Customers.Customername from SalesOrderHeader SOH inner join Customers ON SOH.CustomerCode = Customers.Customercode where IsProcessed=0 and OrderDate = getDate() and SOH.SalesRepCode= @SaleRepCode"
+                .CommandText = "select distinct Customers.Customername from SalesOrderHeader SOH inner join Customers ON SOH.CustomerCode = Customers.Customercode where IsProcessed=0 and DATEDIFF(day, OrderDate, getDate()) = 0 and SOH.SalesRepCode= @SaleRepCode"
                 .Parameters.AddWithValue("@SaleRepCode", SaleRepCode)
             End With
 
@@ -669,7 +673,7 @@ Imports Fennoren.DShopaid
             Throw ex
         Finally
             Command.Dispose()
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
     End Function
 
@@ -701,7 +705,7 @@ Imports Fennoren.DShopaid
             Throw ex
         Finally
             Command.Dispose()
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
 
@@ -736,7 +740,7 @@ Imports Fennoren.DShopaid
             Throw ex
         Finally
             Command.Dispose()
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
 
 
@@ -787,7 +791,7 @@ Imports Fennoren.DShopaid
             Throw ex
         Finally
             Command.Dispose()
-            Reader.Close()
+            If Reader IsNot Nothing Then Reader.Close()
         End Try
     End Function
 #End Region

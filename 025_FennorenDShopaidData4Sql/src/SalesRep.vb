@@ -58,7 +58,7 @@ Imports System.Data.SqlClient
         Catch ex As Exception
             Throw ex
         Finally
-            If Not SQLReader.IsClosed Then SQLReader.Close()
+            If SQLReader IsNot Nothing AndAlso Not SQLReader.IsClosed Then SQLReader.Close()
             SqlCmnd.Dispose()
         End Try
     End Sub
@@ -67,13 +67,14 @@ Imports System.Data.SqlClient
         Dim SQLInsSalesRepTrans As String
         Try
             SQLInsSalesRepTrans = "Insert into SalesRepTrans(MonthofStatistics,SalesmanCode) "
-            SQLInsSalesRepTrans = SQLInsSalesRepTrans & " Select '" & Format(MonthofStatistics, "MM/dd/yy") & "',SalesmanCode from SalesRep"
+            SQLInsSalesRepTrans = SQLInsSalesRepTrans & " Select @MonthofStatistics,SalesmanCode from SalesRep"
             CmnSaleRepTrans = New SqlCommand
             With CmnSaleRepTrans
                 .Connection = Tempcon
                 If TempTrans IsNot Nothing Then .Transaction = TempTrans
                 .CommandText = SQLInsSalesRepTrans
                 .CommandType = CommandType.Text
+                .Parameters.AddWithValue("@MonthofStatistics", MonthofStatistics.Date)
                 .CommandTimeout = 0
             End With
             CmnSaleRepTrans.ExecuteNonQuery()

@@ -58,8 +58,8 @@ Imports System.Data.SqlClient
         Catch ex As Exception
             Throw ex
         Finally
-            If Not SQLReader.IsClosed Then SQLReader.Close()
-            SqlCmnd.Dispose()
+            If SQLReader IsNot Nothing AndAlso Not SQLReader.IsClosed Then SQLReader.Close()
+            If SqlCmnd IsNot Nothing Then SqlCmnd.Dispose()
         End Try
     End Sub
 End Class

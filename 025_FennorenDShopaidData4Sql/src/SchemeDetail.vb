@@ -65,6 +65,11 @@ Imports Fennoren.DShopaid.Data
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If TempReader IsNot Nothing AndAlso TempReader.IsClosed = False Then
+                TempReader.Close()
+            End If
+            If ActionCommand IsNot Nothing Then ActionCommand.Dispose()
         End Try
     End Sub
 

@@ -27,11 +27,12 @@
 #Region "Overridden Methods"
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
-        Dim Cmd As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand = Nothing
         Dim strCommandText As String
-        Dim DReader As SqlClient.SqlDataReader
+        Dim DReader As SqlClient.SqlDataReader = Nothing
         Try
             strCommandText = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            If IsLockRequired Then strCommandText = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
             Cmd = New SqlClient.SqlCommand(strCommandText, Me.Connection)
             Cmd.Transaction = Transaction
             DReader = Cmd.ExecuteReader()
@@ -58,6 +59,9 @@
             Throw eOverflow
         Catch ex As Exception
             Throw ex
+        Finally
+            If DReader IsNot Nothing Then DReader.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
     End Sub
 

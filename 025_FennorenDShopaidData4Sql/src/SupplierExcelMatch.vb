@@ -37,12 +37,16 @@ Public Class SupplierExcelMatch
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
 
-        Dim Cmd As SqlCommand
+        Dim Cmd As SqlCommand = Nothing
         Dim strSQL As String
-        Dim Reader1 As SqlDataReader
+        Dim Reader1 As SqlDataReader = Nothing
 
         Try
-            strSQL = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            If IsLockRequired Then
+                strSQL = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                strSQL = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
 
             Cmd = New SqlCommand( _
                                   strSQL, _
@@ -83,6 +87,9 @@ Public Class SupplierExcelMatch
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If Reader1 IsNot Nothing Then Reader1.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
 
     End Sub

@@ -42,7 +42,11 @@ Public Class SupplierOfferDetail
         Dim Reader1 As SqlDataReader
 
         Try
-            strSQL = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            If IsLockRequired Then
+                strSQL = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                strSQL = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
 
             Cmd = New SqlCommand( _
                                   strSQL, _

@@ -42,7 +42,11 @@ Public Class SupplierOfferHeader
         Dim Reader1 As SqlClient.SqlDataReader
 
         Try
-            strSQL = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            If IsLockRequired Then
+                strSQL = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                strSQL = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
 
             Cmd = New SqlClient.SqlCommand( _
                                             strSQL, _

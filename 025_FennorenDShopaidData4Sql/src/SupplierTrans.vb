@@ -147,9 +147,9 @@ Public Class SupplierTrans
         Dim objAging As SupplierTrans
         Dim strGRN As String
         Try
-            ' The string is turned back into a Date by the current culture. It gives the first
-            ' of the bill's month only where the culture reads the day first.
-            i = Format(BillDate, "01/MM/yy")
+            ' The first of the bill's month, built from its year and month parts so the current
+            ' culture does not affect it.
+            i = New Date(BillDate.Year, BillDate.Month, 1)
             ' If MonthOfStatistics is earlier than the bill's month, no rows change.
             Do While i <= MonthOfStatistics
                 cond = "SupplierCode='" & Replace(SupplierCode, "'", "''") & "' and MonthOfStatistics='" & Format(i, "MM/dd/yy") & "'"
@@ -158,7 +158,7 @@ Public Class SupplierTrans
                 ' January's closing balance gains 500. February's opening and closing balances
                 ' gain 500. March's opening balance gains 500 and its closing balance is
                 ' unchanged.
-                If i <> Format(BillDate, "01/MM/yy") Then
+                If i <> New Date(BillDate.Year, BillDate.Month, 1) Then
                     objAging.Openingbalance = objAging.Openingbalance + Value
                 End If
                 If i <> MonthOfStatistics Then

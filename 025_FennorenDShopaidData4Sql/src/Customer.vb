@@ -66,7 +66,7 @@ Public Class Customer
         Catch ex As Exception
             Throw ex
         Finally
-            If Not Reader0.IsClosed Then
+            If Reader0 IsNot Nothing AndAlso Not Reader0.IsClosed Then
                 Reader0.Close()
             End If
             Command.Dispose()

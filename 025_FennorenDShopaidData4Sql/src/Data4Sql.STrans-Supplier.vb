@@ -207,7 +207,13 @@ Public Class StylistSkillSetServiceLink
         Dim o As SqlClient.SqlDataReader
 
         Try
-            sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+
+            If IsLockRequired Then
+                sSQL = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            End If
+
             ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
             ccc.Transaction = MyBase.Transaction
             o = ccc.ExecuteReader
@@ -530,6 +536,10 @@ Public Class Supplier
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not ccc Is Nothing Then
+                ccc.Dispose()
+            End If
         End Try
 
     End Function

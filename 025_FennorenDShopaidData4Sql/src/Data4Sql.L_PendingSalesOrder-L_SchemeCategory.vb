@@ -200,7 +200,7 @@ Public Class L_Product
         Try
             Dim cmdtext As String
             cmdtext = "select sum(Stock) as Stock From MonthEndBatches where " & _
-                        "MonthofStatistics ='" & Format(MonOfStatistics, "MM/01/yy") & "'" & _
+                        "MonthofStatistics ='" & Format(MonOfStatistics, "yyyyMM01") & "'" & _
                         " Group by ProductCode having ProductCode = " & Pcode
             Dim cmd As New SqlCommand
             With cmd

@@ -158,7 +158,7 @@ Public Class FreeScheme
 
             Sqlcmd = New SqlCommand
             ds = New DataSet
-            Dim Query As String = "select Description, OrderQuantity,FreeQuantity,DiscountType,DiscountValue from FreeSchemes where Productcode=@PCode and isValid=1 order by orderquantity"
+            Dim Query As String = "select Description, OrderQuantity,FreeQuantity,isnull(DiscountType,0) as DiscountType,isnull(DiscountValue,0) as DiscountValue from FreeSchemes where Productcode=@PCode and isValid=1 order by orderquantity"
             sda = New SqlDataAdapter
             Sqlcmd = New SqlCommand(Query, Con)
             Sqlcmd.Parameters.Add("@PCode", SqlDbType.Int).Value = PCode

@@ -111,7 +111,7 @@ Imports Fennoren.DShopaid.Data
 #Region " Delete All Rows "
     Public Shared Sub DeleteAll(ByVal Tempcon As IDbConnection, ByVal TempTrans As IDbTransaction, Optional ByVal Criteria As String = Nothing)
         Dim lstrCmd As String
-        Dim Tempcmd As SqlCommand
+        Dim Tempcmd As SqlCommand = Nothing
         Try
             'created command
             lstrCmd = "Delete From CPendingPayments "
@@ -127,9 +127,10 @@ Imports Fennoren.DShopaid.Data
                 .CommandTimeout = 0
             End With
             Tempcmd.ExecuteNonQuery()
-            Tempcmd.Dispose()
         Catch ex As Exception
             Throw ex
+        Finally
+            If Tempcmd IsNot Nothing Then Tempcmd.Dispose()
         End Try
     End Sub
 #End Region
@@ -168,7 +169,11 @@ End Class
         Dim lsql As SqlCommand
         Dim lSDR As SqlDataReader
         Try
-            lstrCmd = "SELECT * FROM " & Me.Table & " WHERE " & MyBase.Condition
+            If Me.IsLockRequired Then
+                lstrCmd = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                lstrCmd = "SELECT * FROM " & Me.Table & " WHERE " & MyBase.Condition
+            End If
             lsql = New SqlCommand(lstrCmd, DirectCast(Me.Connection, SqlClient.SqlConnection))
             lsql.Transaction = DirectCast(Me.Transaction, SqlClient.SqlTransaction)
             lSDR = lsql.ExecuteReader
@@ -194,6 +199,13 @@ End Class
             Throw ex2
         Catch ex3 As Exception
             Throw ex3
+        Finally
+            If lSDR IsNot Nothing AndAlso Not lSDR.IsClosed Then
+                lSDR.Close()
+            End If
+            If lsql IsNot Nothing Then
+                lsql.Dispose()
+            End If
         End Try
     End Sub
 #End Region
@@ -234,7 +246,11 @@ End Class
         Dim lsql As SqlCommand
         Dim lSDR As SqlDataReader
         Try
-            lstrCmd = "SELECT * FROM " & Me.Table & " WHERE " & MyBase.Condition
+            If Me.IsLockRequired Then
+                lstrCmd = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+            Else
+                lstrCmd = "SELECT * FROM " & Me.Table & " WHERE " & MyBase.Condition
+            End If
             lsql = New SqlCommand(lstrCmd, DirectCast(Me.Connection, SqlClient.SqlConnection))
             lsql.Transaction = DirectCast(Me.Transaction, SqlClient.SqlTransaction)
             lSDR = lsql.ExecuteReader
@@ -260,6 +276,13 @@ End Class
             Throw ex2
         Catch ex3 As Exception
             Throw ex3
+        Finally
+            If lSDR IsNot Nothing AndAlso Not lSDR.IsClosed Then
+                lSDR.Close()
+            End If
+            If lsql IsNot Nothing Then
+                lsql.Dispose()
+            End If
         End Try
     End Sub
 #End Region

@@ -223,4 +223,21 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' A free scheme with no discount type or value is given as an amount of 0.
+    <Fact>
+    Public Sub FreeSchemesXmlTakesASchemeWithoutDiscount()
+        Dim pc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO FreeSchemes (Schemecode, Description, Productcode, Orderquantity, Freequantity, IsValid) VALUES (@p0, 'Ten plus two', @p1, 10, 2, 1)", pc, pc)
+                Dim xml As New Xml.XmlDocument()
+                xml.LoadXml(FreeScheme.GetFreeSchemeXML(pc, con))
+                Assert.Equal("0", xml.DocumentElement.FirstChild.Attributes("DiscountAmount").Value)
+                Assert.Equal("2", xml.DocumentElement.FirstChild.Attributes("FreeQuantity").Value)
+            Finally
+                ShopDb.Run(con, "DELETE FROM FreeSchemes WHERE Productcode = @p0", pc)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -94,7 +94,7 @@ Public Class OptionGroup
         Catch ex As Exception
             Throw ex
         Finally
-            If DataReader.IsClosed = False Then
+            If DataReader IsNot Nothing AndAlso DataReader.IsClosed = False Then
                 DataReader.Close()
             End If
             DataCommand.Dispose()

@@ -314,7 +314,9 @@ Public Class Product
         Catch ex As Exception
             Throw (ex)
         End Try
-        Tax = CDbl(Ds.Tables(0).Rows(0).Item(0))
+        If Ds.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(Ds.Tables(0).Rows(0).Item(0)) Then
+            Tax = CDbl(Ds.Tables(0).Rows(0).Item(0))
+        End If
         Return Tax
     End Function
 End Class

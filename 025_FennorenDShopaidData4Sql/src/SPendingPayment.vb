@@ -76,7 +76,7 @@ Imports Fennoren.Fennoren
         Try
 
             CMDString = "insert into H_SPendingPayments " & _
-                        "select '" & Format(MonthofStatistics, "MM/dd/yy") & "',* from SPendingPayments"
+                        "select '" & MonthofStatistics.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "',* from SPendingPayments"
 
             mySQLCmd = New SqlClient.SqlCommand
             With mySQLCmd

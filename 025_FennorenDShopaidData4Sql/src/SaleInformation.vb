@@ -77,8 +77,8 @@ Public Class SaleInformation
         Catch ex As Exception
             Throw ex
         Finally
-            If Not dr.IsClosed Then dr.Close()
-            command.Dispose()
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            If command IsNot Nothing Then command.Dispose()
         End Try
     End Sub
     Public Shared Sub DeleteAll(ByVal Tempcon As IDbConnection, ByVal TempTrans As IDbTransaction, ByVal Criteria As String)

@@ -58,7 +58,7 @@ Imports System.Data.SqlClient
         Catch ex As Exception
             Throw ex
         Finally
-            If Not SQLReader.IsClosed Then SQLReader.Close()
+            If SQLReader IsNot Nothing AndAlso Not SQLReader.IsClosed Then SQLReader.Close()
             SqlCmnd.Dispose()
         End Try
     End Sub

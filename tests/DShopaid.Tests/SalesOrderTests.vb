@@ -19,4 +19,20 @@ Public Class SalesOrderTests
         End Using
     End Sub
 
+    ' A customer's orders of today carry their status.
+    <Fact>
+    Public Sub CustomersOrdersOfTodayCarryTheirStatus()
+        Dim cc = ShopDb.NewCode()
+        Using con = ShopDb.Open()
+            Try
+                ShopDb.Run(con, "INSERT INTO SalesOrderHeader (OrderNumber, CustomerCode, OrderDate, Status) VALUES (@p0, @p1, @p2, 0)", "SC" & cc, cc, Date.Today)
+                Using reader = ShopDb.Open()
+                    Assert.Contains("Status=""Pending""", SalesOrderHeader.GetOrderHeader(reader, cc))
+                End Using
+            Finally
+                ShopDb.Run(con, "DELETE FROM SalesOrderHeader WHERE CustomerCode = @p0", cc)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -28,13 +28,15 @@ Imports Fennoren.Win.Shopaid4Sql
     End Sub
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
+        Dim cmd As SqlCommand = Nothing
+        Dim sdr As SqlDataReader = Nothing
         Try
-            Dim cmd As SqlCommand
             Dim strSql As String = "SELECT * FROM " & Me.Table & _
+                                   If(IsLockRequired, " WITH (UPDLOCK)", "") & _
                                    " WHERE " & Me.Condition
             cmd = New SqlCommand(strSql, Connection)
             cmd.Transaction = Me.Transaction
-            Dim sdr As SqlDataReader = cmd.ExecuteReader()
+            sdr = cmd.ExecuteReader()
             If sdr.HasRows = True Then
                 sdr.Read()
                 MyBase.SetFieldValuesToFieldMembers(sdr)
@@ -57,6 +59,9 @@ Imports Fennoren.Win.Shopaid4Sql
             Throw ex
         Catch ex As Exception
             Throw ex
+        Finally
+            If sdr IsNot Nothing AndAlso Not sdr.IsClosed Then sdr.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Sub
 End Class

@@ -31,7 +31,11 @@ Imports Fennoren
         Dim strSql As String
         Dim sdr As SqlDataReader
         Try
-            strSql = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            If IsLockRequired Then
+                strSql = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+            Else
+                strSql = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            End If
             cmd = New SqlCommand(strSql, Connection)
             cmd.Transaction = Me.Transaction
             sdr = cmd.ExecuteReader()

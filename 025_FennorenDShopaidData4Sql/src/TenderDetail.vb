@@ -24,13 +24,14 @@ Public Class TenderDetail
         End Try
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-        Dim ActionCommand As SqlClient.SqlCommand
+        Dim ActionCommand As SqlClient.SqlCommand = Nothing
         Dim SQLString As String
+        Dim reader1 As SqlDataReader = Nothing
         Try
             SQLString = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
             ActionCommand = New SqlClient.SqlCommand(SQLString, Me.Connection)
             ActionCommand.Transaction = Me.Transaction
-            Dim reader1 As SqlDataReader = ActionCommand.ExecuteReader
+            reader1 = ActionCommand.ExecuteReader
 
             If (reader1.HasRows) Then
                 reader1.Read()
@@ -54,6 +55,13 @@ Public Class TenderDetail
             Throw ex1
         Catch ex2 As Exception
             Throw ex2
+        Finally
+            If reader1 IsNot Nothing AndAlso Not reader1.IsClosed Then
+                reader1.Close()
+            End If
+            If ActionCommand IsNot Nothing Then
+                ActionCommand.Dispose()
+            End If
         End Try
     End Sub
 End Class

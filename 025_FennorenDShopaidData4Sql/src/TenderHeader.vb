@@ -34,7 +34,13 @@ Public Class Tenderheader
 
             If (reader1.HasRows) Then
                 reader1.Read()
-                MyBase.SetFieldValuesToFieldMembers(reader1)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(reader1)
+                Catch
+                    reader1.Close()
+                    ActionCommand.Dispose()
+                    Throw
+                End Try
                 If (reader1.Read()) Then
                     reader1.Close()
                     ActionCommand.Dispose()
@@ -58,7 +64,7 @@ Public Class Tenderheader
     End Sub
 
     Public Shared Function GetLastDocumentNo(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
-        Dim ActionCommand As SqlClient.SqlCommand
+        Dim ActionCommand As SqlClient.SqlCommand = Nothing
         Try
             'Get top voucher No 
             ActionCommand = New SqlClient.SqlCommand
@@ -69,15 +75,18 @@ Public Class Tenderheader
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With
-            Dim Reader As SqlDataReader = ActionCommand.ExecuteReader
             Dim LastDocNo As Integer
-            If (Reader.Read AndAlso Not IsDBNull(Reader(0))) Then
-                LastDocNo = CInt(Reader(0))
-            End If
-            Reader.Close()
+            Using Reader As SqlDataReader = ActionCommand.ExecuteReader
+                If (Reader.Read AndAlso Not IsDBNull(Reader(0))) Then
+                    LastDocNo = CInt(Reader(0))
+                End If
+                Reader.Close()
+            End Using
             Return LastDocNo
         Catch ex As Exception
             Throw ex
+        Finally
+            If ActionCommand IsNot Nothing Then ActionCommand.Dispose()
         End Try
     End Function
 End Class

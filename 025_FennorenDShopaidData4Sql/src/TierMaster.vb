@@ -41,12 +41,15 @@ Public Class TierMaster
 
     Protected Overrides Sub SetFieldValuesToFieldMembers( _
     ByVal Reader As System.Data.IDataReader)
+        Dim sqlreader As SqlDataReader = Nothing
         Try
             Dim sqlcmd As SqlCommand
-            Dim strSql As String = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            Dim strLock As String = ""
+            If Me.IsLockRequired Then strLock = " WITH (UPDLOCK)"
+            Dim strSql As String = "SELECT * FROM " + MyBase.Table + strLock + " WHERE " + MyBase.Condition
             sqlcmd = New SqlCommand(strSql, CType(MyBase.Connection, SqlConnection))
             sqlcmd.Transaction = CType(MyBase.Transaction, SqlTransaction)
-            Dim sqlreader As SqlDataReader = sqlcmd.ExecuteReader
+            sqlreader = sqlcmd.ExecuteReader
             If sqlreader.HasRows Then
                 sqlreader.Read()
                 MyBase.SetFieldValuesToFieldMembers(sqlreader)
@@ -71,6 +74,8 @@ Public Class TierMaster
             Throw ofx
         Catch ex As Exception
             Throw ex
+        Finally
+            If Not sqlreader Is Nothing AndAlso Not sqlreader.IsClosed Then sqlreader.Close()
         End Try
 
     End Sub

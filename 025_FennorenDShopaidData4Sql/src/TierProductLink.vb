@@ -41,12 +41,13 @@ Public Class TierProductLink
 
     Protected Overrides Sub SetFieldValuesToFieldMembers( _
     ByVal Reader As System.Data.IDataReader)
+        Dim sqlcmd As SqlCommand = Nothing
+        Dim sqlreader As SqlDataReader = Nothing
         Try
-            Dim sqlcmd As SqlCommand
             Dim strSql As String = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
             sqlcmd = New SqlCommand(strSql, CType(MyBase.Connection, SqlConnection))
             sqlcmd.Transaction = CType(MyBase.Transaction, SqlTransaction)
-            Dim sqlreader As SqlDataReader = sqlcmd.ExecuteReader
+            sqlreader = sqlcmd.ExecuteReader
             If sqlreader.HasRows Then
                 sqlreader.Read()
                 MyBase.SetFieldValuesToFieldMembers(sqlreader)
@@ -71,6 +72,9 @@ Public Class TierProductLink
             Throw ofx
         Catch ex As Exception
             Throw ex
+        Finally
+            If sqlreader IsNot Nothing Then sqlreader.Close()
+            If sqlcmd IsNot Nothing Then sqlcmd.Dispose()
         End Try
 
     End Sub

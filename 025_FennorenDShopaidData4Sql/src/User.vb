@@ -37,7 +37,13 @@ Imports System.Data.SqlClient
             Dim dReader As SqlDataReader = sqlCom.ExecuteReader()
             If dReader.HasRows Then
                 dReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(dReader)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(dReader)
+                Catch
+                    dReader.Close()
+                    sqlCom.Dispose()
+                    Throw
+                End Try
                 If dReader.Read() Then
                     dReader.Close()
                     sqlCom.Dispose()

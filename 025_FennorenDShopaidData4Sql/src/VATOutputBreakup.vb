@@ -89,7 +89,7 @@ Imports Fennoren.DShopaidExceptions.Data
             CmdTemp.CommandTimeout = 0
             CmdTemp.CommandType = CommandType.Text
             If Criteria Is Nothing Then
-                SqlString = "Truncate Table VATOutputBreakup"
+                SqlString = "delete from VATOutputBreakup"
             Else
                 SqlString = "delete from VATOutputBreakup where " & Criteria
 

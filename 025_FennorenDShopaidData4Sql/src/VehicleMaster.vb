@@ -35,7 +35,11 @@ Imports Fennoren.DShopaidExceptions.Data
         Dim SqlString As String
         Dim ORdr As System.Data.SqlClient.SqlDataReader
         Try
-            SqlString = "SELECT * FROM " & Table & " WHERE " & Condition
+            If IsLockRequired Then
+                SqlString = "SELECT * FROM " & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                SqlString = "SELECT * FROM " & Table & " WHERE " & Condition
+            End If
             Cmd = New System.Data.SqlClient.SqlCommand(SqlString, Connection)
             Cmd.Transaction = Transaction
             ORdr = Cmd.ExecuteReader

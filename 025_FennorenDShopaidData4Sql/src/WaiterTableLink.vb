@@ -59,6 +59,9 @@ Imports Fennoren.DShopaidExceptions.Data
             Throw ex
         Catch ex As System.Exception
             Throw ex
+        Finally
+            If ORdr IsNot Nothing AndAlso Not ORdr.IsClosed Then ORdr.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
     End Sub
 

@@ -33,7 +33,7 @@ Public Class WarehouseStock
         Try
             If Not Condition Is Nothing Then
                 If IsLockRequired Then
-                    CommText = "SELECT * FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
+                    CommText = "SELECT Sum(balanceQuantity) as BalanceQuantity FROM " & Me.Table & " WITH (UPDLOCK) WHERE " & Me.Condition
                 Else
                     CommText = "SELECT Sum(balanceQuantity) as BalanceQuantity From " & Me.Table & " Where " & Condition
 
@@ -58,8 +58,8 @@ Public Class WarehouseStock
         Catch ex As Exception
             Throw ex
         Finally
-            If Not dr.IsClosed Then dr.Close()
-            command.Dispose()
+            If Not dr Is Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            If Not command Is Nothing Then command.Dispose()
         End Try
     End Sub
 

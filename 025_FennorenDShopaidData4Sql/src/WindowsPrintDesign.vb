@@ -31,9 +31,9 @@ Imports Fennoren.DShopaidExceptions.Data
 #Region "BaseClass overridables of Generic Windows print design"
 
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
-        Dim Cmd As System.Data.SqlClient.SqlCommand
+        Dim Cmd As System.Data.SqlClient.SqlCommand = Nothing
         Dim SqlString As String
-        Dim ORdr As System.Data.SqlClient.SqlDataReader
+        Dim ORdr As System.Data.SqlClient.SqlDataReader = Nothing
         Try
             SqlString = "SELECT * FROM " & Table & " WHERE " & Condition
             Cmd = New System.Data.SqlClient.SqlCommand(SqlString, Connection)
@@ -61,6 +61,9 @@ Imports Fennoren.DShopaidExceptions.Data
             Throw ex
         Catch ex As System.Exception
             Throw ex
+        Finally
+            If ORdr IsNot Nothing Then ORdr.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
         End Try
     End Sub
 #End Region

@@ -592,7 +592,8 @@ End Class
   End Sub
 
   ''' <summary>
-  ''' IsLockRequired is passed to the base, but the load below does not read it.
+  ''' With IsLockRequired and an open Transaction, the row stays update-locked until that
+  ''' transaction ends.
   ''' </summary>
   Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
@@ -612,17 +613,21 @@ End Class
 
   Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
     Dim Command As SqlClient.SqlCommand
+    Dim DataReader As SqlClient.SqlDataReader
     Try
       Dim CommandString As String
 
-      ' This query never adds UPDLOCK, so the row is read without an update lock even when
-      ' IsLockRequired is True.
-      CommandString = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+      ' UPDLOCK is held to the end of the transaction, or only for this statement without one.
+      If MyBase.IsLockRequired Then
+        CommandString = "SELECT * FROM " & MyBase.Table & " WITH (UPDLOCK) WHERE " & MyBase.Condition
+      Else
+        CommandString = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+      End If
 
 
       Command = New SqlClient.SqlCommand(CommandString, CType(MyBase.Connection, SqlClient.SqlConnection))
       Command.Transaction = CType(MyBase.Transaction, SqlClient.SqlTransaction)
-      Dim DataReader As SqlClient.SqlDataReader = Command.ExecuteReader()
+      DataReader = Command.ExecuteReader()
 
       If DataReader.HasRows Then
         DataReader.Read()
@@ -648,6 +653,9 @@ End Class
       Throw ex
     Catch ex As Exception
       Throw ex
+    Finally
+      If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
+      If Command IsNot Nothing Then Command.Dispose()
     End Try
 
   End Sub

@@ -62,7 +62,13 @@ Public Class reportssprintsetting
             RdrDatas = SelectCmd.ExecuteReader()
             If RdrDatas.HasRows = True Then
                 RdrDatas.Read()
-                MyBase.SetFieldValuesToFieldMembers(RdrDatas)
+                Try
+                    MyBase.SetFieldValuesToFieldMembers(RdrDatas)
+                Catch
+                    RdrDatas.Close()
+                    SelectCmd.Dispose()
+                    Throw
+                End Try
                 If RdrDatas.Read = True Then
                     RdrDatas.Close()
                     SelectCmd.Dispose()

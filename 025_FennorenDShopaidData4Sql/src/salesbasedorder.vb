@@ -62,7 +62,7 @@ Public Class salesbasedorder
         Catch ex As Exception
             Throw ex
         Finally
-            If Not dr.IsClosed Then dr.Close()
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             command.Dispose()
         End Try
     End Sub

@@ -78,7 +78,7 @@ Partial Public Class CustomerTrans
         Catch Ex As Exception
             Throw Ex
         Finally
-            If DbReader.IsClosed = False Then
+            If DbReader IsNot Nothing AndAlso DbReader.IsClosed = False Then
                 DbReader.Close()
             End If
             Command.Dispose()
@@ -174,7 +174,7 @@ Partial Public Class CustomerTrans
             Throw ex
         Finally
             objcomm.Dispose()
-            DbReader.Close()
+            If DbReader IsNot Nothing Then DbReader.Close()
         End Try
     End Function
     Public Shared Function GetLastMonthTrans(ByVal con As IDbConnection, Optional ByVal Trans As IDbTransaction = Nothing, Optional ByVal bStartDate As Boolean = False) As String
@@ -314,7 +314,7 @@ Partial Public Class Customerreminder
         Catch Ex As Exception
             Throw Ex
         Finally
-            If DbReader.IsClosed = False Then
+            If DbReader IsNot Nothing AndAlso DbReader.IsClosed = False Then
                 DbReader.Close()
             End If
             Command.Dispose()

@@ -53,7 +53,7 @@ Namespace Data4Sql
             Try
                 ' Nothing is enough here, because the override ignores the reader argument and
                 ' runs its own select.
-                Me.SetFieldValuesToFieldMembers(CType(Nothing, IDataReader))
+                Me.SetFieldValuesToFieldMembers(Nothing)
             Catch ex As UniversalProductNotFoundException
                 Throw ex
             Catch ex As UniversalProductOverflowException

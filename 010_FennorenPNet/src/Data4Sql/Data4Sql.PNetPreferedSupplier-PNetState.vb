@@ -814,7 +814,6 @@ Namespace Data4Sql
         ''' </summary>
         Public Function GetCount(ByVal CustomerCode As String) As Integer
             Dim Command As DbCommand
-            Dim Countt As Integer
             Try
                 Command = CreateCommand()
                 With Command
@@ -823,8 +822,7 @@ Namespace Data4Sql
                     .CommandType = CommandType.StoredProcedure
                     .CommandText = "ssp_GetCount4PrefSupplier"
                     .Parameters.Add(CreateParameter("CustomerCode", CustomerCode))
-                    Countt = CInt(.ExecuteScalar)
-                    Return Countt
+                    Return CInt(.ExecuteScalar)
                 End With
             Catch ex As Exception
                 Throw ex

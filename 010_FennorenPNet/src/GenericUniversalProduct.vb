@@ -2823,7 +2823,7 @@ Inherits GenericWrapper
     ''' </summary>
     Public Shadows Sub GetProperties(ByRef PropertyTable As Hashtable)
         ' Hashtable keys are unique, so Add on the copy never meets a duplicate key.
-        Dim OneTypeHelper As New Hashtable
+        Dim PropCollection As New Hashtable
         Dim sKey As String
         Dim pi As System.Reflection.PropertyInfo
         Dim ot As System.Type
@@ -2834,12 +2834,12 @@ Inherits GenericWrapper
             ' Every entry is copied first, with its value. Each value is then overwritten below by
             ' the live property value, so the values the caller passed in are never read.
             For Each sKey In PropertyTable.Keys
-                OneTypeHelper.Add(sKey, PropertyTable(sKey))
+                PropCollection.Add(sKey, PropertyTable(sKey))
             Next
             ' The keys are walked from the copy, not from PropertyTable, because the loop writes
             ' PropertyTable(sKey). Changing a Hashtable while enumerating its Keys throws
             ' InvalidOperationException.
-            For Each sKey In OneTypeHelper.Keys
+            For Each sKey In PropCollection.Keys
                 ' GetProperty matches names case-sensitively by default. A key "saleprice" is
                 ' therefore not found and raises the exception below.
                 pi = ot.GetProperty(Replace(sKey, " ", ""))

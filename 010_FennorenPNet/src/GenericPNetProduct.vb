@@ -2775,10 +2775,10 @@ End Sub
 ''' well.
 ''' </summary>
 Public Sub GetProperties(ByRef PropertyTable As Hashtable)
-    ' P is a copy of the caller's table. The loop writes into PropertyTable, and assigning
+    ' PropCollection is a copy of the caller's table. The loop writes into PropertyTable, and assigning
     ' into a Hashtable while enumerating its own Keys throws InvalidOperationException, so the
-    ' loop enumerates P instead.
-    Dim P As Hashtable = New Hashtable
+    ' loop enumerates PropCollection instead.
+    Dim PropCollection As Hashtable = New Hashtable
 
     Try
         Dim t As Type = Me.GetType()
@@ -2786,11 +2786,11 @@ Public Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim PropertyName As String
 
         For Each PropertyName In PropertyTable.Keys
-            P.Add(PropertyName, PropertyTable.Item(PropertyName))
+            PropCollection.Add(PropertyName, PropertyTable.Item(PropertyName))
         Next
 
         Dim pr_info As PropertyInfo
-        For Each PropertyName In P.Keys
+        For Each PropertyName In PropCollection.Keys
             ' Spaces are removed before the lookup, so "Sale Price" finds SalePrice.
             ' GetProperty with only a name matches case-sensitively and finds public
             ' properties only, so "saleprice" is not found.

@@ -1176,9 +1176,9 @@ Imports Fennoren
         Dim PropertySet As New Hashtable
         Dim s As String
         Dim pi As Reflection.PropertyInfo
-        Dim p As Type
+        Dim CurrentType As Type
         Try
-            p = Me.GetType()
+            CurrentType = Me.GetType()
             For Each s In PropertyTable.Keys
                 ' Keys are copied first because the second loop writes into PropertyTable. A
                 ' Hashtable enumerator throws InvalidOperationException once its table is
@@ -1192,7 +1192,7 @@ Imports Fennoren
                 ' GetProperty called with only a name is case-sensitive and finds public
                 ' properties only. Spaces are stripped, but every other character is kept as
                 ' given.
-                pi = p.GetProperty(Replace(s, " ", ""))
+                pi = CurrentType.GetProperty(Replace(s, " ", ""))
                 If pi IsNot Nothing Then
                     PropertyTable.Item(s) = pi.GetValue(Me, Nothing)
                 Else

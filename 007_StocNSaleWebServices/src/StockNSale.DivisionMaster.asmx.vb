@@ -176,7 +176,7 @@ Partial Public Class StockNSale
                 Catch ex As Exception
                     dtnow = Now
                 End Try
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Divisions','" & FormatDateParameter(dtnow) & "','" & FormatDateParameter(dtnow) & "')", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Divisions','" & FormatDateParameter(dtnow) & "','" & FormatDateParameter(dtnow) & "')", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
                 Trans.Commit()
                 lineno = "Line 763"
                 Return "SUCCESS"

@@ -194,7 +194,7 @@ Partial Public Class StockNSale
                 Catch ex As Exception
                     FreeSchemedate = Now
                 End Try
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('FreeSchemes','" & FormatDateParameter(FreeSchemedate) & "','" & FormatDateParameter(FreeSchemedate) & "')")
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('FreeSchemes','" & FormatDateParameter(FreeSchemedate) & "','" & FormatDateParameter(FreeSchemedate) & "')")
                 Trans.Commit()
                 Return "SUCCESS"
             Else
@@ -237,7 +237,7 @@ Partial Public Class StockNSale
                 .CommandTimeout = 0
             End With
 
-            If ExecMode = 0 Then
+            If ExecMode = ExecuteMode.ExecuteNonQuery Then
                 TempCommand.ExecuteNonQuery()
             Else
 

@@ -321,7 +321,7 @@ Partial Public Class StockNSale
                 Catch ex As Exception
                     ImpDate = Now
                 End Try
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Manufacturers','" & FormatDateParameter(ImpDate) & "','" & FormatDateParameter(ImpDate) & "')", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Manufacturers','" & FormatDateParameter(ImpDate) & "','" & FormatDateParameter(ImpDate) & "')", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
 
                 Trans.Commit()
                 Return "SUCCESS"

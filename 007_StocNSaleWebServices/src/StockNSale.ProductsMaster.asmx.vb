@@ -436,16 +436,16 @@ Partial Public Class StockNSale
 
                 Next
 
-                ExecuteQry(ModCon, 0, Trans, "Update Products Set SaleUnit = 1 Where Isnull(Saleunit,0) <= 0", Nothing, Nothing, 0)
-                ExecuteQry(ModCon, 0, Trans, "Update Products Set PurchaseUnit = 1 Where Isnull(PurchaseUnit,0) <= 0", Nothing, Nothing, 0)
-                ExecuteQry(ModCon, 0, Trans, "Update Products Set ConvertionFactor = 1 Where Isnull(ConvertionFactor,0)<= 0", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set SaleUnit = 1 Where Isnull(Saleunit,0) <= 0", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set PurchaseUnit = 1 Where Isnull(PurchaseUnit,0) <= 0", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set ConvertionFactor = 1 Where Isnull(ConvertionFactor,0)<= 0", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
                 Dim syncdateTime As DateTime
                 Try
                     syncdateTime = Util.GetDateTime(ModCon, Trans)
                 Catch ex As Exception
                     syncdateTime = Now()
                 End Try
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Products','" & FormatDateParameter(syncdateTime) & "','" & FormatDateParameter(syncdateTime) & "')", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('Products','" & FormatDateParameter(syncdateTime) & "','" & FormatDateParameter(syncdateTime) & "')", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
                 Trans.Commit()
                 strResult = "SUCCESS"
 

@@ -125,8 +125,8 @@ Partial Public Class StockNSale
                 End Try
 
                 'Table DosStockNsaleImportDetail
-                ExecuteQry(ModCon, 0, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & _
-                "Tax" & "','" & FormatDateParameter(curDate) & "','" & FormatDateParameter(curDate) & "')", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & _
+                "Tax" & "','" & FormatDateParameter(curDate) & "','" & FormatDateParameter(curDate) & "')", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
 
                 Trans.Commit()
                 UpdateTaxMaster = "SUCCESS"

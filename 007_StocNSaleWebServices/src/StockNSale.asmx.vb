@@ -185,9 +185,9 @@ Partial Public Class StockNSale
             Else
                 If NthUpdation <= 1 Then
                     If DDMMYYDateFormat Then
-                        ExecuteQry(ModCon, CmdType.Text, Trans, "Delete ProductTrans Where MonthOfStatistics = '" & Microsoft.VisualBasic.Strings.Format(CDate(MOnthOfStat), "MM/dd/yy") & "'", Nothing, Nothing, 0)
+                        ExecuteQry(ModCon, CmdType.Text, Trans, "Delete ProductTrans Where MonthOfStatistics = '" & Microsoft.VisualBasic.Strings.Format(CDate(MOnthOfStat), "MM/dd/yy") & "'", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
                     Else
-                        ExecuteQry(ModCon, CmdType.Text, Trans, "Delete ProductTrans Where MonthOfStatistics = '" & Microsoft.VisualBasic.Strings.Format(CDate(MOnthOfStat), "dd/MM/yy") & "'", Nothing, Nothing, 0)
+                        ExecuteQry(ModCon, CmdType.Text, Trans, "Delete ProductTrans Where MonthOfStatistics = '" & Microsoft.VisualBasic.Strings.Format(CDate(MOnthOfStat), "dd/MM/yy") & "'", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
                     End If
 
                 End If
@@ -195,14 +195,14 @@ Partial Public Class StockNSale
             End If
 
             If TblName = "Products" Then
-                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set SaleUnit = 1 Where Isnull(Saleunit,0) <= 0", Nothing, Nothing, 0)
-                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set PurchaseUnit = 1 Where Isnull(PurchaseUnit,0) <= 0", Nothing, Nothing, 0)
-                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set ConvertionFactor = 1 Where Isnull(ConvertionFactor,0)<= 0", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set SaleUnit = 1 Where Isnull(Saleunit,0) <= 0", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set PurchaseUnit = 1 Where Isnull(PurchaseUnit,0) <= 0", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Update Products Set ConvertionFactor = 1 Where Isnull(ConvertionFactor,0)<= 0", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
             End If
             If SyncDateUpd Then
-                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & Replace(TblName, "'", "''") & "',getdate(),'" & FormatDateParameter(SynCdate) & "' )", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & Replace(TblName, "'", "''") & "',getdate(),'" & FormatDateParameter(SynCdate) & "' )", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
             Else
-                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & Replace(TblName, "'", "''") & "',getdate(),getdate())", Nothing, Nothing, 0)
+                ExecuteQry(ModCon, CmdType.Text, Trans, "Insert into DosStockNsaleImportDetail(ImportedTable,ImportDate,SyncDate) Values('" & Replace(TblName, "'", "''") & "',getdate(),getdate())", Nothing, Nothing, ExecuteMode.ExecuteNonQuery)
             End If
             Trans.Commit()
             Return ""

@@ -77,8 +77,7 @@ Partial Public Class StockNSale
             Return Ds.GetXml()
 
         Catch ex As Exception
-            Dim Err As Exception = ex
-            Return Err.Message & " " & ErrMess
+            Return ex.Message & " " & ErrMess
         End Try
     End Function
 
@@ -112,8 +111,7 @@ Partial Public Class StockNSale
             Da.SelectCommand = Cmd
             Da.Fill(DsObj)
             DsOrig.DataSetName = TableName
-            Dim Str As String = DsOrig.GetXml
-            Dim S As New StringReader(Str)
+            Dim S As New StringReader(DsOrig.GetXml)
             Try
                 DsObj.ReadXml(S)
                 CB = New SqlCommandBuilder(Da)
@@ -165,8 +163,7 @@ Partial Public Class StockNSale
             If UCase(DateTimeFormatInfo.CurrentInfo.ShortDatePattern) = "DD/MM/YY" Then
                 DDMMYYDateFormat = True
             End If
-            Dim TempStr As String = DeCompress(bytInput)
-            Dim S As New StringReader(TempStr)
+            Dim S As New StringReader(DeCompress(bytInput))
             Dim Ds As New DataSet()
             Ds.ReadXml(S)
             If Ds.Tables.Count > 1 Then
@@ -233,8 +230,7 @@ Partial Public Class StockNSale
 
             Truncate(QuoteTableName(TblName), ModCon, Trans)
 
-            Dim TempStr As String = DeCompress(bytInput)
-            Dim S As New StringReader(TempStr)
+            Dim S As New StringReader(DeCompress(bytInput))
             Dim Ds As New DataSet()
             Ds.ReadXml(S)
             DSToTbl(Ds, TblName, ModCon, Trans)

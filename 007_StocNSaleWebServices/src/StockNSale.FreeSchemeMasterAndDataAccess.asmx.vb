@@ -19,8 +19,7 @@ Partial Public Class StockNSale
         Dim Freeschemestr As String
 
         Try
-            Dim strInput As String = DeCompress(bytInput)
-            Dim srrdr As New StringReader(strInput) ' Creating StringReader '
+            Dim srrdr As New StringReader(DeCompress(bytInput)) ' Creating StringReader '
             dsStocknsale = New DataSet
             dsStocknsale.ReadXml(srrdr) ' DataSet created from Serialised XML converted to stream eg, create datatable from XML'
             If dsStocknsale.Tables(0).Rows.Count > 0 Then

@@ -57,12 +57,12 @@ namespace syraVan
                                 {
 
                                     Type type = types[i];
-                                    if (type.FullName.ToLower().Contains(querystringValues[1].ToLower().ToString()) && type.IsSubclassOf(typeof(BasePage)))
+                                    if (type.FullName.ToLower().Contains(querystringValues[1].ToLower()) && type.IsSubclassOf(typeof(BasePage)))
                                     {
                                         MethodInfo[] mi = type.GetMethods();
                                         for (int j = 0; j < mi.Length; j++)
                                         {
-                                            if (mi[j].Name == querystringValues[2].ToString())
+                                            if (mi[j].Name == querystringValues[2])
                                             {                                                
                                                 String[] parameterArray=new string[0];
                                                 if(querystringValues.Length > 3 && querystringValues[3].Trim().Length!=0)

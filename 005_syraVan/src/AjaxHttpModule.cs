@@ -44,8 +44,7 @@ namespace syraVan
                     if (querystringValues.Length > 2)
                     {
                         /* Code for Locating the Method to be hit */
-                        AppDomain currentAppDomain = AppDomain.CurrentDomain;
-                        Assembly[] assemblies = currentAppDomain.GetAssemblies();
+                        Assembly[] assemblies = AppDomain.CurrentDomain.GetAssemblies();
                         foreach (Assembly assemblyinfo in assemblies)
                         {
                             if (assemblyinfo.GlobalAssemblyCache)

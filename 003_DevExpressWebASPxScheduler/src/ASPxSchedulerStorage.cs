@@ -272,9 +272,9 @@ namespace DevExpress.Web.ASPxScheduler {
 		/// AppointmentId, which may be empty.
 		/// </summary>
 		protected internal override System.Collections.Hashtable CreateMemberHash() {
-			Hashtable defaultMemberHash = base.CreateMemberHash();
-			defaultMemberHash[AppointmentMappingType.Id] = AppointmentId;
-			return defaultMemberHash;
+			Hashtable memberHash = base.CreateMemberHash();
+			memberHash[AppointmentMappingType.Id] = AppointmentId;
+			return memberHash;
 		}
 		/// <summary>
 		/// The Id mapping is added after all base mappings and obeys the same ignoreEmptyMember

@@ -534,63 +534,63 @@ Public MustInherit Class GenericPendingSupplierDCHeader
                 ' CType from Object converts at run time, so a stored value that cannot convert to
                 ' Int32 throws here. Fields assigned before the failing column keep their new
                 ' values.
-                m_ID = CType(CType(Reader.GetValue(Reader.GetOrdinal("ID")), Object), Int32)
+                m_ID = CType(Reader.GetValue(Reader.GetOrdinal("ID")), Int32)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("DCNumber")) Then
-                m_DCNumber = CType(CType(Reader.GetValue(Reader.GetOrdinal("DCNumber")), Object), Int32)
+                m_DCNumber = CType(Reader.GetValue(Reader.GetOrdinal("DCNumber")), Int32)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("DCDate")) Then
-                m_DCDate = CType(CType(Reader.GetValue(Reader.GetOrdinal("DCDate")), Object), DateTime)
+                m_DCDate = CType(Reader.GetValue(Reader.GetOrdinal("DCDate")), DateTime)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("DCTime")) Then
-                m_DCTime = CType(CType(Reader.GetValue(Reader.GetOrdinal("DCTime")), Object), DateTime)
+                m_DCTime = CType(Reader.GetValue(Reader.GetOrdinal("DCTime")), DateTime)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("RefNumber")) Then
-                m_RefNumber = CType(CType(Reader.GetValue(Reader.GetOrdinal("RefNumber")), Object), String)
+                m_RefNumber = CType(Reader.GetValue(Reader.GetOrdinal("RefNumber")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("SupplierCode")) Then
-                m_SupplierCode = CType(CType(Reader.GetValue(Reader.GetOrdinal("SupplierCode")), Object), String)
+                m_SupplierCode = CType(Reader.GetValue(Reader.GetOrdinal("SupplierCode")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TotalItems")) Then
-                m_TotalItems = CType(CType(Reader.GetValue(Reader.GetOrdinal("TotalItems")), Object), Int32)
+                m_TotalItems = CType(Reader.GetValue(Reader.GetOrdinal("TotalItems")), Int32)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TotalQuantity")) Then
-                m_TotalQuantity = CType(CType(Reader.GetValue(Reader.GetOrdinal("TotalQuantity")), Object), Double)
+                m_TotalQuantity = CType(Reader.GetValue(Reader.GetOrdinal("TotalQuantity")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("GrossAmt")) Then
-                m_GrossAmt = CType(CType(Reader.GetValue(Reader.GetOrdinal("GrossAmt")), Object), Double)
+                m_GrossAmt = CType(Reader.GetValue(Reader.GetOrdinal("GrossAmt")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TaxAmt")) Then
-                m_TaxAmt = CType(CType(Reader.GetValue(Reader.GetOrdinal("TaxAmt")), Object), Double)
+                m_TaxAmt = CType(Reader.GetValue(Reader.GetOrdinal("TaxAmt")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("NetAmt")) Then
-                m_NetAmt = CType(CType(Reader.GetValue(Reader.GetOrdinal("NetAmt")), Object), Double)
+                m_NetAmt = CType(Reader.GetValue(Reader.GetOrdinal("NetAmt")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("SeriesName")) Then
-                m_SeriesName = CType(CType(Reader.GetValue(Reader.GetOrdinal("SeriesName")), Object), String)
+                m_SeriesName = CType(Reader.GetValue(Reader.GetOrdinal("SeriesName")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("SeriesTransID")) Then
                 ' A stored value above 255, for example 300, throws OverflowException on this
                 ' conversion.
-                m_SeriesTransID = CType(CType(Reader.GetValue(Reader.GetOrdinal("SeriesTransID")), Object), Byte)
+                m_SeriesTransID = CType(Reader.GetValue(Reader.GetOrdinal("SeriesTransID")), Byte)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("UserName")) Then
-                m_UserName = CType(CType(Reader.GetValue(Reader.GetOrdinal("UserName")), Object), String)
+                m_UserName = CType(Reader.GetValue(Reader.GetOrdinal("UserName")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TerminalNo")) Then
-                m_TerminalNo = CType(CType(Reader.GetValue(Reader.GetOrdinal("TerminalNo")), Object), Int32)
+                m_TerminalNo = CType(Reader.GetValue(Reader.GetOrdinal("TerminalNo")), Int32)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TransactionValidity")) Then
-                m_TransactionValidity = CType(CType(Reader.GetValue(Reader.GetOrdinal("TransactionValidity")), Object), Boolean)
+                m_TransactionValidity = CType(Reader.GetValue(Reader.GetOrdinal("TransactionValidity")), Boolean)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TransNo")) Then
-                m_TransNo = CType(CType(Reader.GetValue(Reader.GetOrdinal("TransNo")), Object), String)
+                m_TransNo = CType(Reader.GetValue(Reader.GetOrdinal("TransNo")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("DCMode")) Then
-                m_DCMode = CType(CType(Reader.GetValue(Reader.GetOrdinal("DCMode")), Object), Int32)
+                m_DCMode = CType(Reader.GetValue(Reader.GetOrdinal("DCMode")), Int32)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("POGroupId")) Then
-                m_POGroupId = CType(CType(Reader.GetValue(Reader.GetOrdinal("POGroupId")), Object), Int32)
+                m_POGroupId = CType(Reader.GetValue(Reader.GetOrdinal("POGroupId")), Int32)
             End If
 
         Catch ex As Exception

@@ -265,31 +265,31 @@ Public MustInherit Class GenericPendingTransactionsFromSync
             ' A missing column makes GetOrdinal throw IndexOutOfRangeException, which is handled
             ' below.
             If Not Reader.IsDBNull(Reader.GetOrdinal("TransactionDate")) Then
-                m_TransactionDate = CType(CType(Reader.GetValue(Reader.GetOrdinal("TransactionDate")), Object), DateTime)
+                m_TransactionDate = CType(Reader.GetValue(Reader.GetOrdinal("TransactionDate")), DateTime)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TransNumber")) Then
-                m_TransNumber = CType(CType(Reader.GetValue(Reader.GetOrdinal("TransNumber")), Object), Int32)
+                m_TransNumber = CType(Reader.GetValue(Reader.GetOrdinal("TransNumber")), Int32)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("Amount")) Then
-                m_Amount = CType(CType(Reader.GetValue(Reader.GetOrdinal("Amount")), Object), Double)
+                m_Amount = CType(Reader.GetValue(Reader.GetOrdinal("Amount")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TotalItems")) Then
-                m_TotalItems = CType(CType(Reader.GetValue(Reader.GetOrdinal("TotalItems")), Object), Double)
+                m_TotalItems = CType(Reader.GetValue(Reader.GetOrdinal("TotalItems")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TotalQuantity")) Then
-                m_TotalQuantity = CType(CType(Reader.GetValue(Reader.GetOrdinal("TotalQuantity")), Object), Double)
+                m_TotalQuantity = CType(Reader.GetValue(Reader.GetOrdinal("TotalQuantity")), Double)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("ImportDate")) Then
-                m_ImportDate = CType(CType(Reader.GetValue(Reader.GetOrdinal("ImportDate")), Object), DateTime)
+                m_ImportDate = CType(Reader.GetValue(Reader.GetOrdinal("ImportDate")), DateTime)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("Imortuser")) Then
-                m_Imortuser = CType(CType(Reader.GetValue(Reader.GetOrdinal("Imortuser")), Object), String)
+                m_Imortuser = CType(Reader.GetValue(Reader.GetOrdinal("Imortuser")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("TransNo")) Then
-                m_TransNo = CType(CType(Reader.GetValue(Reader.GetOrdinal("TransNo")), Object), String)
+                m_TransNo = CType(Reader.GetValue(Reader.GetOrdinal("TransNo")), String)
             End If
             If Not Reader.IsDBNull(Reader.GetOrdinal("Series")) Then
-                m_Series = CType(CType(Reader.GetValue(Reader.GetOrdinal("Series")), Object), String)
+                m_Series = CType(Reader.GetValue(Reader.GetOrdinal("Series")), String)
             End If
 
         Catch ex As IndexOutOfRangeException

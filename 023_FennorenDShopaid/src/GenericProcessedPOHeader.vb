@@ -1094,7 +1094,7 @@ Public MustInherit Class GenericProcessedPOHeader
 				' The value is stored as given with no type conversion, so a String passed for
 				' TotalQty reaches AssignmentParams as a String. Key names are not checked
 				' against the properties either.
-				Me.AssignmentParams(String.Concat("@param_", Replace(key.ToString, " ", ""))) = CType(PropertyTable(key), Object)
+				Me.AssignmentParams(String.Concat("@param_", Replace(key.ToString, " ", ""))) = PropertyTable(key)
 			Next
 		Catch ex As Exception
 			Throw ex
@@ -1132,7 +1132,7 @@ Public MustInherit Class GenericProcessedPOHeader
 					' the getter throws NoCurrentProcessedPOHeaderException, and reflection
 					' delivers it wrapped in a TargetInvocationException rather than as
 					' itself.
-					PropertyTable(key) = CType(prop.GetValue(Me, Nothing), Object)
+					PropertyTable(key) = prop.GetValue(Me, Nothing)
 				Else
 					' An unknown name stops the loop, but keys handled before it have already
 					' been overwritten. Hashtable order is not defined, so which keys those

@@ -438,14 +438,14 @@ Public MustInherit Class GenericCBank
 		End Set
 	End Property
 	Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
-		MyBase.New(DirectCast(Connection, IDbConnection), DirectCast(Transaction, IDbTransaction))
+		MyBase.New(Connection, Transaction)
 		' Table is assigned only after the base constructor returns, so that constructor runs
 		' before Table reads "CBank". The error text in SetFieldValuesToFieldMembers uses this
 		' value.
 		Me.Table = "CBank"
 	End Sub
 	Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-		MyBase.New(Condition, DirectCast(Connection, IDbConnection), DirectCast(Transaction, IDbTransaction), IsLockRequired)
+		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		Me.Table = "CBank"
 	End Sub
 	''' <summary>

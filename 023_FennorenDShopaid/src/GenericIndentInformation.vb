@@ -1462,7 +1462,7 @@ Public MustInherit Class GenericIndentInformation
     ''' </summary>
     Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         ' Base constructor
-        MyBase.New(DirectCast(Connection, System.Data.IDbConnection), DirectCast(Transaction, System.Data.IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table names the database table for this entity, and both constructors set the same
         ' value. It is assigned after the base constructor has run.
         Me.Table = "IndentInformation"
@@ -1474,7 +1474,7 @@ Public MustInherit Class GenericIndentInformation
     ''' to False and Transaction to Nothing.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, DirectCast(Connection, System.Data.IDbConnection), DirectCast(Transaction, System.Data.IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ' Same table name as the connection-only constructor; keep both in step if the table is
         ' renamed.
         Me.Table = "IndentInformation"

@@ -807,7 +807,7 @@ Public MustInherit Class GenericSchemeHeader
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         ' Table is assigned only after MyBase.New returns, so any work the base constructor does
         ' runs before Table holds "SchemeHeader".
-        MyBase.New(DirectCast(Connection, IDbConnection), DirectCast(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' This name appears in the missing-field message built in SetFieldValuesToFieldMembers.
         ' Both constructors must assign the same name.
         Me.Table = "SchemeHeader"
@@ -839,7 +839,7 @@ Public MustInherit Class GenericSchemeHeader
         ' Condition goes to the base as the WHERE clause for the fetch. Table is set only after
         ' the base constructor returns, so anything the base constructor does runs before Table
         ' names this table.
-        MyBase.New(Condition, DirectCast(Connection, IDbConnection), DirectCast(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.Table = "SchemeHeader"
     End Sub
 

@@ -48,7 +48,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_CCNDate") Then
 					Throw New ExpressionFoundException("CCNDate")
 				Else
-					m_CCNDate = CDate(Value)
+					m_CCNDate = Value
 					' These keys must match the column name and its "@param_" name exactly.
 					' Setting a field twice overwrites the same keys, so one entry remains,
 					' holding the last value.
@@ -74,7 +74,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_CCNTime") Then
 					Throw New ExpressionFoundException("CCNTime")
 				Else
-					m_CCNTime = CDate(Value)
+					m_CCNTime = Value
 					Me.DirtyFields.Item("CCNTime") = "CCNTime"
 					Me.AssignmentParams.Item("@param_CCNTime") = Value
 				End If
@@ -97,7 +97,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_CCNSeries") Then
 					Throw New ExpressionFoundException("CCNSeries")
 				Else
-					m_CCNSeries = CStr(Value)
+					m_CCNSeries = Value
 					Me.DirtyFields.Item("CCNSeries") = "CCNSeries"
 					Me.AssignmentParams.Item("@param_CCNSeries") = Value
 				End If
@@ -120,7 +120,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_CCNNumber") Then
 					Throw New ExpressionFoundException("CCNNumber")
 				Else
-					m_CCNNumber = CLng(Value)
+					m_CCNNumber = Value
 					Me.DirtyFields.Item("CCNNumber") = "CCNNumber"
 					Me.AssignmentParams.Item("@param_CCNNumber") = Value
 				End If
@@ -143,7 +143,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_TransNo") Then
 					Throw New ExpressionFoundException("TransNo")
 				Else
-					m_TransNo = CStr(Value)
+					m_TransNo = Value
 					Me.DirtyFields.Item("TransNo") = "TransNo"
 					Me.AssignmentParams.Item("@param_TransNo") = Value
 				End If
@@ -166,7 +166,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_UserName") Then
 					Throw New ExpressionFoundException("UserName")
 				Else
-					m_UserName = CStr(Value)
+					m_UserName = Value
 					Me.DirtyFields.Item("UserName") = "UserName"
 					Me.AssignmentParams.Item("@param_UserName") = Value
 				End If
@@ -189,7 +189,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_ValidityDate") Then
 					Throw New ExpressionFoundException("ValidityDate")
 				Else
-					m_ValidityDate = CDate(Value)
+					m_ValidityDate = Value
 					Me.DirtyFields.Item("ValidityDate") = "ValidityDate"
 					Me.AssignmentParams.Item("@param_ValidityDate") = Value
 				End If
@@ -212,7 +212,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_CCNAmount") Then
 					Throw New ExpressionFoundException("CCNAmount")
 				Else
-					m_CCNAmount = CDbl(Value)
+					m_CCNAmount = Value
 					Me.DirtyFields.Item("CCNAmount") = "CCNAmount"
 					Me.AssignmentParams.Item("@param_CCNAmount") = Value
 				End If
@@ -235,7 +235,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_BilledBillSeries") Then
 					Throw New ExpressionFoundException("BilledBillSeries")
 				Else
-					m_BilledBillSeries = CStr(Value)
+					m_BilledBillSeries = Value
 					Me.DirtyFields.Item("BilledBillSeries") = "BilledBillSeries"
 					Me.AssignmentParams.Item("@param_BilledBillSeries") = Value
 				End If
@@ -258,7 +258,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_BilledBillDate") Then
 					Throw New ExpressionFoundException("BilledBillDate")
 				Else
-					m_BilledBillDate = CDate(Value)
+					m_BilledBillDate = Value
 					Me.DirtyFields.Item("BilledBillDate") = "BilledBillDate"
 					Me.AssignmentParams.Item("@param_BilledBillDate") = Value
 				End If
@@ -281,7 +281,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_BilledBillNumber") Then
 					Throw New ExpressionFoundException("BilledBillNumber")
 				Else
-					m_BilledBillNumber = CLng(Value)
+					m_BilledBillNumber = Value
 					Me.DirtyFields.Item("BilledBillNumber") = "BilledBillNumber"
 					Me.AssignmentParams.Item("@param_BilledBillNumber") = Value
 				End If
@@ -304,7 +304,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_BilledBnumber") Then
 					Throw New ExpressionFoundException("BilledBnumber")
 				Else
-					m_BilledBnumber = CStr(Value)
+					m_BilledBnumber = Value
 					Me.DirtyFields.Item("BilledBnumber") = "BilledBnumber"
 					Me.AssignmentParams.Item("@param_BilledBnumber") = Value
 				End If
@@ -327,7 +327,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_Billedby") Then
 					Throw New ExpressionFoundException("Billedby")
 				Else
-					m_Billedby = CStr(Value)
+					m_Billedby = Value
 					Me.DirtyFields.Item("Billedby") = "Billedby"
 					Me.AssignmentParams.Item("@param_Billedby") = Value
 				End If
@@ -350,7 +350,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_ReturnAmount") Then
 					Throw New ExpressionFoundException("ReturnAmount")
 				Else
-					m_ReturnAmount = CDbl(Value)
+					m_ReturnAmount = Value
 					Me.DirtyFields.Item("ReturnAmount") = "ReturnAmount"
 					Me.AssignmentParams.Item("@param_ReturnAmount") = Value
 				End If
@@ -373,7 +373,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_CustomerCode") Then
 					Throw New ExpressionFoundException("CustomerCode")
 				Else
-					m_CustomerCode = CInt(Value)
+					m_CustomerCode = Value
 					Me.DirtyFields.Item("CustomerCode") = "CustomerCode"
 					Me.AssignmentParams.Item("@param_CustomerCode") = Value
 				End If
@@ -396,7 +396,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_IsCCNRefund") Then
 					Throw New ExpressionFoundException("IsCCNRefund")
 				Else
-					m_IsCCNRefund = CInt(Value)
+					m_IsCCNRefund = Value
 					Me.DirtyFields.Item("IsCCNRefund") = "IsCCNRefund"
 					Me.AssignmentParams.Item("@param_IsCCNRefund") = Value
 				End If
@@ -419,7 +419,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_StoreCode") Then
 					Throw New ExpressionFoundException("StoreCode")
 				Else
-					m_StoreCode = CInt(Value)
+					m_StoreCode = Value
 					Me.DirtyFields.Item("StoreCode") = "StoreCode"
 					Me.AssignmentParams.Item("@param_StoreCode") = Value
 				End If
@@ -442,7 +442,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_RegionCode") Then
 					Throw New ExpressionFoundException("RegionCode")
 				Else
-					m_RegionCode = CInt(Value)
+					m_RegionCode = Value
 					Me.DirtyFields.Item("RegionCode") = "RegionCode"
 					Me.AssignmentParams.Item("@param_RegionCode") = Value
 				End If
@@ -465,7 +465,7 @@ Public MustInherit Class GenericProcessedCCN
 				If ExpressionParams.ContainsKey("@param_SentStatus") Then
 					Throw New ExpressionFoundException("SentStatus")
 				Else
-					m_SentStatus = CInt(Value)
+					m_SentStatus = Value
 					Me.DirtyFields.Item("SentStatus") = "SentStatus"
 					Me.AssignmentParams.Item("@param_SentStatus") = Value
 				End If

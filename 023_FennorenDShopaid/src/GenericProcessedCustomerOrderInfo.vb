@@ -38,7 +38,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_OrderNo") Then
 					Throw New ExpressionFoundException("OrderNo")
 				Else
-					m_OrderNo = CStr(Value)
+					m_OrderNo = Value
 					' Repeated sets overwrite the same keys, so each field has at most one entry,
 					' holding the last value.
 					Me.DirtyFields.Item("OrderNo") = "OrderNo"
@@ -63,7 +63,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_OrderDate") Then
 					Throw New ExpressionFoundException("OrderDate")
 				Else
-					m_OrderDate = CDate(Value)
+					m_OrderDate = Value
 					Me.DirtyFields.Item("OrderDate") = "OrderDate"
 					Me.AssignmentParams.Item("@param_OrderDate") = Value
 				End If
@@ -86,7 +86,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_ProductCode") Then
 					Throw New ExpressionFoundException("ProductCode")
 				Else
-					m_ProductCode = CInt(Value)
+					m_ProductCode = Value
 					Me.DirtyFields.Item("ProductCode") = "ProductCode"
 					Me.AssignmentParams.Item("@param_ProductCode") = Value
 				End If
@@ -109,7 +109,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_BatchCode") Then
 					Throw New ExpressionFoundException("BatchCode")
 				Else
-					m_BatchCode = CInt(Value)
+					m_BatchCode = Value
 					Me.DirtyFields.Item("BatchCode") = "BatchCode"
 					Me.AssignmentParams.Item("@param_BatchCode") = Value
 				End If
@@ -136,7 +136,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_Quanity") Then
 					Throw New ExpressionFoundException("Quanity")
 				Else
-					m_Quanity = CDbl(Value)
+					m_Quanity = Value
 					Me.DirtyFields.Item("Quanity") = "Quanity"
 					Me.AssignmentParams.Item("@param_Quanity") = Value
 				End If
@@ -159,7 +159,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_AdjustmentMode") Then
 					Throw New ExpressionFoundException("AdjustmentMode")
 				Else
-					m_AdjustmentMode = CStr(Value)
+					m_AdjustmentMode = Value
 					Me.DirtyFields.Item("AdjustmentMode") = "AdjustmentMode"
 					Me.AssignmentParams.Item("@param_AdjustmentMode") = Value
 				End If
@@ -182,7 +182,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_ReferenceNumber") Then
 					Throw New ExpressionFoundException("ReferenceNumber")
 				Else
-					m_ReferenceNumber = CStr(Value)
+					m_ReferenceNumber = Value
 					Me.DirtyFields.Item("ReferenceNumber") = "ReferenceNumber"
 					Me.AssignmentParams.Item("@param_ReferenceNumber") = Value
 				End If
@@ -205,7 +205,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_ReferenceDate") Then
 					Throw New ExpressionFoundException("ReferenceDate")
 				Else
-					m_ReferenceDate = CDate(Value)
+					m_ReferenceDate = Value
 					Me.DirtyFields.Item("ReferenceDate") = "ReferenceDate"
 					Me.AssignmentParams.Item("@param_ReferenceDate") = Value
 				End If
@@ -228,7 +228,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_UserName") Then
 					Throw New ExpressionFoundException("UserName")
 				Else
-					m_UserName = CStr(Value)
+					m_UserName = Value
 					Me.DirtyFields.Item("UserName") = "UserName"
 					Me.AssignmentParams.Item("@param_UserName") = Value
 				End If
@@ -251,7 +251,7 @@ Public MustInherit Class GenericProcessedCustomerOrderInfo
 				If ExpressionParams.ContainsKey("@param_TransactionValidity") Then
 					Throw New ExpressionFoundException("TransactionValidity")
 				Else
-					m_TransactionValidity = CInt(Value)
+					m_TransactionValidity = Value
 					Me.DirtyFields.Item("TransactionValidity") = "TransactionValidity"
 					Me.AssignmentParams.Item("@param_TransactionValidity") = Value
 				End If

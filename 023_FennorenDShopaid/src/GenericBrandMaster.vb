@@ -402,7 +402,7 @@ Imports Fennoren
     End Property
 
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IdbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table is assigned only after MyBase.New returns. Anything done inside the base
         ' constructor runs before Table holds "BrandMaster".
         Table = "BrandMaster"
@@ -412,7 +412,7 @@ Imports Fennoren
     ''' their meaning.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IdbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "BrandMaster"
     End Sub
     ''' <summary>

@@ -211,12 +211,12 @@ Imports Fennoren
     End Property
 
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IdbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' As in the other constructor, Table is set only after the base constructor has run.
         Table = "BundledProducts"
     End Sub
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IdbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "BundledProducts"
     End Sub
     ''' <summary>

@@ -407,7 +407,7 @@ Public MustInherit Class GenericCreditCardLog
 
   Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
 
-    MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+    MyBase.New(Connection, Transaction)
     Me.Table = "CreditCardLog"
 
   End Sub
@@ -415,7 +415,7 @@ Public MustInherit Class GenericCreditCardLog
 
   Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
-    MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+    MyBase.New(Condition, Connection, Transaction, IsLockRequired)
     Me.Table = "CreditCardLog"
 
   End Sub

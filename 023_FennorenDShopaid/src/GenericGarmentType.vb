@@ -225,7 +225,7 @@ Public MustInherit Class GenericGarmentType
 
 #Region "Constructors"
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table is assigned only after the base constructor has returned, so it is not yet set
         ' while that constructor runs.
         Table = "GarmentType"
@@ -233,7 +233,7 @@ Public MustInherit Class GenericGarmentType
     End Sub
 
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "GarmentType"
     End Sub
 

@@ -224,13 +224,13 @@ Public MustInherit Class GenericGender
 
 #Region "Constructors"
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         Table = "Gender"
 
     End Sub
 
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ' Table is set only after the base constructor returns, so it holds no name while that
         ' constructor runs.
         Table = "Gender"

@@ -633,14 +633,14 @@ Public MustInherit Class GenericGiftCardTrans
 
 Protected Sub New(Byval Connection as IDbConnection, Optional Byval Transaction as IDbTransaction = Nothing)
 
-		MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+		MyBase.New(Connection, Transaction)
    	Me.Table = "GiftCardTrans"
 
 End Sub
 
    Protected Sub New(Byval Condition as String, Byval Connection as IDbConnection, Optional Byval Transaction as IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
-       MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+       MyBase.New(Condition, Connection, Transaction, IsLockRequired)
    	Me.Table = "GiftCardTrans"
 
    End Sub

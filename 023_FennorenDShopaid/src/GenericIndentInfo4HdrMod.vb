@@ -1128,7 +1128,7 @@ Public MustInherit Class GenericIndentInfo4HdrMod
     ''' and names the table. It loads no field values itself.
     ''' </summary>
     Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table is assigned only after MyBase.New returns. Anything the base constructor does
         ' therefore runs before Table holds "IndentInfo4HdrMod".
         Table = "IndentInfo4HdrMod"
@@ -1139,7 +1139,7 @@ Public MustInherit Class GenericIndentInfo4HdrMod
     ''' The same ordering applies: Table is set only after the base constructor has finished.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ' Every class derived from this one shares this table name unless it changes Table
         ' after construction.
         Table = "IndentInfo4HdrMod"

@@ -3822,7 +3822,7 @@ Imports System.Reflection
 	''' "L_Products". Transaction defaults to Nothing.
 	''' </summary>
 	Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-		MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+		MyBase.New(Connection, Transaction)
 		Table = "L_Products"
 	End Sub
 	''' <summary>
@@ -3830,7 +3830,7 @@ Imports System.Reflection
 	''' to False. Table is set only after the base constructor has run.
 	''' </summary>
 	Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-		MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		Table = "L_Products"
 	End Sub
 #End Region

@@ -1287,7 +1287,7 @@ Public MustInherit Class GenericManufacturer
     ''' construction.
     ''' </summary>
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table names the table in the missing-column message raised when a row is read.
         Table = "Manufacturers"
     End Sub
@@ -1297,7 +1297,7 @@ Public MustInherit Class GenericManufacturer
     ''' read either itself. Table is assigned afterwards, as in the other constructor.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "Manufacturers"
     End Sub
 

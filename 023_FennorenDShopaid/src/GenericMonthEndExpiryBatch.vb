@@ -1733,7 +1733,7 @@
     ''' to the base class unchanged.
     ''' </summary>
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), Transaction)
+        MyBase.New(Connection, Transaction)
         ' Table is assigned only after MyBase.New has returned. Anything the base constructor does
         ' therefore runs before Table holds "MonthEndExpiryBatches".
         Table = "MonthEndExpiryBatches"
@@ -1743,7 +1743,7 @@
     ''' behaviour is entirely the base class's.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), Transaction, IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ' The same ordering applies: the base constructor runs with the condition before Table is
         ' set here.
         Table = "MonthEndExpiryBatches"

@@ -491,7 +491,7 @@ Imports Fennoren
        Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
            ' Table is assigned only after the base constructor returns. Anything the base
            ' constructor runs sees Table before it becomes "Optionparameter".
-           MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+           MyBase.New(Connection, Transaction)
            Table = "Optionparameter"
        End Sub
 
@@ -502,7 +502,7 @@ Imports Fennoren
        Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
            ' Condition, Transaction and IsLockRequired pass through unchanged. The same ordering
            ' applies: Table is set after the base constructor has finished.
-           MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+           MyBase.New(Condition, Connection, Transaction, IsLockRequired)
            Table = "Optionparameter"
        End Sub
 

@@ -276,7 +276,7 @@ Imports Fennoren
        Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
            ' Table is assigned only after the base constructor returns. Anything the base
            ' constructor runs sees Table before it becomes "OutboxMessage".
-           MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+           MyBase.New(Connection, Transaction)
            Table = "OutboxMessage"
        End Sub
 
@@ -287,7 +287,7 @@ Imports Fennoren
        Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
            ' Same ordering as the other constructor. Condition, Transaction and IsLockRequired
            ' are passed through unchanged.
-           MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+           MyBase.New(Condition, Connection, Transaction, IsLockRequired)
            Table = "OutboxMessage"
        End Sub
 

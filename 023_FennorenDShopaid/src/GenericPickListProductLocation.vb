@@ -123,14 +123,14 @@ Public MustInherit Class GenericPickListProductLocation
 	End Property
 
 	Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-		MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+		MyBase.New(Connection, Transaction)
 		' MyBase.New has already returned here, so the base constructor runs before Table
 		' holds this name.
 		Me.Table = "PickListProductLocation"
 	End Sub
 
 	Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-		MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		Me.Table = "PickListProductLocation"
 	End Sub
 

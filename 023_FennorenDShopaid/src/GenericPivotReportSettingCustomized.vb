@@ -283,7 +283,7 @@ Public MustInherit Class GenericPivotReportSettingCustomized
 	End Property
 
 	Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-		MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+		MyBase.New(Connection, Transaction)
 		' MyBase.New has already returned here, so the base constructor runs before Table
 		' holds this name.
 		Me.Table = "PivotReportSettingCustomized"
@@ -292,7 +292,7 @@ Public MustInherit Class GenericPivotReportSettingCustomized
 	Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		' Condition and IsLockRequired are handed to the base unchanged. IsLockRequired is
 		' False unless the caller passes it.
-		MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		Me.Table = "PivotReportSettingCustomized"
 	End Sub
 

@@ -1120,9 +1120,7 @@ Public MustInherit Class GenericProcessedPODetail
     ''' </summary>
     Protected Sub New(ByVal Connection As IDbConnection, _
                   Optional ByVal Transaction As IDbTransaction = Nothing)
-        ' CType to the same interface types only picks the base constructor overload; the
-        ' objects themselves pass through as given.
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' The base constructor has already finished before this assignment. Anything it does
         ' runs while Table does not yet name ProcessedPODetail.
         Me.Table = "ProcessedPODetail"
@@ -1134,7 +1132,7 @@ Public MustInherit Class GenericProcessedPODetail
                  Optional ByVal IsLockRequired As Boolean = False)
         ' IsLockRequired defaults to False, so the lock is requested only when a caller passes
         ' True. Condition is handed on as given.
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ' As in the other constructor, Table is set only after the base call returns.
         Me.Table = "ProcessedPODetail"
     End Sub

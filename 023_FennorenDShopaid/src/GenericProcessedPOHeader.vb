@@ -990,11 +990,10 @@ Public MustInherit Class GenericProcessedPOHeader
 #Region "Constructors"
 	''' <summary>
 	''' Table is assigned only after MyBase.New returns, so the base constructor runs before
-	''' this class's table name is set. The casts to IDbConnection and IDbTransaction change
-	''' nothing, and Transaction defaults to Nothing.
+	''' this class's table name is set. Transaction defaults to Nothing.
 	''' </summary>
 	Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-		MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+		MyBase.New(Connection, Transaction)
 		Table = "ProcessedPOHeader"
 	End Sub
 
@@ -1003,7 +1002,7 @@ Public MustInherit Class GenericProcessedPOHeader
 	''' constructor adds only the table name. IsLockRequired defaults to False.
 	''' </summary>
 	Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-		MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		Table = "ProcessedPOHeader"
 	End Sub
 #End Region

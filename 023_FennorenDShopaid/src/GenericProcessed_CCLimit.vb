@@ -471,7 +471,7 @@ Imports System.Security.Permissions
     Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
 
         ' Execute the base class constructor
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
 
         ' Initialise table
         Me.Table = "Processed_CCLimit"
@@ -486,7 +486,7 @@ Imports System.Security.Permissions
     Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
         ' Execute the base class constructor
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ' Initialise table
         Me.Table = "Processed_CCLimit"

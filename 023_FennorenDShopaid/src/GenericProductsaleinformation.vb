@@ -3195,7 +3195,7 @@ Public MustInherit Class GenericProductsaleinformation
     ''' while the base constructor runs.
     ''' </summary>
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' The table name is fixed here for every derived class. It must match the table whose
         ' column names SetFieldValuesToFieldMembers reads.
         Me.Table = "Productsaleinformation"
@@ -3207,7 +3207,7 @@ Public MustInherit Class GenericProductsaleinformation
     ''' table name.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ' As in the other constructor, Table is set only after MyBase.New has returned.
         Me.Table = "Productsaleinformation"
     End Sub

@@ -9,7 +9,7 @@ Imports Fennoren.ShopaidExceptions.Fennoren.DShopaid.Exceptions
 <Serializable()> Public MustInherit Class GenericSPendingCheque
     Inherits Fennoren.GenericWrapper
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, System.Data.IDbConnection), Transaction)
+        MyBase.New(Connection, Transaction)
         ' Table is assigned only after the base constructor has returned. It names the table
         ' in the missing-column message built when a row is loaded.
         Table = "SPendingCheques"
@@ -19,7 +19,7 @@ Imports Fennoren.ShopaidExceptions.Fennoren.DShopaid.Exceptions
     ''' there is no transaction and no lock.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, System.Data.IDbConnection), Transaction, IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "SPendingCheques"
     End Sub
     Public Property VoucherNumber() As String

@@ -8,7 +8,7 @@ Imports Fennoren.ShopaidExceptions.Fennoren.DShopaid.Exceptions
 <Serializable()> Public MustInherit Class GenericSPendingPayment
     Inherits Fennoren.GenericWrapper
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, System.Data.IDbConnection), Transaction)
+        MyBase.New(Connection, Transaction)
         ' Table is set once the base constructor has returned. It is the name used in the
         ' missing-column message when a row is loaded.
         Table = "SPendingPayments"
@@ -18,7 +18,7 @@ Imports Fennoren.ShopaidExceptions.Fennoren.DShopaid.Exceptions
     ''' unchanged. By default there is no transaction and no lock.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, System.Data.IDbConnection), Transaction, IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "SPendingPayments"
     End Sub
     Public Property TransactionNumber() As Integer

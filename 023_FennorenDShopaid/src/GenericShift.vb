@@ -262,7 +262,7 @@ Imports System.Data
        ''' Table.
        ''' </summary>
        Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-           MyBase.New(CType(Connection,IDbConnection), CType(Transaction,IDbTransaction))
+           MyBase.New(Connection, Transaction)
            MyBase.Table = "Shifts"
        End Sub
 
@@ -271,7 +271,7 @@ Imports System.Data
        ''' class sets Table.
        ''' </summary>
        Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-           MyBase.New(Condition, CType(Connection,IDbConnection), CType(Transaction,IDbTransaction), IsLockRequired)
+           MyBase.New(Condition, Connection, Transaction, IsLockRequired)
            MyBase.Table = "Shifts"
        End Sub
 

@@ -66,12 +66,12 @@ Imports System.Data
        ''' "Skin".
        ''' </summary>
        Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-           MyBase.New(CType(Connection,IDbConnection), CType(Transaction,IDbTransaction))
+           MyBase.New(Connection, Transaction)
            MyBase.Table = "Skin"
        End Sub
 
        Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-           MyBase.New(Condition, CType(Connection,IDbConnection), CType(Transaction,IDbTransaction), IsLockRequired)
+           MyBase.New(Condition, Connection, Transaction, IsLockRequired)
            MyBase.Table = "Skin"
        End Sub
 

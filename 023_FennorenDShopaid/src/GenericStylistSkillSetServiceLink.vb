@@ -187,13 +187,13 @@ Public MustInherit Class GenericStylistSkillSetServiceLink
 #Region "Constructors and Destructor"
 
     Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, System.Data.IDbConnection), CType(Transaction, System.Data.IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table is assigned after MyBase.New returns, so the base constructor runs before Table
         ' holds this table's name.
         Table = "StylistSkillSetServiceLink"
     End Sub
     Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, System.Data.IDbConnection), CType(Transaction, System.Data.IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "StylistSkillSetServiceLink"
     End Sub
 

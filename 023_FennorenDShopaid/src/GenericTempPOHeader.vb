@@ -538,7 +538,7 @@
     ''' optional transaction, and this constructor passes them on to the base.
     ''' </summary>
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), Transaction)
+        MyBase.New(Connection, Transaction)
         ' Table is set only after MyBase.New returns, so code running inside the base constructor
         ' does not see "TempPOHeader" from this assignment. Both constructors need this line.
         Table = "TempPOHeader"
@@ -548,7 +548,7 @@
     ''' the table name.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, IDbConnection), Transaction, IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "TempPOHeader"
     End Sub
     ''' <summary>

@@ -6,7 +6,7 @@ Imports Fennoren
     'Constructor
 #Region "Constructor"
     Protected Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table is assigned only after MyBase.New returns, so any work done inside the base
         ' constructor runs before Table holds "VehicleType".
         Table = "VehicleType"
@@ -16,7 +16,7 @@ Imports Fennoren
     ''' adds only the table name.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(CStr(Condition), CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), CBool(IsLockRequired))
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "VehicleType"
     End Sub
 #End Region

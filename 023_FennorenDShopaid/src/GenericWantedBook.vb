@@ -6,13 +6,13 @@ Imports Fennoren
     'Constructor
 #Region "Constructor"
     Protected Sub New(ByVal Connection As IDbConnection, ByVal Optional Transaction As IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, IDbConnection), CType(Transaction, IDbTransaction))
+        MyBase.New(Connection, Transaction)
         ' Table is assigned after MyBase.New returns, so any work done inside the base constructor
         ' runs before Table holds "WantedBook".
         Table = "WantedBook"
     End Sub
     Protected Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, ByVal Optional Transaction As IDbTransaction = Nothing, ByVal Optional IsLockRequired As Boolean = False)
-        MyBase.New(CStr(Condition), CType(Connection, IDbConnection), CType(Transaction, IDbTransaction), CBool(IsLockRequired))
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "WantedBook"
     End Sub
 #End Region

@@ -351,7 +351,7 @@ Public MustInherit Class GenericWantedBookPrinting
     ''' does runs before Table is set here.
     ''' </summary>
     Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, System.Data.IDbConnection), CType(Transaction, System.Data.IDbTransaction))
+        MyBase.New(Connection, Transaction)
         Table = "WantedBookPrint"
     End Sub
 
@@ -360,7 +360,7 @@ Public MustInherit Class GenericWantedBookPrinting
     ''' the caller passes True.
     ''' </summary>
     Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, System.Data.IDbConnection), CType(Transaction, System.Data.IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "WantedBookPrint"
     End Sub
 

@@ -62,12 +62,12 @@ Public MustInherit Class GenericWindowsPrintDesign
 
 
     Protected Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
-        MyBase.New(CType(Connection, System.Data.IDbConnection), CType(Transaction, System.Data.IDbTransaction))
+        MyBase.New(Connection, Transaction)
         Table = "WindowsPrintDesign"
     End Sub
 
     Protected Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
-        MyBase.New(Condition, CType(Connection, System.Data.IDbConnection), CType(Transaction, System.Data.IDbTransaction), IsLockRequired)
+        MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Table = "WindowsPrintDesign"
     End Sub
 

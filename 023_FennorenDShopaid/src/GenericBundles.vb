@@ -348,8 +348,8 @@ Imports Fennoren
            Dim strKey As String
            Try
                For Each strKey In PropertyTable.Keys
-                   DirtyFields.Item(Replace(CStr(strKey).ToString, " ", "")) = "" + Replace(CStr(strKey).ToString, " ", "") + ""
-                   Me.AssignmentParams("@param_" + Replace(CStr(strKey).ToString, " ", "")) = PropertyTable.Item(strKey)
+                   DirtyFields.Item(Replace(strKey.ToString, " ", "")) = "" + Replace(strKey.ToString, " ", "") + ""
+                   Me.AssignmentParams("@param_" + Replace(strKey.ToString, " ", "")) = PropertyTable.Item(strKey)
                Next
            Catch ex As Exception
                Throw ex

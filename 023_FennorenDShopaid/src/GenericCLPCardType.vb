@@ -377,13 +377,13 @@ Public MustInherit Class GenericCLPCardType
             Next
 
             For Each key In dirtytable.Keys
-                CurrentProp = t.GetProperty(Replace(CStr(key), " ", ""))
+                CurrentProp = t.GetProperty(Replace(key, " ", ""))
                 If Not CurrentProp Is Nothing Then
                     ' The value comes through the getter, so it fails while IsAffected is set.
                     ' Reflection delivers that exception wrapped in TargetInvocationException.
                     PropertyTable(key) = CurrentProp.GetValue(Me, Nothing)
                 Else
-                    Throw New PropertyNotFoundException("Property Not Found : " & Replace(CStr(key), " ", "") & " in type CLPCardType", Replace(CStr(key), " ", ""), "CLPCardType")
+                    Throw New PropertyNotFoundException("Property Not Found : " & Replace(key, " ", "") & " in type CLPCardType", Replace(key, " ", ""), "CLPCardType")
                 End If
             Next
         Catch ex As Exception

@@ -145,20 +145,20 @@ Public MustInherit Class GenericCurrencyDenomination
             ' Keys are copied first because a Hashtable cannot be changed while its Keys are being
             ' enumerated; writing into PropertyTable inside this loop would throw.
             For Each PropertyName In PropertyTable.Keys
-                Invariants.Add(CStr(PropertyName), PropertyTable.Item(PropertyName))
+                Invariants.Add(PropertyName, PropertyTable.Item(PropertyName))
             Next
 
             For Each PropertyName In Invariants.Keys
                 ' Spaces are dropped from the key, so "Currency Id" reads CurrencyId. The original
                 ' key, spaces included, receives the value.
-                CurrentInfo = MyType.GetProperty(Replace(CStr(PropertyName), " ", ""))
+                CurrentInfo = MyType.GetProperty(Replace(PropertyName, " ", ""))
                 If Not CurrentInfo Is Nothing Then
 
                     PropertyTable(PropertyName) = CurrentInfo.GetValue(Me, Nothing)
 
                 Else
                     ' Property was not found.
-                    Throw New Fennoren.PropertyNotFoundException("Property Not Found : " & Replace(CStr(PropertyName), " ", "") & " in type CurrencyDenomination", Replace(CStr(PropertyName), " ", ""), "CurrencyDenomination")
+                    Throw New Fennoren.PropertyNotFoundException("Property Not Found : " & Replace(PropertyName, " ", "") & " in type CurrencyDenomination", Replace(PropertyName, " ", ""), "CurrencyDenomination")
                 End If
             Next
 

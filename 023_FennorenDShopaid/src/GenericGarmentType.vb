@@ -333,14 +333,14 @@ Public MustInherit Class GenericGarmentType
                 ' Spaces are stripped and the match is case-sensitive, so "Garment Type Code"
                 ' finds GarmentTypeCode but "garmenttypecode" does not. MyBase.GetType returns the
                 ' runtime type, so properties of the derived class are found too.
-                Prop = typeObj.GetProperty(Replace(CType(Obj, String), " ", ""))
+                Prop = typeObj.GetProperty(Replace(Obj, " ", ""))
                 If Not Prop Is Nothing Then
                     ' A getter throws while IsAffected is True, and an unknown name throws below.
                     ' Either way, entries already written stay changed, and Hashtable order
                     ' decides which ones those are.
                     PropertyTable.Item(Obj) = Prop.GetValue(Me, Nothing)
                 Else
-                    Throw New PropertyNotFoundException("Property Not Found : " + Replace(CType(Obj, String), " ", "") + " in type GarmentType", Replace(CType(Obj, String), " ", ""), "GarmentType")
+                    Throw New PropertyNotFoundException("Property Not Found : " + Replace(Obj, " ", "") + " in type GarmentType", Replace(Obj, " ", ""), "GarmentType")
                 End If
             Next
 

@@ -330,13 +330,13 @@ Public MustInherit Class GenericGender
             For Each Obj In PropertyTable2.Keys
                 ' Lookup removes spaces and is case-sensitive on the runtime type, so "Gender
                 ' Name" matches GenderName but "gendername" does not.
-                Prop = typeObj.GetProperty(Replace(CType(Obj, String), " ", ""))
+                Prop = typeObj.GetProperty(Replace(Obj, " ", ""))
                 If Not Prop Is Nothing Then
                     ' A throwing getter or an unknown name stops the loop part way, with some
                     ' entries already replaced in Hashtable order.
                     PropertyTable.Item(Obj) = Prop.GetValue(Me, Nothing)
                 Else
-                    Throw New PropertyNotFoundException("Property Not Found : " + Replace(CType(Obj, String), " ", "") + " in type Gender", Replace(CType(Obj, String), " ", ""), "Gender")
+                    Throw New PropertyNotFoundException("Property Not Found : " + Replace(Obj, " ", "") + " in type Gender", Replace(Obj, " ", ""), "Gender")
                 End If
             Next
 

@@ -349,11 +349,11 @@
         Try
             For Each PropertyName In PropertyTable.Keys
                 ' The DirtyFields key and the parameter key below both drop the name's spaces.
-                DirtyFields.Item(Replace(CType(PropertyName, String), " ", "")) = Replace(CType(PropertyName, String), " ", "")
+                DirtyFields.Item(Replace(PropertyName, " ", "")) = Replace(PropertyName, " ", "")
                 ' Spaces are removed to form the parameter key, so "Indent Product Name"
                 ' becomes "@param_IndentProductName". A key that is not a String throws
                 ' InvalidCastException in the loop.
-                AssignmentParams.Item("@param_" & Replace(CType(PropertyName, String), " ", "")) = PropertyTable.Item(PropertyName)
+                AssignmentParams.Item("@param_" & Replace(PropertyName, " ", "")) = PropertyTable.Item(PropertyName)
             Next
         Catch ex As Exception
             Throw (ex)
@@ -390,7 +390,7 @@
                     ' Entries handled before this throw have already been overwritten.
                     ' Hashtable order is unspecified, so which entries changed cannot be
                     ' predicted.
-                    Throw (New Global.Fennoren.PropertyNotFoundException("Property Not Found : " & Replace(CType(PropertyName, String), " ", "") & " in type IndentProductGroup", Replace(CType(PropertyName, String), " ", ""), "IndentProductGroup"))
+                    Throw (New Global.Fennoren.PropertyNotFoundException("Property Not Found : " & Replace(PropertyName, " ", "") & " in type IndentProductGroup", Replace(PropertyName, " ", ""), "IndentProductGroup"))
                 End If
             Next
         Catch ex As Exception

@@ -568,8 +568,7 @@ Public MustInherit Class GenericCreditCardLog
         .CommandText = Query
         .Transaction = Trans
 
-        Dim DeletedRows As Integer = .ExecuteNonQuery()
-        Return DeletedRows
+        Return .ExecuteNonQuery()
 
       End With
 
@@ -593,8 +592,7 @@ Public MustInherit Class GenericCreditCardLog
         .CommandText = Query
         .Transaction = Trans
 
-        Dim DeletedRows As Integer = .ExecuteNonQuery()
-        Return DeletedRows
+        Return .ExecuteNonQuery()
 
       End With
 

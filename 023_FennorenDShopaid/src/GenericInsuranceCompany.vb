@@ -681,8 +681,7 @@ Public MustInherit Class GenericInsuranceCompany
             .Connection = Con
             .CommandText = Query
             .Transaction = Trans
-            Dim n As Integer = .ExecuteNonQuery
-            Return n
+            Return .ExecuteNonQuery
          End With
       Catch Ex As Exception
          Throw Ex
@@ -696,8 +695,7 @@ Public MustInherit Class GenericInsuranceCompany
             .Connection = Con
             .CommandText = Query
             .Transaction = Trans
-            Dim n As Integer = .ExecuteNonQuery
-            Return n
+            Return .ExecuteNonQuery
          End With
       Catch Ex As Exception
          Throw Ex

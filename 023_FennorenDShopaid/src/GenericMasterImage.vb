@@ -145,8 +145,7 @@ Imports System.Reflection
                 .Connection = Con
                 .CommandText = Comm
                 .Transaction = Trans
-                Dim Res As Integer = .ExecuteNonQuery()
-                Return Res
+                Return .ExecuteNonQuery()
             End With
         Catch ex As Exception
             Throw ex
@@ -160,8 +159,7 @@ Imports System.Reflection
                 .Connection = Con
                 .CommandText = Comm
                 .Transaction = Trans
-                Dim Res As Integer = .ExecuteNonQuery()
-                Return Res
+                Return .ExecuteNonQuery()
             End With
         Catch ex As Exception
             Throw ex

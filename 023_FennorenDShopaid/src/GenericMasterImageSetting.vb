@@ -287,8 +287,7 @@ Public MustInherit Class GenericMasterImageSetting
                 .Connection = Con
                 .CommandText = SqlString
                 .Transaction = Trans
-                Dim Ret As Integer = .ExecuteNonQuery
-                Return Ret
+                Return .ExecuteNonQuery
             End With
         Catch ex As Exception
             Throw ex
@@ -308,8 +307,7 @@ Public MustInherit Class GenericMasterImageSetting
                 .Connection = Con
                 .CommandText = SqlString
                 .Transaction = Trans
-                Dim Ret As Integer = .ExecuteNonQuery
-                Return Ret
+                Return .ExecuteNonQuery
             End With
         Catch ex As Exception
             Throw ex

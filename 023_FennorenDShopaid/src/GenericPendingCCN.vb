@@ -514,8 +514,7 @@ Public MustInherit Class GenericPendingCCN
             .CommandText = Command
             ' When Trans is Nothing, the command runs with no transaction attached.
             .Transaction = Trans
-            Dim Result As Integer = .ExecuteNonQuery()
-            Return Result
+            Return .ExecuteNonQuery()
          End With
       Catch ex As Exception
          Throw ex
@@ -542,8 +541,7 @@ Public MustInherit Class GenericPendingCCN
             .Connection = Con
             .CommandText = Command
             .Transaction = Trans
-            Dim Result As Integer = .ExecuteNonQuery()
-            Return Result
+            Return .ExecuteNonQuery()
          End With
       Catch ex As Exception
          Throw ex

@@ -556,8 +556,7 @@ Imports System.Data
                 .Connection = Con 'set the Connection Property
                 .CommandText = CmdText 'set the CommandText property
                 .Transaction = Trans
-                Dim i As Integer = .ExecuteNonQuery()
-                Return i
+                Return .ExecuteNonQuery()
             End With
         Catch Ex As Exception
             Throw Ex
@@ -571,8 +570,7 @@ Imports System.Data
                 .Connection = Con 'set the Connection Property
                 .CommandText = CmdText 'set the CommandText property
                 .Transaction = Trans
-                Dim i As Integer = .ExecuteNonQuery()
-                Return i
+                Return .ExecuteNonQuery()
             End With
         Catch Ex As Exception
             Throw Ex

@@ -639,10 +639,7 @@ Public MustInherit Class GenericProcessedCCN
 
 				.Transaction = Trans
 
-				Dim retAll As Integer = .ExecuteNonQuery
-
-
-				Return retAll
+				Return .ExecuteNonQuery
 
 			End With
 
@@ -678,10 +675,7 @@ Public MustInherit Class GenericProcessedCCN
 
 				.Transaction = Trans
 
-				Dim retAll As Integer = .ExecuteNonQuery
-
-
-				Return retAll
+				Return .ExecuteNonQuery
 
 			End With
 

@@ -499,9 +499,7 @@
                 .Connection = Con
                 .CommandText = strSQL
                 .Transaction = Trans
-                Dim NoOfRowsDeleted As Integer
-                NoOfRowsDeleted = .ExecuteNonQuery()
-                Return NoOfRowsDeleted
+                Return .ExecuteNonQuery()
             Catch ex As Exception
                 Throw ex
             End Try
@@ -536,11 +534,9 @@
                 .Connection = Con
                 .CommandText = strSQL
                 .Transaction = Trans
-                Dim NoOfRowsDeleted As Integer
-                NoOfRowsDeleted = .ExecuteNonQuery()
                 ' Only rows matching Condition are counted; when none match the result is 0
                 ' and no exception is raised.
-                Return NoOfRowsDeleted
+                Return .ExecuteNonQuery()
             Catch ex As Exception
                 Throw ex
             End Try

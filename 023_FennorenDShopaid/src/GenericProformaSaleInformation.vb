@@ -2541,8 +2541,7 @@ Public MustInherit Class GenericProformaSaleInformation
 				' supplied, the delete commits or rolls back with it, and the caller decides
 				' which.
 				.Transaction = Trans
-				Dim Affected As Integer = .ExecuteNonQuery
-				Return Affected
+				Return .ExecuteNonQuery
 			End With
 		Catch e As Exception
 			' Nothing is rolled back or closed here. The failure goes to the caller, who owns
@@ -2566,10 +2565,9 @@ Public MustInherit Class GenericProformaSaleInformation
 				' As in the unconditional overload, Cmd keeps Con, Trans and this text after
 				' the call. Con must be open beforehand.
 				.Transaction = Trans
-				Dim Affected As Integer = .ExecuteNonQuery
 				' The affected-row count from ExecuteNonQuery is returned as is. Whether
 				' matching no rows counts as an error is for the caller to decide.
-				Return Affected
+				Return .ExecuteNonQuery
 			End With
 		Catch e As Exception
 			' The exception goes to the caller unchanged. Any transaction passed in is left

@@ -1299,10 +1299,9 @@ Inherits Fennoren.GenericWrapper
                     ' runs outside any transaction the command carried before.
                     .Transaction = Trans
                 End With
-                ' Count is the number of rows the provider reports as affected. It is 0 when the
+                ' This returns the number of rows the provider reports as affected. It is 0 when the
                 ' table was already empty.
-                Dim Count As Integer = Cmd.ExecuteNonQuery()
-                Return Count
+                Return Cmd.ExecuteNonQuery()
             Catch Exc As Exception
                 Throw Exc
             End Try
@@ -1330,8 +1329,7 @@ Inherits Fennoren.GenericWrapper
                 End With
                 ' This returns the number of rows removed. If three lines matched Condition, it
                 ' returns 3; if none matched, it returns 0 and nothing fails.
-                Dim Count As Integer = Cmd.ExecuteNonQuery()
-                Return Count
+                Return Cmd.ExecuteNonQuery()
             Catch Exc As Exception
                 Throw Exc
             End Try

@@ -2852,8 +2852,7 @@ Public MustInherit Class GenericTempSaveHeaderforSales
                     ' To have the delete commit or roll back with other work, pass the transaction
                     ' that is already open on Con.
                     .Transaction = Trans
-                Dim RecordsAffected As Integer = .ExecuteNonQuery
-                Return RecordsAffected
+                Return .ExecuteNonQuery
             End With
         Catch ex As Exception
             ' Nothing is rolled back here. On failure, committing or rolling back Trans remains
@@ -2881,8 +2880,7 @@ Public MustInherit Class GenericTempSaveHeaderforSales
                 .Connection = Con
                     .CommandText = SQLStmt
                     .Transaction = Trans
-                Dim RecordsAffected As Integer = .ExecuteNonQuery
-                Return RecordsAffected
+                Return .ExecuteNonQuery
             End With
         Catch ex As Exception
             ' Nothing is rolled back here. A failed delete leaves Trans, if one was given, for the

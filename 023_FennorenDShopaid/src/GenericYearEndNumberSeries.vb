@@ -36,8 +36,7 @@ Public MustInherit Class GenericYearEndNumberSeries
                 .Connection = Con
                 .CommandText = delQuery
                 .Transaction = Trans
-                Dim result As Integer = .ExecuteNonQuery
-                Return result
+                Return .ExecuteNonQuery
             End With
         Catch Ex As System.Exception
             Throw Ex
@@ -54,8 +53,7 @@ Public Shared Function DeleteAll(ByVal Condition As String, ByVal Cmd As System.
                 .Connection = Con
                 .CommandText = delQuery
                 .Transaction = Trans
-                Dim result As Integer = .ExecuteNonQuery
-                Return result
+                Return .ExecuteNonQuery
             End With
         Catch Ex As System.Exception
             Throw Ex

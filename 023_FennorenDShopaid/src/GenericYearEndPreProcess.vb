@@ -186,8 +186,7 @@ Public MustInherit Class GenericYearEndPreProcess
                 .CommandText = SQL
                 .Transaction = Trans
 
-                Dim Count As Integer = .ExecuteNonQuery()
-                Return Count
+                Return .ExecuteNonQuery()
             End With
         Catch e As Exception
             Throw e
@@ -208,8 +207,7 @@ Public MustInherit Class GenericYearEndPreProcess
                 .CommandText = SQL
                 .Transaction = Trans
 
-                Dim Count As Integer = .ExecuteNonQuery()
-                Return Count
+                Return .ExecuteNonQuery()
             End With
         Catch e As Exception
             Throw e

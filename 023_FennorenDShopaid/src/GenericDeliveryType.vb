@@ -679,8 +679,8 @@ Public MustInherit Class GenericDeliveryType
             If (Not Reader.IsDBNull(Reader.GetOrdinal("DivisionwiseBillPrinting"))) Then
                 Me.m_DivisionwiseBillPrinting = CType(Reader.GetValue(Reader.GetOrdinal("DivisionwiseBillPrinting")), Boolean)
             End If
-        Catch XcB As Exception
-            Throw (XcB)
+        Catch ex As Exception
+            Throw (ex)
         End Try
     End Sub
     ''' <summary>
@@ -698,8 +698,8 @@ Public MustInherit Class GenericDeliveryType
                 Me.DirtyFields(Replace(key.ToString, " ", "")) = "" & Replace(key.ToString, " ", "") & ""
                 Me.AssignmentParams("@param_" & Replace(key.ToString, " ", "")) = PropertyTable(key)
             Next
-        Catch XcB As Exception
-            Throw (XcB)
+        Catch ex As Exception
+            Throw (ex)
         End Try
     End Sub
     ''' <summary>
@@ -733,8 +733,8 @@ Public MustInherit Class GenericDeliveryType
                     Throw New Fennoren.PropertyNotFoundException("Property Not Found : " & Replace(key, " ", "") & " in type DeliveryType", Replace(key, " ", ""), "DeliveryType")
                 End If
             Next
-        Catch XcB As Exception
-            Throw (XcB)
+        Catch ex As Exception
+            Throw (ex)
         End Try
     End Sub
     ''' <summary>
@@ -754,8 +754,8 @@ Public MustInherit Class GenericDeliveryType
                 Dim RowsAffected As Integer = .ExecuteNonQuery
                 DeleteAll = RowsAffected
             End With
-        Catch XcB As Exception
-            Throw (XcB)
+        Catch ex As Exception
+            Throw (ex)
         End Try
     End Function
     ''' <summary>
@@ -773,8 +773,8 @@ Public MustInherit Class GenericDeliveryType
                 Dim RowsAffected As Integer = .ExecuteNonQuery
                 DeleteAll = RowsAffected
             End With
-        Catch XcB As Exception
-            Throw (XcB)
+        Catch ex As Exception
+            Throw (ex)
         End Try
     End Function
 End Class

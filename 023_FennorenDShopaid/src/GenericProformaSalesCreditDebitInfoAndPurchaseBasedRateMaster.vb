@@ -337,8 +337,8 @@ Public MustInherit Class GenericProformaSalesCreditDebitInfo
                 Result = .ExecuteNonQuery
             End With
             Return Result
-        Catch Exec As Exception
-            Throw Exec
+        Catch ex As Exception
+            Throw ex
         End Try
     End Function
 
@@ -361,8 +361,8 @@ Public MustInherit Class GenericProformaSalesCreditDebitInfo
                 Result = .ExecuteNonQuery
             End With
             Return Result
-        Catch Exec As Exception
-            Throw Exec
+        Catch ex As Exception
+            Throw ex
         End Try
     End Function
 

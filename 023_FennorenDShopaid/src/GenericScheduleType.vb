@@ -276,7 +276,7 @@ Public MustInherit Class GenericScheduleType
     ''' </summary>
     Public Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim key As String
-        Dim OL As System.Reflection.PropertyInfo
+        Dim PropInfo As System.Reflection.PropertyInfo
         Dim ObjType As System.Type
         Dim TempTable As New Hashtable
         Try
@@ -291,9 +291,9 @@ Public MustInherit Class GenericScheduleType
             For Each key In TempTable.Keys
                 ' GetProperty is case-sensitive and uses the runtime type. Properties of a derived
                 ' class are found too, but "isactive" is not.
-                OL = ObjType.GetProperty(Replace(key, " ", ""))
-                If OL IsNot Nothing Then
-                    PropertyTable.Item(key) = OL.GetValue(Me, Nothing)
+                PropInfo = ObjType.GetProperty(Replace(key, " ", ""))
+                If PropInfo IsNot Nothing Then
+                    PropertyTable.Item(key) = PropInfo.GetValue(Me, Nothing)
                 Else
                     ' An unknown key throws here after earlier keys have already been overwritten,
                     ' leaving PropertyTable partly filled. Each value is read through its getter,

@@ -35,26 +35,26 @@ Public Class MonthEnd
 
             '*****readonly values*****
 
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, 0).Locked = True
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, 1).Locked = True
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, SPRMONTHEND_COL_CAP).Locked = True
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, SPRMONTHEND_COL_VAL).Locked = True
             ' Besides locking, removing focus keeps the keyboard from landing on the read-only
             ' cells.
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, 0).CanFocus = False
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, 1).CanFocus = False
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, SPRMONTHEND_COL_CAP).CanFocus = False
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, SPRMONTHEND_COL_VAL).CanFocus = False
 
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, 0).Locked = True
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, 1).Locked = True
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, 0).CanFocus = False
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, 1).CanFocus = False
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, SPRMONTHEND_COL_CAP).Locked = True
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, SPRMONTHEND_COL_VAL).Locked = True
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, SPRMONTHEND_COL_CAP).CanFocus = False
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, SPRMONTHEND_COL_VAL).CanFocus = False
 
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, 1).Text = Format(StartDate4MonthEnd, "dd/MM/yy")
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_LASTOPRDATE, SPRMONTHEND_COL_VAL).Text = Format(StartDate4MonthEnd, "dd/MM/yy")
             ' Keeps only the text before the first space, so the time part is dropped, assuming
             ' the date comes first in the string.
             Dim vtSysDates As Object = Split(CStr(Util.GetDateTime(Nothing, Nothing)), " ")
 
             ' CDate re-parses that date text with the current culture before it is shown as
             ' dd/MM/yy.
-            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, 1).Text = Format(CDate(vtSysDates(0)), "dd/MM/yy")
+            sprMonthEnd.ActiveSheet.Cells(SPRMONTHEND_ROW_SYSDATE, SPRMONTHEND_COL_VAL).Text = Format(CDate(vtSysDates(0)), "dd/MM/yy")
             '*****readonly values*****
 
         Catch ex As Exception

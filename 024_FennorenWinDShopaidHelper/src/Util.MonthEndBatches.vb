@@ -112,7 +112,6 @@ Partial Public Class Util
         Return DateSerial(Value.Year, Value.Month, 1)
     End Function
 
-    'Added as per Change Request Shopaid/2006/00112 on 04-11-2008
     Public Shared Sub CreateMonthEndBatches(ByVal MonthofStatistics As Date, ByVal BCode As Integer, ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing)
 
         Try
@@ -305,7 +304,6 @@ Partial Public Class Util
 #End Region
 
 #Region "Get System Ip address"
-    'As per change request shopaid/2008/00097 on 11-18-08
     Public Shared Function GetSystemIpaddress(ByVal MachineName As String) As String
         Dim ipaddress As New String("")
         Dim ip As String
@@ -332,7 +330,6 @@ Partial Public Class Util
 #End Region
 
 #Region "Get System name from Ip address"
-    'Added as per change request on 11-18-08 
     'Get system Name from Ip address
 
     Public Shared Function GetSystemNameFromIpAddress(ByVal IpAddress As String) As String

@@ -225,12 +225,12 @@ Partial Public Class CalcUtil
             objProductSaleInformation.Update()
 
             ' StkAdj is signed, so the same expression both adds and removes stock.
-            Dim xyz As String = "Stock=Stock+ " & StkAdj
-            Util.Update("Batches", xyz, Con, Trans, "BatchCode=" & BatchCode, Nothing)
-            Util.Update("H_Batches", xyz, Con, Trans, "BatchCode=" & BatchCode, Nothing)
+            Dim StockUpdate As String = "Stock=Stock+ " & StkAdj
+            Util.Update("Batches", StockUpdate, Con, Trans, "BatchCode=" & BatchCode, Nothing)
+            Util.Update("H_Batches", StockUpdate, Con, Trans, "BatchCode=" & BatchCode, Nothing)
             ' Snapshots from the transaction month onward are changed, so later month-end
             ' stock also reflects the adjustment.
-            Util.Update("MonthEndBatches", xyz, Con, Trans, "BatchCode=" & BatchCode & " And MonthOfStatistics>='" & Format(TransDate, "MM/01/yy") & "'", Nothing)
+            Util.Update("MonthEndBatches", StockUpdate, Con, Trans, "BatchCode=" & BatchCode & " And MonthOfStatistics>='" & Format(TransDate, "MM/01/yy") & "'", Nothing)
         Catch ex As Exception
             Throw ex
         End Try

@@ -56,7 +56,7 @@ Partial Public Class CalcUtil
       Dim Samplestring As String
       Dim tpdt_ProcDate As Date
       Dim con As IDbConnection
-      Dim tpst_Huh As String
+      Dim tpst_SupplierTrans As String
       Dim tpst_monthend As String
       Dim tpst_MonthEndBatch As String
       Dim PTransString As String
@@ -485,8 +485,8 @@ Partial Public Class CalcUtil
             ' month. Unlike the product rows, there is no fallback here that creates a missing
             ' month.
             Do While tpdt_ProcDate <= GetDate(Nothing, Nothing, "")
-              tpst_Huh = "SupplierCode='" & Supplier & "' and MonthOfStatistics='" & Format(tpdt_ProcDate, "MM/01/yy") & "'"
-              SupplierTransParameter = New SupplierTrans(tpst_Huh, con, Tran, True)
+              tpst_SupplierTrans = "SupplierCode='" & Supplier & "' and MonthOfStatistics='" & Format(tpdt_ProcDate, "MM/01/yy") & "'"
+              SupplierTransParameter = New SupplierTrans(tpst_SupplierTrans, con, Tran, True)
               SupplierTransParameter.SupplierDCCount = SupplierTransParameter.SupplierDCCount - 1
               SupplierTransParameter.Update()
               tpst_string = 1

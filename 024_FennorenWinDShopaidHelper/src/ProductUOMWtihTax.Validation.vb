@@ -191,16 +191,16 @@ Partial Public Class ProductUOMWtihTax
                     str1(i) = dr.Item(0)
                     i = i + 1
                 Next
-                Dim ct21 As New ComboBoxCellType
-                ct21.Items = str
-                ct21.ItemData = str1
+                Dim UomComboCellType As New ComboBoxCellType
+                UomComboCellType.Items = str
+                UomComboCellType.ItemData = str1
                 ' With ItemData as the editor value, the cell Value holds the UOMCode string
                 ' rather than the description. That is why the checks can take Val of the cell
                 ' to get a code.
-                ct21.EditorValue = EditorValue.ItemData
-                ct21.AutoCompleteMode = AutoCompleteMode.Suggest
-                ct21.AutoSearch = AutoSearch.SingleCharacterGreater
-                SprUOM.ActiveSheet.Columns(1).CellType = ct21
+                UomComboCellType.EditorValue = EditorValue.ItemData
+                UomComboCellType.AutoCompleteMode = AutoCompleteMode.Suggest
+                UomComboCellType.AutoSearch = AutoSearch.SingleCharacterGreater
+                SprUOM.ActiveSheet.Columns(1).CellType = UomComboCellType
                 dt.Dispose()
             End If
         Catch ex As Exception
@@ -439,16 +439,16 @@ Partial Public Class ProductUOMWtihTax
                 End If
                 Dim Str() As String = Nothing
                 Dim Str1() As String = Nothing
-                Dim ct21 As New ComboBoxCellType
+                Dim UomComboCellType As New ComboBoxCellType
                 Str = NameArylist.ToArray(GetType(String))
                 Str1 = arylist.ToArray(GetType(String))
-                ct21.Items = Str
-                ct21.ItemData = Str1
-                ct21.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
-                ct21.AutoSearch = AutoSearch.SingleCharacterGreater
+                UomComboCellType.Items = Str
+                UomComboCellType.ItemData = Str1
+                UomComboCellType.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
+                UomComboCellType.AutoSearch = AutoSearch.SingleCharacterGreater
                 ' Only the entered row gets the new list, and other rows keep the list built
                 ' when they were last entered.
-                sprDefaultUOM.ActiveSheet.Cells(CurRow, 1).CellType = ct21
+                sprDefaultUOM.ActiveSheet.Cells(CurRow, 1).CellType = UomComboCellType
                 ' The column can be edited only while the caption shows Add or Modify.
                 If btnUpdate.Text = "&Modify" Or btnUpdate.Text = "&Add" Then
                     sprDefaultUOM.ActiveSheet.Columns(1).Locked = False

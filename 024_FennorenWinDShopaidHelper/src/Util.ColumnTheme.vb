@@ -289,7 +289,7 @@ Partial Public Class Util
                 ' Append mode positions the stream at the end, so each call adds one line after
                 ' earlier entries.
                 objFileStream = New FileStream(strFileName, FileMode.Append)
-                objInputWriter = New StreamWriter(CType(objFileStream, Stream))
+                objInputWriter = New StreamWriter(objFileStream)
                 objInputWriter.WriteLine(Message)
                 ' Closing the writer flushes the text and also closes the underlying FileStream.
                 objInputWriter.Close()

@@ -157,8 +157,8 @@ Partial Public Class CalcUtil
                 ' Update runs before Delete on the same transaction. If saving the current
                 ' record throws, Delete is never reached and the history copy stays.
                 ' Committing or rolling back is left to the caller.
-                CType(BatchDet, GenericWrapper).Update()
-                CType(HistBatch, GenericWrapper).Delete()
+                BatchDet.Update()
+                HistBatch.Delete()
             End With
         Catch ex As Exception
             Throw ex

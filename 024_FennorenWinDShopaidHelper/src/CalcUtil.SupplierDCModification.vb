@@ -164,7 +164,7 @@ Partial Public Class CalcUtil
                         ModifiedDcHead.DCNumber = PendingSupplierDCHeader.DCNumber
                         ModifiedDcHead.DCDate = PendingSupplierDCHeader.DCDate
                         ModifiedDcHead.DCTime = PendingSupplierDCHeader.DCTime
-                        ModifiedDcHead.ModifyNumber = CType(Globe.ModNumber, Integer)
+                        ModifiedDcHead.ModifyNumber = Globe.ModNumber
                         ModifiedDcHead.SeriesName = PendingSupplierDCHeader.SeriesName
                         ModifiedDcHead.SeriesTransID = PendingSupplierDCHeader.SeriesTransID
                         suppliercode = PendingSupplierDCHeader.SupplierCode
@@ -189,7 +189,7 @@ Partial Public Class CalcUtil
                         ModifiedDC.DCNumber = dc_pendingsup.DCNumber
                         ModifiedDC.DCDate = dc_pendingsup.DCDate
                         ModifiedDC.DCTime = dc_pendingsup.DCTime
-                        ModifiedDC.ModifyNumber = CType(Globe.ModNumber, Integer)
+                        ModifiedDC.ModifyNumber = Globe.ModNumber
                         ModifiedDC.BatchCode = dc_pendingsup.BatchCode
                         ModifiedDC.BatchDescription = dc_pendingsup.BatchDescription
                         ModifiedDC.ProductCode = dc_pendingsup.ProductCode

@@ -19,8 +19,7 @@ ByVal DisPercentage As Double, Optional ByVal BatchExciseDuty As Double = 0) As 
 		Try
 			If DisPercentage = 0 Then Return 0
 			If BatchExciseDuty <> 0 Then Rate -= BatchExciseDuty
-			Dim DisValue As Double = Rate * Quantity / SaleUnit * (DisPercentage / 100)
-			Return DisValue
+			Return Rate * Quantity / SaleUnit * (DisPercentage / 100)
 		Catch ex As System.Exception
 			Throw ex
 		End Try
@@ -142,8 +141,7 @@ ByVal DisPercentage As Double, ByVal BatchExciseDuty As Double, ByVal MRP As Dou
 	 ByVal Quantity As Double, ByVal SaleUnit As Double, ByVal DisValue As Double) As Double
 		Try
 			If DisValue = 0 Then Return 0
-			Dim DisPercentage As Double = (DisValue / (Rate * Quantity / SaleUnit)) * 100
-			Return DisPercentage
+			Return (DisValue / (Rate * Quantity / SaleUnit)) * 100
 		Catch ex As System.Exception
 			Throw ex
 		End Try
@@ -154,8 +152,7 @@ ByVal DisPercentage As Double, ByVal BatchExciseDuty As Double, ByVal MRP As Dou
 		Try
 			' A zero total returns 0 instead of dividing.
 			If TotalValue = 0 Or DisValue = 0 Then Return 0
-			Dim DisPercentage As Double = (DisValue / TotalValue) * 100
-			Return DisPercentage
+			Return (DisValue / TotalValue) * 100
 		Catch ex As System.Exception
 			Throw ex
 		End Try

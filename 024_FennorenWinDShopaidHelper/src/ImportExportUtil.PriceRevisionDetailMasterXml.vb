@@ -465,8 +465,7 @@ Partial Public Class ImportExportUtil
 
 
             ' GetXml writes data without a schema, so column types are not carried in the file.
-            Dim StrXml As String = DS.GetXml
-            Return StrXml
+            Return DS.GetXml
 
         Catch ex As Exception
 

@@ -127,9 +127,7 @@ Partial Public Class Util
 #End Region
 
     Public Shared Function GetComputerName() As String
-        Dim strComputerName As String
-        strComputerName = System.Environment.MachineName
-        Return strComputerName
+        Return System.Environment.MachineName
     End Function
     Public Shared Function Delete(ByVal TableName As String, ByVal TempCon As IDbConnection, Optional ByVal Trans As IDbTransaction = Nothing, Optional ByVal Condition As String = Nothing)
         Dim qry As String

@@ -469,10 +469,10 @@ Checktempfield1:
                                         ' free at 12 units a pack gives TotalStock 144 and
                                         ' TotalFreeStock 24.
                                         If IsDBNull(Dt1.Rows(i1)(4)) Then
-                                            TotalStock = CDbl(Val(Dt1.Rows(i1)("StockReceived"))) * CDbl(Val(Dt1.Rows(i1)("PurchaseUnit")))
+                                            TotalStock = Val(Dt1.Rows(i1)("StockReceived")) * Val(Dt1.Rows(i1)("PurchaseUnit"))
                                         Else
-                                            TotalStock = CDbl(Val(Dt1.Rows(i1)("StockReceived"))) * CDbl(Val(Dt1.Rows(i1)("PurchaseUnit"))) + CDbl(Val(Dt1.Rows(i1)("FreeQty"))) * CDbl(Val(Dt1.Rows(i1)("PurchaseUnit")))
-                                            TotalFreeStock = CDbl(Val(Dt1.Rows(i1)("FreeQty"))) * CDbl(Val(Dt1.Rows(i1)("PurchaseUnit")))
+                                            TotalStock = Val(Dt1.Rows(i1)("StockReceived")) * Val(Dt1.Rows(i1)("PurchaseUnit")) + Val(Dt1.Rows(i1)("FreeQty")) * Val(Dt1.Rows(i1)("PurchaseUnit"))
+                                            TotalFreeStock = Val(Dt1.Rows(i1)("FreeQty")) * Val(Dt1.Rows(i1)("PurchaseUnit"))
                                         End If
 
                                         Product = New Product("ProductCode=" & ProductCode, connection, transaction, False)
@@ -540,7 +540,7 @@ Checktempfield1:
                                         Else
 
                                             If Not PurchaseTrans.ProductDiscPercent = 0 Then
-                                                iBatchDisamt = (CDbl(Val(Dt1.Rows(i1)("StockReceived"))) * CDbl(Val(Dt1.Rows(i1)("PurchaseUnit"))))
+                                                iBatchDisamt = (Val(Dt1.Rows(i1)("StockReceived")) * Val(Dt1.Rows(i1)("PurchaseUnit")))
                                             End If
 
                                             ' Lines whose ReferenceType is "DC" take the other

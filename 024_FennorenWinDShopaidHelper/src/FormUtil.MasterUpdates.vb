@@ -346,7 +346,7 @@ Partial Public Class FormUtil
             ' throws and the message box is shown.
             strArr = Split(TableName, ",")
 
-            For Cntr = 0 To CInt(UBound(strArr))
+            For Cntr = 0 To UBound(strArr)
                 ObjClass = ObjAsm.GetType("Fennoren.DShopaid.Data4Sql." & strArr(Cntr))
                 ' For an Add, the data class is built from Criteria, the connection and Nothing.
                 ' Other types pass only the connection and Nothing.

@@ -57,8 +57,7 @@ Partial Public Class CalcUtil
             MBillPayments.DeleteAll(Con, Trans, W)
             Return True
         Catch ex As Exception
-            Dim vx = FormatErrorMessage(ex, ErrorMsgFormat.Detailed)
-            DevExpress.XtraEditors.XtraMessageBox.Show(vx, msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            DevExpress.XtraEditors.XtraMessageBox.Show(FormatErrorMessage(ex, ErrorMsgFormat.Detailed), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         End Try
     End Function

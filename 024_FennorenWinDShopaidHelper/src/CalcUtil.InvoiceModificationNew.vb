@@ -140,12 +140,10 @@ Partial Public Class CalcUtil
                 SerSetting = New SeriesSetting("SeriesName='" & EscapeSqlLiteral(Trim(SeriesName)) & "'", Con, Trn, False)
                 Dim TransactionNumber As Short
                 If Tid = 3 Then 'purchase
-                    Dim String2 As String = ("Do You Want To Modify This Invoice?")
-                    TransactionNumber = XtraMessageBox.Show(String2, msgheader, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+                    TransactionNumber = XtraMessageBox.Show("Do You Want To Modify This Invoice?", msgheader, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                     GunNum = 7
                 ElseIf Tid = 4 Then 'purchasereturn
-                    Dim String2 As String = ("Do You Want To Modify This Purchase Return?")
-                    TransactionNumber = XtraMessageBox.Show(String2, msgheader, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+                    TransactionNumber = XtraMessageBox.Show("Do You Want To Modify This Purchase Return?", msgheader, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                     GunNum = 6
                     ' For a return, the pending-payment check below runs only when Mode is present
                     ' and non-zero and PaymentMode is true. AndAlso stops a DBNull Mode before the
@@ -154,8 +152,7 @@ Partial Public Class CalcUtil
                         ISPendingUpdated = True
                     End If
                 ElseIf Tid = 12 Then
-                    Dim String2 As String = ("Do You Want To Modify This TransferIn?")
-                    TransactionNumber = XtraMessageBox.Show(String2, msgheader, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+                    TransactionNumber = XtraMessageBox.Show("Do You Want To Modify This TransferIn?", msgheader, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                     GunNum = 6
                 End If
                 ' Any answer other than Yes falls through with nothing written, and the function

@@ -178,7 +178,7 @@ Public MustInherit Class GenericSTrans
 
     Public Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim PropertyName as String
-        Dim StringBuilder as New Hashtable()
+        Dim TempTable as New Hashtable()
         Dim [PropertyInfo] as Reflection.PropertyInfo
         Dim Klass as Type
 
@@ -187,10 +187,10 @@ Public MustInherit Class GenericSTrans
             ' The entries are copied first so that PropertyTable can be written while its keys are
             ' walked. An unknown name throws after earlier entries have already been replaced.
             For Each PropertyName In PropertyTable.Keys
-                StringBuilder.Add (PropertyName, PropertyTable (PropertyName))
+                TempTable.Add (PropertyName, PropertyTable (PropertyName))
             Next
 
-            For Each PropertyName In StringBuilder.Keys
+            For Each PropertyName In TempTable.Keys
                 [PropertyInfo] = Klass.GetProperty(Replace(PropertyName, " ",""))
                 If Not [PropertyInfo] Is Nothing Then
                     PropertyTable (PropertyName) = [PropertyInfo].GetValue(Me, Nothing)

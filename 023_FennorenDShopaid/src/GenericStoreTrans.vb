@@ -434,7 +434,7 @@ Public MustInherit Class GenericStoreTrans
     ''' </summary>
     Public Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim PropertyName as String
-        Dim StringBuilder as New Hashtable()
+        Dim TempTable as New Hashtable()
         Dim [PropertyInfo] as Reflection.PropertyInfo
         Dim Klass as Type
 
@@ -445,10 +445,10 @@ Public MustInherit Class GenericStoreTrans
             ' The entries are copied to a second Hashtable first. Assigning into PropertyTable
             ' while enumerating its own Keys would invalidate the enumerator.
             For Each PropertyName In PropertyTable.Keys
-                StringBuilder.Add (PropertyName, PropertyTable (PropertyName))
+                TempTable.Add (PropertyName, PropertyTable (PropertyName))
             Next
 
-            For Each PropertyName In StringBuilder.Keys
+            For Each PropertyName In TempTable.Keys
                 ' The lookup matches public properties by exact case. Reflection wraps any getter
                 ' exception, such as NoCurrentStoreTransException, in a TargetInvocationException.
                 [PropertyInfo] = Klass.GetProperty(Replace(PropertyName, " ",""))

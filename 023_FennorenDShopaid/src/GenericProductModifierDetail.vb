@@ -302,11 +302,11 @@ Public MustInherit Class GenericProductModifierDetail
             For Each Key In NewHashtable.Keys
                 ' GetProperty matches the name case-sensitively on the runtime type, so "rate" is
                 ' not found but properties declared by derived classes are.
-                Dim PreviosWaybillJobOrder As PropertyInfo = ThisType.GetProperty(Replace(Key, " ", ""))
-                If Not PreviosWaybillJobOrder Is Nothing Then
+                Dim PropInfo As PropertyInfo = ThisType.GetProperty(Replace(Key, " ", ""))
+                If Not PropInfo Is Nothing Then
                     ' If IsAffected is true the getter throws, and reflection wraps that exception
                     ' in a TargetInvocationException.
-                    PropertyTable(Key) = PreviosWaybillJobOrder.GetValue(Me, Nothing)
+                    PropertyTable(Key) = PropInfo.GetValue(Me, Nothing)
                 Else
                     ' An unknown key stops the loop, and keys handled before it already hold their
                     ' new values.

@@ -135,7 +135,7 @@ Public MustInherit Class GenericCurrencyDenomination
     End Sub
 
     Public Sub GetProperties(ByRef PropertyTable As System.Collections.Hashtable)
-        Dim Invariants As New Hashtable
+        Dim TempTable As New Hashtable
 
         Dim PropertyName As String
         Dim CurrentInfo As System.Reflection.PropertyInfo
@@ -145,10 +145,10 @@ Public MustInherit Class GenericCurrencyDenomination
             ' Keys are copied first because a Hashtable cannot be changed while its Keys are being
             ' enumerated; writing into PropertyTable inside this loop would throw.
             For Each PropertyName In PropertyTable.Keys
-                Invariants.Add(PropertyName, PropertyTable.Item(PropertyName))
+                TempTable.Add(PropertyName, PropertyTable.Item(PropertyName))
             Next
 
-            For Each PropertyName In Invariants.Keys
+            For Each PropertyName In TempTable.Keys
                 ' Spaces are dropped from the key, so "Currency Id" reads CurrencyId. The original
                 ' key, spaces included, receives the value.
                 CurrentInfo = MyType.GetProperty(Replace(PropertyName, " ", ""))

@@ -1293,7 +1293,7 @@ End Sub
 Public Sub GetProperties(ByRef PropertyTable As Hashtable)
 
    Dim key As String
-   Dim dummyHash As New Hashtable
+   Dim TempTable As New Hashtable
    Dim pInfo As System.Reflection.PropertyInfo
    Dim dataType As Type
    Try
@@ -1304,12 +1304,12 @@ Public Sub GetProperties(ByRef PropertyTable As Hashtable)
       ' PropertyTable.Item while enumerating PropertyTable.Keys would invalidate the enumerator,
       ' and the next step of the loop would throw InvalidOperationException.
       For Each key In PropertyTable.Keys
-         dummyHash.Add(key, PropertyTable.Item(key))
+         TempTable.Add(key, PropertyTable.Item(key))
       Next key
       
       ' Enumerating the copy is allowed here because only PropertyTable is changed inside this
       ' loop.
-      For Each key In dummyHash.Keys
+      For Each key In TempTable.Keys
          ' The lookup uses the runtime type, so properties declared in a derived class are found
          ' too. Spaces in the key are removed and matching is case-sensitive, so "Ledger Name"
          ' resolves to LedgerName but "ledgername" finds nothing.

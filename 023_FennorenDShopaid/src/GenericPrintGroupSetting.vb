@@ -215,19 +215,19 @@ Imports System.Data
         Dim Key As String
         Dim MyInfo As System.Reflection.PropertyInfo
         Dim MyType As System.Type
-        Dim DummyTable As New Hashtable
+        Dim TempTable As New Hashtable
 
         Try
             MyType = Me.GetType()
 
             For Each Key In PropertyTable.Keys
-                DummyTable.Add(Key, PropertyTable.Item(Key))
+                TempTable.Add(Key, PropertyTable.Item(Key))
             Next Key
 
             ' Keys are enumerated from a copy because the loop writes values back into
             ' PropertyTable, and a Hashtable cannot be modified while its own Keys are being
             ' enumerated.
-            For Each Key In DummyTable.Keys
+            For Each Key In TempTable.Keys
                 ' Spaces are stripped only for the property lookup, so a key "Print Mode" reads
                 ' PrintMode but the value is stored back under "Print Mode".
                 MyInfo = MyType.GetProperty(Replace(Key, " ", ""))

@@ -805,16 +805,16 @@ End Class
         Dim a_String As String
         Dim a_Type As Type
         Dim a_Property As PropertyInfo
-        Dim a_dummyHash As New Hashtable
+        Dim a_TempTable As New Hashtable
         Try
             a_Type = Me.GetType()
             ' The keys are copied into a second table first because the next loop writes into
             ' PropertyTable, and a Hashtable enumerator becomes invalid once the table it
             ' walks is changed.
             For Each a_String In PropertyTable.Keys
-                a_dummyHash.Add(a_String, PropertyTable(a_String))
+                a_TempTable.Add(a_String, PropertyTable(a_String))
             Next
-            For Each a_String In a_dummyHash.Keys
+            For Each a_String In a_TempTable.Keys
                 ' The lookup is case-sensitive and uses the runtime type, so properties added
                 ' by a derived class are found as well.
                 a_Property = a_Type.GetProperty(Replace(a_String, " ", ""))

@@ -280,10 +280,10 @@ Public MustInherit Class GenericPacking : Inherits GenericWrapper
     Public Sub GetProperties(ByRef PropertyTable As Hashtable)
         Dim Field As String
         Dim PropertyValueReturned As PropertyInfo
-        Dim TypeToDemontage As Type
+        Dim CurrentType As Type
         Dim Tbl As New Hashtable
         Try
-            TypeToDemontage = Me.GetType
+            CurrentType = Me.GetType
             ' The keys are copied into Tbl first because assigning into PropertyTable while
             ' enumerating its own Keys invalidates the enumerator and throws
             ' InvalidOperationException.
@@ -293,7 +293,7 @@ Public MustInherit Class GenericPacking : Inherits GenericWrapper
             For Each Field In Tbl.Keys
                 ' GetProperty matches public property names case-sensitively, so "packingname"
                 ' is not found.
-                PropertyValueReturned = TypeToDemontage.GetProperty(Replace(Field, " ", ""))
+                PropertyValueReturned = CurrentType.GetProperty(Replace(Field, " ", ""))
                 If Not PropertyValueReturned Is Nothing Then
                     ' A getter that throws, such as NoCurrentPackingException when IsAffected
                     ' is True, reaches the caller wrapped in TargetInvocationException.

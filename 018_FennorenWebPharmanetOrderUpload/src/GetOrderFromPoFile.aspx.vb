@@ -23,12 +23,12 @@ Partial Public Class GetOrderFromPOFile
         Dim strmSRFile As StreamReader = Nothing
         Try
             Dim flag As Integer = CType(Request.QueryString("flag"), Integer)
-            Dim FileName As String = CType(Request.QueryString("FileName"), String)
+            Dim FileName As String = Request.QueryString("FileName")
             Dim UnivProdCode As Integer = CType(Request.QueryString("UnivProdCode"), Integer)
-            Dim SupplierCode As String = CType(Request.QueryString("SupplierCode"), String)
-            Dim AllSuppliers As String = CType(Request.QueryString("AllSuppliers"), String)
-            Dim OrderSupCodeList As String = CType(Request.QueryString("OrderSupCodeList"), String)
-            Dim POFileName As String = CType(Request.QueryString("OrderFileName"), String)
+            Dim SupplierCode As String = Request.QueryString("SupplierCode")
+            Dim AllSuppliers As String = Request.QueryString("AllSuppliers")
+            Dim OrderSupCodeList As String = Request.QueryString("OrderSupCodeList")
+            Dim POFileName As String = Request.QueryString("OrderFileName")
             Dim POFrom As String
             Dim strFilePath As String
             Con = Helper.GetConnectionFromSession

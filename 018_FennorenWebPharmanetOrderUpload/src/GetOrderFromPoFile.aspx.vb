@@ -306,7 +306,7 @@ Partial Public Class GetOrderFromPOFile
                         ttw.WriteEndTag("table")
                         POH = New Fennoren.PNet.Data4Sql.PNetOrderHeader(Con, Trans)
                         POH.SupplierCode = arSupCode(i)
-                        POH.OrderNumber = CInt(LastOrderNo)
+                        POH.OrderNumber = LastOrderNo
                         POH.OrderDate = OrderDate
                         POH.RetailerCode = Session("UniversalCustomerCode")
                         POH.NoOfItems = Sno
@@ -414,7 +414,7 @@ Partial Public Class GetOrderFromPOFile
                     Next
                     POH = New Fennoren.PNet.Data4Sql.PNetOrderHeader(Con, Trans)
                     POH.SupplierCode = SupplierCode
-                    POH.OrderNumber = CInt(LastOrderNo)
+                    POH.OrderNumber = LastOrderNo
                     POH.OrderDate = OrderDate
                     POH.RetailerCode = Session("UniversalCustomerCode")
                     POH.NoOfItems = Sno

@@ -444,7 +444,7 @@ Public Class Helper
         Else
             Dim sBuff As String
             Dim sDate() As String
-            sDate = D.ToString.Split(CChar("/"))
+            sDate = D.Split(CChar("/"))
             sBuff = sDate(1) & "/" & sDate(0) & "/" & Strings.Left(sDate(2), 4)
             Return sBuff
         End If
@@ -460,7 +460,7 @@ Public Class Helper
         Else
             Dim sBuff As String
             Dim sDate() As String
-            sDate = D.ToString.Split(CChar("-"))
+            sDate = D.Split(CChar("-"))
             sBuff = sDate(2) & "/" & sDate(1) & "/" & Strings.Right(sDate(0), 2)
             Return sBuff
         End If

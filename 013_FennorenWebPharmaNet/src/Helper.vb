@@ -442,11 +442,9 @@ Public Class Helper
         If D = "" Or D = Nothing Or IsDBNull(D) Or D = "#12:00:00 AM#" Then
             Return Nothing
         Else
-            Dim sBuff As String
             Dim sDate() As String
             sDate = D.Split(CChar("/"))
-            sBuff = sDate(1) & "/" & sDate(0) & "/" & Strings.Left(sDate(2), 4)
-            Return sBuff
+            Return sDate(1) & "/" & sDate(0) & "/" & Strings.Left(sDate(2), 4)
         End If
     End Function
 
@@ -458,11 +456,9 @@ Public Class Helper
         If D = "" Or D = Nothing Or IsDBNull(D) Or D = "#12:00:00 AM#" Then
             Return ""
         Else
-            Dim sBuff As String
             Dim sDate() As String
             sDate = D.Split(CChar("-"))
-            sBuff = sDate(2) & "/" & sDate(1) & "/" & Strings.Right(sDate(0), 2)
-            Return sBuff
+            Return sDate(2) & "/" & sDate(1) & "/" & Strings.Right(sDate(0), 2)
         End If
     End Function
 

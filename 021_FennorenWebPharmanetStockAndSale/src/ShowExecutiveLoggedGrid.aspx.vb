@@ -151,13 +151,13 @@ Public Class ShowExecutiveLoggedGrid
             End If
             If Mode = "Abstract" Or Mode = "Details" Then
                 PageTitle &= "<br/> From Date : "
-                PageTitle &= Helper.DateFormatYMD2DMY(FromDateFormat).ToString
+                PageTitle &= Helper.DateFormatYMD2DMY(FromDateFormat)
                 PageTitle &= " To Date : "
-                PageTitle &= Helper.DateFormatYMD2DMY(ToDateFormat).ToString
+                PageTitle &= Helper.DateFormatYMD2DMY(ToDateFormat)
 
             ElseIf Mode = "Summary" Then
                 PageTitle &= " <br/> For the Month : "
-                PageTitle &= Helper.DateFormatYMD2DMY(CStr(Month)).ToString
+                PageTitle &= Helper.DateFormatYMD2DMY(CStr(Month))
 
             End If
 

@@ -105,7 +105,7 @@ Partial Public Class ShowYearlyPivot
                 PR = New PNetRegister("UniversalCustomerCode='" & Replace(CompCode, "'", "''") & "'", ECon)
                 PC = New PNetCity("CityCode=" & PR.City, ECon)
                 Dim Title As String
-                Title = "Stock And Sales Statement For The Year Of " & Server.HtmlEncode(Convert.ToString(Helper.DateFormatYMD2DMY(myDate)))
+                Title = "Stock And Sales Statement For The Year Of " & Server.HtmlEncode(Helper.DateFormatYMD2DMY(myDate))
                 If CompCode = "W0016" Then
                     Title = Title & "<br/>&nbsp;&nbsp;Report Updated On: " & ReportDate
                 ElseIf CompCode = "W0077" Then

@@ -86,7 +86,7 @@ Partial Public Class PendingRequests
                 ED = New Data4Sql.ExecutiveDistributorLink(Con)
                 ED.DistributorCode = code
                 ED.ExecutiveID = Eid
-                ED.RequestedOn = Convert.ToDateTime(l_Req_Date)
+                ED.RequestedOn = l_Req_Date
                 ' New requests are saved unapproved so they wait for approval.
                 ED.IsApproved = False
                 ED.Update()

@@ -32,7 +32,7 @@ Partial Public Class DistributorReport
             hdnSupplierCode.Value = Session("UniversalCustomercode")
 
             Dim dd As Integer = -1
-            Dim ctm4 As New DateTime
+            Dim financialYearDate As New DateTime
             Dim cmd As DbCommand = Helper.GetCommand
             cmd.Connection = cn
             Dim da As DbDataAdapter = Helper.GetDataAdapter()
@@ -43,43 +43,43 @@ Partial Public Class DistributorReport
             da.SelectCommand = cmd
             da.Fill(dtst)
             divLastBillDate.InnerText = "Data Uploaded Upto  " + dtst.Tables(0).Rows(0).Item(0).ToString
-            ctm4 = Date.Today
+            financialYearDate = Date.Today
             ' Financial years start in April. On 15 Feb 2024 the list is "2023-2024" (04/01/2023)
             ' then "2022-2023"; on 10 May 2024 it is "2024-2025" then "2023-2024".
             If Not Page.IsPostBack Then
-            If ctm4.Month >= 4 Then
-                Years.Items.Add(ctm4.Year & "-" & ctm4.AddYears(1).Year)
+            If financialYearDate.Month >= 4 Then
+                Years.Items.Add(financialYearDate.Year & "-" & financialYearDate.AddYears(1).Year)
                 ' The value is 1 April in month/day/year order.
-                Years.Items(0).Value = "04/01/" & ctm4.Year
-                ctm4 = ctm4.AddYears(-1)
-                Years.Items.Add(ctm4.Year & "-" & ctm4.AddYears(1).Year)
-                Years.Items(1).Value = "04/01/" & ctm4.Year
+                Years.Items(0).Value = "04/01/" & financialYearDate.Year
+                financialYearDate = financialYearDate.AddYears(-1)
+                Years.Items.Add(financialYearDate.Year & "-" & financialYearDate.AddYears(1).Year)
+                Years.Items(1).Value = "04/01/" & financialYearDate.Year
             Else
-                ctm4 = ctm4.AddYears(-1)
-                Years.Items.Add(ctm4.Year & "-" & ctm4.AddYears(1).Year)
-                Years.Items(0).Value = "04/01/" & ctm4.Year
+                financialYearDate = financialYearDate.AddYears(-1)
+                Years.Items.Add(financialYearDate.Year & "-" & financialYearDate.AddYears(1).Year)
+                Years.Items(0).Value = "04/01/" & financialYearDate.Year
 
-                ctm4 = ctm4.AddYears(-1)
-                Years.Items.Add(ctm4.Year & "-" & ctm4.AddYears(1).Year)
-                Years.Items(1).Value = "04/01/" & ctm4.Year
+                financialYearDate = financialYearDate.AddYears(-1)
+                Years.Items.Add(financialYearDate.Year & "-" & financialYearDate.AddYears(1).Year)
+                Years.Items(1).Value = "04/01/" & financialYearDate.Year
             End If
             Years.SelectedIndex = 0
 
-            Dim ctm3 As DateTime
+            Dim monthDate As DateTime
             For cnt As Integer = 0 To -2 Step -1
-                ctm3 = DateAdd(DateInterval.Month, cnt, Date.Today)
-                ddlMonth.Items.Add(Format(ctm3, "MMM  yyyy"))
+                monthDate = DateAdd(DateInterval.Month, cnt, Date.Today)
+                ddlMonth.Items.Add(Format(monthDate, "MMM  yyyy"))
                 ' cnt runs 0, -1, -2, so cnt * -1 gives item indexes 0, 1, 2, newest month first.
                 ' The value is the month's first day, e.g. "3/01/2024".
-                ddlMonth.Items(cnt * -1).Value = ctm3.Month & "/01/" & ctm3.Year
+                ddlMonth.Items(cnt * -1).Value = monthDate.Month & "/01/" & monthDate.Year
                 dd = dd + -1
             Next
             ddlMonth.SelectedIndex = 0
             dd = 0
             For count As Integer = 0 To -2 Step -1
-                ctm3 = DateAdd(DateInterval.Month, count, Date.Today)
-                SumMonth.Items.Add(Format(ctm3, "MMM  yyyy"))
-                SumMonth.Items(count * -1).Value = ctm3.Month & "/01/" & ctm3.Year
+                monthDate = DateAdd(DateInterval.Month, count, Date.Today)
+                SumMonth.Items.Add(Format(monthDate, "MMM  yyyy"))
+                SumMonth.Items(count * -1).Value = monthDate.Month & "/01/" & monthDate.Year
                 dd = dd + -1
             Next
 

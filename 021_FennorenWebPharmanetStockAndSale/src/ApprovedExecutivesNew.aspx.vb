@@ -494,8 +494,8 @@ Public Class ApprovedExecutivesNew
 
         Dim n As Integer
         n = Ds.Tables(0).Rows.Count()
-        Dim n2 As Integer
-        n2 = CInt(Math.Ceiling(n / 8))
+        Dim totalPages As Integer
+        totalPages = CInt(Math.Ceiling(n / 8))
 
 
         If ASPxGridView1.PageCount > 7 Then
@@ -538,7 +538,7 @@ Public Class ApprovedExecutivesNew
         End If
 
 
-        lblMsg.Text = "Page " + Cpage.ToString + " of " + n2.ToString + "(" + n.ToString + " items)"
+        lblMsg.Text = "Page " + Cpage.ToString + " of " + totalPages.ToString + "(" + n.ToString + " items)"
 
         ph = row.FindControl("ph")
         ph.Controls.Add(lblMsg)

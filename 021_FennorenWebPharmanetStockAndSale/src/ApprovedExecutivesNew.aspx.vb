@@ -451,9 +451,7 @@ Public Class ApprovedExecutivesNew
             Ds = Session("DivisionTable")
             Dim r As DataRow() = Ds.Tables(0).Select("DivisionCode='" & Replace(DivCode, "'", "''") & "'")
 
-            Dim c As Integer = r.Count
-
-            If c > 0 Then
+            If r.Count > 0 Then
                 hdnMessage.Value = "Division name already selected"
             Else
                 Ds.Tables(0).Rows.Add(New Object() {RowDate, DivCode, DivName})

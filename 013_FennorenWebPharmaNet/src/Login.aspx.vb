@@ -15,7 +15,7 @@ Partial Class Login4StockNSales
     Dim IsWholeSalersExecutive As Boolean
     Dim DistCode As String, DistAbbr As String
     Dim ErrorCheck As String = "0"
-    Dim Str As String
+    Dim EncryptedPasswordEndsWithQuote As String
     Dim ShwHomePage As String
     Dim HomePage As String
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -67,10 +67,10 @@ Partial Class Login4StockNSales
             Session("Type") = opt
             Session("UserName") = txtUserName.Text.ToLower
 
-            Str = Helper.Encrypt(txtPassword.Text).ToString.EndsWith("'")
+            EncryptedPasswordEndsWithQuote = Helper.Encrypt(txtPassword.Text).ToString.EndsWith("'")
 
             If opt = 0 Then
-                If Str Then
+                If EncryptedPasswordEndsWithQuote Then
                     PNetUser = New PNetRegister("UserName='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
                 Else
                     PNetUser = New PNetRegister("UserName='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
@@ -101,7 +101,7 @@ Partial Class Login4StockNSales
                 ErrorCheck = "6"
             Else
                 If opt = 1 Then
-                    If Str Then
+                    If EncryptedPasswordEndsWithQuote Then
                         ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND Password='" & Helper.Encrypt(txtPassword.Text).Replace("'", "''") & "'", Con)
                         Try
                             ExecUser = New ExecutiveRegister("UserId='" & txtUserName.Text.Replace("'", "''") & "' AND ISNULL(IsActive,1) = 1", Con)

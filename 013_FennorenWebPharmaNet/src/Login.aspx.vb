@@ -67,7 +67,7 @@ Partial Class Login4StockNSales
             Session("Type") = opt
             Session("UserName") = txtUserName.Text.ToLower
 
-            EncryptedPasswordEndsWithQuote = Helper.Encrypt(txtPassword.Text).ToString.EndsWith("'")
+            EncryptedPasswordEndsWithQuote = Helper.Encrypt(txtPassword.Text).EndsWith("'")
 
             If opt = 0 Then
                 If EncryptedPasswordEndsWithQuote Then

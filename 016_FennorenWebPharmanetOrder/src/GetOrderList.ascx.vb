@@ -203,10 +203,10 @@ Public Class GetOrderList
         TxtWriter.Write("ApproxValue")
         TxtWriter.RenderEndTag()
         TxtWriter.RenderEndTag()
-        Dim orderfrom As String
-        orderfrom = CType(namemonth(), String)
+        Dim monthLetter As String
+        monthLetter = CType(namemonth(), String)
         CheckFolderName(SupplierCode)
-        Dim path As String = Helper.GetDataPath() & "/" & SupplierCode & "/Recv/Orders/" & Session("UniversalCustomerCode") & Right("00" & Helper.GetDateTime.Day, 2) & orderfrom & "." & Right("000" & CType(LastOrderNo + 1, String), 3) & ".txt"
+        Dim path As String = Helper.GetDataPath() & "/" & SupplierCode & "/Recv/Orders/" & Session("UniversalCustomerCode") & Right("00" & Helper.GetDateTime.Day, 2) & monthLetter & "." & Right("000" & CType(LastOrderNo + 1, String), 3) & ".txt"
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         Dim fs As New IO.FileStream(path, IO.FileMode.CreateNew, IO.FileAccess.Write)
         Dim sw As New IO.StreamWriter(fs)

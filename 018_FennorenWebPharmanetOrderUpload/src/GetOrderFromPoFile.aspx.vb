@@ -105,7 +105,7 @@ Partial Public Class GetOrderFromPOFile
                 Result = XmlDocOfProductList.OuterXml
             ElseIf flag = 2 Then
                 UP = New Fennoren.PNet.Data4Sql.UniversalProduct(Con)
-                Dim CrDs, XmlSup As String
+                Dim XmlOrder, XmlSup As String
                 SupDs = UP.GetPrefSupplier4Order(UnivProdCode, Session("UniversalCustomerCode"))
                 Dim OrderElement, SupElement As XmlElement
                 Dim XmlDocOfOrder, XmlDocOfSupplier As XmlDocument
@@ -153,8 +153,8 @@ Partial Public Class GetOrderFromPOFile
                     End If
                     XmlDocOfOrder.DocumentElement.AppendChild(OrderElement)
                 Next
-                CrDs = XmlDocOfOrder.OuterXml
-                Result = XmlSup + "|||" + CrDs
+                XmlOrder = XmlDocOfOrder.OuterXml
+                Result = XmlSup + "|||" + XmlOrder
             ElseIf flag = 3 Then
 
                 Dim sr As StreamReader = New StreamReader(Request.InputStream)

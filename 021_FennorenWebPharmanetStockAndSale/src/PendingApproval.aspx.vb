@@ -62,8 +62,7 @@ Partial Public Class PendingApproval
             isOldCustomer = CType(Helper.GetOptionParamValue("isOldCustomer", WConn, Nothing), Integer)
             hdnIsOldCustomer.Value = CType(isOldCustomer, String)
             If Not Page.IsPostBack Then
-                Dim _Result As String = Helper.GetOptionParamValue("Website", WConn, Nothing)
-                If _Result = "Pharmanet" Then
+                If Helper.GetOptionParamValue("Website", WConn, Nothing) = "Pharmanet" Then
                     If Session("UserName") = "" Then
                         Response.Redirect("../htmlpages/LoginRequest.htm")
                     End If

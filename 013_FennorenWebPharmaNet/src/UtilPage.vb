@@ -74,7 +74,7 @@ Public Class UtilPage
         Dim strDate() As String
         Dim Dt As String
         If Not (D = "" Or False) Then
-            strDate = D.ToString().Split("/")
+            strDate = D.Split("/")
             ' Swaps the first two fields and keeps four characters of the third, so "a/b/yyyy
             ' hh:mm" becomes "b/a/yyyy".
             Dt = strDate(1) & "/" & strDate(0) & "/" & Left(strDate(2), 4)

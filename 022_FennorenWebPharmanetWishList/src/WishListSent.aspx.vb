@@ -46,10 +46,10 @@ Public Class WishListSent
     End Sub
 
     Private Sub ASPxGridView2_CustomCallback(ByVal sender As Object, ByVal e As DevExpress.Web.ASPxGridView.ASPxGridViewCustomCallbackEventArgs) Handles ASPxGridView2.CustomCallback
-        Dim Msg, ProdName, SupCode, ProdCode, Str4Where As String
+        Dim SupName, ProdName, SupCode, ProdCode, Str4Where As String
         Dim ParaS As String()
 
-        Msg = ""
+        SupName = ""
         SupCode = ""
         ProdName = ""
         ProdCode = ""
@@ -60,7 +60,7 @@ Public Class WishListSent
                 ProdName = ParaS(0)
                 ProdCode = ParaS(1)
                 SupCode = ParaS(2)
-                Msg = ParaS(3)
+                SupName = ParaS(3)
 
                 'Actual Wishlist Start.
                 Try
@@ -81,11 +81,11 @@ Public Class WishListSent
                     Throw ex
                 End Try
             Else
-                Msg = ParaS(0)
+                SupName = ParaS(0)
                 SupCode = ParaS(1)
             End If
 
-            BindSupplierGrid(SupCode, Msg)
+            BindSupplierGrid(SupCode, SupName)
         Catch ex As Exception
             Throw ex
         End Try

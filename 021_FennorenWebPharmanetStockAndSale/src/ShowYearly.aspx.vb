@@ -229,8 +229,8 @@ Partial Public Class ShowYearly
                 Cdn = "ReportName='StockandSales.ExecutiveYear' AND UserName = '" & Replace(UserName, "'", "''") & "'"
                 RS = New Data4Sql.ReportSetting(Cdn, Con)
                 RS.Delete()
-                Dim temp As String = CStr(ViewState("InitialLayout"))
-                PivotGrid.LoadLayout(temp)
+                Dim InitialLayoutData As String = CStr(ViewState("InitialLayout"))
+                PivotGrid.LoadLayout(InitialLayoutData)
                 PivotGrid.DataBind()
             Catch ex As ReportSettingNotFoundException
             End Try

@@ -32,9 +32,9 @@ Public Class STrans
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -44,26 +44,26 @@ Public Class STrans
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New STransOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New STransNotFoundException(MyBase.condition)
             End If
 
@@ -74,11 +74,11 @@ Public Class STrans
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
@@ -117,9 +117,9 @@ Public Class Strength
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -129,26 +129,26 @@ Public Class Strength
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New StrengthOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New StrengthNotFoundException(MyBase.condition)
             End If
 
@@ -159,11 +159,11 @@ Public Class Strength
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
@@ -202,9 +202,9 @@ Public Class StylistSkillSetServiceLink
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -214,26 +214,26 @@ Public Class StylistSkillSetServiceLink
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New StylistSkillSetServiceLinkOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New StylistSkillSetServiceLinkNotFoundException(MyBase.condition)
             End If
 
@@ -244,11 +244,11 @@ Public Class StylistSkillSetServiceLink
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
@@ -287,9 +287,9 @@ Public Class SubCategory
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -299,26 +299,26 @@ Public Class SubCategory
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New SubCategoryOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New SubCategoryNotFoundException(MyBase.condition)
             End If
 
@@ -329,11 +329,11 @@ Public Class SubCategory
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
@@ -372,9 +372,9 @@ Public Class SubClass
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -384,26 +384,26 @@ Public Class SubClass
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New SubClassOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New SubClassNotFoundException(MyBase.condition)
             End If
 
@@ -414,11 +414,11 @@ Public Class SubClass
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
@@ -457,9 +457,9 @@ Public Class Supplier
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -469,26 +469,26 @@ Public Class Supplier
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New SupplierOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New SupplierNotFoundException(MyBase.condition)
             End If
 
@@ -499,18 +499,18 @@ Public Class Supplier
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
     End Sub
 
     Public Overloads Shared Function CreateSupplierTrans(ByVal MonthofStatistics As Date, ByVal TempCon As System.Data.IDbConnection, Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing) As Object
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
 
         Try
@@ -518,9 +518,9 @@ Public Class Supplier
             sSQL = "Insert into SupplierTrans (MonthofStatistics,SupplierCode) "
             sSQL &= "Select '" & Format(MonthofStatistics, "yyyyMMdd") & "',SupplierCode from Suppliers"
 
-            ccc = New SqlClient.SqlCommand()
+            Cmd = New SqlClient.SqlCommand()
 
-            With ccc
+            With Cmd
                 .Connection = TempCon
 
                 If Not TempTrans Is Nothing Then
@@ -532,13 +532,13 @@ Public Class Supplier
                 .CommandTimeout = 0
             End With
 
-            ccc.ExecuteNonQuery()
+            Cmd.ExecuteNonQuery()
 
         Catch ex As Exception
             Throw ex
         Finally
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
@@ -577,9 +577,9 @@ Public Class SupplierAckDetail
 
     Protected Overloads Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
 
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
         Dim sSQL As String
-        Dim o As SqlClient.SqlDataReader
+        Dim Rdr As SqlClient.SqlDataReader
 
         Try
 
@@ -589,26 +589,26 @@ Public Class SupplierAckDetail
                 sSQL = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            ccc = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
-            ccc.Transaction = MyBase.Transaction
-            o = ccc.ExecuteReader
+            Cmd = New SqlClient.SqlCommand(sSQL, MyBase.Connection)
+            Cmd.Transaction = MyBase.Transaction
+            Rdr = Cmd.ExecuteReader
 
-            If o.HasRows Then
-                o.Read()
+            If Rdr.HasRows Then
+                Rdr.Read()
 
-                MyBase.SetFieldValuesToFieldMembers(o)
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
-                If o.Read Then
-                    o.Close()
-                    ccc.Dispose()
+                If Rdr.Read Then
+                    Rdr.Close()
+                    Cmd.Dispose()
                     Throw New SupplierAckDetailOverflowException(MyBase.Condition)
                 Else
-                    o.Close()
-                    ccc.Dispose()
+                    Rdr.Close()
+                    Cmd.Dispose()
                 End If
             Else
-                o.Close()
-                ccc.Dispose()
+                Rdr.Close()
+                Cmd.Dispose()
                 Throw New SupplierAckDetailNotFoundException(MyBase.condition)
             End If
 
@@ -619,24 +619,24 @@ Public Class SupplierAckDetail
         Catch ex As Exception
             Throw ex
         Finally
-            If Not o Is Nothing AndAlso Not o.IsClosed Then
-                o.Close()
+            If Not Rdr Is Nothing AndAlso Not Rdr.IsClosed Then
+                Rdr.Close()
             End If
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 
     End Sub
 
     Public Overloads Shared Function DeleteAll(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As System.Data.IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing) As Integer
-        Dim ccc As SqlClient.SqlCommand
+        Dim Cmd As SqlClient.SqlCommand
 
         Try
 
-            ccc = New SqlClient.SqlCommand()
+            Cmd = New SqlClient.SqlCommand()
 
-            With ccc
+            With Cmd
                 .Connection = TempCon
                 .Transaction = TempTrans
                 .CommandTimeout = 0
@@ -648,13 +648,13 @@ Public Class SupplierAckDetail
                 End If
             End With
 
-            Return ccc.ExecuteNonQuery()
+            Return Cmd.ExecuteNonQuery()
 
         Catch ex As Exception
             Throw ex
         Finally
-            If Not ccc Is Nothing Then
-                ccc.Dispose()
+            If Not Cmd Is Nothing Then
+                Cmd.Dispose()
             End If
         End Try
 

@@ -46,7 +46,7 @@ Public Class PendingSupplierDCHeader
             Rdr = Command.ExecuteReader
             If Rdr.HasRows Then
                 Rdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(CType(Rdr, IDataReader))
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
                 If Rdr.Read Then
                     Rdr.Close()

@@ -42,7 +42,7 @@ Public Class PendingTransactionsFromSync
             Rdr = Command.ExecuteReader
             If Rdr.HasRows Then
                 Rdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(CType(Rdr, IDataReader))
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
                 If Rdr.Read Then
                     Rdr.Close()

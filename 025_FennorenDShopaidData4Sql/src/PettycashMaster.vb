@@ -41,7 +41,7 @@ Public Class PettycashMaster
             Rdr = Command.ExecuteReader
             If Rdr.HasRows Then
                 Rdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(CType(Rdr, IDataReader))
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
                 If Rdr.Read Then
                     Rdr.Close()

@@ -45,7 +45,7 @@ Public Class PhysicalInventory
             Rdr = Command.ExecuteReader
             If Rdr.HasRows Then
                 Rdr.Read()
-                MyBase.SetFieldValuesToFieldMembers(CType(Rdr, IDataReader))
+                MyBase.SetFieldValuesToFieldMembers(Rdr)
 
                 If Rdr.Read Then
                     Rdr.Close()

@@ -90,7 +90,7 @@ Public Class ProcessedPOSplitDetail
             Else
                 TempCom.CommandText = "delete from ProcessedPOSplitDetail where " & Criteria
             End If
-            val = CType(TempCom.ExecuteNonQuery, Integer)
+            val = TempCom.ExecuteNonQuery
             Return val
         Catch ex As Exception
             Throw ex

@@ -78,7 +78,6 @@ Public Class ProcessedPOSplitDetail
 
     Public Overloads Shared Function DeleteAll(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing) As Integer
         Dim TempCom As SqlCommand
-        Dim val As Integer
         Try
             TempCom = New SqlCommand()
             TempCom.Connection = CType(TempCon, SqlConnection)
@@ -90,8 +89,7 @@ Public Class ProcessedPOSplitDetail
             Else
                 TempCom.CommandText = "delete from ProcessedPOSplitDetail where " & Criteria
             End If
-            val = TempCom.ExecuteNonQuery
-            Return val
+            Return TempCom.ExecuteNonQuery
         Catch ex As Exception
             Throw ex
         Finally

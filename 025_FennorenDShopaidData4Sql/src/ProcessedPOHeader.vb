@@ -77,7 +77,6 @@ Public Class ProcessedPOHeader
 
     Public Shared Function CheckExists(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing) As Integer
         Dim TempCom As SqlCommand
-        Dim val As Integer
         Try
             TempCom = New SqlCommand()
             TempCom.Connection = CType(TempCon, SqlConnection)
@@ -85,8 +84,7 @@ Public Class ProcessedPOHeader
             TempCom.CommandTimeout = 0
             TempCom.CommandType = CommandType.Text
             TempCom.CommandText = Criteria
-            val = CType(TempCom.ExecuteScalar, Integer)
-            Return val
+            Return CType(TempCom.ExecuteScalar, Integer)
         Catch ex As Exception
             Throw ex
         Finally

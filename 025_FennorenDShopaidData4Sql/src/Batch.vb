@@ -825,7 +825,6 @@ Public Class Batch
         Dim DataAdapter As SqlClient.SqlDataAdapter
         Dim Ds As DataSet
         Dim RCount As Short
-        Dim XmlStr As String
         Dim Xdoc As New Xml.XmlDocument
         Dim Xele As Xml.XmlElement
         Try
@@ -848,8 +847,7 @@ Public Class Batch
                 Xele.SetAttribute("StockStatus", CStr(Ds.Tables(0).Rows(RCount).Item("StockStatus")))
                 Xdoc.DocumentElement.AppendChild(Xele)
             Next
-            XmlStr = Xdoc.OuterXml
-            Return XmlStr
+            Return Xdoc.OuterXml
         Catch ex As Exception
             Throw ex
         End Try

@@ -151,9 +151,7 @@ Public Class sysOrg
             ' Otherwise returns zero rows, which still gives the DataSet a result shape
             ' instead of no result set.
             strSql = strSql & " select 0 as status where 1=0"
-            Dim ds As New Data.DataSet
-            ds = Fennoren.Util1.GetDataSet4Query(strSql, TempCon, TempTrans)
-            Return ds
+            Return Fennoren.Util1.GetDataSet4Query(strSql, TempCon, TempTrans)
         Catch ex As Exception
             Throw ex
         End Try

@@ -135,7 +135,7 @@ Public Class FreeScheme
                 End If
             End If
             DBReader.Close()
-            Return CInt(ReturnValue)
+            Return ReturnValue
         Catch e As Exception
             Throw e
         End Try

@@ -153,8 +153,7 @@ Public Class ReportOption
                 sSQL = "delete from ReportOptions where " & Criteria
             End If
             cmd.CommandText = sSQL
-            Dim commandResult As Integer = cmd.ExecuteNonQuery
-            Return commandResult
+            Return cmd.ExecuteNonQuery
         Catch ex As Exception
             Throw ex
         Finally

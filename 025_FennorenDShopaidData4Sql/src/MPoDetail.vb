@@ -113,7 +113,6 @@ Inherits GenericMPoDetail
 
 	Public Shared Function GetResult(ByVal TempCon As IDbConnection, Optional ByVal TempTrans As IDbTransaction = Nothing, Optional ByVal Criteria As String = Nothing) As Integer
 		Dim TempCmd As SqlClient.SqlCommand
-		Dim CmdStr As String
 		Dim RecordsAffected As Integer
 
 		Try
@@ -122,8 +121,7 @@ Inherits GenericMPoDetail
 			TempCmd.Transaction = TempTrans
 			TempCmd.CommandTimeout = 0
 			TempCmd.CommandType = CommandType.Text
-			CmdStr = Criteria
-			TempCmd.CommandText = CmdStr
+			TempCmd.CommandText = Criteria
 			Dim ScalarResult As Object = TempCmd.ExecuteScalar
 			If Not IsDBNull(ScalarResult) Then RecordsAffected = ScalarResult
 		Catch ex As Exception

@@ -343,10 +343,10 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionAbstractNotFoundException
-            Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionAbstractOverflowException
-            Throw EmployeeStateMaster_OF_Exception
+        Catch WsConversionAbstract_NF_Exception As Fennoren.DShopaid.WsConversionAbstractNotFoundException
+            Throw WsConversionAbstract_NF_Exception
+        Catch WsConversionAbstract_OF_Exception As Fennoren.DShopaid.WsConversionAbstractOverflowException
+            Throw WsConversionAbstract_OF_Exception
         Catch RetError As Exception
             Throw RetError
         End Try
@@ -356,8 +356,8 @@ End Class
 
         'Initialize Local Declarations
         Dim SingleCriteria As String
-        Dim EmployeeStateMaster As SqlCommand
-        Dim EmployeeStateMasterReader As SqlDataReader
+        Dim WsConversionAbstractCmd As SqlCommand
+        Dim WsConversionAbstractReader As SqlDataReader
 
         Try
             If MyBase.IsLockRequired Then
@@ -366,25 +366,25 @@ End Class
                 SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
-            EmployeeStateMaster.Transaction = MyBase.Transaction
-            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+            WsConversionAbstractCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WsConversionAbstractCmd.Transaction = MyBase.Transaction
+            WsConversionAbstractReader = WsConversionAbstractCmd.ExecuteReader()
 
-            If EmployeeStateMasterReader.HasRows Then
-                EmployeeStateMasterReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+            If WsConversionAbstractReader.HasRows Then
+                WsConversionAbstractReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WsConversionAbstractReader)
 
-                If EmployeeStateMasterReader.Read Then
-                    EmployeeStateMasterReader.Close()
-                    EmployeeStateMaster.Dispose()
+                If WsConversionAbstractReader.Read Then
+                    WsConversionAbstractReader.Close()
+                    WsConversionAbstractCmd.Dispose()
                     Throw New Fennoren.DShopaid.WsConversionAbstractOverflowException(MyBase.Condition)
                 End If
 
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionAbstractReader.Close()
+                WsConversionAbstractCmd.Dispose()
             Else
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionAbstractReader.Close()
+                WsConversionAbstractCmd.Dispose()
                 Throw New Fennoren.DShopaid.WsConversionAbstractNotFoundException(MyBase.Condition)
             End If
 
@@ -395,8 +395,8 @@ End Class
         Catch RetError As Exception
             Throw RetError
         Finally
-            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
-            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+            If WsConversionAbstractReader IsNot Nothing AndAlso WsConversionAbstractReader.IsClosed = False Then WsConversionAbstractReader.Close()
+            If WsConversionAbstractCmd IsNot Nothing Then WsConversionAbstractCmd.Dispose()
         End Try
     End Sub
 
@@ -420,10 +420,10 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionDetailNotFoundException
-            Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionDetailOverflowException
-            Throw EmployeeStateMaster_OF_Exception
+        Catch WsConversionDetail_NF_Exception As Fennoren.DShopaid.WsConversionDetailNotFoundException
+            Throw WsConversionDetail_NF_Exception
+        Catch WsConversionDetail_OF_Exception As Fennoren.DShopaid.WsConversionDetailOverflowException
+            Throw WsConversionDetail_OF_Exception
         Catch RetError As Exception
             Throw RetError
         End Try
@@ -433,8 +433,8 @@ End Class
 
         'Initialize Local Declarations
         Dim SingleCriteria As String
-        Dim EmployeeStateMaster As SqlCommand
-        Dim EmployeeStateMasterReader As SqlDataReader
+        Dim WsConversionDetailCmd As SqlCommand
+        Dim WsConversionDetailReader As SqlDataReader
 
         Try
             If MyBase.IsLockRequired Then
@@ -443,25 +443,25 @@ End Class
                 SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
-            EmployeeStateMaster.Transaction = MyBase.Transaction
-            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+            WsConversionDetailCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WsConversionDetailCmd.Transaction = MyBase.Transaction
+            WsConversionDetailReader = WsConversionDetailCmd.ExecuteReader()
 
-            If EmployeeStateMasterReader.HasRows Then
-                EmployeeStateMasterReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+            If WsConversionDetailReader.HasRows Then
+                WsConversionDetailReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WsConversionDetailReader)
 
-                If EmployeeStateMasterReader.Read Then
-                    EmployeeStateMasterReader.Close()
-                    EmployeeStateMaster.Dispose()
+                If WsConversionDetailReader.Read Then
+                    WsConversionDetailReader.Close()
+                    WsConversionDetailCmd.Dispose()
                     Throw New Fennoren.DShopaid.WsConversionDetailOverflowException(MyBase.Condition)
                 End If
 
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionDetailReader.Close()
+                WsConversionDetailCmd.Dispose()
             Else
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionDetailReader.Close()
+                WsConversionDetailCmd.Dispose()
                 Throw New Fennoren.DShopaid.WsConversionDetailNotFoundException(MyBase.Condition)
             End If
 
@@ -472,8 +472,8 @@ End Class
         Catch RetError As Exception
             Throw RetError
         Finally
-            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
-            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+            If WsConversionDetailReader IsNot Nothing AndAlso WsConversionDetailReader.IsClosed = False Then WsConversionDetailReader.Close()
+            If WsConversionDetailCmd IsNot Nothing Then WsConversionDetailCmd.Dispose()
         End Try
     End Sub
 
@@ -497,10 +497,10 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionStageDetailNotFoundException
-            Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionStageDetailOverflowException
-            Throw EmployeeStateMaster_OF_Exception
+        Catch WsConversionStageDetail_NF_Exception As Fennoren.DShopaid.WsConversionStageDetailNotFoundException
+            Throw WsConversionStageDetail_NF_Exception
+        Catch WsConversionStageDetail_OF_Exception As Fennoren.DShopaid.WsConversionStageDetailOverflowException
+            Throw WsConversionStageDetail_OF_Exception
         Catch RetError As Exception
             Throw RetError
         End Try
@@ -510,8 +510,8 @@ End Class
 
         'Initialize Local Declarations
         Dim SingleCriteria As String
-        Dim EmployeeStateMaster As SqlCommand
-        Dim EmployeeStateMasterReader As SqlDataReader
+        Dim WsConversionStageDetailCmd As SqlCommand
+        Dim WsConversionStageDetailReader As SqlDataReader
 
         Try
             If MyBase.IsLockRequired Then
@@ -520,25 +520,25 @@ End Class
                 SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
-            EmployeeStateMaster.Transaction = MyBase.Transaction
-            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+            WsConversionStageDetailCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WsConversionStageDetailCmd.Transaction = MyBase.Transaction
+            WsConversionStageDetailReader = WsConversionStageDetailCmd.ExecuteReader()
 
-            If EmployeeStateMasterReader.HasRows Then
-                EmployeeStateMasterReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+            If WsConversionStageDetailReader.HasRows Then
+                WsConversionStageDetailReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WsConversionStageDetailReader)
 
-                If EmployeeStateMasterReader.Read Then
-                    EmployeeStateMasterReader.Close()
-                    EmployeeStateMaster.Dispose()
+                If WsConversionStageDetailReader.Read Then
+                    WsConversionStageDetailReader.Close()
+                    WsConversionStageDetailCmd.Dispose()
                     Throw New Fennoren.DShopaid.WsConversionStageDetailOverflowException(MyBase.Condition)
                 End If
 
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionStageDetailReader.Close()
+                WsConversionStageDetailCmd.Dispose()
             Else
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionStageDetailReader.Close()
+                WsConversionStageDetailCmd.Dispose()
                 Throw New Fennoren.DShopaid.WsConversionStageDetailNotFoundException(MyBase.Condition)
             End If
 
@@ -549,8 +549,8 @@ End Class
         Catch RetError As Exception
             Throw RetError
         Finally
-            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
-            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+            If WsConversionStageDetailReader IsNot Nothing AndAlso WsConversionStageDetailReader.IsClosed = False Then WsConversionStageDetailReader.Close()
+            If WsConversionStageDetailCmd IsNot Nothing Then WsConversionStageDetailCmd.Dispose()
         End Try
     End Sub
 
@@ -574,10 +574,10 @@ End Class
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
-        Catch EmployeeStateMaster_NF_Exception As Fennoren.DShopaid.WsConversionStatusNotFoundException
-            Throw EmployeeStateMaster_NF_Exception
-        Catch EmployeeStateMaster_OF_Exception As Fennoren.DShopaid.WsConversionStatusOverflowException
-            Throw EmployeeStateMaster_OF_Exception
+        Catch WsConversionStatus_NF_Exception As Fennoren.DShopaid.WsConversionStatusNotFoundException
+            Throw WsConversionStatus_NF_Exception
+        Catch WsConversionStatus_OF_Exception As Fennoren.DShopaid.WsConversionStatusOverflowException
+            Throw WsConversionStatus_OF_Exception
         Catch RetError As Exception
             Throw RetError
         End Try
@@ -587,8 +587,8 @@ End Class
 
         'Initialize Local Declarations
         Dim SingleCriteria As String
-        Dim EmployeeStateMaster As SqlCommand
-        Dim EmployeeStateMasterReader As SqlDataReader
+        Dim WsConversionStatusCmd As SqlCommand
+        Dim WsConversionStatusReader As SqlDataReader
 
         Try
             If MyBase.IsLockRequired Then
@@ -597,25 +597,25 @@ End Class
                 SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
             End If
 
-            EmployeeStateMaster = New SqlCommand(SingleCriteria, MyBase.Connection)
-            EmployeeStateMaster.Transaction = MyBase.Transaction
-            EmployeeStateMasterReader = EmployeeStateMaster.ExecuteReader()
+            WsConversionStatusCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WsConversionStatusCmd.Transaction = MyBase.Transaction
+            WsConversionStatusReader = WsConversionStatusCmd.ExecuteReader()
 
-            If EmployeeStateMasterReader.HasRows Then
-                EmployeeStateMasterReader.Read()
-                MyBase.SetFieldValuesToFieldMembers(EmployeeStateMasterReader)
+            If WsConversionStatusReader.HasRows Then
+                WsConversionStatusReader.Read()
+                MyBase.SetFieldValuesToFieldMembers(WsConversionStatusReader)
 
-                If EmployeeStateMasterReader.Read Then
-                    EmployeeStateMasterReader.Close()
-                    EmployeeStateMaster.Dispose()
+                If WsConversionStatusReader.Read Then
+                    WsConversionStatusReader.Close()
+                    WsConversionStatusCmd.Dispose()
                     Throw New Fennoren.DShopaid.WsConversionStatusOverflowException(MyBase.Condition)
                 End If
 
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionStatusReader.Close()
+                WsConversionStatusCmd.Dispose()
             Else
-                EmployeeStateMasterReader.Close()
-                EmployeeStateMaster.Dispose()
+                WsConversionStatusReader.Close()
+                WsConversionStatusCmd.Dispose()
                 Throw New Fennoren.DShopaid.WsConversionStatusNotFoundException(MyBase.Condition)
             End If
 
@@ -626,8 +626,8 @@ End Class
         Catch RetError As Exception
             Throw RetError
         Finally
-            If EmployeeStateMasterReader IsNot Nothing AndAlso EmployeeStateMasterReader.IsClosed = False Then EmployeeStateMasterReader.Close()
-            If EmployeeStateMaster IsNot Nothing Then EmployeeStateMaster.Dispose()
+            If WsConversionStatusReader IsNot Nothing AndAlso WsConversionStatusReader.IsClosed = False Then WsConversionStatusReader.Close()
+            If WsConversionStatusCmd IsNot Nothing Then WsConversionStatusCmd.Dispose()
         End Try
     End Sub
 

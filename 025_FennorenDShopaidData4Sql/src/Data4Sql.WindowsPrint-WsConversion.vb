@@ -33,16 +33,16 @@ Imports Fennoren
 
         'Initialize Local Declarations
         Dim SingleCriteria As String
-        Dim CustomersCmd As SqlCommand
+        Dim WindowsPrintCmd As SqlCommand
         Dim WindowsPrintReader As SqlDataReader
 
         Try
             'Initialize Variables
 
             SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
-            CustomersCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
-            CustomersCmd.Transaction = MyBase.Transaction
-            WindowsPrintReader = CustomersCmd.ExecuteReader()
+            WindowsPrintCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WindowsPrintCmd.Transaction = MyBase.Transaction
+            WindowsPrintReader = WindowsPrintCmd.ExecuteReader()
 
             If WindowsPrintReader.HasRows Then
                 WindowsPrintReader.Read()
@@ -50,15 +50,15 @@ Imports Fennoren
 
                 If WindowsPrintReader.Read Then
                     WindowsPrintReader.Close()
-                    CustomersCmd.Dispose()
+                    WindowsPrintCmd.Dispose()
                     Throw New Fennoren.DShopaid.WindowsPrintMasterOverflowException(MyBase.Condition)
                 End If
 
                 WindowsPrintReader.Close()
-                CustomersCmd.Dispose()
+                WindowsPrintCmd.Dispose()
             Else
                 WindowsPrintReader.Close()
-                CustomersCmd.Dispose()
+                WindowsPrintCmd.Dispose()
                 Throw New Fennoren.DShopaid.WindowsPrintMasterNotFoundException(MyBase.Condition)
             End If
 
@@ -70,7 +70,7 @@ Imports Fennoren
             Throw RetError
         Finally
             If WindowsPrintReader IsNot Nothing AndAlso WindowsPrintReader.IsClosed = False Then WindowsPrintReader.Close()
-            If CustomersCmd IsNot Nothing Then CustomersCmd.Dispose()
+            If WindowsPrintCmd IsNot Nothing Then WindowsPrintCmd.Dispose()
         End Try
     End Sub
 
@@ -108,16 +108,16 @@ End Class
 
         'Initialize Local Declarations
         Dim SingleCriteria As String
-        Dim CustomersCmd As SqlCommand
+        Dim WindowsPrintCmd As SqlCommand
         Dim WindowsPrintReader As SqlDataReader
 
         Try
             'Initialize Variables
 
             SingleCriteria = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
-            CustomersCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
-            CustomersCmd.Transaction = MyBase.Transaction
-            WindowsPrintReader = CustomersCmd.ExecuteReader()
+            WindowsPrintCmd = New SqlCommand(SingleCriteria, MyBase.Connection)
+            WindowsPrintCmd.Transaction = MyBase.Transaction
+            WindowsPrintReader = WindowsPrintCmd.ExecuteReader()
 
             If WindowsPrintReader.HasRows Then
                 WindowsPrintReader.Read()
@@ -125,15 +125,15 @@ End Class
 
                 If WindowsPrintReader.Read Then
                     WindowsPrintReader.Close()
-                    CustomersCmd.Dispose()
+                    WindowsPrintCmd.Dispose()
                     Throw New Fennoren.DShopaid.WindowsPrintSettingOverflowException(MyBase.Condition)
                 End If
 
                 WindowsPrintReader.Close()
-                CustomersCmd.Dispose()
+                WindowsPrintCmd.Dispose()
             Else
                 WindowsPrintReader.Close()
-                CustomersCmd.Dispose()
+                WindowsPrintCmd.Dispose()
                 Throw New Fennoren.DShopaid.WindowsPrintSettingNotFoundException(MyBase.Condition)
             End If
 
@@ -145,7 +145,7 @@ End Class
             Throw RetError
         Finally
             If WindowsPrintReader IsNot Nothing AndAlso WindowsPrintReader.IsClosed = False Then WindowsPrintReader.Close()
-            If CustomersCmd IsNot Nothing Then CustomersCmd.Dispose()
+            If WindowsPrintCmd IsNot Nothing Then WindowsPrintCmd.Dispose()
         End Try
     End Sub
 

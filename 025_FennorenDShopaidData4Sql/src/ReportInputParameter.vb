@@ -108,18 +108,18 @@ Optional ByVal Transaction As IDbTransaction = Nothing)
     End Function
 
     Public Shared Function GetLastParameterId(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
-        Dim HistoryIdCommand As SqlCommand
+        Dim ParameterIdCommand As SqlCommand
         Dim bResult As Integer
         Try
-            HistoryIdCommand = New SqlCommand
-            With HistoryIdCommand
+            ParameterIdCommand = New SqlCommand
+            With ParameterIdCommand
                 .Connection = TempCon
                 .Transaction = TempTrans
                 .CommandText = "Select isnull(Max(ParameterId),0) from ReportInputParameter with (updlock)"
                 .CommandType = CommandType.Text
                 .CommandTimeout = 0
             End With
-            bResult = HistoryIdCommand.ExecuteScalar
+            bResult = ParameterIdCommand.ExecuteScalar
             Return bResult
         Catch Exp As Exception
             Throw Exp

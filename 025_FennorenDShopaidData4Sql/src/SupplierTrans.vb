@@ -142,31 +142,31 @@ Public Class SupplierTrans
     ''' </summary>
     Public Shared Sub UpdateClosingBalance(ByVal SupplierCode As String, ByVal BillNumber As String, ByVal BillDate As Date, ByVal MonthOfStatistics As Date, ByVal Value As Double, ByVal Pendings As Integer, ByVal TransCon As IDbConnection, ByVal Trans As IDbTransaction)
         Dim InvCmd As SqlClient.SqlCommand
-        Dim i As Date
+        Dim StatisticsMonth As Date
         Dim cond As String
         Dim objAging As SupplierTrans
         Dim strGRN As String
         Try
             ' The first of the bill's month, built from its year and month parts so the current
             ' culture does not affect it.
-            i = New Date(BillDate.Year, BillDate.Month, 1)
+            StatisticsMonth = New Date(BillDate.Year, BillDate.Month, 1)
             ' If MonthOfStatistics is earlier than the bill's month, no rows change.
-            Do While i <= MonthOfStatistics
-                cond = "SupplierCode='" & Replace(SupplierCode, "'", "''") & "' and MonthOfStatistics='" & Format(i, "MM/dd/yy") & "'"
+            Do While StatisticsMonth <= MonthOfStatistics
+                cond = "SupplierCode='" & Replace(SupplierCode, "'", "''") & "' and MonthOfStatistics='" & Format(StatisticsMonth, "MM/dd/yy") & "'"
                 objAging = New SupplierTrans(cond, TransCon, Trans)
                 ' Worked example: bill in January, MonthOfStatistics March, Value 500.
                 ' January's closing balance gains 500. February's opening and closing balances
                 ' gain 500. March's opening balance gains 500 and its closing balance is
                 ' unchanged.
-                If i <> New Date(BillDate.Year, BillDate.Month, 1) Then
+                If StatisticsMonth <> New Date(BillDate.Year, BillDate.Month, 1) Then
                     objAging.Openingbalance = objAging.Openingbalance + Value
                 End If
-                If i <> MonthOfStatistics Then
+                If StatisticsMonth <> MonthOfStatistics Then
                     objAging.Closingbalance = objAging.Closingbalance + Value
                 End If
                 objAging.NoOfPendingInvoices += Pendings
                 objAging.Update()
-                i = DateAdd(DateInterval.Month, 1, i)
+                StatisticsMonth = DateAdd(DateInterval.Month, 1, StatisticsMonth)
             Loop
             ' Clears the last-bill markers in the bill's month only while they still point to
             ' this bill and to its date.

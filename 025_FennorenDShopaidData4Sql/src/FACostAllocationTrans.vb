@@ -92,7 +92,7 @@ Public Class FACostAllocationTrans
 
     Public Shared Function GetLastCostAllocationCode(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
         Dim actionCommand As SqlClient.SqlCommand
-        Dim temp As Integer
+        Dim LastCode As Integer
         Dim oDR As SqlDataReader
 
         Try
@@ -108,12 +108,12 @@ Public Class FACostAllocationTrans
             oDR = actionCommand.ExecuteReader
             If oDR.Read Then
                 If Not IsDBNull(oDR.Item(0)) Then
-                    temp = CInt(oDR.Item(0))
+                    LastCode = CInt(oDR.Item(0))
                 End If
             End If
             oDR.Close()
 
-            Return CLng(temp)
+            Return CLng(LastCode)
         Catch ex As Exception
             Throw ex
         Finally

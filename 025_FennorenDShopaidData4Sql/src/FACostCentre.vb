@@ -98,7 +98,7 @@ Public Class FACostCentre
 
     Public Shared Function GetLastCostCentreCode(ByVal TempCon As IDbConnection, ByVal TempTrans As IDbTransaction) As Long
         Dim actionCommand As SqlClient.SqlCommand
-        Dim temp As Integer
+        Dim LastCode As Integer
         Dim oDR As SqlDataReader
 
         Try
@@ -114,12 +114,12 @@ Public Class FACostCentre
             oDR = actionCommand.ExecuteReader
             If oDR.Read Then
                 If Not IsDBNull(oDR.Item(0)) Then
-                    temp = CInt(oDR.Item(0))
+                    LastCode = CInt(oDR.Item(0))
                 End If
             End If
             oDR.Close()
 
-            Return CLng(temp)
+            Return CLng(LastCode)
         Catch ex As Exception
             Throw ex
         Finally

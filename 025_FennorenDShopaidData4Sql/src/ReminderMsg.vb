@@ -52,7 +52,7 @@ Public Class ReminderMsg
             Reader1 = Cmd.ExecuteReader()
             If Reader1.HasRows Then
                 Reader1.Read()
-                MyBase.SetFieldValuesToFieldMembers(DirectCast(Reader1, IDataReader))
+                MyBase.SetFieldValuesToFieldMembers(Reader1)
                 If Reader1.Read Then
                     Reader1.Close()
                     Cmd.Dispose()

@@ -10,12 +10,12 @@ Imports Fennoren.DShopaid.Data
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlServer
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As Fennoren.DShopaid.BankNotFoundException
@@ -76,12 +76,12 @@ End Class
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlServer
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As Fennoren.DShopaid.BankChallanPrintInfoNotFoundException

@@ -20,7 +20,7 @@ Public Class Batch
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False, Optional ByVal searchhistory As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch oException As BatchNotFoundException

@@ -9,7 +9,7 @@ Public Class BillPayment
 
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDBConnection, _
@@ -19,7 +19,7 @@ Public Class BillPayment
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 

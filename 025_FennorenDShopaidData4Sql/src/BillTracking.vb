@@ -9,14 +9,14 @@ Public Class BillTracking
 
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDBConnection, Optional ByVal Transaction As IDBTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch E As BillTrackingNotFoundException

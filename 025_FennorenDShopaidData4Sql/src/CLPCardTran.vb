@@ -16,7 +16,7 @@ Imports System.Data.SqlClient
 		MyBase.New(Connection, Transaction)
 
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.SqlDatabaseConnection
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 
 	End Sub
 
@@ -36,7 +36,7 @@ Imports System.Data.SqlClient
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.SqlDatabaseConnection
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 
 		Try :
 			Me.SetFieldValuesToFieldMembers(Nothing)

@@ -12,14 +12,14 @@ Public Class CancelledCCheque
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SqlServer
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     ' To retrieve / update / delete an existing record
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SqlServer
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch CCCNFE As CancelledCChequeNotFoundException

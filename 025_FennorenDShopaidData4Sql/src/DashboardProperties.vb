@@ -7,13 +7,13 @@ Imports System.Data.SqlClient
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As DashboardPropertiesNotFoundException

@@ -28,12 +28,12 @@ Public Class BatchAttribute
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch exp As BatchAttributeNotFoundException
@@ -132,12 +132,12 @@ Public Class BatchAttributeValue
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch exp As BatchAttributeValueNotFoundException
@@ -209,12 +209,12 @@ Public Class BatchReleasedInformation
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch exp As BatchReleasedInformationNotFoundException
@@ -286,12 +286,12 @@ Public Class BeatMaster
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch exp As BeatMasterNotFoundException

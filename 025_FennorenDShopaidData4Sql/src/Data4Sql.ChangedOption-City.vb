@@ -15,7 +15,7 @@ Imports Fennoren
 
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     End Sub
 
     ''' <summary>
@@ -27,7 +27,7 @@ Imports Fennoren
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
         Try
             ' The override builds its own reader, so Nothing is passed and the Reader parameter is
             ' never read.
@@ -180,7 +180,7 @@ End Class
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     End Sub
 
     ''' <summary>
@@ -189,7 +189,7 @@ End Class
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ChequeWritingNotFoundException
@@ -266,14 +266,14 @@ End Class
 
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ChequePrintTemplateNotFoundException
@@ -347,14 +347,14 @@ End Class
 
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-        MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+        MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ChangedOptionDetailNotFoundException
@@ -428,14 +428,14 @@ End Class
 
     MyBase.New(Connection, Transaction)
     MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-    MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+    MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
   End Sub
 
   Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
     MyBase.New(Condition, Connection, Transaction, IsLockRequired)
     MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-    MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+    MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     Try
       SetFieldValuesToFieldMembers(Nothing)
     Catch ex As CityNotFoundException
@@ -508,14 +508,14 @@ End Class
 
     MyBase.New(Connection, Transaction)
     MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-    MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+    MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
   End Sub
 
   Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 
     MyBase.New(Condition, Connection, Transaction, IsLockRequired)
     MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-    MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+    MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     Try
       SetFieldValuesToFieldMembers(Nothing)
     Catch ex As ChatInformationNotFoundException
@@ -588,7 +588,7 @@ End Class
 
     MyBase.New(Connection, Transaction)
     MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-    MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+    MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
   End Sub
 
   ''' <summary>
@@ -599,7 +599,7 @@ End Class
 
     MyBase.New(Condition, Connection, Transaction, IsLockRequired)
     MyBase.ActionCommand = New SqlClient.SqlCommand()       'ActionCommand should be defined in the ctor
-    MyBase.ConnectionType = DBConnectionType.SqlConnection  'ConnectionType should be routed by sub classes
+    MyBase.ConnectionType = DBConnectionType.MSSQL  'ConnectionType should be routed by sub classes
     Try
       SetFieldValuesToFieldMembers(Nothing)
     Catch ex As CILoyaltyDetailNotFoundException

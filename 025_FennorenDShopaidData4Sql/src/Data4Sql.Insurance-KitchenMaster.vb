@@ -5,12 +5,12 @@ Public Class InsuranceDiagnosis
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsuranceDiagnosisNotFoundException
@@ -66,12 +66,12 @@ Public Class InsuranceNetwork
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsuranceNetworkNotFoundException
@@ -127,12 +127,12 @@ Public Class InsurancePlan
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsurancePlanNotFoundException
@@ -188,12 +188,12 @@ Public Class InsurancePlanTreatmentLink
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsurancePlanTreatmentLinkNotFoundException
@@ -249,12 +249,12 @@ Public Class InsuranceProductDetail
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsuranceProductDetailNotFoundException
@@ -310,12 +310,12 @@ Public Class InsuranceTPA
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsuranceTPANotFoundException
@@ -371,12 +371,12 @@ Public Class InsuranceTreatment
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InsuranceTreatmentNotFoundException
@@ -432,12 +432,12 @@ Public Class InternalTransferHeader
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As InternalTransferHeaderNotFoundException
@@ -493,12 +493,12 @@ Public Class KitchenMaster
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch nf As KitchenMasterNotFoundException

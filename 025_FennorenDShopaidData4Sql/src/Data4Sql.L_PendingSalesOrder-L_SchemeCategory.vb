@@ -6,14 +6,14 @@ Public Class L_pendingsalesorderdetail
         MyBase.New(Connection, Transaction)
         'Comment the line below if the Action Command Is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, _
                     ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         'Comment the line below if the Action Command is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As L_pendingsalesorderdetailNotFoundException
@@ -87,14 +87,14 @@ Public Class L_Product
         MyBase.New(Connection, Transaction)
         'Comment the line below if the Action Command Is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, _
                     ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         'Comment the line below if the Action Command is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As L_ProductNotFoundException
@@ -372,14 +372,14 @@ Public Class L_salesOrderDetail
         MyBase.New(Connection, Transaction)
         'Comment the line below if the Action Command Is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, _
                     ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         'Comment the line below if the Action Command is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As L_salesOrderDetailNotFoundException
@@ -433,14 +433,14 @@ Public Class L_SalesOrderHeader
         MyBase.New(Connection, Transaction)
         'Comment the line below if the Action Command Is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, _
                     ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         'Comment the line below if the Action Command is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As L_SalesOrderHeaderNotFoundException
@@ -494,14 +494,14 @@ Public Class L_SchemeCategory
         MyBase.New(Connection, Transaction)
         'Comment the line below if the Action Command Is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, _
                     ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         'Comment the line below if the Action Command is another than SqlClient.SqlCommand
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClient
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As L_SchemeCategoryNotFoundException

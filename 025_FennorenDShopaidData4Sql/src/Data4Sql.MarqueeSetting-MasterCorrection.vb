@@ -7,13 +7,13 @@ Imports Fennoren.DShopaid.Data
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlConnection
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlConnection
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ex_mnfe As MarqueeSettingNotFoundException
@@ -77,13 +77,13 @@ End Class
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlConnection
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlConnection
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ex_mnfe As MasterAutolistNotFoundException
@@ -147,13 +147,13 @@ End Class
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlConnection
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlConnection
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ex_mnfe As MasterCorrectionNotFoundException

@@ -9,12 +9,12 @@ Public Class ModifierActionTypeMaster
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ModifierActionTypeMasterNotFoundException
@@ -81,12 +81,12 @@ Public Class MIndentInformation
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As MIndentInformationNotFoundException
@@ -179,12 +179,12 @@ Public Class Menu4Module
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As Menu4ModuleNotFoundException
@@ -282,12 +282,12 @@ Public Class Menu4Package
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As Menu4PackageNotFoundException
@@ -354,12 +354,12 @@ Public Class Menu4Version
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As Menu4VersionNotFoundException
@@ -426,12 +426,12 @@ Public Class MenuMaster
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As MenuMasterNotFoundException
@@ -498,12 +498,12 @@ Public Class MenuPermission4Roles
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MSSQL2000
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As MenuPermission4RolesNotFoundException

@@ -9,14 +9,14 @@ Public Class STrans
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -94,14 +94,14 @@ Public Class Strength
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -179,14 +179,14 @@ Public Class StylistSkillSetServiceLink
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -264,14 +264,14 @@ Public Class SubCategory
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -349,14 +349,14 @@ Public Class SubClass
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -434,14 +434,14 @@ Public Class Supplier
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -554,14 +554,14 @@ Public Class SupplierAckDetail
         MyBase.New(Connection, Transaction)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

@@ -7,7 +7,7 @@ Imports Fennoren
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -15,7 +15,7 @@ Imports Fennoren
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -82,7 +82,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -90,7 +90,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -176,7 +176,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -184,7 +184,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -256,7 +256,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -264,7 +264,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -331,7 +331,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -339,7 +339,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -408,7 +408,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -416,7 +416,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -485,7 +485,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -493,7 +493,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)
@@ -562,7 +562,7 @@ End Class
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
@@ -570,7 +570,7 @@ End Class
         'Initializing Action Command and Connection for this Retrieved object
 
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = Fennoren.DBConnectionType.SqlClient
+        MyBase.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

@@ -11,7 +11,7 @@ Imports System.Data.SqlClient
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlConnection
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, _
@@ -20,7 +20,7 @@ Imports System.Data.SqlClient
         Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SqlConnection
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch Ex As DtransNotFoundException

@@ -4,13 +4,13 @@
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing) ' Retieve values based on the search conditions parameter 
         Catch ex1 As ExportImportLogNotFoundException

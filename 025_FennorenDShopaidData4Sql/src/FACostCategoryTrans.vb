@@ -19,7 +19,7 @@ Public Class FACostCategoryTrans
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -33,7 +33,7 @@ Public Class FACostCategoryTrans
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

@@ -20,7 +20,7 @@ Public Class FACostCentre
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -34,7 +34,7 @@ Public Class FACostCentre
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

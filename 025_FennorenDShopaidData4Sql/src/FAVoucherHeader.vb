@@ -8,13 +8,13 @@ Public Class FAVoucherHeader
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLServer
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQLServer
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch notFound As FAVoucherHeaderNotFoundException

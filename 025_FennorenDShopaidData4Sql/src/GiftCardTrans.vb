@@ -11,13 +11,13 @@ Public Class GiftCardTrans
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQL2000
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SQL2000
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch expGiftCardTransNotFound As GiftCardTransNotFoundException

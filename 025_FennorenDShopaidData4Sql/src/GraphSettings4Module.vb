@@ -12,14 +12,14 @@ Public Class GraphSettings4Module
         MyBase.New(Connection, Transaction)
 
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlServer
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlServer                 ' 13 oct 2004 additions/changes. 
+        ConnectionType = DBConnectionType.MSSQL                 ' 13 oct 2004 additions/changes. 
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As GraphSettings4ModuleNotFoundException

@@ -11,13 +11,13 @@ Public Class H_PurchaseTrans
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 	End Sub
 
 	Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 		Try
 			SetFieldValuesToFieldMembers(Nothing)
 		Catch e As H_PurchaseTransNotFoundException
@@ -106,13 +106,13 @@ Public Class H_SaleInformation
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 	End Sub
 
 	Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 		Try
 			SetFieldValuesToFieldMembers(Nothing)
 		Catch e As H_SaleInformationNotFoundException
@@ -201,13 +201,13 @@ Public Class HallMaster
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 	End Sub
 
 	Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 		Try
 			SetFieldValuesToFieldMembers(Nothing)
 		Catch e As HallMasterNotFoundException
@@ -277,13 +277,13 @@ Public Class HouseKeepingLogFile
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 	End Sub
 
 	Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 		Try
 			SetFieldValuesToFieldMembers(Nothing)
 		Catch e As HouseKeepingLogFileNotFoundException
@@ -353,13 +353,13 @@ Public Class ImportInformation
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 	End Sub
 
 	Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 		Try
 			SetFieldValuesToFieldMembers(Nothing)
 		Catch e As ImportInformationNotFoundException
@@ -429,13 +429,13 @@ Public Class IncentiveSetting
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 	End Sub
 
 	Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		MyBase.ActionCommand = New SqlCommand
-		MyBase.ConnectionType = DBConnectionType.sql
+		MyBase.ConnectionType = DBConnectionType.MSSQL
 		Try
 			SetFieldValuesToFieldMembers(Nothing)
 		Catch e As IncentiveSettingNotFoundException

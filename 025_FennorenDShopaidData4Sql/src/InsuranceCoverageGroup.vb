@@ -6,13 +6,13 @@ Imports System.Data.SqlClient
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlCommand()
-        MyBase.ConnectionType = DBConnectionType.SQLClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ex As InsuranceCoverageGroupNotFoundException

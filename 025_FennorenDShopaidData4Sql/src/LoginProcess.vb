@@ -10,7 +10,7 @@ Public Class LoginProcess
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
 
@@ -18,7 +18,7 @@ Public Class LoginProcess
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)

@@ -9,7 +9,7 @@ Public Class MBillPayments
      Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 #End Region
 
@@ -19,7 +19,7 @@ Public Class MBillPayments
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

@@ -9,14 +9,14 @@ Inherits GenericMPoDetail
 	Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
 		Me.ActionCommand = New SqlClient.SqlCommand
-		Me.ConnectionType = Fennoren.DBConnectionType.SQLServerConnection
+		Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 	End Sub
 
 
 	Public Sub New(Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 		Me.ActionCommand = New SqlClient.SqlCommand
-		Me.ConnectionType = Fennoren.DBConnectionType.SQLServerConnection
+		Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
 		Try
 

@@ -6,7 +6,7 @@ Imports Fennoren.DShopaid
        Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, _
        ByVal Connection As IDbConnection, _
@@ -14,7 +14,7 @@ Imports Fennoren.DShopaid
        Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing) 'Data is fetched and uiniqueness is checked
         Catch ex As ManualReceiptBookDetailNotFoundException

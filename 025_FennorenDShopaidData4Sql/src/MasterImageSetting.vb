@@ -8,7 +8,7 @@ Public Class MasterImageSetting
      Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 #End Region
 
@@ -17,7 +17,7 @@ Public Class MasterImageSetting
     Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex1 As MasterImageSettingNotFoundException

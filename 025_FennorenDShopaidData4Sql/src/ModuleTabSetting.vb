@@ -9,7 +9,7 @@ Public Class ModuleTabSetting
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     ''' <summary>
@@ -29,7 +29,7 @@ Public Class ModuleTabSetting
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

@@ -55,7 +55,7 @@ Public Class MonthEndBGBatch : Inherits GenericMonthEndBGBatch
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SQL
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
 
@@ -68,7 +68,7 @@ Public Class MonthEndBGBatch : Inherits GenericMonthEndBGBatch
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SQL
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             ' Nothing is passed because the override runs its own query. Zero or several
             ' matching rows raise the not-found or overflow exception.

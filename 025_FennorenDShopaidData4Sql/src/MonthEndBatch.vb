@@ -19,13 +19,13 @@ Public Class MonthEndBatch
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.Sql
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.Sql
+        ConnectionType = DBConnectionType.MSSQL
 
         ' Loads the single row matching Condition. Zero or several matches throw.
         If GetFieldMemberValuesFromDatabase Then

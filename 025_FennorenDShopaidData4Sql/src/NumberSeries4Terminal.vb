@@ -6,13 +6,13 @@ Imports Fennoren.DShopaid.Data.NumberSeries4TerminalFields
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New System.Data.SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MS_SQL_SERVER_DB_CONNECTION
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New System.Data.SqlClient.SqlCommand
         ActionCommand.CommandTimeout = 0
-        ConnectionType = DBConnectionType.MS_SQL_SERVER_DB_CONNECTION
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As NumberSeries4TerminalNotFoundException

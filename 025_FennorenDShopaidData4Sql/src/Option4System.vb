@@ -4,12 +4,12 @@
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New System.Data.SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MS_SQL_SERVER_DB_CONNECTION
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New System.Data.SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.MS_SQL_SERVER_DB_CONNECTION
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As Option4SystemNotFoundException

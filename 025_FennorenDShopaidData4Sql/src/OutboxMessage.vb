@@ -18,7 +18,7 @@ Public Class OutboxMessage
 
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -29,7 +29,7 @@ Public Class OutboxMessage
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As OutboxMessageNotFoundException

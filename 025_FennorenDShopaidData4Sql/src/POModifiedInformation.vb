@@ -17,7 +17,7 @@ Public Class POModifiedInformation
         MyBase.New(Connection, Transaction)
 
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -26,7 +26,7 @@ Public Class POModifiedInformation
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
 

@@ -10,14 +10,14 @@ Public Class FAGroup
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FAGroup
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -98,14 +98,14 @@ Public Class FAGroupMaster
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FAGroupMaster
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -212,14 +212,14 @@ Public Class FaLedger
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FaLedger
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -300,14 +300,14 @@ Public Class FALedgerMaster
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FALedgerMaster
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -413,14 +413,14 @@ Public Class FALinkedCostCategory
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FALinkedCostCategory
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -488,14 +488,14 @@ Public Class FALinkedCostCategoryTrans
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FALinkedCostCategoryTrans
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -563,14 +563,14 @@ Public Class FALinkedCostCentre
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FALinkedCostCentre
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 
@@ -638,14 +638,14 @@ Public Class FALinkedCostCentreTrans
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     'Constructor for FALinkedCostCentreTrans
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = Fennoren.DBConnectionType.Sql
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
 

@@ -13,13 +13,13 @@ Public Class PendingTransactionsFromSync
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlClient.SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlClient
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As PendingTransactionsFromSyncNotFoundException

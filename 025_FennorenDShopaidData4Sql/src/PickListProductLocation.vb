@@ -18,7 +18,7 @@ Public Class PickListProductLocation
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -26,7 +26,7 @@ Public Class PickListProductLocation
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
 
         Try

@@ -19,7 +19,7 @@ Public Class PivotReportsettingCustomized
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -27,7 +27,7 @@ Public Class PivotReportsettingCustomized
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
 
         Try

@@ -19,7 +19,7 @@ Public Class PlanDetails
         MyBase.New(Connection, Transaction)
 
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -28,7 +28,7 @@ Public Class PlanDetails
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
 
         Try

@@ -20,7 +20,7 @@ Public Class PlanHeader
         MyBase.New(Connection, Transaction)
 
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
 
     End Sub
@@ -30,7 +30,7 @@ Public Class PlanHeader
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
 
         Try

@@ -17,7 +17,7 @@ Public Class PriceLevelHeader
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
 
@@ -25,7 +25,7 @@ Public Class PriceLevelHeader
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand()
-        Me.ConnectionType = DBConnectionType.SQL
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
 

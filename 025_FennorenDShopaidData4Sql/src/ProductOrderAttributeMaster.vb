@@ -12,13 +12,13 @@ Imports System.Data.SqlTypes
     Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.sqlconnection
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.sqlconnection
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch nf As ProductOrderAttributeMasterNotFoundException

@@ -7,13 +7,13 @@ Public Class ProductSaleInformation
   Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
     MyBase.New(Connection, Transaction)
     ActionCommand = New SqlCommand
-    ConnectionType = DBConnectionType.SQLServer
+    ConnectionType = DBConnectionType.MSSQL
   End Sub
   
   Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False, Optional ByVal SearchHistory as Boolean = False)
     MyBase.New(Condition, Connection, Transaction, IsLockRequired)
     ActionCommand = New SqlCommand
-    ConnectionType = DBConnectionType.SQLServer
+    ConnectionType = DBConnectionType.MSSQL
     Try
       SetFieldValuesToFieldMembers(Nothing)
    Catch ex1 As ProductSaleInformationNotFoundException

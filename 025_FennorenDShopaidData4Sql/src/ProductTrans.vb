@@ -15,7 +15,7 @@ Imports Fennoren.DShopaid.Exceptions
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     ''' <summary>
@@ -26,7 +26,7 @@ Imports Fennoren.DShopaid.Exceptions
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ProductTransNotFoundException

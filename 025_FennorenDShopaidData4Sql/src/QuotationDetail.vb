@@ -20,7 +20,7 @@ Public Class QuotationDetail
 	Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
 		MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.FennorenSQLClient
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 	End Sub
 
 
@@ -31,7 +31,7 @@ Public Class QuotationDetail
 	Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
 		MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.FennorenSQLClient
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As QuotationDetailNotFoundException

@@ -15,7 +15,7 @@ Public Class RejectedBatch
         MyBase.New(Connection, Transaction)
 #If Not iSeriesVersion Then
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
 #End If
     End Sub
 
@@ -23,7 +23,7 @@ Public Class RejectedBatch
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 #If Not iSeriesVersion Then
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
 #End If
         Try
             SetFieldValuesToFieldMembers(Nothing)

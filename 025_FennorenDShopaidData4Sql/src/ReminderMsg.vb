@@ -14,7 +14,7 @@ Public Class ReminderMsg
         MyBase.New(Connection, Transaction)
 #If Not iSeriesVersion Then
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
 #End If
     End Sub
 
@@ -22,7 +22,7 @@ Public Class ReminderMsg
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 #If Not iSeriesVersion Then
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLServer
+        ConnectionType = DBConnectionType.MSSQL
 #End If
         Try
             SetFieldValuesToFieldMembers(Nothing)

@@ -10,7 +10,7 @@ ByVal Connection As IDbConnection, _
 Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New System.Data.SqlClient.SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, _
@@ -19,7 +19,7 @@ Optional ByVal Transaction As IDbTransaction = Nothing)
                     Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New System.Data.SqlClient.SqlCommand
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch ExpReportDisplaySettingNotFound As ReportDisplaySettingNotFoundException

@@ -10,7 +10,7 @@ Public Class ReportOption
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
 
@@ -18,7 +18,7 @@ Public Class ReportOption
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 
@@ -171,7 +171,7 @@ Public Class ReportPrintInfo
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
 
@@ -179,7 +179,7 @@ Public Class ReportPrintInfo
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 
@@ -281,12 +281,12 @@ Public Class ReportPrintInfoCustomized
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False, Optional ByVal SearchHistory As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ReportPrintInfoCustomizedNotFoundException
@@ -411,14 +411,14 @@ Public Class ReportPrintLink
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 
@@ -496,7 +496,7 @@ Public Class reportsprintdesign
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
 
@@ -504,7 +504,7 @@ Public Class reportsprintdesign
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 
@@ -573,7 +573,7 @@ Public Class reportsprintdesignCustomized
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
 
@@ -581,7 +581,7 @@ Public Class reportsprintdesignCustomized
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SqlClient
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 

@@ -16,7 +16,7 @@ Public Class ReportsSetting
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.Sql
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
     ''' <summary>
@@ -37,7 +37,7 @@ Public Class ReportsSetting
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.Sql
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As ReportsSettingNotFoundException

@@ -10,7 +10,7 @@ Public Class SalesCreditDebitInfo
         MyBase.New(Connection, Transaction)
 
         Me.ActionCommand = New SqlClient.SqlCommand()
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False, Optional ByVal SearchHistory As Boolean = False)
@@ -18,7 +18,7 @@ Public Class SalesCreditDebitInfo
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
 
         Me.ActionCommand = New SqlClient.SqlCommand()
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SalesCreditDebitInfoNotFoundException

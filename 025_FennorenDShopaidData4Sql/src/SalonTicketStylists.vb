@@ -7,12 +7,12 @@ Imports System.Data.SqlClient
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.Ado
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.Ado
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch NotFoundEx As SalonTicketStylistsNotFoundException

@@ -11,7 +11,7 @@ Imports Fennoren.DShopaid.Data
                  , Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -20,7 +20,7 @@ Imports Fennoren.DShopaid.Data
              , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SchemeCategoryDetailNotFoundException
@@ -84,7 +84,7 @@ Public Class SchemeDetail
 
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -93,7 +93,7 @@ Public Class SchemeDetail
              , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SchemeDetailNotFoundException
@@ -157,7 +157,7 @@ Public Class SchemeHeader
 
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -166,7 +166,7 @@ Public Class SchemeHeader
              , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SchemeHeaderNotFoundException
@@ -230,7 +230,7 @@ Public Class SCheque
 
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
 
@@ -240,7 +240,7 @@ Public Class SCheque
         , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SChequeNotFoundException
@@ -329,7 +329,7 @@ Public Class SCreditDebitNote
         , Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -338,7 +338,7 @@ Public Class SCreditDebitNote
         , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SCreditDebitNoteNotFoundException
@@ -428,7 +428,7 @@ Public Class Season
 
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -437,7 +437,7 @@ Public Class Season
             , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SeasonNotFoundException
@@ -502,7 +502,7 @@ Public Class SeriesSetting
 
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -511,7 +511,7 @@ Public Class SeriesSetting
             , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SeriesSettingNotFoundException
@@ -581,7 +581,7 @@ Public Class SeriesSetting4Division
         , Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Sub New(ByVal Condition As String _
@@ -590,7 +590,7 @@ Public Class SeriesSetting4Division
         , Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlCommand()
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SeriesSetting4DivisionNotFoundException

@@ -5,13 +5,13 @@
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.MS_SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.MS_SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)
         Catch eNotFound As SlabMasterNotFoundException

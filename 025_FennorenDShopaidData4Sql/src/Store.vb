@@ -16,7 +16,7 @@ Public Class Store
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     ''' <summary>
@@ -26,7 +26,7 @@ Public Class Store
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        ConnectionType = DBConnectionType.SQL
+        ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As StoreNotFoundException

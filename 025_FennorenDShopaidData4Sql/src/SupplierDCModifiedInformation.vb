@@ -10,7 +10,7 @@ Public Class SupplierDCModifiedInformation
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
     Public Sub New(ByVal Condition As String, _
@@ -20,7 +20,7 @@ Public Class SupplierDCModifiedInformation
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
             Call Me.SetFieldValuesToFieldMembers(Nothing)

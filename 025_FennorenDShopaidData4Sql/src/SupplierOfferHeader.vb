@@ -11,7 +11,7 @@ Public Class SupplierOfferHeader
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
     End Sub
     Public Sub New(ByVal Condition As String, _
@@ -21,7 +21,7 @@ Public Class SupplierOfferHeader
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
             Call Me.SetFieldValuesToFieldMembers(Nothing)

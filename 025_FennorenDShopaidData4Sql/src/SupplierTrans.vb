@@ -9,7 +9,7 @@ Public Class SupplierTrans
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     ''' <summary>
@@ -19,7 +19,7 @@ Public Class SupplierTrans
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         ActionCommand = New SqlClient.SqlCommand
-        Me.ConnectionType = DBConnectionType.SQLServer
+        Me.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As SupplierTransNotFoundException

@@ -9,7 +9,7 @@ Public Class TableMaster
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
 
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
     End Sub
 
@@ -17,7 +17,7 @@ Public Class TableMaster
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
 
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)

@@ -14,14 +14,14 @@ Public Class Tax
             MyBase.New(Connection, Transaction)
             Me.ActionCommand = New SqlCommand
 
-            Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+            Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
             MyBase.New(Condition, Connection, Transaction, IsLockRequired)
             Me.ActionCommand = New SqlCommand
-            Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+            Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
             Try
                 Me.SetFieldValuesToFieldMembers(Nothing)
             Catch excNF As TaxNotFoundException

@@ -41,7 +41,7 @@ Public Class TempPODetail
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
 
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
     End Sub
 
@@ -50,7 +50,7 @@ Public Class TempPODetail
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
 
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)

@@ -7,7 +7,7 @@ Public Class TempPOHeader
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
 
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
     End Sub
 
@@ -15,7 +15,7 @@ Public Class TempPOHeader
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
 
-        Me.ConnectionType = Fennoren.DBConnectionType.SQLServer
+        Me.ConnectionType = Fennoren.DBConnectionType.MSSQL
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)

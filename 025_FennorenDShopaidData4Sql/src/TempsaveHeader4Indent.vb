@@ -9,12 +9,12 @@ Imports Fennoren
     Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
     End Sub
     Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False) 'Initialize the record identified by Condition.
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         MyBase.ActionCommand = New SqlCommand
-        MyBase.ConnectionType = DBConnectionType.SqlConnection
+        MyBase.ConnectionType = DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
         Catch ex As TempsaveHeader4IndentNotFoundException

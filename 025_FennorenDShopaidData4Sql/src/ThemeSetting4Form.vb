@@ -14,7 +14,7 @@ Public Class ThemeSetting4Form
 
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New( _
@@ -25,7 +25,7 @@ Public Class ThemeSetting4Form
 
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
             Me.SetFieldValuesToFieldMembers(Nothing)

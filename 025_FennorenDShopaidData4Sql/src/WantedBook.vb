@@ -7,13 +7,13 @@ Imports Fennoren.DShopaidExceptions.Data
     Public Sub New(ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         ActionCommand = New System.Data.SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClientType
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
 
     End Sub
     Public Sub New(ByVal Condition As String, ByVal Connection As System.Data.IDbConnection, Optional ByVal Transaction As System.Data.IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)    'this will initalize the local variables and proeprties
         ActionCommand = New System.Data.SqlClient.SqlCommand
-        ConnectionType = Fennoren.DBConnectionType.SqlClientType
+        ConnectionType = Fennoren.DBConnectionType.MSSQL
         Try
             SetFieldValuesToFieldMembers(Nothing)
 

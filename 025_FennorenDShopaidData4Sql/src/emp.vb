@@ -13,14 +13,14 @@ Public Class emp
     Public Sub New(ByVal Connection As IDbConnection, Optional ByVal Transaction As IDbTransaction = Nothing)
         MyBase.New(Connection, Transaction)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
     End Sub
 
     Public Sub New(ByVal Condition As String, ByVal Connection As IDbConnection, _
                     Optional ByVal Transaction As IDbTransaction = Nothing, Optional ByVal IsLockRequired As Boolean = False)
         MyBase.New(Condition, Connection, Transaction, IsLockRequired)
         Me.ActionCommand = New SqlCommand
-        Me.ConnectionType = DBConnectionType.SqlClient
+        Me.ConnectionType = DBConnectionType.MSSQL
 
         Try
             SetFieldValuesToFieldMembers(Nothing)

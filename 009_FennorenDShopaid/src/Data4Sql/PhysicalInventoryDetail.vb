@@ -20,7 +20,7 @@ Namespace Global.Fennoren.DShopaid.Data4Sql
 
         ' Initialise.
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLClient
+        ConnectionType = DBConnectionType.MSSQL
 
     End Sub
     ' Initialises a new instance of this type.   
@@ -32,7 +32,7 @@ Namespace Global.Fennoren.DShopaid.Data4Sql
 
         ' Initialise.
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLClient
+        ConnectionType = DBConnectionType.MSSQL
 
         ' Get data.
         Try

@@ -19,7 +19,7 @@ Namespace Global.Fennoren.DShopaid.Data4Sql
 
         ' Initialise.
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLClient
+        ConnectionType = DBConnectionType.MSSQL
 
     End Sub
     ' Initialises a new instance of this type.   
@@ -31,7 +31,7 @@ Namespace Global.Fennoren.DShopaid.Data4Sql
 
         ' Initialise.
         ActionCommand = New SqlCommand
-        ConnectionType = DBConnectionType.SQLClient
+        ConnectionType = DBConnectionType.MSSQL
 
         ' Get data.
         Try

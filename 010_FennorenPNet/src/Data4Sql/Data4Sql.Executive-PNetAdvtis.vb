@@ -36,8 +36,8 @@ Namespace Data4Sql
         ''' <param name="Condition">SQL WHERE clause which should yield only one record</param>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
             ' Without a transaction, the load takes no row lock: IsLockRequired is False and the
-            ' lock type is DBRowLockType.None.
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.None)
+            ' lock type is DBRowLockType.NoLock.
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -45,7 +45,7 @@ Namespace Data4Sql
         ''' </summary>
         ''' <param name="Condition">SQL WHERE clause which should yield only one record</param>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -53,7 +53,7 @@ Namespace Data4Sql
         ''' </summary>
         ''' <param name="Condition">SQL WHERE clause which should yield only one record</param>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -338,7 +338,7 @@ Namespace Data4Sql
         ''' </summary>
         ''' <param name="Condition">SQL WHERE clause which should yield only one record</param>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -346,7 +346,7 @@ Namespace Data4Sql
         ''' </summary>
         ''' <param name="Condition">SQL WHERE clause which should yield only one record</param>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -354,7 +354,7 @@ Namespace Data4Sql
         ''' </summary>
         ''' <param name="Condition">SQL WHERE clause which should yield only one record</param>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -456,16 +456,16 @@ Namespace Data4Sql
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
             ' Without a transaction, the load uses no lock: IsLockRequired is False and the lock
-            ' type is DBRowLockType.None.
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.None)
+            ' type is DBRowLockType.NoLock.
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean, ByVal LockType As DBRowLockType)
@@ -603,15 +603,15 @@ Namespace Data4Sql
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <subject>
@@ -835,15 +835,15 @@ Namespace Data4Sql
         ''' PNetAdminUserOverflowException : if more than one instance is found
         ''' </exception>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <subject>
@@ -957,15 +957,15 @@ Namespace Data4Sql
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.None)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <subject>

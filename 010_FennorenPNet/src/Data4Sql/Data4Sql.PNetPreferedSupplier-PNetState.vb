@@ -35,15 +35,15 @@ Namespace Data4Sql
         ''' and ReadCommitted unless the longer overloads say otherwise.
         ''' </summary>
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -194,15 +194,15 @@ Namespace Data4Sql
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean, ByVal LockType As DBRowLockType)
@@ -359,15 +359,15 @@ Namespace Data4Sql
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean, ByVal LockType As DBRowLockType)
@@ -485,15 +485,15 @@ Namespace Data4Sql
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean, ByVal LockType As DBRowLockType)
@@ -588,15 +588,15 @@ Namespace Data4Sql
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.ReadCommitted)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
 

@@ -48,7 +48,7 @@ Namespace Data4Sql
         ''' </remarks>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
             ' Defaults are no transaction, no update lock and a shared lock.
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.Shared)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -59,7 +59,7 @@ Namespace Data4Sql
         ''' <param name="Transaction">The database transaction in which should this should run.</param> 
         ''' <remarks>This instance behaves like ReadOnly and NoLock.</remarks>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.Shared)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>
@@ -72,7 +72,7 @@ Namespace Data4Sql
         ''' <remarks></remarks>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
             ' Keeps the caller's lock choice but fixes the lock type to Shared.
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.Shared)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>

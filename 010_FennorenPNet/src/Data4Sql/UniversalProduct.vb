@@ -32,15 +32,15 @@ Namespace Data4Sql
         ''' Defaults: no transaction, no lock, RowLock.
         ''' </summary>
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection)
-            Me.New(Condition, Connection, Nothing, False, DBRowLockType.RowLock)
+            Me.New(Condition, Connection, Nothing, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction)
-            Me.New(Condition, Connection, Transaction, False, DBRowLockType.RowLock)
+            Me.New(Condition, Connection, Transaction, False, DBRowLockType.NoLock)
         End Sub
 
         Public Sub New(ByVal Condition As String, ByVal Connection As DbConnection, ByVal Transaction As DbTransaction, ByVal IsLockRequired As Boolean)
-            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.RowLock)
+            Me.New(Condition, Connection, Transaction, IsLockRequired, DBRowLockType.NoLock)
         End Sub
 
         ''' <summary>

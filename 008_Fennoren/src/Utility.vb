@@ -84,44 +84,10 @@ Public Enum DBConnectionType
     ODBC = 3
     OLEDB = 4
     ORACLE = 5
-    'Other names the row classes use for the SQL Server connection
-    SqlConnectionType = MSSQL
-    [Shared] = MSSQL
-    SQLServerConnection = MSSQL
-    Sql = MSSQL
-    ActiveX = MSSQL
-    SqlServer = MSSQL
-    SQLNewClient = MSSQL
-    Sql_Client = MSSQL
-    SqlConnection = MSSQL
-    SqlClient = MSSQL
-    SqlClientConnection = MSSQL
-    Transaction = MSSQL
-    ODBCConnection = MSSQL
-    ClientConnection = MSSQL
-    XpoSql = MSSQL
-    SqlServer9 = MSSQL
-    MS_SQLServer = MSSQL
-    SqlClientType = MSSQL
-    FennorenSQLClient = MSSQL
-    MSSQLConnection = MSSQL
-    SqlDBConncetion = MSSQL
-    SqlDatabaseConnection = MSSQL
-    MSSQLServer = MSSQL
-    MS_SQL_SERVER_DB_CONNECTION = MSSQL
-    MicrosoftSQL = MSSQL
-    SQL2000 = MSSQL
-    Ado = MSSQL
-    MSSQL2000 = MSSQL
 End Enum
 
 Public Enum DBRowLockType
     UpdateLock = 1
     NoLock = 2
     XLock = 3
-    'Other names for the plain read without lock
-    [Shared] = NoLock
-    None = NoLock
-    ReadCommitted = NoLock
-    RowLock = NoLock
 End Enum

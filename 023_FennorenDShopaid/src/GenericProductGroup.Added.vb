@@ -1,5 +1,5 @@
-' Members 025's ProductGroup calls on GenericProductGroup and that no part has, joined to the class
-' of the same name in this part.
+' The new-row members of GenericProductGroup that 025's ProductGroup uses when it copies a group:
+' the columns a new row takes, and Add.
 
 Partial Public Class GenericProductGroup
 

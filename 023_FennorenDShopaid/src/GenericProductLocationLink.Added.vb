@@ -1,5 +1,5 @@
-' Members 025's ProductGroup calls on GenericProductLocationLink and that no part has, joined to the class
-' of the same name in this part.
+' The new-row members of GenericProductLocationLink that 025's ProductGroup uses when it copies a group:
+' Condition, Add, Update(Assignments) and Recover.
 
 Partial Public Class GenericProductLocationLink
 

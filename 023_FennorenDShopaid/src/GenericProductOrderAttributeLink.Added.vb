@@ -1,5 +1,5 @@
-' Members 025's ProductGroup calls on GenericProductOrderAttributeLink and that no part has, joined to the class
-' of the same name in this part.
+' The new-row members of GenericProductOrderAttributeLink that 025's ProductGroup uses when it copies a group:
+' Condition, Add and Update(Assignments).
 
 Partial Public Class GenericProductOrderAttributeLink
 

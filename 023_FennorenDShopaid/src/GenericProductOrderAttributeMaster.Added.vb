@@ -1,5 +1,5 @@
-' Members 025's ProductGroup calls on GenericProductOrderAttributeMaster and that no part has, joined to the class
-' of the same name in this part.
+' The new-row members of GenericProductOrderAttributeMaster that 025's ProductGroup uses when it copies a group:
+' Add and Update(Assignments).
 
 Partial Public Class GenericProductOrderAttributeMaster
 

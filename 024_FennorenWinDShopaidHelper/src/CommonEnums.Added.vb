@@ -1,4 +1,4 @@
-#Region "Enums named by the callers"
+#Region "Option groups and codes"
 ''' <summary>
 ''' Option groups by subject, the first argument of GetOptionParameter. The lookup itself goes by
 ''' the option's key; the group numbers are those the same keys are read with elsewhere (general

@@ -6,8 +6,7 @@ Imports FarPoint.Win.Spread
 Imports Fennoren
 
 ''' <summary>
-''' Members of Util that its callers use and that no piece of the class declared: error text,
-''' import logs, the grid-to-field mapping of the master import, the purchase-cancellation
+''' Util's error text, import logs, the grid-to-field mapping of the master import, the purchase-cancellation
 ''' helpers and the backup run of BackupDB.
 ''' </summary>
 Partial Public Class Util

@@ -61,7 +61,7 @@ namespace syraVan
                                         MethodInfo[] mi = type.GetMethods();
                                         for (int j = 0; j < mi.Length; j++)
                                         {
-                                            if (mi[j].Name == querystringValues[2])
+                                            if (mi[j].Name == querystringValues[2] && mi[j].IsDefined(typeof(System.Web.Services.WebMethodAttribute), false))
                                             {                                                
                                                 String[] parameterArray=new string[0];
                                                 if(querystringValues.Length > 3 && querystringValues[3].Trim().Length!=0)

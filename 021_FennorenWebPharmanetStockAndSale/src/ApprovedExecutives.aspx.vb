@@ -561,6 +561,7 @@ Partial Class ApprovedExecutives
 
 #End Region
 
+    <System.Web.Services.WebMethod()>
     Public Shared Function UpdateIsActive(ByVal ExecutiveId As String) As String
         Dim message As String
         Dim dbCon As DbConnection

@@ -111,7 +111,7 @@ Partial Public Class ShowProductEquivalence
             ' message.
             grdProducts.Visible = False
             lblProducts.Visible = True
-            lblProducts.Text = ex.Message
+            lblProducts.Text = Server.HtmlEncode(ex.Message)
 
         End Try
 

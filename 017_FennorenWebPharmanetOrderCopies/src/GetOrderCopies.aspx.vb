@@ -45,6 +45,7 @@ Partial Class GetOrderCopies
 
             ElseIf flag = 4 Then
                 Dim SupCode As String = Request.QueryString("SupCode")
+                POH = New PNet.Data4Sql.PNetOrderHeader("SupplierCode='" & Replace(SupCode, "'", "''") & "' AND OrderNumber=" & OrderNumber & " AND RetailerCode='" & Replace(Session("UniversalCustomerCode"), "'", "''") & "'", Con)
                 Result = POD.GetProduct4OrdDetail(SupCode, OrderNumber)
 
             End If

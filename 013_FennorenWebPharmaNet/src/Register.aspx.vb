@@ -30,6 +30,15 @@ Partial Public Class Register
         Return Replace(Value, "'", "''")
     End Function
 
+    Private Function IsAdmin() As Boolean
+        Try
+            Dim Admin As New PNetAdminUser("UserName='" & SqlText(Session("UserName")) & "'", Con)
+            Return True
+        Catch ex As PNetAdminUserNotFoundException
+            Return False
+        End Try
+    End Function
+
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If IsPostBack = False Then
             Me.lblResult.Text = ""
@@ -93,10 +102,13 @@ Partial Public Class Register
                 btnSubmit.Enabled = True
                 RequiredFieldValidator2.Enabled = False
 
-                ViewState("VQryUName") = Request.QueryString("UName")
-                ViewState("AdminName") = Request.QueryString("AName")
+                ' Another user's registration is opened by name only for an admin (012's login)
+                If IsAdmin() Then
+                    ViewState("VQryUName") = Request.QueryString("UName")
+                    ViewState("AdminName") = Request.QueryString("AName")
+                End If
 
-                If Session("UserName") <> "" Then
+                If Session("UserName") <> "" And ViewState("AdminName") & ViewState("VQryUName") = "" Then
                     ViewState("VMode") = "SesModify"
                     txtUserName.Text = Session("UserName")
                     txtUserName.Enabled = False

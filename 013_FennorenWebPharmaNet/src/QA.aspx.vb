@@ -45,11 +45,11 @@ Partial Class QA
     End Sub
     Protected Sub btnLogin_Click(sender As Object, e As EventArgs) Handles btnLogin.Click
         Try
-            If txtUsername.Text = "admin" And txtPassword.Text = Format(Date.Today.Date, "ddMMM").ToLower Then
+            If txtUsername.Text = "admin" And txtPassword.Text = ConfigurationManager.AppSettings("QAPassword") Then
                 divLogin.Visible = False
                 divQuery.Visible = True
                 rbtAction.Enabled = False
-            ElseIf txtUsername.Text = "admin" And txtPassword.Text = Format(Date.Today.Date, "ddMMM").ToLower & "#1" Then
+            ElseIf txtUsername.Text = "admin" And txtPassword.Text = ConfigurationManager.AppSettings("QAPassword") & "#1" Then
                 divLogin.Visible = False
                 divQuery.Visible = True
             Else

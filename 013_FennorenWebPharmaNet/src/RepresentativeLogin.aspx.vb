@@ -31,7 +31,7 @@ Public Class RepresentativeLogin
             Con.Open()
             Cdn = "ManufacturerCode='" & Replace(txtUserName.Value, "'", "''") & "'"
             PNetMfr = New PNetManufacturerwiseStockAndSale(Cdn, Con)
-            If txtPassword.Value <> "password" Then
+            If txtPassword.Value <> ConfigurationManager.AppSettings("RepresentativePassword") Then
                 lblErrorMsg.InnerText = "Invalid Password"
                 txtPassword.Focus()
                 Exit Sub
@@ -40,7 +40,7 @@ Public Class RepresentativeLogin
             GetRepMfrName()
             RedirectPage(Mode)
         Catch ex As Fennoren.PNet.PNetManufacturerwiseStockAndSaleOverflowException
-            If txtPassword.Value <> "password" Then
+            If txtPassword.Value <> ConfigurationManager.AppSettings("RepresentativePassword") Then
                 lblErrorMsg.InnerText = "Invalid Password"
                 txtPassword.Focus()
                 Exit Sub

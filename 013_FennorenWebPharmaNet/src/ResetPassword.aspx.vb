@@ -29,8 +29,8 @@ Partial Public Class ResetPassword
                 objSQLConnection = Helper.GetConnection
                 objSQLConnection.ConnectionString = System.Configuration.ConfigurationManager.AppSettings("ConnectionString4SS")
                 objSQLConnection.Open()
-                Dim objexecutive As New ExecutiveRegister("ExecutiveID=" & executiveId.ToString(System.Globalization.CultureInfo.InvariantCulture), objSQLConnection)
-                objexecutive.Password = Helper.Encrypt("123456")
+                Dim objexecutive As New ExecutiveRegister("ExecutiveID=" & executiveId.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND ExecutiveID IN (SELECT ExecutiveID FROM ExecutiveDistributorLink WHERE DistributorCode='" & Replace(Session("UniversalCustomerCode"), "'", "''") & "')", objSQLConnection)
+                objexecutive.Password = Helper.Encrypt(ConfigurationManager.AppSettings("ExecutiveResetPassword"))
                 objexecutive.Update()
                 Response.Write("<script>alert('Update Sucessfully');</script>")
             End If
@@ -69,7 +69,7 @@ Partial Public Class ResetPassword
 
             par = cmdDistExec.CreateParameter
             par.ParameterName = "@Password"
-            par.Value = Helper.Encrypt("123456")
+            par.Value = Helper.Encrypt(ConfigurationManager.AppSettings("ExecutiveResetPassword"))
             cmdDistExec.Parameters.Add(par)
 
 

@@ -11,6 +11,8 @@ Public Class PortalTests
 
     ' Helper.Encrypt("pw1")
     Private Const Pw1Stored As String = "rt5"
+    ' web.config QAPassword
+    Private Const QaPassword As String = "YOUR_QA_PASSWORD"
 
     Private Shared Function MemberLogin(path As String, user As String, password As String) As WebSession
         Dim w As New WebSession
@@ -191,6 +193,21 @@ Public Class PortalTests
         Assert.True(FindOnGridPages(w, "GrdMembers", "<td>" & user & "</td>"))
     End Sub
 
+    ' A member's registration (AName) and a pending one (UName) open by name for the admin only.
+    <Fact>
+    Public Sub RegistrationByNameOpensForTheAdminOnly()
+        Dim member = NewMember(PortalDb.NewName("c").ToUpperInvariant())
+        Dim pending = PortalDb.NewName("p")
+        PortalDb.Exec("INSERT INTO PNetRegisterTemp (UserName, Password, ApplicationDate, SubscriberName, PlanType, OperatingSystem, CustomerType) VALUES (@p0, @p1, @p2, 'Pending Name', 1, 1, 1)",
+                      pending, Pw1Stored, Date.Today)
+        Dim visitor As New WebSession
+        Assert.DoesNotContain("Old Name", visitor.Get("aspxpages/Register.aspx?AName=" & member))
+        Assert.DoesNotContain("Pending Name", visitor.Get("aspxpages/Register.aspx?UName=" & pending))
+        Dim w = AdminLogin()
+        Assert.Contains("Old Name", w.Get("aspxpages/Register.aspx?AName=" & member))
+        Assert.Contains("Pending Name", w.Get("aspxpages/Register.aspx?UName=" & pending))
+    End Sub
+
     ' The admin deletes a pending application instead; no member is made.
     <Fact>
     Public Sub AdminDeletesAPendingApplication()
@@ -304,14 +321,14 @@ Public Class PortalTests
         Assert.Contains(">" & name & "<", w.Html)
     End Sub
 
-    ' The SQL console logs in with the day's password and shows a query's rows.
+    ' The SQL console logs in with its password from web.config, not the day's, and shows a query's rows.
     <Fact>
     Public Sub QaConsoleShowsAQuery()
         Dim w As New WebSession
         w.Get("aspxpages/QA.aspx")
-        w.Post("txtUsername", "admin", "txtPassword", "wrong", "btnLogin", "Login")
-        Assert.Equal("Login Failed", PortalDb.LabelText(w.Html, "lblLoginMessage"))
         w.Post("txtUsername", "admin", "txtPassword", Date.Today.ToString("ddMMM", Globalization.CultureInfo.InvariantCulture).ToLower(), "btnLogin", "Login")
+        Assert.Equal("Login Failed", PortalDb.LabelText(w.Html, "lblLoginMessage"))
+        w.Post("txtUsername", "admin", "txtPassword", QaPassword, "btnLogin", "Login")
         Assert.Contains("id=""divQuery""", w.Html)
         Assert.Matches("<input[^>]*id=""rbtAction""[^>]*disabled", w.Html)
         w.Post("QueryType", "rbtSelect", "txtQueryBox", "SELECT UserName, UniversalCustomerCode FROM PNetRegister WHERE UserName = 'demo'", "btnExecute", "Execute")
@@ -325,7 +342,7 @@ Public Class PortalTests
         PortalDb.Exec("INSERT INTO PNetAdminUsers (UserName, Password, AuthorityLevel) VALUES (@p0, 'x', 1)", user)
         Dim w As New WebSession
         w.Get("aspxpages/QA.aspx")
-        w.Post("txtUsername", "admin", "txtPassword", Date.Today.ToString("ddMMM", Globalization.CultureInfo.InvariantCulture).ToLower() & "#1", "btnLogin", "Login")
+        w.Post("txtUsername", "admin", "txtPassword", QaPassword & "#1", "btnLogin", "Login")
         w.Post("QueryType", "rbtAction", "txtQueryBox", "UPDATE PNetAdminUsers SET AuthorityLevel = 2 WHERE UserName = '" & user & "'", "btnExecute", "Execute")
         Assert.Equal("No of Rows Updated=1", PortalDb.LabelText(w.Html, "lblQueryMessage"))
         Assert.Equal(2, CInt(PortalDb.Scalar("SELECT AuthorityLevel FROM PNetAdminUsers WHERE UserName = @p0", user)))
@@ -348,14 +365,14 @@ Public Class PortalTests
         End Try
     End Sub
 
-    ' With the day's password only, a statement run as a select changes no rows.
+    ' With the first password only, a statement run as a select changes no rows.
     <Fact>
     Public Sub QaConsoleWithoutActionsChangesNothing()
         Dim user = PortalDb.NewName("q")
         PortalDb.Exec("INSERT INTO PNetAdminUsers (UserName, Password, AuthorityLevel) VALUES (@p0, 'x', 1)", user)
         Dim w As New WebSession
         w.Get("aspxpages/QA.aspx")
-        w.Post("txtUsername", "admin", "txtPassword", Date.Today.ToString("ddMMM", Globalization.CultureInfo.InvariantCulture).ToLower(), "btnLogin", "Login")
+        w.Post("txtUsername", "admin", "txtPassword", QaPassword, "btnLogin", "Login")
         w.Post("QueryType", "rbtSelect", "txtQueryBox", "UPDATE PNetAdminUsers SET AuthorityLevel = 2 WHERE UserName = '" & user & "'", "btnExecute", "Execute")
         Assert.Equal(1, CInt(PortalDb.Scalar("SELECT AuthorityLevel FROM PNetAdminUsers WHERE UserName = @p0", user)))
     End Sub

@@ -84,6 +84,14 @@ Public Class OrdersTests
         Assert.Contains("<td>" & codes(1) & "</td>", page)
     End Sub
 
+    ' A code that is no number is reported, as text.
+    <Fact>
+    Public Sub EquivalenceOfABadCodeIsReportedAsText()
+        Dim page = New WebSession().Get("aspxpages/ShowProductEquivalence.aspx?Mode=1&Type=0&PCode=" & Uri.EscapeDataString("R&D"))
+
+        Assert.Contains("&quot;R&amp;D&quot;", page)
+    End Sub
+
     ' The retailer orders from its wish list; the order is saved, written to the supplier's
     ' order folder and mailed to the supplier.
     <Fact>
@@ -225,10 +233,14 @@ Public Class OrdersTests
         Dim wholesaler = OrdersDb.LoggedIn(w)
         Dim theirs = wholesaler.Get("aspxpages/GetOrderCopies.aspx?flag=1&fromDate=" & Today() & "&toDate=" & Today() & "&chkAll=&CustomerCode=" & r & "&CustType=Members")
         Dim detail = wholesaler.Get("aspxpages/GetOrderCopies.aspx?flag=2&OrderNumber=7")
+        Dim copy = retailer.Get("aspxpages/GetOrderCopies.aspx?flag=4&SupCode=" & w & "&OrderNumber=7")
+        Dim notTheirs = wholesaler.Get("aspxpages/GetOrderCopies.aspx?flag=4&SupCode=" & w & "&OrderNumber=7")
 
         Assert.Contains("SupplierCode=""" & w & """ OrderNumber=""7""", mine)
         Assert.Contains("CustomerCode=""" & r & """ OrderNumber=""7""", theirs)
         Assert.Contains("<Product ProductName=""Copy product"" ProductCode=""77"" Quantity=""2"" MRP=""12"" RetailerPrice=""10"" ApproxValue=""24"" />", detail)
+        Assert.Contains("<Product ProductName=""Copy product""", copy)
+        Assert.DoesNotContain("Copy product", notTheirs)      ' the order is not the wholesaler's as a retailer
     End Sub
 
     Private Shared Function AddToWishList(web As WebSession, w As String, code As Integer) As String

@@ -84,6 +84,8 @@ Public Class ReportsExecutiveTests
         ' a page whose address names the module is served; a call without its parameter part is reported
         Assert.Contains("ASPxGridView1", d.Get("DistributorPages/ApprovedExecutives.aspx?from=syraVan"))
         Assert.Contains("ErrorCheck: ", d.Get("DistributorPages/syraVan?ApprovedExecutives?UpdateIsActive"))
+        ' a public method of the page that is no WebMethod is not called
+        Assert.Equal("", d.Get("DistributorPages/syraVan?ApprovedExecutives?GetDivision?x"))
         Assert.NotEqual("", ReportsDb.Field(Sessions.Executive(user & "@demo", "rep").Html, "hdnValues"))
     End Sub
 
@@ -172,6 +174,13 @@ Public Class ReportsExecutiveTests
         Assert.Contains("alert('Update Sucessfully')", d.Html)
         Assert.Equal("Invalid UserName or password", ReportsDb.Field(Sessions.Executive(user & "@demo", "rep").Html, "hdnMessage"))
         Assert.StartsWith("1|W0001|DEMO|", ReportsDb.Field(Sessions.Executive(user & "@demo", "123456").Html, "hdnValues"))
+        ' an executive of another distributor keeps its password
+        Dim other = ReportsDb.NewNumber()
+        ReportsDb.Exec("PharmaNet", "INSERT INTO ExecutiveRegister (ExecutiveID, Name, UserID, Password, IsActive) VALUES (@p0, 'Exec other', @p1, 'x', 1)", other, other & "@ELSE")
+        ReportsDb.Exec("PharmaNet", "INSERT INTO ExecutiveDistributorLink (ExecutiveID, DistributorCode, RequestedOn, IsApproved) VALUES (@p0, 'W0002', @p1, 1)", other, Date.Now)
+        d.Get("DistributorPages/ResetPassword.aspx")
+        d.Post("ASBExecutive", "Exec other", "ASBExecutive$value", CStr(other), "__EVENTTARGET", "btnResetExecutive")
+        Assert.Equal("x", ReportsDb.Scalar("PharmaNet", "SELECT Password FROM ExecutiveRegister WHERE ExecutiveID = @p0", other))
     End Sub
 
     <Fact>

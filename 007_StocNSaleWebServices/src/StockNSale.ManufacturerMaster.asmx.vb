@@ -37,7 +37,7 @@ Partial Public Class StockNSale
             xmlStrRdr = New StringReader(DecompressedXml)
 
             ds = New DataSet
-            ds.ReadXml(xmlStrRdr)
+            ds.ReadXml(xmlStrRdr, XmlReadMode.InferSchema)
 
             Loc = " After Line 531"
 

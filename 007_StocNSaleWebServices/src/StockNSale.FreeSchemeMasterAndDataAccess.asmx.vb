@@ -21,7 +21,7 @@ Partial Public Class StockNSale
         Try
             Dim srrdr As New StringReader(DeCompress(bytInput)) ' Creating StringReader '
             dsStocknsale = New DataSet
-            dsStocknsale.ReadXml(srrdr) ' DataSet created from Serialised XML converted to stream eg, create datatable from XML'
+            dsStocknsale.ReadXml(srrdr, XmlReadMode.InferSchema) ' DataSet created from Serialised XML converted to stream eg, create datatable from XML'
             If dsStocknsale.Tables(0).Rows.Count > 0 Then
                 ModCon = GetWebConnection(System.Configuration.ConfigurationManager.AppSettings.Item(Databasename))
                 ModCon.Open()
@@ -201,7 +201,7 @@ Partial Public Class StockNSale
             End If
 
         Catch ex As Exception
-            Return "Err :[" & ex.Message & " at Schemecode " & dsStocknsale.Tables(0).Rows(freeschemerowcount).Item("SchemeCode") & ", ProductCode =" & dsStocknsale.Tables(0).Rows(freeschemerowcount).Item("Productcode")
+            Return "Err :[" & ex.Message & If(dsStocknsale IsNot Nothing AndAlso dsStocknsale.Tables.Count > 0 AndAlso freeschemerowcount < dsStocknsale.Tables(0).Rows.Count AndAlso dsStocknsale.Tables(0).Columns.Contains("Productcode"), " at Schemecode " & dsStocknsale.Tables(0).Rows(freeschemerowcount).Item("SchemeCode") & ", ProductCode =" & dsStocknsale.Tables(0).Rows(freeschemerowcount).Item("Productcode"), "")
         Finally
             If ModCon IsNot Nothing AndAlso ModCon.State = ConnectionState.Open Then ModCon.Dispose()
         End Try

@@ -31,7 +31,7 @@ Partial Public Class StockNSale
             strrInput = New StringReader(strXML)
 
             dsInput = New DataSet
-            dsInput.ReadXml(strrInput)
+            dsInput.ReadXml(strrInput, XmlReadMode.InferSchema)
 
             Dim dtnow As DateTime
 

@@ -24,7 +24,7 @@ Partial Public Class StockNSale
 
             Dr = New StringReader(strInput)
             ds = New DataSet
-            ds.ReadXml(Dr)
+            ds.ReadXml(Dr, XmlReadMode.InferSchema)
 
             ErrMess = "Line 485"
             If ds.Tables(0).Rows.Count > 0 Then

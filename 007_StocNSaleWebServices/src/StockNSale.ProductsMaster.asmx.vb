@@ -34,7 +34,7 @@ Partial Public Class StockNSale
             strXml = DeCompress(bytInput)
             objFile = New System.IO.StringReader(strXml)
             dsXML = New DataSet
-            dsXML.ReadXml(objFile)
+            dsXML.ReadXml(objFile, XmlReadMode.InferSchema)
 
             StExc = " After Line 911"
 

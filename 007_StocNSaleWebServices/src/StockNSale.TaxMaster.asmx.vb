@@ -24,7 +24,7 @@ Partial Public Class StockNSale
             MasterXML = DeCompress(bytInput)
             sr = New StringReader(MasterXML)
             MasterDS = New DataSet
-            MasterDS.ReadXml(sr)
+            MasterDS.ReadXml(sr, XmlReadMode.InferSchema)
 
             If MasterDS.Tables(0).Rows.Count > 0 Then
                 ModCon = GetWebConnection(ConfigurationManager.AppSettings(Databasename))

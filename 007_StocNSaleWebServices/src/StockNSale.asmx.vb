@@ -165,7 +165,7 @@ Partial Public Class StockNSale
             End If
             Dim S As New StringReader(DeCompress(bytInput))
             Dim Ds As New DataSet()
-            Ds.ReadXml(S)
+            Ds.ReadXml(S, XmlReadMode.InferSchema)
             If Ds.Tables.Count > 1 Then
                 LastSyncDate = CDate(ExecuteQryNSP(ModCon, CmdType.Text, ExecuteMode.ExecuteScalar, Trans, " Select isNull(Max(SyncDate),'09/09/99') From DosStockNsaleImportDetail Where ImportedTable = '" & Replace(TblName, "'", "''") & "'", Nothing, Nothing))
                 SyncDateUpd = True
@@ -232,7 +232,7 @@ Partial Public Class StockNSale
 
             Dim S As New StringReader(DeCompress(bytInput))
             Dim Ds As New DataSet()
-            Ds.ReadXml(S)
+            Ds.ReadXml(S, XmlReadMode.InferSchema)
             DSToTbl(Ds, TblName, ModCon, Trans)
 
             Trans.Commit()

@@ -313,7 +313,7 @@ Partial Public Class FormUtil
 						If Not ReferenceNumber = "" Then
 							FreeQty = 0
 						Else
-							FreeQty = SFreeQty
+							FreeQty = obBatch.FreeStock
 						End If
 					End If
 				End If

@@ -231,6 +231,12 @@ Public Class StockNSaleTests
     End Sub
 
     <Fact>
+    Public Sub UpdateFreeSchemeMaster_AnswersDataThatIsNotDeflated()
+        Dim notDeflated = Text.Encoding.ASCII.GetBytes("<NewDataSet><Table><Schemecode>1</Schemecode></Table></NewDataSet>")
+        Assert.StartsWith("Err :[Value cannot be null", Soap.Call("UpdateFreeSchemeMaster", "ServerIp", "127.0.0.1", "Databasename", Distributor, "bytInput", notDeflated))
+    End Sub
+
+    <Fact>
     Public Sub UpdateProductTrans_FaultsOnDataThatIsNotDeflated()
         Dim notDeflated = Text.Encoding.ASCII.GetBytes("<NewDataSet />")
         Dim fault = Assert.Throws(Of SoapFault)(Function() Soap.Call("UpdateProductTrans", "ServerIp", "127.0.0.1", "Databasename", Distributor, "bytInput", notDeflated))

@@ -34,4 +34,33 @@ Public Class TransferTests
             End Try
         End Using
     End Sub
+
+    ' A whole batch moves (no quantity given) where free stock is kept apart (package 1): the
+    ' transfer records carry the free stock that moved.
+    <Fact>
+    Public Sub WholeBatchTransferRecordsTheFreeStock()
+        Dim pc = ShopDb.NewCode(), bc = pc + 1, package = Util.PackageId
+        Using con = ShopDb.Open(), work = ShopDb.Open(),
+              opts = New Shop.Options(con).Set(7, "ApprovalBasedInternalTransfer", "0").Set(1, "ItemCostPercentage", "85")
+            Try
+                Util.PackageId = 1
+                Shop.NewTax(con, pc, 5)
+                ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName, AllowNegativeStock) VALUES (@p0, 'Bandage', 0)", pc)
+                ShopDb.Run(con, "INSERT INTO Batches (BatchCode, ProductCode, Stock, FreeStock, DisStock, BatchDescription, MRP, SalePrice, SaleUnit, PurchasePrice, PurchaseUnit, ItemCost, LocationId, SalesTaxCode, PurchaseTaxCode) " &
+                           "VALUES (@p0, @p1, 10, 2, 0, 'BD1', 12, 10, 1, 8, 1, 8, 1, @p1, @p1)", bc, pc)
+                Using tr = work.BeginTransaction()
+                    FormUtil.UpdateBatchAndIT(work, tr, False, 2, bc, pc Mod 100000, "IT")
+                    tr.Commit()
+                End Using
+                Assert.Equal(-2.0, CDbl(ShopDb.Scalar(con, "SELECT Freequantity FROM ProductSaleInformation WHERE ProductCode = @p0 AND Batchcode = @p1", pc, bc)))
+                Assert.Equal(2.0, CDbl(ShopDb.Scalar(con, "SELECT Freequantity FROM ProductSaleInformation WHERE ProductCode = @p0 AND Batchcode <> @p1", pc, bc)))
+            Finally
+                Util.PackageId = package
+                For Each t In {"Batches", "ProductSaleInformation", "ProductTrans", "Products"}
+                    ShopDb.Run(con, "DELETE FROM " & t & " WHERE ProductCode = @p0", pc)
+                Next
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", pc)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -35,7 +35,7 @@ Imports System.data.sqlclient
             If Reader Is Nothing Then
                 Dim StringCommandTemp As String
 
-                StringCommandTemp = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+                StringCommandTemp = "SELECT * FROM " + MyBase.Table + If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") + " WHERE " + MyBase.Condition
 
                 ' create command and add parameters
                 Dim cmdTemp As New System.Data.SqlClient.SqlCommand(StringCommandTemp, MyBase.Connection)

@@ -29,7 +29,7 @@ Imports System.Data.SqlClient
         Dim TempCmd As SqlClient.SqlCommand = Nothing
         Dim TempReader As SqlClient.SqlDataReader = Nothing
         Try
-            Dim sql As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim sql As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             TempCmd = New SqlClient.SqlCommand(sql, CType(Connection, SqlClient.SqlConnection))
             TempCmd.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
             TempReader = TempCmd.ExecuteReader

@@ -54,7 +54,7 @@ Public Class FACostAllocationTrans
         Try
             Dim sqlQuery As String
 
-            sqlQuery = "SELECT * FROM " + Table + " WHERE " + Condition
+            sqlQuery = "SELECT * FROM " + Table + If(IsLockRequired, " WITH (UPDLOCK)", "") + " WHERE " + Condition
             Dim actionCommand As New SqlClient.SqlCommand(sqlQuery, Connection)
             actionCommand.Transaction = Transaction
 

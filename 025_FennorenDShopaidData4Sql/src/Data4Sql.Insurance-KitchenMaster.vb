@@ -23,7 +23,7 @@ Public Class InsuranceDiagnosis
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -84,7 +84,7 @@ Public Class InsuranceNetwork
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -145,7 +145,7 @@ Public Class InsurancePlan
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -206,7 +206,7 @@ Public Class InsurancePlanTreatmentLink
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -267,7 +267,7 @@ Public Class InsuranceProductDetail
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -328,7 +328,7 @@ Public Class InsuranceTPA
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -389,7 +389,7 @@ Public Class InsuranceTreatment
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -450,7 +450,7 @@ Public Class InternalTransferHeader
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim lSQLText As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim lSQLText As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim ldrCommand As New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             Dim lReader As SqlDataReader
@@ -514,7 +514,7 @@ Public Class KitchenMaster
         Dim ldrCommand As SqlCommand = Nothing
         Dim lReader As SqlDataReader = Nothing
         Try
-            lSQLText = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            lSQLText = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             ldrCommand = New SqlCommand(lSQLText, DirectCast(Me.Connection, SqlConnection))
             ldrCommand.Transaction = DirectCast(Me.Transaction, SqlTransaction)
             lReader = ldrCommand.ExecuteReader()

@@ -117,6 +117,39 @@ Public Class RowTests
         End Using
     End Sub
 
+    ' Each of these row classes, loaded with a lock, holds its row for its transaction too.
+    <Fact>
+    Public Sub LockedLoadsOfOtherRowClassesHoldTheRowUntilTheTransactionEnds()
+        Dim code = ShopDb.NewCode()
+        Dim rows As (Table As String, Key As String, Insert As String, Load As Func(Of String, SqlConnection, SqlTransaction, Object))() = {
+            ("CustomerInsurancePlanlink", "CustomerCode", "(CustomerCode, Plancode, PolicyNo) VALUES (@p0, 1, 'P1')", Function(c, con, t) New CustomerInsurancePlanlink(c, con, t, True)),
+            ("CustomerPreferredStylists", "CustomerCode", "(CustomerCode) VALUES (@p0)", Function(c, con, t) New CustomerPreferredStylist(c, con, t, True)),
+            ("StylistSkillSetServiceLink", "ID", "(ID) VALUES (@p0)", Function(c, con, t) New StylistSkillSetServiceLink(c, con, t, True)),
+            ("BeatMaster", "BeatCode", "(BeatCode) VALUES (@p0)", Function(c, con, t) New BeatMaster(c, con, t, True)),
+            ("DeliveryAddress", "Customercode", "(Customercode) VALUES (@p0)", Function(c, con, t) New Deliveryaddress(c, con, t, True)),
+            ("FACostAllocationTrans", "CostAllocationId", "(CostAllocationId) VALUES (@p0)", Function(c, con, t) New FACostAllocationTrans(c, con, t, True)),
+            ("KitchenMaster", "Kitchencode", "(Kitchencode) VALUES (@p0)", Function(c, con, t) New KitchenMaster(c, con, t, True))}
+        Using con = ShopDb.Open()
+            For Each r In rows
+                Dim cond = r.Key & " = " & code
+                Try
+                    ShopDb.Run(con, "INSERT INTO " & r.Table & " " & r.Insert, code)
+                    Using tran = con.BeginTransaction(), other = ShopDb.Open()
+                        r.Load(cond, con, tran)
+                        Using probe As New SqlCommand("SELECT " & r.Key & " FROM " & r.Table & " WITH (UPDLOCK) WHERE " & cond, other, other.BeginTransaction())
+                            probe.CommandTimeout = 1
+                            Assert.True(TypeOf Record.Exception(Function() probe.ExecuteScalar()) Is SqlException, r.Table & " row is not held")
+                        End Using
+                        other.Close()
+                        tran.Rollback()
+                    End Using
+                Finally
+                    ShopDb.Run(con, "DELETE FROM " & r.Table & " WHERE " & cond)
+                End Try
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ConditionMatchingTwoRowsIsAnOverflow()
         Dim abbreviation = "T" & ShopDb.NewCode()

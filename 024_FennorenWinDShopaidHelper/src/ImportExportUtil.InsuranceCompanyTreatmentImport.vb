@@ -310,11 +310,11 @@ Partial Public Class ImportExportUtil
             Next
             Return True
         Catch ex As Exception
+            If Not Trans Is Nothing Then Trans.Rollback()
             ' The log call is given no transaction, so it does not depend on the row's
             ' transaction. A False result tells the caller that the remaining rows were
             ' skipped.
             UpdateErrorDescInSyncErrorLog(con, Nothing, ErrorType.Master, TableName, Util.FormatErrorMessage(ex, ErrorMsgFormat.Detailed), TransDateTime)
-            If Not Trans Is Nothing Then Trans.Rollback()
             Return False
         End Try
     End Function

@@ -197,7 +197,7 @@ Public Class SpreadColumnsList
                     End If
                     SprSpreadHeaders_Sheet1.Cells(j, GetHeaderIndex("Column Name", MyHeaderid)).Text = SpreadControl.ActiveSheet.Columns(j).Label.ToString()
                     'put rowcolors for dont move columns , locked columns
-                    If DontMovecolumns_Initial.ContainsValue(SprSpreadHeaders_Sheet1.Cells(j, GetHeaderIndex("Column Name", MyHeaderid)).Text) Then
+                    If Not DontMovecolumns_Initial Is Nothing AndAlso DontMovecolumns_Initial.ContainsValue(SprSpreadHeaders_Sheet1.Cells(j, GetHeaderIndex("Column Name", MyHeaderid)).Text) Then
                         ' Red marks don't-move columns and blue marks locked columns, matching the
                         ' legend boxes under the grid. Their check boxes are locked so they cannot
                         ' be changed here.
@@ -412,7 +412,7 @@ Public Class SpreadColumnsList
                         ' Copying the height keeps rows of non-resizable columns hidden in the
                         ' filtered list.
                         SprSpreadHeaders_Sheet1.Rows(SprSpreadHeaders_Sheet1.RowCount - 1).Height = .Rows(i).Height
-                        If DontMovecolumns_Initial.ContainsValue(SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Column Name", MyHeaderid)).Text) Then
+                        If Not DontMovecolumns_Initial Is Nothing AndAlso DontMovecolumns_Initial.ContainsValue(SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Column Name", MyHeaderid)).Text) Then
                             SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Column Name", MyHeaderid)).ForeColor = Color.Red
                             SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Is Visible", MyHeaderid)).ForeColor = Color.Red
                             SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Is Visible", MyHeaderid)).Locked = True
@@ -524,7 +524,7 @@ Public Class SpreadColumnsList
                                 SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Locked", MyHeaderid)).ForeColor = Color.Red
                                 SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Locked", MyHeaderid)).Locked = True
                             End If
-                            If LockedColumns_Initial.ContainsValue(SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Column Name", MyHeaderid)).Text) Then
+                            If Not LockedColumns_Initial Is Nothing AndAlso LockedColumns_Initial.ContainsValue(SprSpreadHeaders_Sheet1.Cells(SprSpreadHeaders_Sheet1.RowCount - 1, GetHeaderIndex("Column Name", MyHeaderid)).Text) Then
                                 SprSpreadHeaders_Sheet1.Rows(i).ForeColor = Color.Blue
                                 SprSpreadHeaders_Sheet1.Cells(i, GetHeaderIndex("Locked", MyHeaderid)).Locked = True
                             End If

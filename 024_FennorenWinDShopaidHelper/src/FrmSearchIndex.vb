@@ -162,8 +162,8 @@ Public Class FrmSearchIndex
     End Sub
 
     ''' <summary>
-    ''' ProcedureName must be True, because the table is loaded only in that branch. ProcedureValue
-    ''' gets a trailing %, so "Para" is sent as "Para%".
+    ''' With ProcedureName True the products are those whose name starts with ProcedureValue,
+    ''' which gets a trailing %, so "Para" is sent as "Para%"; otherwise every product is listed.
     ''' </summary>
     Public Sub ShowProdList(ByVal Activectrl As FarPoint.Win.Spread.FpSpread, ByVal Activefrm As System.Windows.Forms.Form, ByRef ColWidth As Hashtable, ByVal PosX As Short, ByVal PosY As Short, Optional ByVal ProcedureName As Boolean = False, Optional ByVal ProcedureValue As String = Nothing)
         Try
@@ -173,6 +173,9 @@ Public Class FrmSearchIndex
                 Dim ds As DataSet
                 ds = GetDataSet4StoredProcedure("dsp_ProductsList", ProcedureValue & "%", "@Pname")
                 tbl = ds.Tables(0)
+            Else
+                ' With no name given, the same procedure lists every product.
+                tbl = GetDataSet4StoredProcedure("dsp_ProductsList", "%", "@Pname").Tables(0)
             End If
             If tbl.Rows.Count > 0 Then
                 FpAutoList.Visible = True

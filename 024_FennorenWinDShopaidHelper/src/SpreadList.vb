@@ -206,6 +206,10 @@ Partial Public Class SpreadList
                 ' "soap%".
                 ds = Util.GetDataSet4StoredProcedure("dsp_ProductsList", ProcedureValue + "%", "@Pname")
                 DtTemp = ds.Tables(0)
+            Else
+                ' With no name given, the same procedure lists every product.
+                ds = Util.GetDataSet4StoredProcedure("dsp_ProductsList", "%", "@Pname")
+                DtTemp = ds.Tables(0)
             End If
             If DtTemp.Rows.Count > 0 Then
                 FpAutoList.Visible = True

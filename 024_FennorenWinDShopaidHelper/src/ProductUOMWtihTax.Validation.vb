@@ -25,8 +25,8 @@ Partial Public Class ProductUOMWtihTax
 #Region "Validation"
     Private Function validateUOM() As Boolean
 
-        ' An exception anywhere in this first block is caught with no message. The remaining
-        ' unit-grid checks are skipped and validation carries on with the tax checks.
+        ' An exception anywhere in this first block is shown and rejects the form, as the
+        ' checks below do, so the tax checks are not reached.
         Try
             Dim sheet As SheetView
             sheet = SprUOM.ActiveSheet
@@ -103,6 +103,8 @@ Partial Public Class ProductUOMWtihTax
             End If
             sheet = Nothing
         Catch ex As Exception
+            XtraMessageBox.Show(Me, FormatErrorMessage(ex, ErrorMsgFormat.BothHeaderAndMessage), msgheader, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return False
         End Try
         Try
             ' Row 0 holds the sales tax and row 1 the purchase tax. Each needs visible text

@@ -52,6 +52,24 @@ Public Class GridLayoutTests
         Assert.False(rateShown)
     End Sub
 
+    ' Opened without the optional don't-move and locked tables: the dialog lists the grid's columns.
+    <Fact>
+    Public Sub SpreadColumnsListOpensWithoutTheOptionalTables()
+        Shop.SignIn()
+        Dim names = Shop.OnUi(Function()
+                                  Dim screen As New DevExpress.XtraEditors.XtraForm
+                                  Dim g = Grid("sprProducts")
+                                  screen.Controls.Add(g)
+                                  Dim f As New SpreadColumnsList
+                                  f.GetSpreadColumns(screen, "Layout " & Shop.NewCode(), g)
+                                  Dim sheet = Shop.Find(Of FpSpread)(f, "SprSpreadHeaders").ActiveSheet
+                                  Dim r = Enumerable.Range(0, sheet.RowCount).Select(Function(i) sheet.Cells(i, 1).Text).ToList()
+                                  f.Dispose()
+                                  Return r
+                              End Function)
+        Assert.Equal({"Code", "Product Name", "Rate"}, names.ToArray())
+    End Sub
+
     <Fact>
     Public Sub DisplaySettingsSaveTheSelectedColumns()
         Shop.SignIn()

@@ -136,4 +136,20 @@ Public Class GridLayoutTests
             Assert.Equal("True 150 90 False", result)
         End Using
     End Sub
+
+    ' A layout saved for a screen's grid is applied by GetSpreadSetting and GetReportSpreadSetting,
+    ' and each says it was restored.
+    <Fact>
+    Public Sub SavedLayoutIsRestoredAndReportedSo()
+        Shop.SignIn()
+        Dim moduleName = "Restore " & Shop.NewCode()
+        Shop.Exec("INSERT INTO SpreadHeaderInfo (ModuleName, SpreadName, ColumnIndexes, ColumnWidth, LockedColumn, VisibleColumn, CanFocusColumn) " &
+                  "VALUES (@p0, 'sprProducts', 'Rate|Code|Product Name', '90|60|150', '0|0|0', '1|1|0', '1|1|1')", moduleName)
+        Dim result = Shop.OnUi(Function()
+                                   Dim g1 = Grid("sprProducts"), g2 = Grid("sprProducts")
+                                   Dim restored = Util.GetSpreadSetting(moduleName, g1, Util.UserCon) & " " & Util.GetReportSpreadSetting(moduleName, g2, Util.UserCon)
+                                   Return restored & " " & g1.ActiveSheet.Columns(0).Label & " " & g2.ActiveSheet.Columns(2).Visible
+                               End Function)
+        Assert.Equal("True True Rate False", result)
+    End Sub
 End Class

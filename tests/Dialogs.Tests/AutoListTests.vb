@@ -153,6 +153,30 @@ Public Class AutoListTests
         Assert.Equal({n & "=Qarea" & n}, rows.ToArray())
     End Sub
 
+    ' SpreadList's product list of a grid cell, asked for with no name: every product is listed.
+    <Fact>
+    Public Sub ProductListWithNoNameListsTheProducts()
+        Shop.SignIn()
+        Dim n = Shop.NewCode()
+        Shop.Exec("INSERT INTO Products (ProductCode, ProductName, isActive) VALUES (@p0, @p1, 1)", n, "Qlist" & n)
+        Dim codes = Shop.OnUi(Function()
+                                  Dim screen As New DevExpress.XtraEditors.XtraForm With {.MdiParent = Shop.Main}
+                                  Dim g As New FpSpread
+                                  g.Sheets.Add(New SheetView())
+                                  screen.Controls.Add(g)
+                                  screen.Show()
+                                  MyForms.FSpreadList = New SpreadList
+                                  MyForms.FSpreadList.ShowProdList(g, screen, New Hashtable From {{1, 60}, {2, 200}}, 0, 0)
+                                  Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
+                                  Dim r = Enumerable.Range(0, list.RowCount).Select(Function(i) list.Cells(i, 0).Text).ToList()
+                                  screen.Close()
+                                  CloseScreens()
+                                  Return r
+                              End Function)
+        Assert.Contains(CStr(n), codes)
+        Assert.Empty(Shop.Messages())
+    End Sub
+
     ' The list opened on a cell is as wide as its grid, which is as wide as its columns.
     <Fact>
     Public Sub AutoListShowsItsColumns()

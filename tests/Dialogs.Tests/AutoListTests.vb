@@ -177,6 +177,46 @@ Public Class AutoListTests
         Assert.Empty(Shop.Messages())
     End Sub
 
+    ' A product look-up of one organisation among several databases, one more character typed while
+    ' the list is open (its rows kept from the first characters): only this organisation's rows.
+    <Fact>
+    Public Sub OpenProductListTypedOnKeepsToThisOrganisation()
+        Shop.SignIn()
+        Dim n = Shop.NewCode()
+        Dim rows = Shop.OnUi(Function()
+                                 Dim databases = Util.CommonDb
+                                 Util.CommonDb = {"DShopaid", "Org2", "Org3"}
+                                 Try
+                                     Dim screen As New DevExpress.XtraEditors.XtraForm With {.MdiParent = Shop.Main}
+                                     Dim g As New FpSpread
+                                     g.Sheets.Add(New SheetView With {.RowCount = 1, .ColumnCount = 2})
+                                     screen.Controls.Add(g)
+                                     screen.Show()
+                                     g.ActiveSheet.SetActiveCell(0, 1)
+                                     g.ActiveSheet.Cells(0, 1).Text = "Qorg" & n & " T"
+                                     Dim kept As New DataTable
+                                     For Each c In {"Code", "Product Name", "MRP", "Rate", "Stock", "Pack", "OrgDB"}
+                                         kept.Columns.Add(c)
+                                     Next
+                                     kept.Rows.Add(n, "Qorg" & n & " Tab", 10, 9, 5, "10s", "DShopaid")
+                                     kept.Rows.Add(n + 1, "Qorg" & n & " Tab", 10, 9, 5, "10s", "Org2")
+                                     Util.Ds4Autolist = New DataSet
+                                     Util.Ds4Autolist.Tables.Add(kept)
+                                     MyForms.FSpreadList = New SpreadList
+                                     Util.IsShowing = True
+                                     Util.ShowAutoSuggestBox4SpreadProduct(screen, g, 0, 0, AUTOLISTMASTER.PRODUCT, 0)
+                                     Dim list = MyForms.FSpreadList.FpAutoList.ActiveSheet
+                                     Dim r = Enumerable.Range(0, list.RowCount).Select(Function(i) list.Cells(i, 0).Text).ToList()
+                                     screen.Close()
+                                     CloseScreens()
+                                     Return r
+                                 Finally
+                                     Util.CommonDb = databases
+                                 End Try
+                             End Function)
+        Assert.Equal({CStr(n)}, rows.ToArray())
+    End Sub
+
     ' The list opened on a cell is as wide as its grid, which is as wide as its columns.
     <Fact>
     Public Sub AutoListShowsItsColumns()

@@ -217,6 +217,27 @@ Public Class AutoListTests
         Assert.Equal({CStr(n)}, rows.ToArray())
     End Sub
 
+    ' The older grid-cell look-up (ShowAutoSuggestBox4Spreadold) without AutoCorrect: once the typed
+    ' text matches no division, the open list is hidden.
+    <Fact>
+    Public Sub OldAutoListHidesWhenTheTextMatchesNothing()
+        Shop.SignIn()
+        Dim n = Divisions()
+        Dim shown = Shop.OnUi(Function()
+                                  Dim g = ProductScreen()
+                                  Dim screen = g.FindForm()
+                                  g.ActiveSheet.Cells(DivisionRow, 1).Text = "Zeta" & n & " C"
+                                  Util.ShowAutoSuggestBox4Spreadold(screen, g, 0, 0, AUTOLISTMASTER.DIVISION, DivisionRow, AutoCorrect:=False)
+                                  Dim r = {MyForms.FSpreadList.Visible, False}
+                                  g.ActiveSheet.Cells(DivisionRow, 1).Text = "Zeta" & n & " X"
+                                  Util.ShowAutoSuggestBox4Spreadold(screen, g, 0, 0, AUTOLISTMASTER.DIVISION, DivisionRow, AutoCorrect:=False)
+                                  r(1) = MyForms.FSpreadList.Visible
+                                  CloseScreens()
+                                  Return r
+                              End Function)
+        Assert.Equal({True, False}, shown)
+    End Sub
+
     ' The list opened on a cell is as wide as its grid, which is as wide as its columns.
     <Fact>
     Public Sub AutoListShowsItsColumns()

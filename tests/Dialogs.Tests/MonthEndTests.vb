@@ -84,6 +84,36 @@ Public Class MonthEndTests
             _copy.Drop(db)
         End Try
     End Sub
+
+    ' Month end division by division (package 6, option "Division Based MonthEnd") over two common
+    ' databases, by Util.MonthEndProcedure and by Util.MonthEndProcedure4FormNew: each database
+    ' opens this month.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub DivisionMonthEndOpensTheMonthInEachCommonDatabase(formNew As Boolean)
+        Dim first = ShopClosedLastMonth(), second = ShopClosedLastMonth()
+        Try
+            Shop.ExecIn(first, "INSERT INTO Optionparameter (Optiongroupid, Parameterid, Parameterkey, Parametertype, Parametervalue, IsRoleSpecific, ClientSpecific) VALUES (1, 99001, 'Division Based MonthEnd', 1, '1', 0, 0)")
+            Shop.SignIn(first)
+            Dim done = Shop.OnUi(Function()
+                                     Util.PackageId = 6
+                                     Util.CommonDb = {first, second, ""}
+                                     If Not formNew Then Return Util.MonthEndProcedure(Shop.Main, False)
+                                     Util.FrmMonthEnd = New MonthEnd
+                                     Return Util.MonthEndProcedure4FormNew(Shop.Main, False)
+                                 End Function, 120)
+            Assert.True(done, String.Join(" | ", Shop.Messages()))
+            For Each db In {first, second}
+                Assert.Equal(150.0, Convert.ToDouble(Shop.ScalarIn(db, "SELECT OpeningBalance FROM CustomerTrans WHERE Customercode = 1 AND MonthofStatistics = @p0", ThisMonth())))
+            Next
+        Finally
+            Shop.OnUi(Sub() Util.CommonDb = New String(0) {})
+            Shop.SignIn()
+            _copy.Drop(first)
+            _copy.Drop(second)
+        End Try
+    End Sub
 End Class
 
 ' The shop database backed up once (through the SQL Server stand-in) and restored as a new database

@@ -1,7 +1,7 @@
 Imports Fennoren.DShopaid
 Imports Fennoren.DShopaid.Data4Sql
 
-' Stock and batches (025 Batch, Product, BGBatch, ExpiryBatch) on the shop database.
+' Stock and batches (025 Batch, Product, BGBatch, ExpiryBatch; 024 Util.ExecuteSP) on the shop database.
 <Collection("Shop")>
 Public Class StockTests
 
@@ -110,6 +110,28 @@ Public Class StockTests
                 Assert.Equal(4.0, New Batch("BatchCode = " & b2, con).FreeStock)
                 Assert.False(Batch.AddFreeStock(bill, day, con))
                 Assert.Equal(3.0, New Batch("BatchCode = " & b1, con).FreeStock)
+            Finally
+                Clean(con, pc)
+            End Try
+        End Using
+    End Sub
+
+    ' The same procedure run by the shop program's Util.ExecuteSP gives the free stock back and
+    ' reports the run a success.
+    <Fact>
+    Public Sub ExecuteSPReportsTheProcedureDone()
+        Dim pc = ShopDb.NewCode(), bc = ShopDb.NewCode(), bill = "SB" & pc
+        Using con = ShopDb.Open()
+            Try
+                NewProduct(con, pc)
+                NewBatch(con, bc, pc, 10, 1)
+                ShopDb.Run(con, "INSERT INTO BillFreeDetails (BNumber, BillDate, ProductCode, BatchCode, FreeStock) VALUES (@p0, '2026-05-06', @p1, @p2, 2)", bill, pc, bc)
+                Dim prm As New Fennoren.MyParameterCollection
+                prm.Add(New Fennoren.MyParameter("@BNumber", bill))
+                prm.Add(New Fennoren.MyParameter("@BillDate", New Date(2026, 5, 6)))
+                prm.Add(New Fennoren.MyParameter("@IsReserve", 0))
+                Assert.True(Fennoren.Win.DShopaid.Helper.Util.ExecuteSP("dsp_AddBatchFreeStock", prm, con))
+                Assert.Equal(3.0, New Batch("BatchCode = " & bc, con).FreeStock)
             Finally
                 Clean(con, pc)
             End Try

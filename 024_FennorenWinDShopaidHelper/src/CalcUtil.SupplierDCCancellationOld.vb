@@ -17,6 +17,7 @@ Partial Public Class CalcUtil
   Public Shared Function CancelSupplierDCOld(ByVal GrnNo As Integer, ByVal GrnDate As Date, ByVal InvSeries As String) As Boolean
 
     Dim Tran As System.Data.IDbTransaction
+    Dim con As IDbConnection
     Try
       Dim TransactionList As New System.Data.DataSet
       Dim PendingSupplierDCData As New System.Data.DataSet
@@ -55,7 +56,6 @@ Partial Public Class CalcUtil
       Dim Supplier As String
       Dim Samplestring As String
       Dim tpdt_ProcDate As Date
-      Dim con As IDbConnection
       Dim tpst_SupplierTrans As String
       Dim tpst_monthend As String
       Dim tpst_MonthEndBatch As String
@@ -515,6 +515,8 @@ Partial Public Class CalcUtil
         Tran.Rollback()
       End If
       Throw ex
+    Finally
+      If Not con Is Nothing Then con.Close()
     End Try
   End Function
 End Class

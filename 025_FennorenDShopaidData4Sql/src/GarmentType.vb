@@ -39,7 +39,7 @@ Public Class GarmentType
         Dim SelectStatement As String
         Dim DBReader As SqlDataReader
         Try
-            SelectStatement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            SelectStatement = "SELECT * FROM " & MyBase.Table & If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
             SelectCommand = New SqlCommand(SelectStatement, CType(MyBase.Connection, SqlConnection))
             SelectCommand.Transaction = CType(MyBase.Transaction, SqlTransaction)
             DBReader = SelectCommand.ExecuteReader()

@@ -28,7 +28,7 @@ Imports Fennoren.Win.ShopaidExceptions
         Dim Statement As String
         Dim drTemp As SqlDataReader
         Try
-            Statement = "SELECT * FROM " & MyBase.Table & " WHERE " & MyBase.Condition
+            Statement = "SELECT * FROM " & MyBase.Table & If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & MyBase.Condition
             cmdTemp = New SqlCommand(Statement, MyBase.Connection)
             cmdTemp.Transaction = MyBase.Transaction
 

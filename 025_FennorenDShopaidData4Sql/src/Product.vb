@@ -25,7 +25,7 @@ Public Class Product
     End Sub
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
-            Dim SqlStr As String = "SELECT * FROM " & Me.Table & " WHERE " & Me.Condition
+            Dim SqlStr As String = "SELECT * FROM " & Me.Table & If(Me.IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Me.Condition
             Dim Command As New SqlClient.SqlCommand(SqlStr, CType(Me.Connection, SqlClient.SqlConnection))
             Command.Transaction = CType(Me.Transaction, SqlClient.SqlTransaction)
             Dim Reader1 As SqlClient.SqlDataReader = Command.ExecuteReader()

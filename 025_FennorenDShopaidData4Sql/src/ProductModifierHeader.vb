@@ -39,7 +39,7 @@ Imports System.Data.SqlTypes
         Dim strCommandText As String
         Dim dr As SqlDataReader
         Try
-            strCommandText = "SELECT * FROM " & Table & " WHERE " & Condition
+            strCommandText = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
             cmdTemp = New SqlCommand(strCommandText, Connection)
             cmdTemp.Transaction = Me.Transaction
             dr = cmdTemp.ExecuteReader

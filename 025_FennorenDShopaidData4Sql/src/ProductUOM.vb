@@ -26,7 +26,7 @@ Imports System.Data.SqlClient
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As System.Data.IDataReader)
         Try
             Dim sqlcmd As System.Data.SqlClient.SqlCommand
-            Dim cmdtext As String = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            Dim cmdtext As String = "SELECT * FROM " + MyBase.Table + If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") + " WHERE " + MyBase.Condition
             sqlcmd = New SqlClient.SqlCommand(cmdtext, MyBase.Connection)
             sqlcmd.Transaction = MyBase.Transaction
 

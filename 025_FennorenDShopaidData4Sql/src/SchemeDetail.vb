@@ -455,8 +455,13 @@ Public Class Season
         Dim ActionCommand As SqlCommand
         Dim TempReader As SqlDataReader
         Try
-            Query = "SELECT * FROM " _
+            If IsLockRequired = True Then
+                Query = "SELECT * FROM " _
+                        & Table & " WITH (UPDLOCK) WHERE " & Condition
+            Else
+                Query = "SELECT * FROM " _
                         & Table & " WHERE " & Condition
+            End If
             ActionCommand = New SqlCommand(Query, Connection)
             ActionCommand.Transaction = Transaction
             TempReader = ActionCommand.ExecuteReader

@@ -45,7 +45,7 @@ Public Class ToonLabel
         Dim strSql As String
         Dim sqlreader As SqlDataReader = Nothing
         Try
-            strSql = "SELECT * FROM " + MyBase.Table + " WHERE " + MyBase.Condition
+            strSql = "SELECT * FROM " + MyBase.Table + If(MyBase.IsLockRequired, " WITH (UPDLOCK)", "") + " WHERE " + MyBase.Condition
             sqlcmd = New SqlCommand(strSql, CType(MyBase.Connection, SqlConnection))
             sqlcmd.Transaction = CType(MyBase.Transaction, SqlTransaction)
             sqlreader = sqlcmd.ExecuteReader

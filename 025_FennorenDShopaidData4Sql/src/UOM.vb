@@ -30,7 +30,7 @@ Imports System.Data.SqlClient
     Protected Overrides Sub SetFieldValuesToFieldMembers(ByVal Reader As IDataReader)
         Try
             Dim StrSelect As String = "SELECT * " & _
-                                      "FROM " & Table & " " & _
+                                      "FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " " & _
                                       "WHERE " & Condition
             Dim sqlCom As New SqlCommand(StrSelect, CType(Connection, SqlConnection))
             sqlCom.Transaction = CType(Transaction, SqlTransaction)

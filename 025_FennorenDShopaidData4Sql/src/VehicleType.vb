@@ -35,7 +35,7 @@ Imports Fennoren.DShopaidExceptions.Data
         Dim SqlString As String
         Dim ORdr As System.Data.SqlClient.SqlDataReader
         Try
-            SqlString = "SELECT * FROM " & Table & " WHERE " & Condition
+            SqlString = "SELECT * FROM " & Table & If(IsLockRequired, " WITH (UPDLOCK)", "") & " WHERE " & Condition
             Cmd = New System.Data.SqlClient.SqlCommand(SqlString, Connection)
             Cmd.Transaction = Transaction
             ORdr = Cmd.ExecuteReader

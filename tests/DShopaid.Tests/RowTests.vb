@@ -128,7 +128,8 @@ Public Class RowTests
             ("BeatMaster", "BeatCode", "(BeatCode) VALUES (@p0)", Function(c, con, t) New BeatMaster(c, con, t, True)),
             ("DeliveryAddress", "Customercode", "(Customercode) VALUES (@p0)", Function(c, con, t) New Deliveryaddress(c, con, t, True)),
             ("FACostAllocationTrans", "CostAllocationId", "(CostAllocationId) VALUES (@p0)", Function(c, con, t) New FACostAllocationTrans(c, con, t, True)),
-            ("KitchenMaster", "Kitchencode", "(Kitchencode) VALUES (@p0)", Function(c, con, t) New KitchenMaster(c, con, t, True))}
+            ("KitchenMaster", "Kitchencode", "(Kitchencode) VALUES (@p0)", Function(c, con, t) New KitchenMaster(c, con, t, True)),
+            ("Products", "ProductCode", "(ProductCode, ProductName, isActive) VALUES (@p0, 'Crocin 500', 1)", Function(c, con, t) New Product(c, con, t, True))}
         Using con = ShopDb.Open()
             For Each r In rows
                 Dim cond = r.Key & " = " & code

@@ -261,17 +261,7 @@ Public Class FrmColPopUp
             For i = 1 To FixedStair.Count
                 Col = New DevExpress.XtraBars.BarCheckItem
                 Col.Caption = FixedStair.Item(i)
-                ' These captions get fixed Ids instead of their position. In the customer list,
-                ' Officephone is entry 6 but gets Id 7.
-                If Col.Caption = "Officephone" Then
-                    Col.Id = 7
-                ElseIf Col.Caption = "CPPhone" Then
-                    Col.Id = 8
-                ElseIf Col.Caption = "Phone" Then
-                    Col.Id = 5
-                Else
-                    Col.Id = i
-                End If
+                Col.Id = i
 
                 AddHandler Col.ItemClick, AddressOf Column_Click
                 BarManager.Items.Add(Col)

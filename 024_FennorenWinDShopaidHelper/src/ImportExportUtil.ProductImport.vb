@@ -1703,14 +1703,14 @@ Partial Public Class ImportExportUtil
                         End If
                     End If
 
-                    If dt.Columns.Contains("TreatementCodes") Then
+                    If dt.Columns.Contains("TreatmentCodes") Then
 
-                        If Not (IsDBNull(dt.Rows(rowcount)("TreatementCodes"))) Then
-                            PurchaseProduct.TreatmentCodes = dt.Rows(rowcount)("TreatementCodes")
+                        If Not (IsDBNull(dt.Rows(rowcount)("TreatmentCodes"))) Then
+                            PurchaseProduct.TreatmentCodes = dt.Rows(rowcount)("TreatmentCodes")
                         End If
                     Else
                         If rowcount = 0 Then
-                            sb.Append("TreatementCodes,")
+                            sb.Append("TreatmentCodes,")
                         End If
                     End If
                     If dt.Columns.Contains("InsuranceType") Then

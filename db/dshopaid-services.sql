@@ -253,7 +253,7 @@ CREATE OR REPLACE PROCEDURE dsp_SyncMasterExport(IN LastUpdatedTime VARCHAR(40))
 BEGIN
   DECLARE t DATETIME DEFAULT IFNULL(dsf_Date(LastUpdatedTime), '1900-01-01');
   -- 0 Products
-  SELECT x.* FROM Products x WHERE GREATEST(IFNULL(x.CreationDate, '1900-01-01'), IFNULL(x.ModifiedDate, '1900-01-01')) >= t;
+  SELECT x.*, x.CreationDate AS CreatedDate FROM Products x WHERE GREATEST(IFNULL(x.CreationDate, '1900-01-01'), IFNULL(x.ModifiedDate, '1900-01-01')) >= t;
   -- 1 Manufacturers
   SELECT m.Manufacturercode AS ManufacturerCode, m.Manufacturername AS ManufacturerName, m.Abbreviation AS MFRShortName,
          m.Address1 AS HoAddress1, m.Address2 AS hoAddress2, m.Address3 AS hoaddress3, m.Pincode AS hopincode,

@@ -98,6 +98,38 @@ Public Class AutoListTests
         Assert.Equal({"Z" & n & "B=Zeta" & n & " Derma"}, result.ToArray())
     End Sub
 
+    ' The column chooser of a customer text box with the fixed customer list on: the column
+    ' chosen is the one checked when the chooser opens again.
+    <Fact>
+    Public Sub FixedCustomerListChecksTheColumnChosen()
+        Shop.SignIn()
+        Dim fixedList = Util.FixedCustomerAutoList
+        Try
+            Util.FixedCustomerAutoList = True
+            Dim checkedItems = Shop.OnUi(Function()
+                                             Dim screen As New DevExpress.XtraEditors.XtraForm With {.MdiParent = Shop.Main}
+                                             Dim box As New DevExpress.XtraEditors.TextEdit
+                                             screen.Controls.Add(box)
+                                             screen.Show()
+                                             Dim openChooser = Sub()
+                                                                   Util.HandleList(box, New KeyEventArgs(Keys.Right), False, AUTOLISTMASTER.CUSTOMER, Nothing, box, screen)
+                                                                   Application.DoEvents()
+                                                               End Sub
+                                             openChooser()
+                                             ChooseColumn(MyForms.FColPopUp, "Address1")
+                                             openChooser()
+                                             Dim bars = CType(GetType(FrmColPopUp).GetProperty("BarManager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(MyForms.FColPopUp), DevExpress.XtraBars.BarManager)
+                                             Dim r = bars.Items.OfType(Of DevExpress.XtraBars.BarCheckItem)().Where(Function(i) i.Checked).Select(Function(i) i.Caption).ToList()
+                                             MyForms.FColPopUp.Close()
+                                             screen.Close()
+                                             Return r
+                                         End Function)
+            Assert.Equal({"Address1"}, checkedItems.ToArray())
+        Finally
+            Util.FixedCustomerAutoList = fixedList
+        End Try
+    End Sub
+
     ' The product name cell, with the option "Product Auto List Help" on: the products whose names
     ' begin with what is typed are listed.
     <Fact>

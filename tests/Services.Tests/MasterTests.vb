@@ -120,6 +120,69 @@ Public Class MasterTests
         End Using
     End Sub
 
+    ' A product read back from an exported file as a new product keeps its treatment codes.
+    <Fact>
+    Public Sub ExportedNewProductKeepsItsTreatmentCodes()
+        Dim code = ShopDb.NewCode()
+        Dim since = New Date(2032, 1, 1).AddMinutes(code Mod 500000)
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "masters" & code)
+        IO.Directory.CreateDirectory(dir)
+        Dim started = Now.AddSeconds(-2)
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(3, "MasterExportPath", dir), dlg As New Dialogs()
+            Try
+                ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName, TreatmentCodes, isActive, CreationDate, ModifiedDate) VALUES (@p0, 'Insulin pen', 'T4,T9', 1, @p1, @p1)", code, since)
+                Assert.True(New ImportExportUtil().WriteMasterXml(con, since, 1))
+                ShopDb.Run(con, "DELETE FROM Products WHERE ProductCode = @p0", code)
+
+                Dim told = New ImportExportUtil.MasterImportStatus().ReadMasterXml(con, since, IO.Path.Combine(dir, "MS" & since.ToString("ddMMyyyy") & ".xml"))
+                Assert.Empty(dlg.Seen)
+                Assert.Contains("Products", told)
+                Assert.Equal("T4,T9", CStr(ShopDb.Scalar(con, "SELECT TreatmentCodes FROM Products WHERE ProductCode = @p0", code)))
+            Finally
+                For Each t In {"Products", "Batches", "ProductTrans"}
+                    ShopDb.Run(con, "DELETE FROM " & t & " WHERE ProductCode = @p0", code)
+                Next
+                ShopDb.Run(con, "DELETE FROM SyncErrorLog WHERE ErrDate >= @p0", started)
+                IO.Directory.Delete(dir, True)
+            End Try
+        End Using
+    End Sub
+
+    ' A scheme and an order attribute read back from an exported file are taken in although
+    ' some of their cells are empty (a detail line's value off, the attribute's creation date).
+    <Fact>
+    Public Sub ExportedSchemeAndAttributeWithEmptyCellsAreReadBack()
+        Dim code = ShopDb.NewCode()
+        Dim since = New Date(2033, 1, 1).AddMinutes(code Mod 500000)
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "masters" & code)
+        IO.Directory.CreateDirectory(dir)
+        Dim started = Now.AddSeconds(-2)
+        Using con = ShopDb.Open(), opts = New Shop.Options(con).Set(3, "MasterExportPath", dir), dlg As New Dialogs()
+            Try
+                ShopDb.Run(con, "INSERT INTO SchemeHeader (SchemeCode, SchemeType, SchemeMessage, CreationDate, ModifiedDate) VALUES (@p0, 1, 'Buy 2', @p1, @p1)", code, since)
+                ShopDb.Run(con, "INSERT INTO SchemeDetail (Id, SchemeCode, ProductCode, Quantity, PercentageOff, ValueOff) VALUES (1, @p0, @p0, 2, 10, NULL), (2, @p0, @p0, 5, 0, 3)", code)
+                ShopDb.Run(con, "INSERT INTO ProductOrderAttributeMaster (OrderAttributeId, OrderAttributeName, IsActive, CreationDate, ModifiedDate) VALUES (@p0, 'Strength', 1, NULL, @p2), (@p1, 'Flavour', 1, @p2, @p2)", code, code + 1, since)
+                Assert.True(New ImportExportUtil().WriteMasterXml(con, since, 1))
+                ShopDb.Run(con, "DELETE FROM SchemeHeader WHERE SchemeCode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM SchemeDetail WHERE SchemeCode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM ProductOrderAttributeMaster WHERE OrderAttributeId IN (@p0, @p1)", code, code + 1)
+
+                Dim told = New ImportExportUtil.MasterImportStatus().ReadMasterXml(con, since, IO.Path.Combine(dir, "MS" & since.ToString("ddMMyyyy") & ".xml"))
+                Assert.Empty(dlg.Seen)
+                Assert.Contains("SchemeDetail", told)
+                Assert.Contains("ProductOrderAttributeMaster", told)
+                Assert.Equal(2L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM SchemeDetail WHERE SchemeCode = @p0", code)))
+                Assert.Equal("Strength", CStr(ShopDb.Scalar(con, "SELECT OrderAttributeName FROM ProductOrderAttributeMaster WHERE OrderAttributeId = @p0", code)))
+            Finally
+                ShopDb.Run(con, "DELETE FROM SchemeHeader WHERE SchemeCode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM SchemeDetail WHERE SchemeCode = @p0", code)
+                ShopDb.Run(con, "DELETE FROM ProductOrderAttributeMaster WHERE OrderAttributeId IN (@p0, @p1)", code, code + 1)
+                ShopDb.Run(con, "DELETE FROM SyncErrorLog WHERE ErrDate >= @p0", started)
+                IO.Directory.Delete(dir, True)
+            End Try
+        End Using
+    End Sub
+
     ' A file that is no master file is refused by name; an unset export folder writes nothing.
     <Fact>
     Public Sub ImportRefusesAForeignFileAndExportNeedsAFolder()
@@ -209,6 +272,43 @@ Public Class MasterTests
             Finally
                 ShopDb.Run(con, "DELETE FROM UnitDescription WHERE OldCode = @p0", CStr(code))
                 ShopDb.Run(con, "DELETE FROM MasterSettings WHERE FormID = 28 AND FieldID IN (901, 902)")
+            End Try
+        End Using
+    End Sub
+
+    ' Batches from a sheet laid out in the import grid: a month-and-year expiry ("0328") ends
+    ' that month, and a row whose expiry is neither that nor a date is refused, not given the
+    ' expiry of the row before.
+    <Fact>
+    Public Sub ImportedBatchesTakeTheirOwnExpiry()
+        Dim code = ShopDb.NewCode()
+        Dim fields = {"ProductCode", "Stock", "ExpiryDate", "SalesTaxCode", "PurchaseTaxCode"}
+        Dim sheet As New DataTable()
+        For Each c In fields
+            sheet.Columns.Add(c)
+        Next
+        sheet.Columns.Add("IsUpdated")
+        sheet.Rows.Add("O" & code, "5", "0328", code, code, DBNull.Value)
+        sheet.Rows.Add("O" & (code + 1), "4", "12345", code, code, DBNull.Value)
+        Dim grid As New FarPoint.Win.Spread.FpSpread()
+        grid.Sheets.Add(New FarPoint.Win.Spread.SheetView())
+        grid.ActiveSheet.ColumnCount = fields.Length
+        For i = 0 To fields.Length - 1
+            grid.ActiveSheet.ColumnHeader.Cells(0, i).Text = fields(i)
+        Next
+        Using con = ShopDb.Open(), dlg As New Dialogs()
+            Try
+                Shop.NewTax(con, code, 5)
+                ShopDb.Run(con, "INSERT INTO Products (ProductCode, ProductName, OldCode) VALUES (@p0, 'Syrup', @p1), (@p2, 'Drops', @p3)", code, "O" & code, code + 1, "O" & (code + 1))
+                Util.ImportDataFromExcel("Batches", sheet.DefaultView, 0, False, New Windows.Forms.ProgressBar(), grid)
+                Assert.Equal(New Date(2028, 3, 31), CDate(ShopDb.Scalar(con, "SELECT ExpiryDate FROM Batches WHERE ProductCode = @p0", code)))
+                Assert.Equal(0L, CLng(ShopDb.Scalar(con, "SELECT COUNT(*) FROM Batches WHERE ProductCode = @p0", code + 1)))
+                Assert.Equal(0, CInt(sheet.Rows(1)("IsUpdated")))
+            Finally
+                For Each t In {"Batches", "Products"}
+                    ShopDb.Run(con, "DELETE FROM " & t & " WHERE ProductCode IN (@p0, @p1)", code, code + 1)
+                Next
+                ShopDb.Run(con, "DELETE FROM Tax WHERE Taxcode = @p0", code)
             End Try
         End Using
     End Sub
